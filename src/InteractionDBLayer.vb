@@ -1,0 +1,3 @@
+Public Class InteractionDBLayer
+
+End Class

@@ -1,0 +1,154 @@
+Imports HWSCommon
+Imports GPC.HIC.Interfaces
+Imports GPC.HIC.Core
+
+Public Class SSDDB
+    Inherits ClaimFactory
+
+
+    Public Sub LogTransmission(ByVal claimId As String, ByVal dateOfTrans As Date, ByVal timeOfTran As Date, ByVal result As String, ByVal Message As String, ByRef id As Integer)
+
+    End Sub
+    Public Sub Rollback(ByVal obj As Object)
+
+    End Sub
+
+    Public Sub Commit(ByVal obj As Object)
+
+    End Sub
+
+    ''' <summary>
+    ''' These empty functions return Nothing.
+    ''' </summary>
+    Public Function CreateDVAClaim() As IDVAClaim
+
+    End Function
+
+    Public Function CreateBBClaim() As IBBClaim
+
+    End Function
+    Public Function StartTransaction() As Object
+
+    End Function
+
+    Public Sub SaveBatchClaim(ByVal claim As IClaimBase, ByRef obj As Object)
+
+    End Sub
+
+    Public Sub SaveUnBatchVoucher(ByVal v As IVoucher, ByRef obj As Object)
+
+    End Sub
+    ''' <summary>
+    ''' Marks a patient claim transmitted and saves it. On any failure it cancels edits to the claim
+    ''' and its vouchers, then rethrows.
+    ''' </summary>
+    Public Sub SetTransmitted(ByVal bc As IClaimBase, ByRef obj As Object)
+
+        ' bc must be a PatientClaim, and c and dbClaim are then the same object. Any other type
+        ' fails here, before the Try, so nothing is rolled back.
+        Dim c As IPatientClaim = bc
+        Dim dbClaim As PatientClaim = c
+        Dim internalObj As HWSCommon.IDBHandler = Nothing
+        Dim handler As HWSCommon.IDBHandler
+        ' Only a handler taken from the pool here is freed below. A handler passed in by the
+        ' caller is left to the caller, since internalObj stays Nothing.
+        If obj Is Nothing Then
+            'Then create transaction
+            handler = DBPoolHandlerFactory.GetInstance.getNewHandler()
+            internalObj = handler
+        Else
+            handler = CType(obj, HWSCommon.IDBHandler)
+        End If
+
+
+        Dim _DateTime As Date
+        Try
+            ' BeginEdit comes before the status change so CancelEdit can restore the earlier
+            ' status.
+            c.BeginEdit()
+            c.ClaimStatus = EClaimStatus.Transmitted
+            ' The time is taken before the save but stored on the claim only once the save
+            ' succeeds.
+            _DateTime = Now
+            PatientClaimDBLayer.SaveFullClaim(c, handler)
+            dbClaim.LastUpdatedTimestamp = _DateTime
+            dbClaim.EndEdit()
+
+            'If everything has been ok, then just DO the commit
+            'if the call comes from top SO DO NOT do the commit
+            c.EndEdit()
+            DBPoolHandlerFactory.GetInstance.freeDBHandler(internalObj, False)
+
+        Catch ex As Exception
+            c.CancelEdit()
+            DBPoolHandlerFactory.GetInstance.freeDBHandler(internalObj, True)
+            dbClaim.CancelEdit()
+            For Each v As Voucher In dbClaim.Vouchers
+                v.CancelEdit()
+            Next
+            Throw
+        End Try
+    End Sub
+    
+    Public Sub SetTransmitting(ByVal c As IClaimBase, ByRef obj As Object)
+
+    End Sub
+    Public Sub SetTransmittingFailed(ByVal c As IClaimBase, ByRef obj As Object)
+
+    End Sub
+    Public Sub SetUnacceptableError(ByVal c As IClaimBase, ByRef obj As Object)
+
+    End Sub
+
+    Public Sub StoreContentSave(ByVal c As IClaimBase, ByRef obj As Object)
+
+    End Sub
+
+    Public Sub UnbatchClaimAndDelete(ByVal claim As IClaimBase, ByRef obj As Object)
+
+    End Sub
+
+    Public Function GetDVAClaimID(ByRef obj As Object) As String
+
+
+    End Function
+
+    Public Function GetBBClaimID(ByRef obj As Object) As String
+
+
+    End Function
+
+    Public Function GetDVAHospitalClaimID(ByRef obj As Object) As String
+
+
+    End Function
+
+    Public Function GetBBHospitalClaimID(ByRef obj As Object) As String
+
+
+    End Function
+
+    Public Function GetClaimByID(ByVal id As Integer, ByRef obj As Object) As GPC.HIC.Interfaces.IClaim
+    End Function
+
+    Public Function CreateACIRClaim() As GPC.HIC.Interfaces.IACIRClaim
+    End Function
+
+    Public Function GetACIRClaimID(ByRef obj As Object) As String
+    End Function
+
+    Public Function GetACIRClaimByID(ByVal id As Integer, ByRef obj As Object) As GPC.HIC.Interfaces.IACIRClaim
+    End Function
+
+    Public Sub SaveBatchACIRClaim(ByVal claim As GPC.HIC.Interfaces.IClaimBase, ByRef obj As Object)
+    End Sub
+
+    Public Sub SaveUnBatchACIREncounter(ByVal v As GPC.HIC.Interfaces.IACIREncounter, ByRef obj As Object)
+    End Sub
+
+    Public Sub StoreContentACIRSave(ByVal c As GPC.HIC.Interfaces.IACIRClaim, ByRef obj As Object)
+    End Sub
+
+    Public Function CreateDVAAlliedClaim() As GPC.HIC.Interfaces.IDVAAlliedClaim
+    End Function
+End Class
