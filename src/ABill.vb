@@ -1,5 +1,5 @@
 Option Explicit On
-Imports OBMELIA.Application.Common
+Imports GPC.Application.Common
 Imports System.ComponentModel
 Imports SearchObject
 ''' <summary>

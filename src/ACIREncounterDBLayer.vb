@@ -7,11 +7,11 @@ Public Class ACIREncounterDBLayer
     ''' handler is opened only when the caller passes none, and only that handler, held in ip, is
     ''' released here. A handler supplied by the caller remains the caller's to free.
     ''' </summary>
-    Private Shared Function GetSingle(ByVal sql As String, Optional ByVal hdlr As OBROVIKCommon.IDBHandler = Nothing) As ACIREncounter
-        Dim ip As OBROVIKCommon.IDBHandler = Nothing
+    Private Shared Function GetSingle(ByVal sql As String, Optional ByVal hdlr As HWSCommon.IDBHandler = Nothing) As ACIREncounter
+        Dim ip As HWSCommon.IDBHandler = Nothing
         Dim item As ACIREncounter = Nothing
         If hdlr Is Nothing Then
-            ip = OBROVIKCommon.DBPoolHandlerFactory.GetInstance().getNewHandler()
+            ip = HWSCommon.DBPoolHandlerFactory.GetInstance().getNewHandler()
             hdlr = ip
         End If
         Try
@@ -23,9 +23,9 @@ Public Class ACIREncounterDBLayer
             reader.Close()
             ' The second argument is False on success and True on failure. With a handler supplied
             ' by the caller, ip is still Nothing at this point.
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(ip, False)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(ip, False)
         Catch ex As Exception
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(ip, True)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(ip, True)
             Throw
         End Try
         Return item
@@ -35,12 +35,12 @@ Public Class ACIREncounterDBLayer
     ''' Same handler ownership as GetSingle. When no rows match, the result is an empty list, not
     ''' Nothing.
     ''' </summary>
-    Private Shared Function GetCollection(ByVal sql As String, Optional ByVal hdlr As OBROVIKCommon.IDBHandler = Nothing) As OBMELIA.Application.Common.HList(Of ACIREncounter)
-        Dim ip As OBROVIKCommon.IDBHandler = Nothing
-        Dim list As New OBMELIA.Application.Common.HList(Of ACIREncounter)
+    Private Shared Function GetCollection(ByVal sql As String, Optional ByVal hdlr As HWSCommon.IDBHandler = Nothing) As GPC.Application.Common.HList(Of ACIREncounter)
+        Dim ip As HWSCommon.IDBHandler = Nothing
+        Dim list As New GPC.Application.Common.HList(Of ACIREncounter)
         Dim item As ACIREncounter = Nothing
         If hdlr Is Nothing Then
-            ip = OBROVIKCommon.DBPoolHandlerFactory.GetInstance().getNewHandler()
+            ip = HWSCommon.DBPoolHandlerFactory.GetInstance().getNewHandler()
             hdlr = ip
         End If
         Try
@@ -51,9 +51,9 @@ Public Class ACIREncounterDBLayer
                 list.Add(item)
             Loop
             reader.Close()
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(ip, False)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(ip, False)
         Catch ex As Exception
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(ip, True)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(ip, True)
             Throw
         End Try
         Return list
@@ -63,15 +63,15 @@ Public Class ACIREncounterDBLayer
     ''' Appends to vlist in place when one is given, otherwise to a new list. The same list is
     ''' returned.
     ''' </summary>
-    Private Shared Function GetCollectionRecur(ByVal sql As String, Optional ByVal hdlr As OBROVIKCommon.IDBHandler = Nothing, Optional ByVal vlist As OBMELIA.Application.Common.HList(Of ACIREncounter) = Nothing) As OBMELIA.Application.Common.HList(Of ACIREncounter)
-        Dim ip As OBROVIKCommon.IDBHandler = Nothing
-        Dim list As New OBMELIA.Application.Common.HList(Of ACIREncounter)
+    Private Shared Function GetCollectionRecur(ByVal sql As String, Optional ByVal hdlr As HWSCommon.IDBHandler = Nothing, Optional ByVal vlist As GPC.Application.Common.HList(Of ACIREncounter) = Nothing) As GPC.Application.Common.HList(Of ACIREncounter)
+        Dim ip As HWSCommon.IDBHandler = Nothing
+        Dim list As New GPC.Application.Common.HList(Of ACIREncounter)
         Dim item As ACIREncounter = Nothing
         If Not vlist Is Nothing Then
             list = vlist
         End If
         If hdlr Is Nothing Then
-            ip = OBROVIKCommon.DBPoolHandlerFactory.GetInstance().getNewHandler()
+            ip = HWSCommon.DBPoolHandlerFactory.GetInstance().getNewHandler()
             hdlr = ip
         End If
         Try
@@ -87,9 +87,9 @@ Public Class ACIREncounterDBLayer
                 list.Add(item)
             Loop
             reader.Close()
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(ip, False)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(ip, False)
         Catch ex As Exception
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(ip, True)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(ip, True)
             Throw
         End Try
         Return list
@@ -112,23 +112,23 @@ Public Class ACIREncounterDBLayer
     ''' encounter never touches the database. Added rows use the insert procedure and every other
     ''' state uses the update procedure.
     ''' </summary>
-    Public Shared Sub Save(ByVal item As ACIREncounter, Optional ByVal hdlr As OBROVIKCommon.IDBHandler = Nothing)
+    Public Shared Sub Save(ByVal item As ACIREncounter, Optional ByVal hdlr As HWSCommon.IDBHandler = Nothing)
         Dim cmd As IDbCommand
-        Dim ip As OBROVIKCommon.IDBHandler = Nothing
-        If (item.RowState = OBMELIA.Application.Common.ObjectState.Deleted) Then
+        Dim ip As HWSCommon.IDBHandler = Nothing
+        If (item.RowState = GPC.Application.Common.ObjectState.Deleted) Then
             Exit Sub
         End If
-        If (item.RowState = OBMELIA.Application.Common.ObjectState.Saved) Then
+        If (item.RowState = GPC.Application.Common.ObjectState.Saved) Then
             Exit Sub
         End If
         If hdlr Is Nothing Then
-            ip = OBROVIKCommon.DBPoolHandlerFactory.GetInstance().getNewHandler()
+            ip = HWSCommon.DBPoolHandlerFactory.GetInstance().getNewHandler()
             hdlr = ip
         End If
         Try
             cmd = hdlr.getCommand
             Dim sql As String
-            If item.RowState = OBMELIA.Application.Common.ObjectState.Added Then
+            If item.RowState = GPC.Application.Common.ObjectState.Added Then
                 sql = "select * from ACIR_ENCOUNTER_INS (@ACIR_EN_ACIR_CLAIM_ID,@ACIR_EN_A_C_I_R_ENCOUNTER_NUM,@ACIR_EN_PATIENT_ID,@ACIR_EN_IMMUNIZING_DOCTOR_ID,@ACIR_EN_INFORMATION_DOCTOR_ID,@ACIR_EN_IMMUN_PROVIDER_NUM,@ACIR_EN_INFOR_PROVIDER_NUM,@ACIR_EN_ATSI_INDICATOR,@ACIR_EN_CLINIC_CODE,@ACIR_EN_COMMUNITY_CODE,@ACIR_EN_CONTACT_PHONE_NUM,@ACIR_EN_DATE_OF_IMMUNISATION,@ACIR_EN_HEP_B_BIRTH_DOSE_DATE,@ACIR_EN_HEP_B_BIRTH_DOSE_IND,@ACIR_EN_PAT_ADDRESS_LINE1,@ACIR_EN_PAT_ADDRESS_LINE2,@ACIR_EN_PAT_ADDRESS_LOCALITY,@ACIR_EN_PAT_ADDRESS_POSTCODE,@ACIR_EN_PAT_DATE_OF_BIRTH,@ACIR_EN_PAT_FAMILY_NAME,@ACIR_EN_PAT_FIRST_NAME,@ACIR_EN_PAT_GENDER,@ACIR_EN_PAT_MEDICARE_CARD_NUM,@ACIR_EN_PAT_PROVIDER_CHILD_ID,@ACIR_EN_PAT_REFERENCE_NUM,@ACIR_EN_PAT_SECOND_INITIAL,@ACIR_EN_VOUCHER_STATUS,@ACIR_EN_ENCOUNTER_ERROR_CODE,@ACIR_EN_NEXT_DUE_DATE,@ACIR_EN_TYPE,@ACIR_EN_HPII,@ACIR_EN_HPIO,@ACIR_EN_IMMUNISING_HPII,@ACIR_EN_IMMUNISING_HPIO,@ACIR_EN_OVERSEAS,@ACIR_EN_SCHOOLID,@ACIR_EN_PATIENT_IHI,@LASTUPDATEDBYCODE,@CREATEDTIMESTAMP,@LASTUPDATEDTIMESTAMP)"
             Else
                 sql = "select * from ACIR_ENCOUNTER_UPD (@ACIR_EN_ID,@ACIR_EN_ACIR_CLAIM_ID,@ACIR_EN_A_C_I_R_ENCOUNTER_NUM,@ACIR_EN_PATIENT_ID,@ACIR_EN_IMMUNIZING_DOCTOR_ID,@ACIR_EN_INFORMATION_DOCTOR_ID,@ACIR_EN_IMMUN_PROVIDER_NUM,@ACIR_EN_INFOR_PROVIDER_NUM,@ACIR_EN_ATSI_INDICATOR,@ACIR_EN_CLINIC_CODE,@ACIR_EN_COMMUNITY_CODE,@ACIR_EN_CONTACT_PHONE_NUM,@ACIR_EN_DATE_OF_IMMUNISATION,@ACIR_EN_HEP_B_BIRTH_DOSE_DATE,@ACIR_EN_HEP_B_BIRTH_DOSE_IND,@ACIR_EN_PAT_ADDRESS_LINE1,@ACIR_EN_PAT_ADDRESS_LINE2,@ACIR_EN_PAT_ADDRESS_LOCALITY,@ACIR_EN_PAT_ADDRESS_POSTCODE,@ACIR_EN_PAT_DATE_OF_BIRTH,@ACIR_EN_PAT_FAMILY_NAME,@ACIR_EN_PAT_FIRST_NAME,@ACIR_EN_PAT_GENDER,@ACIR_EN_PAT_MEDICARE_CARD_NUM,@ACIR_EN_PAT_PROVIDER_CHILD_ID,@ACIR_EN_PAT_REFERENCE_NUM,@ACIR_EN_PAT_SECOND_INITIAL,@ACIR_EN_VOUCHER_STATUS,@ACIR_EN_ENCOUNTER_ERROR_CODE,@ACIR_EN_NEXT_DUE_DATE,@ACIR_EN_TYPE,@ACIR_EN_HPII,@ACIR_EN_HPIO,@ACIR_EN_IMMUNISING_HPII,@ACIR_EN_IMMUNISING_HPIO,@ACIR_EN_OVERSEAS,@ACIR_EN_SCHOOLID,@ACIR_EN_PATIENT_IHI,@LASTUPDATEDBYCODE,@CREATEDTIMESTAMP,@LASTUPDATEDTIMESTAMP)"
@@ -184,7 +184,7 @@ Public Class ACIREncounterDBLayer
             cmd.CommandText = sql
             ' The insert must run before the episodes are written, because each episode takes the
             ' new encounter ID that the procedure returns.
-            If item.RowState = OBMELIA.Application.Common.ObjectState.Added Then
+            If item.RowState = GPC.Application.Common.ObjectState.Added Then
                 setid = True
                 Dim reader As IDataReader
                 reader = hdlr.executeQry(cmd)
@@ -202,7 +202,7 @@ Public Class ACIREncounterDBLayer
                     ' flag.
                     Throw New Exception("Insert ID Not retrieved")
                 End If
-            ElseIf item.RowState = OBMELIA.Application.Common.ObjectState.Modified Then
+            ElseIf item.RowState = GPC.Application.Common.ObjectState.Modified Then
                 Dim reader As IDataReader
                 reader = hdlr.executeQry(cmd)
                 If reader.Read Then
@@ -224,8 +224,8 @@ Public Class ACIREncounterDBLayer
                 ' Only episodes that are neither Detached nor Saved are written. Each one is
                 ' forced to Added with the current encounter ID, so it is inserted rather than
                 ' updated.
-                If obj.RowState <> OBMELIA.Application.Common.ObjectState.Detached Then
-                    If obj.RowState <> OBMELIA.Application.Common.ObjectState.Saved Then
+                If obj.RowState <> GPC.Application.Common.ObjectState.Detached Then
+                    If obj.RowState <> GPC.Application.Common.ObjectState.Saved Then
                         obj.EncounterID = item.ID
                         obj.SetAdded()
                         ' Episodes are saved through the same handler as the encounter, whether
@@ -235,9 +235,9 @@ Public Class ACIREncounterDBLayer
                 End If
             Next
 
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(ip, False)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(ip, False)
         Catch ex As Exception
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(ip, True)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(ip, True)
             Throw
         End Try
     End Sub
@@ -280,10 +280,10 @@ Public Class ACIREncounterDBLayer
         item.PatientReferenceNum = FBDBFunction.DBtoString(reader.Item("ACIR_EN_PAT_REFERENCE_NUM"))
         item.PatientSecondInitial = FBDBFunction.DBtoString(reader.Item("ACIR_EN_PAT_SECOND_INITIAL"))
         ' DBToInt is used here, not DBToNullInt, because the result is cast straight to the enum.
-        item.VoucherStatus = CType(FBDBFunction.DBToInt(reader, "ACIR_EN_VOUCHER_STATUS"), OBMELIA.HIC.Interfaces.VoucherStatus)
+        item.VoucherStatus = CType(FBDBFunction.DBToInt(reader, "ACIR_EN_VOUCHER_STATUS"), GPC.HIC.Interfaces.VoucherStatus)
         item.EncounterErrorCode = FBDBFunction.DBtoString(reader.Item("ACIR_EN_ENCOUNTER_ERROR_CODE"))
         item.NextDueDate = FBDBFunction.DBToNullDate(reader.Item("ACIR_EN_NEXT_DUE_DATE"))
-        item.ACIRType = CType(FBDBFunction.DBToInt(reader, "ACIR_EN_TYPE"), OBMELIA.HIC.Interfaces.EACIRType)
+        item.ACIRType = CType(FBDBFunction.DBToInt(reader, "ACIR_EN_TYPE"), GPC.HIC.Interfaces.EACIRType)
         item.InformationProviderHPII = FBDBFunction.DBtoString(reader.Item("ACIR_EN_HPII"))
         item.InformationProviderHPIO = FBDBFunction.DBtoString(reader.Item("ACIR_EN_HPIO"))
         item.ImmunisingProviderHPII = FBDBFunction.DBtoString(reader.Item("ACIR_EN_IMMUNISING_HPII"))
@@ -304,7 +304,7 @@ Public Class ACIREncounterDBLayer
     ''' always returns Nothing. A caller that passes no list gets no results back. GetSubItems is
     ''' not read.
     ''' </summary>
-    Public Shared Function FillByClaimIDRecur(ByVal id As Integer, ByVal vlist As OBMELIA.Application.Common.HList(Of ACIREncounter), Optional ByVal hdlr As OBROVIKCommon.IDBHandler = Nothing, Optional ByVal GetSubItems As Boolean = False) As Voucher
+    Public Shared Function FillByClaimIDRecur(ByVal id As Integer, ByVal vlist As GPC.Application.Common.HList(Of ACIREncounter), Optional ByVal hdlr As HWSCommon.IDBHandler = Nothing, Optional ByVal GetSubItems As Boolean = False) As Voucher
         Dim sql As String
         ' id is an Integer, so joining it into the SQL text can only produce a number.
         sql = "select * from ACIR_ENCOUNTER where ACIR_EN_ACIR_CLAIM_ID = " & id

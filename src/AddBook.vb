@@ -1,6 +1,6 @@
 Imports System.ComponentModel
-Imports OBMELIA.SMShared
-Imports OBROVIKCommon.Enums
+Imports GPC.SMShared
+Imports HWSCommon.Enums
 Public Class AddBook
     Implements IEditableObject
     ''' <summary>

@@ -2,7 +2,7 @@
 ''' Typed wrapper over the bindable list for AddBook items.
 ''' </summary>
 Public Class AddBooks
-    Inherits OBROVIKCommon.BindingListAdapter
+    Inherits HWSCommon.BindingListAdapter
 
     Public Sub Add(ByVal item As AddBook)
         Me.List.Add(item)

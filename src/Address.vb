@@ -104,20 +104,20 @@
     <Runtime.Serialization.IgnoreDataMember()> Public ReadOnly Property FullAddress() As String
         Get
             Dim ret As String
-            If Not OBROVIKCommon.MdlCommon.IsBlank(addr1) Then
+            If Not HWSCommon.MdlCommon.IsBlank(addr1) Then
                 ret = addr1 & vbLf
             End If
-            If Not OBROVIKCommon.MdlCommon.IsBlank(addr2) Then
+            If Not HWSCommon.MdlCommon.IsBlank(addr2) Then
                 ret &= addr2 & vbLf
             End If
-            If Not OBROVIKCommon.MdlCommon.IsBlank(suburb) Then
+            If Not HWSCommon.MdlCommon.IsBlank(suburb) Then
                 ret &= suburb & vbLf
             End If
-            If Not OBROVIKCommon.MdlCommon.IsBlank(state) Then
+            If Not HWSCommon.MdlCommon.IsBlank(state) Then
                 ret &= state & " "
             End If
 
-            If Not OBROVIKCommon.MdlCommon.IsBlank(pCode) Then
+            If Not HWSCommon.MdlCommon.IsBlank(pCode) Then
                 ret &= pCode
             End If
             Return ret
@@ -130,23 +130,23 @@
     <Runtime.Serialization.IgnoreDataMember()> Public ReadOnly Property FulAddressLine() As String
         Get
             Dim ret As String
-            If Not OBROVIKCommon.MdlCommon.IsBlank(addr1) Then
+            If Not HWSCommon.MdlCommon.IsBlank(addr1) Then
                 ret = addr1 & ", "
             End If
 
-            If Not OBROVIKCommon.MdlCommon.IsBlank(addr2) Then
+            If Not HWSCommon.MdlCommon.IsBlank(addr2) Then
                 ret &= addr2 & ", "
             End If
 
-            If Not OBROVIKCommon.MdlCommon.IsBlank(suburb) Then
+            If Not HWSCommon.MdlCommon.IsBlank(suburb) Then
                 ret &= suburb & ", "
             End If
 
-            If Not OBROVIKCommon.MdlCommon.IsBlank(state) Then
+            If Not HWSCommon.MdlCommon.IsBlank(state) Then
                 ret &= state & " "
             End If
 
-            If Not OBROVIKCommon.MdlCommon.IsBlank(pCode) Then
+            If Not HWSCommon.MdlCommon.IsBlank(pCode) Then
                 ret &= pCode
             End If
             Return ret

@@ -1,5 +1,5 @@
-Imports OBROVIKCommon
-Imports OBMELIA.HIC.Interfaces
+Imports HWSCommon
+Imports GPC.HIC.Interfaces
 Imports System.Reflection
 ''' <summary>
 ''' Finds the AddBook record to merge and reads each field's value from it by reflection, using the
@@ -77,7 +77,7 @@ Public Class AddresseeMerger
         ' Set even when no record was found, so later calls do not search again.
         mDataRetrieved = True
     End Sub
-    Public Overrides Function GetFieldString(ByVal tef As OBROVIKCommon.TemplateField) As String
+    Public Overrides Function GetFieldString(ByVal tef As TemplateField) As String
         ' A blank ObjFieldName or a missing record gives "". A property that isn't found, or a
         ' Nothing value, falls through to Nothing below.
         If Trim(tef.ObjFieldName) <> "" AndAlso Not MyRecObj Is Nothing Then

@@ -1,4 +1,4 @@
-Imports OBMELIA.HIC.Interfaces
+Imports GPC.HIC.Interfaces
 ''' <summary>
 ''' Supplies the address-book fields letters can merge. Each field is stored under its DisplayName,
 ''' and getByTextField looks fields up by that name, so display names must stay distinct. Renaming
@@ -22,11 +22,11 @@ Public Class AddresseeProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Character
-                .DBDataType = OBROVIKCommon.DBDataType.Character
+                .DBDataType = HWSCommon.DBDataType.Character
                 .DBFieldName = "AB_ADDRESS1"
                 .DisplayName = "Address 1"
                 .UniqueProviderName = Me.UniqueName
-                .LetterFieldType = OBROVIKCommon.LetterFieldType.UserDefinedNotSelected
+                .LetterFieldType = LetterFieldType.UserDefinedNotSelected
                 .Casing = LetterCasing.Title
                 .ObjFieldName = "Address1"
             End With
@@ -35,11 +35,11 @@ Public Class AddresseeProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Character
-                .DBDataType = OBROVIKCommon.DBDataType.Character
+                .DBDataType = HWSCommon.DBDataType.Character
                 .DBFieldName = "AB_ADDRESS2"
                 .DisplayName = "Address 2"
                 .UniqueProviderName = Me.UniqueName
-                .LetterFieldType = OBROVIKCommon.LetterFieldType.UserDefinedNotSelected
+                .LetterFieldType = LetterFieldType.UserDefinedNotSelected
                 .Casing = LetterCasing.Title
                 .ObjFieldName = "Address2"
             End With
@@ -48,15 +48,15 @@ Public Class AddresseeProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Character
-                .DBDataType = OBROVIKCommon.DBDataType.Character
+                .DBDataType = HWSCommon.DBDataType.Character
                 .DBFieldName = "AB_SUBURB"
                 .DisplayName = "City"
                 .UniqueProviderName = Me.UniqueName
-                .LetterFieldType = OBROVIKCommon.LetterFieldType.UserDefinedNotSelected
+                .LetterFieldType = LetterFieldType.UserDefinedNotSelected
                 .ObjFieldName = "Suburb"
                 ' City is the only single field whose casing follows the AddressDisplayUpperCase
                 ' preference. A value of 1 gives UPPER; any other value gives title case.
-                If OBROVIKCommon.UserPreferences.getInstance.SysPrefItemValue(OBROVIKCommon.SysPrefNew.AddressDisplayUpperCase, 0) = 1 Then
+                If HWSCommon.UserPreferences.getInstance.SysPrefItemValue(HWSCommon.SysPrefNew.AddressDisplayUpperCase, 0) = 1 Then
                     .Casing = LetterCasing.UPPER
                 Else
                     .Casing = LetterCasing.Title
@@ -67,22 +67,22 @@ Public Class AddresseeProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Character
-                .DBDataType = OBROVIKCommon.DBDataType.Character
+                .DBDataType = HWSCommon.DBDataType.Character
                 .DBFieldName = "AB_EMAIL"
                 .DisplayName = "E-Mail"
                 .UniqueProviderName = Me.UniqueName
-                .LetterFieldType = OBROVIKCommon.LetterFieldType.UserDefinedNotSelected
+                .LetterFieldType = LetterFieldType.UserDefinedNotSelected
                 .ObjFieldName = "Email"
             End With
             .Add(f.DisplayName, f)
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Character
-                .DBDataType = OBROVIKCommon.DBDataType.Character
+                .DBDataType = HWSCommon.DBDataType.Character
                 .DBFieldName = "AB_FAX"
                 .DisplayName = "Fax"
                 .UniqueProviderName = Me.UniqueName
-                .LetterFieldType = OBROVIKCommon.LetterFieldType.UserDefinedNotSelected
+                .LetterFieldType = LetterFieldType.UserDefinedNotSelected
                 .ObjFieldName = "Fax"
             End With
             .Add(f.DisplayName, f)
@@ -93,11 +93,11 @@ Public Class AddresseeProvider
                 .DataType = FieldDataType.Character
                 ' Complex fields have no DBFieldName. Their text is assembled by the
                 ' AggregareFieldMerger from the AddBook properties listed in FieldList.
-                .DBDataType = OBROVIKCommon.DBDataType.Complex
+                .DBDataType = HWSCommon.DBDataType.Complex
                 .DBFieldName = ""
                 .DisplayName = "Full Address"
                 .UniqueProviderName = Me.UniqueName
-                .LetterFieldType = OBROVIKCommon.LetterFieldType.UserDefinedNotSelected
+                .LetterFieldType = LetterFieldType.UserDefinedNotSelected
                 amerger = New AggregareFieldMerger
                 ' NewLines is filled by position alongside FieldList. Here only Address1 and
                 ' Address2 have an entry; Suburb, State and PostCode have none.
@@ -108,7 +108,7 @@ Public Class AddresseeProvider
                 ' The Suburb entry loses its 1^ prefix exactly when the upper-case preference is
                 ' on. Keep this test in step with the City casing rule above and with the same
                 ' test in the other address fields.
-                If OBROVIKCommon.UserPreferences.getInstance.SysPrefItemValue(OBROVIKCommon.SysPrefNew.AddressDisplayUpperCase, 0) = 1 Then
+                If HWSCommon.UserPreferences.getInstance.SysPrefItemValue(HWSCommon.SysPrefNew.AddressDisplayUpperCase, 0) = 1 Then
                     amerger.FieldList.Add("Suburb")
                 Else
                     amerger.FieldList.Add("1^Suburb")
@@ -125,11 +125,11 @@ Public Class AddresseeProvider
             Dim f2 As AggregareFieldMerger
             With f1
                 .DataType = FieldDataType.Character
-                .DBDataType = OBROVIKCommon.DBDataType.Complex
+                .DBDataType = HWSCommon.DBDataType.Complex
                 .DBFieldName = ""
                 .DisplayName = "Full Address (Second)"
                 .UniqueProviderName = Me.UniqueName
-                .LetterFieldType = OBROVIKCommon.LetterFieldType.UserDefinedNotSelected
+                .LetterFieldType = LetterFieldType.UserDefinedNotSelected
                 f2 = New AggregareFieldMerger
                 f2.FieldList.Add("1^ab.SecondAddress1")
                 f2.NewLines.Add(1)
@@ -137,7 +137,7 @@ Public Class AddresseeProvider
                 f2.NewLines.Add(1)
                 ' Same preference test as Full Address, applied to the second-address Suburb
                 ' entry.
-                If OBROVIKCommon.UserPreferences.getInstance.SysPrefItemValue(OBROVIKCommon.SysPrefNew.AddressDisplayUpperCase, 0) = 1 Then
+                If HWSCommon.UserPreferences.getInstance.SysPrefItemValue(HWSCommon.SysPrefNew.AddressDisplayUpperCase, 0) = 1 Then
                     f2.FieldList.Add("SecondSuburb")
                 Else
                     f2.FieldList.Add("1^SecondSuburb")
@@ -154,11 +154,11 @@ Public Class AddresseeProvider
             Dim amergerDetails As AggregareFieldMerger
             With fdetails
                 .DataType = FieldDataType.Character
-                .DBDataType = OBROVIKCommon.DBDataType.Complex
+                .DBDataType = HWSCommon.DBDataType.Complex
                 .DBFieldName = ""
                 .DisplayName = "Full Details"
                 .UniqueProviderName = Me.UniqueName
-                .LetterFieldType = OBROVIKCommon.LetterFieldType.UserDefinedNotSelected
+                .LetterFieldType = LetterFieldType.UserDefinedNotSelected
                 ' Unlike Full Address, every FieldList entry here has a matching NewLines entry.
                 ' Keep the two lists the same length when adding or removing parts.
                 amergerDetails = New AggregareFieldMerger
@@ -180,7 +180,7 @@ Public Class AddresseeProvider
 
                 ' Same preference test as Full Address. The Suburb entry drops its 1^ prefix when
                 ' upper-case addresses are on.
-                If OBROVIKCommon.UserPreferences.getInstance.SysPrefItemValue(OBROVIKCommon.SysPrefNew.AddressDisplayUpperCase, 0) = 1 Then
+                If HWSCommon.UserPreferences.getInstance.SysPrefItemValue(HWSCommon.SysPrefNew.AddressDisplayUpperCase, 0) = 1 Then
                     amergerDetails.FieldList.Add("Suburb")
                 Else
                     amergerDetails.FieldList.Add("1^Suburb")
@@ -203,11 +203,11 @@ Public Class AddresseeProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Character
-                .DBDataType = OBROVIKCommon.DBDataType.Character
+                .DBDataType = HWSCommon.DBDataType.Character
                 .DisplayName = "Name"
                 .UniqueProviderName = Me.UniqueName
 
-                .LetterFieldType = OBROVIKCommon.LetterFieldType.UserDefinedNotSelected
+                .LetterFieldType = LetterFieldType.UserDefinedNotSelected
                 .Casing = LetterCasing.Title
                 .ObjFieldName = "ContactName"
             End With
@@ -216,12 +216,12 @@ Public Class AddresseeProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Character
-                .DBDataType = OBROVIKCommon.DBDataType.Character
+                .DBDataType = HWSCommon.DBDataType.Character
                 ' DisplayNameNormal is read from AddBook by property name, so the property must
                 ' exist with exactly this spelling.
                 .DisplayName = "Company or Name"
                 .UniqueProviderName = Me.UniqueName
-                .LetterFieldType = OBROVIKCommon.LetterFieldType.UserDefinedNotSelected
+                .LetterFieldType = LetterFieldType.UserDefinedNotSelected
                 .Casing = LetterCasing.Title
                 .ObjFieldName = "DisplayNameNormal"
             End With
@@ -230,13 +230,13 @@ Public Class AddresseeProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Character
-                .DBDataType = OBROVIKCommon.DBDataType.Complex
+                .DBDataType = HWSCommon.DBDataType.Complex
                 .DBFieldName = ""
                 ' This display name is the key getByTextField matches. Changing its spelling
                 ' changes which template text finds this field.
                 .DisplayName = "Preffered Name"
                 .UniqueProviderName = Me.UniqueName
-                .LetterFieldType = OBROVIKCommon.LetterFieldType.UserDefinedNotSelected
+                .LetterFieldType = LetterFieldType.UserDefinedNotSelected
                 amerger = New AggregareFieldMerger
                 amerger.FieldList.Add("1^||PreferredName|FirstName")
                 .FieldMerger = amerger
@@ -247,11 +247,11 @@ Public Class AddresseeProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Character
-                .DBDataType = OBROVIKCommon.DBDataType.Character
+                .DBDataType = HWSCommon.DBDataType.Character
                 .DBFieldName = "AB_LNAME"
                 .DisplayName = "Last Name"
                 .UniqueProviderName = Me.UniqueName
-                .LetterFieldType = OBROVIKCommon.LetterFieldType.UserDefinedNotSelected
+                .LetterFieldType = LetterFieldType.UserDefinedNotSelected
                 .Casing = LetterCasing.Title
                 .ObjFieldName = "LastName"
             End With
@@ -259,11 +259,11 @@ Public Class AddresseeProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Character
-                .DBDataType = OBROVIKCommon.DBDataType.Character
+                .DBDataType = HWSCommon.DBDataType.Character
                 .DBFieldName = "AB_FNAME"
                 .DisplayName = "First Name"
                 .UniqueProviderName = Me.UniqueName
-                .LetterFieldType = OBROVIKCommon.LetterFieldType.UserDefinedNotSelected
+                .LetterFieldType = LetterFieldType.UserDefinedNotSelected
                 .Casing = LetterCasing.Title
                 .ObjFieldName = "FirstName"
             End With
@@ -271,11 +271,11 @@ Public Class AddresseeProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Character
-                .DBDataType = OBROVIKCommon.DBDataType.Character
+                .DBDataType = HWSCommon.DBDataType.Character
                 .DBFieldName = "AB_TITLE"
                 .DisplayName = "Greeting"
                 .UniqueProviderName = Me.UniqueName
-                .LetterFieldType = OBROVIKCommon.LetterFieldType.UserDefinedNotSelected
+                .LetterFieldType = LetterFieldType.UserDefinedNotSelected
                 .Casing = LetterCasing.Title
                 .ObjFieldName = "Title"
             End With
@@ -283,13 +283,13 @@ Public Class AddresseeProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Character
-                .DBDataType = OBROVIKCommon.DBDataType.Character
+                .DBDataType = HWSCommon.DBDataType.Character
                 .DBFieldName = "AB_COMPANY"
                 ' The Organization field reads DisplayCompany rather than a property named after
                 ' AB_COMPANY.
                 .DisplayName = "Organization"
                 .UniqueProviderName = Me.UniqueName
-                .LetterFieldType = OBROVIKCommon.LetterFieldType.UserDefinedNotSelected
+                .LetterFieldType = LetterFieldType.UserDefinedNotSelected
                 .Casing = LetterCasing.Title
                 .ObjFieldName = "DisplayCompany"
             End With
@@ -297,57 +297,57 @@ Public Class AddresseeProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Character
-                .DBDataType = OBROVIKCommon.DBDataType.Character
+                .DBDataType = HWSCommon.DBDataType.Character
                 .DBFieldName = "AB_W_PHONE"
                 ' "Phone" merges the work number. After-hours and mobile numbers are separate
                 ' fields below.
                 .DisplayName = "Phone"
                 .UniqueProviderName = Me.UniqueName
-                .LetterFieldType = OBROVIKCommon.LetterFieldType.UserDefinedNotSelected
+                .LetterFieldType = LetterFieldType.UserDefinedNotSelected
                 .ObjFieldName = "WorkPhone"
             End With
             .Add(f.DisplayName, f)
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Character
-                .DBDataType = OBROVIKCommon.DBDataType.Character
+                .DBDataType = HWSCommon.DBDataType.Character
                 .DBFieldName = "AB_H_PHONE"
                 .DisplayName = "Phone (After Hours)"
                 .UniqueProviderName = Me.UniqueName
-                .LetterFieldType = OBROVIKCommon.LetterFieldType.UserDefinedNotSelected
+                .LetterFieldType = LetterFieldType.UserDefinedNotSelected
                 .ObjFieldName = "HomePhone"
             End With
             .Add(f.DisplayName, f)
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Character
-                .DBDataType = OBROVIKCommon.DBDataType.Character
+                .DBDataType = HWSCommon.DBDataType.Character
                 .DBFieldName = "AB_MOBILE"
                 .DisplayName = "Phone (Mobile)"
                 .UniqueProviderName = Me.UniqueName
-                .LetterFieldType = OBROVIKCommon.LetterFieldType.UserDefinedNotSelected
+                .LetterFieldType = LetterFieldType.UserDefinedNotSelected
                 .ObjFieldName = "Mobile"
             End With
             .Add(f.DisplayName, f)
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Character
-                .DBDataType = OBROVIKCommon.DBDataType.Character
+                .DBDataType = HWSCommon.DBDataType.Character
                 .DBFieldName = "AB_PCODE"
                 .DisplayName = "Postcode"
                 .UniqueProviderName = Me.UniqueName
-                .LetterFieldType = OBROVIKCommon.LetterFieldType.UserDefinedNotSelected
+                .LetterFieldType = LetterFieldType.UserDefinedNotSelected
                 .ObjFieldName = "PostCode"
             End With
             .Add(f.DisplayName, f)
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Character
-                .DBDataType = OBROVIKCommon.DBDataType.Character
+                .DBDataType = HWSCommon.DBDataType.Character
                 .DBFieldName = "AB_CATEGORY"
                 .DisplayName = "Speciality"
                 .UniqueProviderName = Me.UniqueName
-                .LetterFieldType = OBROVIKCommon.LetterFieldType.UserDefinedNotSelected
+                .LetterFieldType = LetterFieldType.UserDefinedNotSelected
                 .Casing = LetterCasing.Title
                 .ObjFieldName = "Category"
             End With
@@ -355,11 +355,11 @@ Public Class AddresseeProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Character
-                .DBDataType = OBROVIKCommon.DBDataType.Character
+                .DBDataType = HWSCommon.DBDataType.Character
                 .DBFieldName = "AB_STATE"
                 .DisplayName = "State"
                 .UniqueProviderName = Me.UniqueName
-                .LetterFieldType = OBROVIKCommon.LetterFieldType.UserDefinedNotSelected
+                .LetterFieldType = LetterFieldType.UserDefinedNotSelected
                 .ObjFieldName = "State"
             End With
             .Add(f.DisplayName, f)
@@ -370,14 +370,14 @@ Public Class AddresseeProvider
     ''' <summary>
     ''' Delegates to the string overload using the text shown in the document field.
     ''' </summary>
-    Public Overrides Function getByTextField(ByVal txt As TXTextControl.TextField) As OBROVIKCommon.TemplateField
+    Public Overrides Function getByTextField(ByVal txt As TXTextControl.TextField) As TemplateField
         Return getByTextField(txt.Text)
     End Function
     ''' <summary>
     ''' The match is exact and case-sensitive, unlike AppointmentProvider, which compares in upper
     ''' case. Returns Nothing when no display name matches.
     ''' </summary>
-    Public Overrides Function getByTextField(ByVal text As String) As OBROVIKCommon.TemplateField
+    Public Overrides Function getByTextField(ByVal text As String) As TemplateField
         Dim df As DisplayField
         For Each df In FieldList
 

@@ -1,7 +1,7 @@
 Imports System.Collections
 
 Public Class Agencies
-    Inherits OBROVIKCommon.BindingListAdapter
+    Inherits HWSCommon.BindingListAdapter
     Implements IComparer
 
     Public Sub Add(ByVal item As Agency)

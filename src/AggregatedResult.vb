@@ -11,7 +11,7 @@ Public Class AggregatedResult
     ''' Local entries go into the list first, so online objects are only checked against entries
     ''' that are already there.
     ''' </summary>
-    Public Shared Function AggregateResults(ByVal smResults As List(Of OBMELIA.SMShared.SMSearchResult), ByVal local As List(Of AddBook)) As AggregatedResult
+    Public Shared Function AggregateResults(ByVal smResults As List(Of GPC.SMShared.SMSearchResult), ByVal local As List(Of AddBook)) As AggregatedResult
         Dim res As New AggregatedResult
 
 
@@ -26,9 +26,9 @@ Public Class AggregatedResult
         End If
 
         If Not smResults Is Nothing Then
-            Dim smresult As OBMELIA.SMShared.SMSearchResult
+            Dim smresult As GPC.SMShared.SMSearchResult
             For Each smresult In smResults
-                Dim smObj As OBMELIA.SMShared.SMObject
+                Dim smObj As GPC.SMShared.SMObject
                 For Each smObj In smresult.SMObjects
                     ' Passing True means a local entry never blocks an online object. A practice
                     ' found both locally and online therefore shows twice, once per source.
@@ -73,7 +73,7 @@ Public Class AggregatedResult
     ''' an empty SourceID never match, so objects without an ID are always added. Objects that are
     ''' neither SMPractice nor SMPractioner are silently dropped.
     ''' </summary>
-    Public Sub AddIfNotExist(ByVal smObject As OBMELIA.SMShared.SMObject, ByVal ignoreLocal As Boolean)
+    Public Sub AddIfNotExist(ByVal smObject As GPC.SMShared.SMObject, ByVal ignoreLocal As Boolean)
         Dim i As Integer = 0
         Dim found As Boolean = False
         While i < Me.AddBooks.Count
@@ -87,10 +87,10 @@ Public Class AggregatedResult
             i = i + 1
         End While
         If found = False Then
-            If TypeOf (smObject) Is OBMELIA.SMShared.SMPractice Then
-                Me.AddBooks.Add(AddBook.FromSMPractice(DirectCast(smObject, OBMELIA.SMShared.SMPractice)))
-            ElseIf TypeOf (smObject) Is OBMELIA.SMShared.SMPractioner Then
-                Me.AddBooks.Add(AddBook.FromSMPractioner(DirectCast(smObject, OBMELIA.SMShared.SMPractioner)))
+            If TypeOf (smObject) Is GPC.SMShared.SMPractice Then
+                Me.AddBooks.Add(AddBook.FromSMPractice(DirectCast(smObject, GPC.SMShared.SMPractice)))
+            ElseIf TypeOf (smObject) Is GPC.SMShared.SMPractioner Then
+                Me.AddBooks.Add(AddBook.FromSMPractioner(DirectCast(smObject, GPC.SMShared.SMPractioner)))
             End If
         End If
     End Sub

@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On 
 
-Imports OBROVIKCommon
+Imports HWSCommon
 
 ''' <summary>
 ''' Snapshot of an appointment kept for cut, copy and paste. It holds a pooled DB handler

@@ -1,5 +1,5 @@
-Imports OBROVIKCommon
-Imports OBMELIA.HIC.Interfaces
+Imports HWSCommon
+Imports GPC.HIC.Interfaces
 ''' <summary>
 ''' Loads appointment rows for the merge. It lets the user choose one when several match, and
 ''' exposes the chosen row as MyRec.

@@ -1,4 +1,4 @@
-Imports OBMELIA.HIC.Interfaces
+Imports GPC.HIC.Interfaces
 ''' <summary>
 ''' Supplies the appointment fields letters can merge. These fields set no ObjFieldName; values come
 ''' from the appointment DataRow that AppointmentMerger exposes as MyRec.
@@ -25,11 +25,11 @@ Public Class AppointmentProvider
                 ' Made Date is DateLong, while For Date below is DateShort. DataType decides which
                 ' date format the field is given.
                 .DataType = FieldDataType.DateLong
-                .DBDataType = OBROVIKCommon.DBDataType.DBDate
+                .DBDataType = HWSCommon.DBDataType.DBDate
                 .DBFieldName = "APPOINTMENT_MADE_DATE"
                 .DisplayName = "Made Date"
                 .UniqueProviderName = Me.UniqueName
-                .LetterFieldType = OBROVIKCommon.LetterFieldType.UserDefinedNotSelected
+                .LetterFieldType = LetterFieldType.UserDefinedNotSelected
                 .Casing = LetterCasing.UPPER
 
             End With
@@ -40,11 +40,11 @@ Public Class AppointmentProvider
                 ' The time fields use FieldDataType.Time with DBTime. They hold a time of day,
                 ' separate from the date fields.
                 .DataType = FieldDataType.Time
-                .DBDataType = OBROVIKCommon.DBDataType.DBTime
+                .DBDataType = HWSCommon.DBDataType.DBTime
                 .DBFieldName = "APPOINTMENT_MADE_TIME"
                 .DisplayName = "Made Time"
                 .UniqueProviderName = Me.UniqueName
-                .LetterFieldType = OBROVIKCommon.LetterFieldType.UserDefinedNotSelected
+                .LetterFieldType = LetterFieldType.UserDefinedNotSelected
                 .Casing = LetterCasing.UPPER
 
             End With
@@ -53,11 +53,11 @@ Public Class AppointmentProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.DateShort
-                .DBDataType = OBROVIKCommon.DBDataType.DBDate
+                .DBDataType = HWSCommon.DBDataType.DBDate
                 .DBFieldName = "APPOINTMENT_FOR_DATE"
                 .DisplayName = "For Date"
                 .UniqueProviderName = Me.UniqueName
-                .LetterFieldType = OBROVIKCommon.LetterFieldType.UserDefinedNotSelected
+                .LetterFieldType = LetterFieldType.UserDefinedNotSelected
                 .Casing = LetterCasing.UPPER
 
             End With
@@ -66,11 +66,11 @@ Public Class AppointmentProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Time
-                .DBDataType = OBROVIKCommon.DBDataType.DBTime
+                .DBDataType = HWSCommon.DBDataType.DBTime
                 .DBFieldName = "APPOINTMENT_FOR_TIME_FROM"
                 .DisplayName = "For Time From"
                 .UniqueProviderName = Me.UniqueName
-                .LetterFieldType = OBROVIKCommon.LetterFieldType.UserDefinedNotSelected
+                .LetterFieldType = LetterFieldType.UserDefinedNotSelected
                 .Casing = LetterCasing.UPPER
 
             End With
@@ -79,11 +79,11 @@ Public Class AppointmentProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Time
-                .DBDataType = OBROVIKCommon.DBDataType.DBTime
+                .DBDataType = HWSCommon.DBDataType.DBTime
                 .DBFieldName = "APPOINTMENT_FOR_TIME_TO"
                 .DisplayName = "For Time To"
                 .UniqueProviderName = Me.UniqueName
-                .LetterFieldType = OBROVIKCommon.LetterFieldType.UserDefinedNotSelected
+                .LetterFieldType = LetterFieldType.UserDefinedNotSelected
                 .Casing = LetterCasing.UPPER
 
             End With
@@ -92,11 +92,11 @@ Public Class AppointmentProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Character
-                .DBDataType = OBROVIKCommon.DBDataType.Character
+                .DBDataType = HWSCommon.DBDataType.Character
                 .DBFieldName = "APPOINTMENT_PROCEDURE"
                 .DisplayName = "Procedure"
                 .UniqueProviderName = Me.UniqueName
-                .LetterFieldType = OBROVIKCommon.LetterFieldType.UserDefinedNotSelected
+                .LetterFieldType = LetterFieldType.UserDefinedNotSelected
                 .Casing = LetterCasing.Title
 
             End With
@@ -105,11 +105,11 @@ Public Class AppointmentProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Character
-                .DBDataType = OBROVIKCommon.DBDataType.Character
+                .DBDataType = HWSCommon.DBDataType.Character
                 .DBFieldName = "APPOINTMENTTYPE_NAME"
                 .DisplayName = "Type"
                 .UniqueProviderName = Me.UniqueName
-                .LetterFieldType = OBROVIKCommon.LetterFieldType.UserDefinedNotSelected
+                .LetterFieldType = LetterFieldType.UserDefinedNotSelected
                 .Casing = LetterCasing.Title
 
             End With
@@ -118,11 +118,11 @@ Public Class AppointmentProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Character
-                .DBDataType = OBROVIKCommon.DBDataType.Character
+                .DBDataType = HWSCommon.DBDataType.Character
                 .DBFieldName = "APPOINTMENT_PATIENT_TITLE"
                 .DisplayName = "Patient Title"
                 .UniqueProviderName = Me.UniqueName
-                .LetterFieldType = OBROVIKCommon.LetterFieldType.UserDefinedNotSelected
+                .LetterFieldType = LetterFieldType.UserDefinedNotSelected
                 .Casing = LetterCasing.Title
 
             End With
@@ -131,11 +131,11 @@ Public Class AppointmentProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Character
-                .DBDataType = OBROVIKCommon.DBDataType.Character
+                .DBDataType = HWSCommon.DBDataType.Character
                 .DBFieldName = "APPOINTMENT_PATIENT_FNAME"
                 .DisplayName = "Patient First Name"
                 .UniqueProviderName = Me.UniqueName
-                .LetterFieldType = OBROVIKCommon.LetterFieldType.UserDefinedNotSelected
+                .LetterFieldType = LetterFieldType.UserDefinedNotSelected
                 .Casing = LetterCasing.Title
 
             End With
@@ -144,11 +144,11 @@ Public Class AppointmentProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Character
-                .DBDataType = OBROVIKCommon.DBDataType.Character
+                .DBDataType = HWSCommon.DBDataType.Character
                 .DBFieldName = "APPOINTMENT_PATIENT_MI"
                 .DisplayName = "Patient MI"
                 .UniqueProviderName = Me.UniqueName
-                .LetterFieldType = OBROVIKCommon.LetterFieldType.UserDefinedNotSelected
+                .LetterFieldType = LetterFieldType.UserDefinedNotSelected
                 .Casing = LetterCasing.Title
 
             End With
@@ -157,13 +157,13 @@ Public Class AppointmentProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Character
-                .DBDataType = OBROVIKCommon.DBDataType.Character
+                .DBDataType = HWSCommon.DBDataType.Character
                 .DBFieldName = "APPOINTMENT_PATIENT_LNAME"
                 ' This display name, including its spelling, is the key templates are matched
                 ' against. Changing it stops existing template text from resolving.
                 .DisplayName = "Paitient Last Name"
                 .UniqueProviderName = Me.UniqueName
-                .LetterFieldType = OBROVIKCommon.LetterFieldType.UserDefinedNotSelected
+                .LetterFieldType = LetterFieldType.UserDefinedNotSelected
                 .Casing = LetterCasing.Title
 
             End With
@@ -172,11 +172,11 @@ Public Class AppointmentProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Character
-                .DBDataType = OBROVIKCommon.DBDataType.Character
+                .DBDataType = HWSCommon.DBDataType.Character
                 .DBFieldName = "APPOINTMENT_PATIENT_PREF_NAME"
                 .DisplayName = "Patient Pref name"
                 .UniqueProviderName = Me.UniqueName
-                .LetterFieldType = OBROVIKCommon.LetterFieldType.UserDefinedNotSelected
+                .LetterFieldType = LetterFieldType.UserDefinedNotSelected
                 .Casing = LetterCasing.Title
 
             End With
@@ -185,11 +185,11 @@ Public Class AppointmentProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Character
-                .DBDataType = OBROVIKCommon.DBDataType.Character
+                .DBDataType = HWSCommon.DBDataType.Character
                 .DBFieldName = "APPOINTMENT_DOCTOR_TITLE"
                 .DisplayName = "Doctor Title"
                 .UniqueProviderName = Me.UniqueName
-                .LetterFieldType = OBROVIKCommon.LetterFieldType.UserDefinedNotSelected
+                .LetterFieldType = LetterFieldType.UserDefinedNotSelected
                 .Casing = LetterCasing.Title
 
             End With
@@ -198,11 +198,11 @@ Public Class AppointmentProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Character
-                .DBDataType = OBROVIKCommon.DBDataType.Character
+                .DBDataType = HWSCommon.DBDataType.Character
                 .DBFieldName = "APPOINTMENT_DOCTOR_FNAME"
                 .DisplayName = "Doctor First Name"
                 .UniqueProviderName = Me.UniqueName
-                .LetterFieldType = OBROVIKCommon.LetterFieldType.UserDefinedNotSelected
+                .LetterFieldType = LetterFieldType.UserDefinedNotSelected
                 .Casing = LetterCasing.Title
 
             End With
@@ -211,11 +211,11 @@ Public Class AppointmentProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Character
-                .DBDataType = OBROVIKCommon.DBDataType.Character
+                .DBDataType = HWSCommon.DBDataType.Character
                 .DBFieldName = "APPOINTMENT_DOCTOR_MI"
                 .DisplayName = "Doctor MI"
                 .UniqueProviderName = Me.UniqueName
-                .LetterFieldType = OBROVIKCommon.LetterFieldType.UserDefinedNotSelected
+                .LetterFieldType = LetterFieldType.UserDefinedNotSelected
                 .Casing = LetterCasing.Title
 
             End With
@@ -224,11 +224,11 @@ Public Class AppointmentProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Character
-                .DBDataType = OBROVIKCommon.DBDataType.Character
+                .DBDataType = HWSCommon.DBDataType.Character
                 .DBFieldName = "APPOINTMENT_DOCTOR_LNAME"
                 .DisplayName = "Doctor Last Name"
                 .UniqueProviderName = Me.UniqueName
-                .LetterFieldType = OBROVIKCommon.LetterFieldType.UserDefinedNotSelected
+                .LetterFieldType = LetterFieldType.UserDefinedNotSelected
                 .Casing = LetterCasing.Title
 
             End With
@@ -237,11 +237,11 @@ Public Class AppointmentProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Character
-                .DBDataType = OBROVIKCommon.DBDataType.Character
+                .DBDataType = HWSCommon.DBDataType.Character
                 .DBFieldName = "APPOINTMENT_DOCTOR_CODE"
                 .DisplayName = "Doctor Code"
                 .UniqueProviderName = Me.UniqueName
-                .LetterFieldType = OBROVIKCommon.LetterFieldType.UserDefinedNotSelected
+                .LetterFieldType = LetterFieldType.UserDefinedNotSelected
                 ' Doctor Code and the date and time fields use UPPER casing. The name fields use
                 ' title case.
                 .Casing = LetterCasing.UPPER
@@ -251,14 +251,14 @@ Public Class AppointmentProvider
         End With
     End Sub
 
-    Public Overrides Function getByTextField(ByVal txt As TXTextControl.TextField) As OBROVIKCommon.TemplateField
+    Public Overrides Function getByTextField(ByVal txt As TXTextControl.TextField) As TemplateField
         Return getByTextField(txt.Text)
     End Function
     ''' <summary>
     ''' The match is case-insensitive, unlike AddresseeProvider. The first field in FieldList whose
     ''' name matches wins. Returns Nothing when none match.
     ''' </summary>
-    Public Overrides Function getByTextField(ByVal text As String) As OBROVIKCommon.TemplateField
+    Public Overrides Function getByTextField(ByVal text As String) As TemplateField
         Dim df As DisplayField
         For Each df In FieldList
             If UCase(df.DisplayName) = UCase(GetFieldName(text)) Then

@@ -1,4 +1,4 @@
-Imports OBROVIKCommon
+Imports HWSCommon
 
 ''' <summary>
 ''' Vetoes deletes and updates by throwing. Returning normally means the change may go ahead;

@@ -1,4 +1,4 @@
-Imports OBROVIKCommon
+Imports HWSCommon
 
 ''' <summary>
 ''' Holds every appointment twice: in mainArray across all staff, and in a per-staff SortedList

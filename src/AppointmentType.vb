@@ -1,5 +1,5 @@
-Imports OBROVIKCommon.Strings
-Imports OBROVIKCommon.DBFunction
+Imports HWSCommon.Strings
+Imports HWSCommon.DBFunction
 
 ''' <summary>
 ''' One appointment type. Every setter marks the object dirty only when the value really changes,

@@ -11,20 +11,20 @@ Public Class AppointmentTypeDBLayer
     ''' </summary>
     Public Shared Function GetAll(ByVal col As AppointmentTypes) As AppointmentTypes
         Dim qry As String = "select * from Appointment_Type"
-        Dim dbHandler As OBROVIKCommon.IDBHandler = Nothing
+        Dim dbHandler As HWSCommon.IDBHandler = Nothing
         Try
-            dbHandler = OBROVIKCommon.DBPoolHandlerFactory.GetInstance().getNewHandler()
+            dbHandler = HWSCommon.DBPoolHandlerFactory.GetInstance().getNewHandler()
             Dim r As IDataReader = dbHandler.executeQry(qry)
             col = Make(r, col)
         Catch ex As Exception
 
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(dbHandler, False)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(dbHandler, False)
 
-            Trace.WriteLineIf(OBROVIKCommon.ErrorHandler.TraceBS.Enabled, "Class: AppointmentTypeDBLayer Method: GetAll " & ex.Message)
+            Trace.WriteLineIf(HWSCommon.ErrorHandler.TraceBS.Enabled, "Class: AppointmentTypeDBLayer Method: GetAll " & ex.Message)
             Throw New Exception("Could not retrieve appointment types! (GetAppointmentTypes)")
         Finally
 
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(dbHandler, False)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(dbHandler, False)
         End Try
         Return col
     End Function
@@ -39,7 +39,7 @@ Public Class AppointmentTypeDBLayer
 
         Dim qry As String
 
-        Dim dbHandler As OBROVIKCommon.IDBHandler = OBROVIKCommon.DBPoolHandlerFactory.GetInstance().getNewHandler()
+        Dim dbHandler As HWSCommon.IDBHandler = HWSCommon.DBPoolHandlerFactory.GetInstance().getNewHandler()
 
 
         Try
@@ -49,21 +49,21 @@ Public Class AppointmentTypeDBLayer
                     ' Argument order must match the procedure's parameters. apptype_update takes
                     ' the same list after the ID.
                     qry = "select * from apptype_ins("
-                    qry &= OBROVIKCommon.DBFunction.StringToDB(apt.Name, False, True, True) & ","
-                    qry &= OBROVIKCommon.DBFunction.StringToDB(apt.DisplayName, False, False, True) & ","
-                    qry &= OBROVIKCommon.DBFunction.StringToDB(apt.Desc, False, True, True) & ","
+                    qry &= HWSCommon.DBFunction.StringToDB(apt.Name, False, True, True) & ","
+                    qry &= HWSCommon.DBFunction.StringToDB(apt.DisplayName, False, False, True) & ","
+                    qry &= HWSCommon.DBFunction.StringToDB(apt.Desc, False, True, True) & ","
                     ' Stored as the enum member name. Make parses it back by name, so renaming a
                     ' Shape member makes older rows load as NONE.
-                    qry &= OBROVIKCommon.DBFunction.StringToDB(apt.BkgShape.ToString(), False, True, True) & ","
-                    qry &= CStr(OBROVIKCommon.DBFunction.ColorToDB(apt.BkgColor)) & ","
-                    qry &= OBROVIKCommon.DBFunction.FontStyleToDB(apt.FontStyle) & ","
-                    qry &= OBROVIKCommon.DBFunction.StringToDB(apt.FontType, False, True, True) & ","
-                    qry &= OBROVIKCommon.DBFunction.IntToDB(apt.FontSize) & ","
-                    qry &= CStr((OBROVIKCommon.DBFunction.ColorToDB(apt.FontColor))) & ","
-                    qry &= OBROVIKCommon.DBFunction.IntToDB(apt.AppDuration) & ","
-                    qry &= OBROVIKCommon.DBFunction.IntToDB(apt.StaffID) & ","
-                    qry &= OBROVIKCommon.DBFunction.StringToDB(apt.StaffCode, False, True, True) & ","
-                    qry &= OBROVIKCommon.DBFunction.BoolToDB(CStr(apt.IsDeleted))
+                    qry &= HWSCommon.DBFunction.StringToDB(apt.BkgShape.ToString(), False, True, True) & ","
+                    qry &= CStr(HWSCommon.DBFunction.ColorToDB(apt.BkgColor)) & ","
+                    qry &= HWSCommon.DBFunction.FontStyleToDB(apt.FontStyle) & ","
+                    qry &= HWSCommon.DBFunction.StringToDB(apt.FontType, False, True, True) & ","
+                    qry &= HWSCommon.DBFunction.IntToDB(apt.FontSize) & ","
+                    qry &= CStr((HWSCommon.DBFunction.ColorToDB(apt.FontColor))) & ","
+                    qry &= HWSCommon.DBFunction.IntToDB(apt.AppDuration) & ","
+                    qry &= HWSCommon.DBFunction.IntToDB(apt.StaffID) & ","
+                    qry &= HWSCommon.DBFunction.StringToDB(apt.StaffCode, False, True, True) & ","
+                    qry &= HWSCommon.DBFunction.BoolToDB(CStr(apt.IsDeleted))
                     qry &= ")"
                     Dim r As IDataReader
 
@@ -73,7 +73,7 @@ Public Class AppointmentTypeDBLayer
                         ' The insert returns the new ID in its first column. If no row comes back,
                         ' ID stays unset and the next Save inserts the type again.
                         If r.Read Then
-                            apt.ID = CInt(OBROVIKCommon.DBFunction.DBToInt(r.Item(0).ToString, False))
+                            apt.ID = CInt(HWSCommon.DBFunction.DBToInt(r.Item(0).ToString, False))
                             apt.IsDirty = False
                             r.Close()
 
@@ -83,15 +83,15 @@ Public Class AppointmentTypeDBLayer
                         ' IAPPT_DISPLAYNAME appearing in the database error text, compared without
                         ' regard to case. If those names change, these become plain errors.
                         If InStr(ex.Message, "IAPPT_NAME", CompareMethod.Text) > 0 Then
-                            Trace.WriteLineIf(OBROVIKCommon.ErrorHandler.TraceBS.Enabled, "Class: AppointmentTypeDBLayer Method: save " & ex.Message)
+                            Trace.WriteLineIf(HWSCommon.ErrorHandler.TraceBS.Enabled, "Class: AppointmentTypeDBLayer Method: save " & ex.Message)
                             Dim message As String = String.Format("Name: {0} already exists.", apt.Name)
                             Throw New Exception(message)
                         ElseIf InStr(ex.Message, "IAPPT_DISPLAYNAME", CompareMethod.Text) > 0 Then
-                            Trace.WriteLineIf(OBROVIKCommon.ErrorHandler.TraceBS.Enabled, "Class: AppointmentTypeDBLayer Method: save " & ex.Message)
+                            Trace.WriteLineIf(HWSCommon.ErrorHandler.TraceBS.Enabled, "Class: AppointmentTypeDBLayer Method: save " & ex.Message)
                             Dim message As String = String.Format("Display Name: {0} already exists.", apt.DisplayName)
                             Throw New Exception(message)
                         Else
-                            Trace.WriteLineIf(OBROVIKCommon.ErrorHandler.TraceBS.Enabled, "Class: AppointmentTypeDBLayer Method: save " & ex.Message)
+                            Trace.WriteLineIf(HWSCommon.ErrorHandler.TraceBS.Enabled, "Class: AppointmentTypeDBLayer Method: save " & ex.Message)
                             Throw ex
                         End If
                     End Try
@@ -99,20 +99,20 @@ Public Class AppointmentTypeDBLayer
                 Else
                     If apt.IsDirty Then
                         qry = "EXECUTE PROCEDURE apptype_update("
-                        qry &= OBROVIKCommon.DBFunction.IntToDB(apt.ID) & ","
-                        qry &= OBROVIKCommon.DBFunction.StringToDB(apt.Name, False, True, True) & ","
-                        qry &= OBROVIKCommon.DBFunction.StringToDB(apt.DisplayName, False, False, True) & ","
-                        qry &= OBROVIKCommon.DBFunction.StringToDB(apt.Desc, False, True, True) & ","
-                        qry &= OBROVIKCommon.DBFunction.StringToDB(apt.BkgShape.ToString(), False, True, True) & ","
-                        qry &= CStr(OBROVIKCommon.DBFunction.ColorToDB(apt.BkgColor)) & ","
-                        qry &= OBROVIKCommon.DBFunction.FontStyleToDB(apt.FontStyle) & ","
-                        qry &= OBROVIKCommon.DBFunction.StringToDB(apt.FontType, False, True, True) & ","
-                        qry &= OBROVIKCommon.DBFunction.IntToDB(apt.FontSize) & ","
-                        qry &= CStr((OBROVIKCommon.DBFunction.ColorToDB(apt.FontColor))) & ","
-                        qry &= OBROVIKCommon.DBFunction.IntToDB(apt.AppDuration) & ","
-                        qry &= OBROVIKCommon.DBFunction.IntToDB(apt.StaffID) & ","
-                        qry &= OBROVIKCommon.DBFunction.StringToDB(apt.StaffCode, False, True, True) & ","
-                        qry &= OBROVIKCommon.DBFunction.BoolToDB(CStr(apt.IsDeleted))
+                        qry &= HWSCommon.DBFunction.IntToDB(apt.ID) & ","
+                        qry &= HWSCommon.DBFunction.StringToDB(apt.Name, False, True, True) & ","
+                        qry &= HWSCommon.DBFunction.StringToDB(apt.DisplayName, False, False, True) & ","
+                        qry &= HWSCommon.DBFunction.StringToDB(apt.Desc, False, True, True) & ","
+                        qry &= HWSCommon.DBFunction.StringToDB(apt.BkgShape.ToString(), False, True, True) & ","
+                        qry &= CStr(HWSCommon.DBFunction.ColorToDB(apt.BkgColor)) & ","
+                        qry &= HWSCommon.DBFunction.FontStyleToDB(apt.FontStyle) & ","
+                        qry &= HWSCommon.DBFunction.StringToDB(apt.FontType, False, True, True) & ","
+                        qry &= HWSCommon.DBFunction.IntToDB(apt.FontSize) & ","
+                        qry &= CStr((HWSCommon.DBFunction.ColorToDB(apt.FontColor))) & ","
+                        qry &= HWSCommon.DBFunction.IntToDB(apt.AppDuration) & ","
+                        qry &= HWSCommon.DBFunction.IntToDB(apt.StaffID) & ","
+                        qry &= HWSCommon.DBFunction.StringToDB(apt.StaffCode, False, True, True) & ","
+                        qry &= HWSCommon.DBFunction.BoolToDB(CStr(apt.IsDeleted))
                         qry &= ")"
 
                         Try
@@ -123,15 +123,15 @@ Public Class AppointmentTypeDBLayer
 
                         Catch ex As Exception
                             If InStr(ex.Message, "IAPPT_NAME", CompareMethod.Text) > 0 Then
-                                Trace.WriteLineIf(OBROVIKCommon.ErrorHandler.TraceBS.Enabled, "Class: AppointmentTypeDBLayer Method: save " & ex.Message)
+                                Trace.WriteLineIf(HWSCommon.ErrorHandler.TraceBS.Enabled, "Class: AppointmentTypeDBLayer Method: save " & ex.Message)
                                 Dim message As String = String.Format("Name: {0} already exists.", apt.Name)
                                 Throw New Exception(message)
                             ElseIf InStr(ex.Message, "IAPPT_DISPLAYNAME", CompareMethod.Text) > 0 Then
-                                Trace.WriteLineIf(OBROVIKCommon.ErrorHandler.TraceBS.Enabled, "Class: AppointmentTypeDBLayer Method: save " & ex.Message)
+                                Trace.WriteLineIf(HWSCommon.ErrorHandler.TraceBS.Enabled, "Class: AppointmentTypeDBLayer Method: save " & ex.Message)
                                 Dim message As String = String.Format("Display Name: {0} already exists.", apt.DisplayName)
                                 Throw New Exception(message)
                             Else
-                                Trace.WriteLineIf(OBROVIKCommon.ErrorHandler.TraceBS.Enabled, "Class: AppointmentTypeDBLayer Method: save " & ex.Message)
+                                Trace.WriteLineIf(HWSCommon.ErrorHandler.TraceBS.Enabled, "Class: AppointmentTypeDBLayer Method: save " & ex.Message)
                                 Throw ex
                             End If
                         End Try
@@ -144,7 +144,7 @@ Public Class AppointmentTypeDBLayer
             Throw ex
         Finally
 
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(dbHandler, False)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(dbHandler, False)
             
         End Try
         Return True
@@ -161,26 +161,26 @@ Public Class AppointmentTypeDBLayer
                 Dim appt As New AppointmentType
                 With appt
                     .BeginEdit()
-                    .ID = CType(OBROVIKCommon.DBFunction.DBToInt(r.Item("ID"), False), Integer)
-                    .AppDuration = CType(OBROVIKCommon.DBFunction.DBToInt(r.Item("APPDURATION"), False), Integer)
-                    .BkgColor = OBROVIKCommon.DBFunction.DBtoColor(r.Item("BKCOLOR"))
+                    .ID = CType(HWSCommon.DBFunction.DBToInt(r.Item("ID"), False), Integer)
+                    .AppDuration = CType(HWSCommon.DBFunction.DBToInt(r.Item("APPDURATION"), False), Integer)
+                    .BkgColor = HWSCommon.DBFunction.DBtoColor(r.Item("BKCOLOR"))
                     Try
                         ' An empty or unknown shape name makes Enum.Parse throw, and the shape
                         ' then stays NONE.
-                        .BkgShape = CType(System.Enum.Parse(GetType(AppointmentType.Shape), OBROVIKCommon.DBFunction.DBtoString(r.Item("BKSHAPE"))), AppointmentType.Shape)
+                        .BkgShape = CType(System.Enum.Parse(GetType(AppointmentType.Shape), HWSCommon.DBFunction.DBtoString(r.Item("BKSHAPE"))), AppointmentType.Shape)
                     Catch ex As Exception
                         'shape does not exist
                     End Try
-                    .Desc = OBROVIKCommon.DBFunction.DBtoString(r.Item("DESCRIPTION"))
-                    .DisplayName = OBROVIKCommon.DBFunction.DBtoString(r.Item("DISPLAYNAME"))
-                    .FontStyle = OBROVIKCommon.DBFunction.DBToFontStyle(r.Item("FONTSTYLE"))
-                    .FontColor = OBROVIKCommon.DBFunction.DBtoColor(r.Item("FONTCOLOR"))
-                    .FontSize = OBROVIKCommon.DBFunction.DBToInt(r.Item("FONTSIZE"), False)
-                    .FontType = OBROVIKCommon.DBFunction.DBtoString(r.Item("FONTTYPE"))
-                    .IsDeleted = OBROVIKCommon.DBFunction.DBToBool(r.Item("ISDELETED"))
-                    .Name = OBROVIKCommon.DBFunction.DBtoString(r.Item("NAME"))
-                    .StaffCode = OBROVIKCommon.DBFunction.DBtoString(r.Item("STAFFCODE"))
-                    .StaffID = OBROVIKCommon.DBFunction.DBToInt(r.Item("STAFFID"), False)
+                    .Desc = HWSCommon.DBFunction.DBtoString(r.Item("DESCRIPTION"))
+                    .DisplayName = HWSCommon.DBFunction.DBtoString(r.Item("DISPLAYNAME"))
+                    .FontStyle = HWSCommon.DBFunction.DBToFontStyle(r.Item("FONTSTYLE"))
+                    .FontColor = HWSCommon.DBFunction.DBtoColor(r.Item("FONTCOLOR"))
+                    .FontSize = HWSCommon.DBFunction.DBToInt(r.Item("FONTSIZE"), False)
+                    .FontType = HWSCommon.DBFunction.DBtoString(r.Item("FONTTYPE"))
+                    .IsDeleted = HWSCommon.DBFunction.DBToBool(r.Item("ISDELETED"))
+                    .Name = HWSCommon.DBFunction.DBtoString(r.Item("NAME"))
+                    .StaffCode = HWSCommon.DBFunction.DBtoString(r.Item("STAFFCODE"))
+                    .StaffID = HWSCommon.DBFunction.DBToInt(r.Item("STAFFID"), False)
                     .EndEdit()
                     ' Icons are drawn from the loaded values after EndEdit. Loading and redrawing
                     ' both mark the object dirty, so the flag is cleared afterwards.

@@ -1,4 +1,4 @@
-Imports OBROVIKCommon
+Imports HWSCommon
 
 ''' <summary>
 ''' Bindable appointment list that rebroadcasts each item's events. The appointment, not the

@@ -1,5 +1,5 @@
-Imports OBROVIKCommon.ErrorHandler
-Imports OBROVIKCommon
+Imports HWSCommon.ErrorHandler
+Imports HWSCommon
 Imports FirebirdSql.Data.FirebirdClient
 
 Public Class AuditLogDB

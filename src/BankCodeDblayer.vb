@@ -2,7 +2,7 @@ Option Compare Text
 Imports System
 Imports System.Data
 Imports System.Diagnostics
-Imports OBROVIKCommon.ErrorHandler
+Imports HWSCommon.ErrorHandler
 
 ''' <summary>
 ''' Shared database access for bank codes. Every call takes a pooled handler and releases it in
@@ -11,7 +11,7 @@ Imports OBROVIKCommon.ErrorHandler
 Public Class BankCodeDBLayer
 
     Public Shared Function GetBankCodes(ByVal getstaff As Boolean, ByVal showdel As Boolean) As BankCodes
-        Dim dbh As OBROVIKCommon.IDBHandler
+        Dim dbh As HWSCommon.IDBHandler
         Dim qry As String
         Dim mybankcodes As New BankCodes
 
@@ -22,20 +22,20 @@ Public Class BankCodeDBLayer
             qry &= " where bkc_isdel is null or bkc_isdel = '0'"
         End If
         Try
-            dbh = OBROVIKCommon.DBPoolHandlerFactory.GetInstance.getNewHandler
+            dbh = HWSCommon.DBPoolHandlerFactory.GetInstance.getNewHandler
             Dim rs As IDataReader
             rs = dbh.executeQry(qry)
             ' Make is always passed True, so every row loads its staff. The getstaff argument is
             ' not consulted.
             mybankcodes = Make(rs, True)
         Catch ex As System.Exception
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(dbh, False)
+            HWSCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(dbh, False)
             Trace.WriteLineIf(TraceBS.Enabled, "Class: BankCodeDBLayer Method: GetBankCodes " & ex.Message)
             ' The database message goes only to the trace, and the caller always gets this fixed
             ' text.
             Throw New System.Exception("Could not retrieve bank codes! (GetBankCodes)")
         Finally
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(dbh, False)
+            HWSCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(dbh, False)
         End Try
         Return mybankcodes
     End Function
@@ -48,7 +48,7 @@ Public Class BankCodeDBLayer
     Public Shared Function Save(ByVal col As BankCodes) As Boolean
         Dim qry As String
         Dim result As Integer
-        Dim faclass As OBROVIKCommon.IDBHandler = OBROVIKCommon.DBPoolHandlerFactory.GetInstance.getNewHandler
+        Dim faclass As HWSCommon.IDBHandler = HWSCommon.DBPoolHandlerFactory.GetInstance.getNewHandler
         Try
 
             For Each mybankcode As BankCode In col
@@ -57,11 +57,11 @@ Public Class BankCodeDBLayer
                     ' The argument order (name, BSB, account number, account name, code) must
                     ' match bkc_ins. The new ID comes back in the first column.
                     qry = "select * from bkc_ins("
-                    qry &= OBROVIKCommon.DBFunction.StringToDB(mybankcode.BankName, False, True, True) & ","
-                    qry &= OBROVIKCommon.DBFunction.StringToDB(mybankcode.BankBSB, False, True, True) & ","
-                    qry &= OBROVIKCommon.DBFunction.StringToDB(mybankcode.BankACCNo, False, True, True) & ","
-                    qry &= OBROVIKCommon.DBFunction.StringToDB(mybankcode.BankAccName, False, True, True) & ","
-                    qry &= OBROVIKCommon.DBFunction.StringToDB(mybankcode.Code, False, True, True)
+                    qry &= HWSCommon.DBFunction.StringToDB(mybankcode.BankName, False, True, True) & ","
+                    qry &= HWSCommon.DBFunction.StringToDB(mybankcode.BankBSB, False, True, True) & ","
+                    qry &= HWSCommon.DBFunction.StringToDB(mybankcode.BankACCNo, False, True, True) & ","
+                    qry &= HWSCommon.DBFunction.StringToDB(mybankcode.BankAccName, False, True, True) & ","
+                    qry &= HWSCommon.DBFunction.StringToDB(mybankcode.Code, False, True, True)
                     qry &= ")"
                     Try
                         Dim rs As System.Data.IDataReader = faclass.executeQry(qry)
@@ -70,7 +70,7 @@ Public Class BankCodeDBLayer
                         If rs.Read Then
                             ' Assigning the ID marks the row dirty, so it is cleared straight
                             ' after.
-                            mybankcode.ID = OBROVIKCommon.DBFunction.DBToInt(rs(0).ToString, False)
+                            mybankcode.ID = HWSCommon.DBFunction.DBToInt(rs(0).ToString, False)
                             mybankcode.ClearDirty()
                             rs.Close()
                         End If
@@ -91,18 +91,18 @@ Public Class BankCodeDBLayer
                     ' IsDel is sent with the update, so a soft-delete is saved as an ordinary
                     ' update.
                     qry = "select * from bkc_upd("
-                    qry &= OBROVIKCommon.DBFunction.IntToDB(mybankcode.ID) & ","
-                    qry &= OBROVIKCommon.DBFunction.StringToDB(mybankcode.BankName, False, True, True) & ","
-                    qry &= OBROVIKCommon.DBFunction.StringToDB(mybankcode.BankBSB, False, True, True) & ","
-                    qry &= OBROVIKCommon.DBFunction.StringToDB(mybankcode.BankACCNo, False, True, True) & ","
-                    qry &= OBROVIKCommon.DBFunction.StringToDB(mybankcode.BankAccName, False, True, True) & ","
-                    qry &= OBROVIKCommon.DBFunction.StringToDB(mybankcode.Code, False, True, True) & ","
-                    qry &= OBROVIKCommon.DBFunction.BoolToDB(CStr(mybankcode.IsDel))
+                    qry &= HWSCommon.DBFunction.IntToDB(mybankcode.ID) & ","
+                    qry &= HWSCommon.DBFunction.StringToDB(mybankcode.BankName, False, True, True) & ","
+                    qry &= HWSCommon.DBFunction.StringToDB(mybankcode.BankBSB, False, True, True) & ","
+                    qry &= HWSCommon.DBFunction.StringToDB(mybankcode.BankACCNo, False, True, True) & ","
+                    qry &= HWSCommon.DBFunction.StringToDB(mybankcode.BankAccName, False, True, True) & ","
+                    qry &= HWSCommon.DBFunction.StringToDB(mybankcode.Code, False, True, True) & ","
+                    qry &= HWSCommon.DBFunction.BoolToDB(CStr(mybankcode.IsDel))
                     qry &= ")"
                     Try
                         Dim rs As IDataReader = faclass.executeQry(qry)
                         If (rs.Read) Then
-                            result = OBROVIKCommon.DBFunction.DBToInt(rs(0).ToString, False)
+                            result = HWSCommon.DBFunction.DBToInt(rs(0).ToString, False)
                             ' Only 0 clears the dirty flag. Any other result leaves the row dirty
                             ' without an error, except 100.
                             Select Case result
@@ -133,7 +133,7 @@ Public Class BankCodeDBLayer
             faclass.rollbackTransaction(False)
             Throw ex
         Finally
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(faclass, False)
+            HWSCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(faclass, False)
         End Try
 
         Return True
@@ -153,13 +153,13 @@ Public Class BankCodeDBLayer
                     ' Editing mode holds back the per-field notifications, and EndEdit raises one
                     ' instead.
                     .BeginEdit()
-                    .ID = OBROVIKCommon.DBFunction.DBToInt(r("BKC_ID"), False)
-                    .Code = OBROVIKCommon.DBFunction.DBtoString(r("BKC_CODE"))
-                    .BankName = OBROVIKCommon.DBFunction.DBtoString(r("BKC_NAME"))
-                    .BankAccName = OBROVIKCommon.DBFunction.DBtoString(r("BKC_ACCNAME"))
-                    .BankACCNo = OBROVIKCommon.DBFunction.DBtoString(r("BKC_ACCNO"))
-                    .BankBSB = OBROVIKCommon.DBFunction.DBtoString(r("BKC_BSB"))
-                    .IsDel = OBROVIKCommon.DBFunction.DBToBool(r("BKC_ISDEL"))
+                    .ID = HWSCommon.DBFunction.DBToInt(r("BKC_ID"), False)
+                    .Code = HWSCommon.DBFunction.DBtoString(r("BKC_CODE"))
+                    .BankName = HWSCommon.DBFunction.DBtoString(r("BKC_NAME"))
+                    .BankAccName = HWSCommon.DBFunction.DBtoString(r("BKC_ACCNAME"))
+                    .BankACCNo = HWSCommon.DBFunction.DBtoString(r("BKC_ACCNO"))
+                    .BankBSB = HWSCommon.DBFunction.DBtoString(r("BKC_BSB"))
+                    .IsDel = HWSCommon.DBFunction.DBToBool(r("BKC_ISDEL"))
                     If GetStaff Then
                         .StaffCol = StaffFactory.getStaffByBankCode(.Code)
                     End If

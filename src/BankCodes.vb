@@ -2,7 +2,7 @@
 ''' Binding list of bank codes. IsDirty and IsError are cached and only rescanned after an Add,
 ''' Remove or item change.
 ''' </summary>
-Public Class BankCodes : Inherits OBROVIKCommon.BindingListAdapter
+Public Class BankCodes : Inherits HWSCommon.BindingListAdapter
 
     Private _ischanged As Boolean
     Private _isdirty As Boolean

@@ -1,4 +1,4 @@
-Imports OBROVIKCommon
+Imports HWSCommon
 Public Class BankingDBLayer
     Public Shared Function search(ByVal c As CustomControls.CustomControlCollection, ByVal cDt As CustomControls.CustomControlCollection, ByVal IsByOpenDt As Boolean) As Bankings
         Dim sql As String

@@ -1,4 +1,4 @@
-Imports OBROVIKCommon
+Imports HWSCommon
 ''' <summary>
 ''' Every member is empty, so each Boolean function always returns False and the subs do nothing.
 ''' </summary>

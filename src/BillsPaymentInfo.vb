@@ -1,4 +1,4 @@
-Imports OBMELIA.Application
+Imports GPC.Application
 ''' <summary>
 ''' Totals over the vouchers in parent. TotalPayment and TotalDue are cached and only summed again
 ''' after the matching changed flag is set to True.

@@ -1,6 +1,6 @@
-Imports OBMELIA.HIC.Interfaces
-Imports OBMELIA.Application.Common
-Imports OBMELIA.HIC.Core
+Imports GPC.HIC.Interfaces
+Imports GPC.Application.Common
+Imports GPC.HIC.Core
 Imports System.ComponentModel
 Imports System.Runtime.Serialization
 

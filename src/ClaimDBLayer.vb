@@ -1,7 +1,7 @@
 Imports System.ComponentModel
-Imports OBMELIA.Application.Common
-Imports OBMELIA.HIC.Core
-Imports OBMELIA.HIC.Interfaces
+Imports GPC.Application.Common
+Imports GPC.HIC.Core
+Imports GPC.HIC.Interfaces
 
 ''' <summary>
 ''' Data access for claims with their vouchers and immunisation encounters. A method that takes an
@@ -17,12 +17,12 @@ Public Class ClaimDBLayer
     ''' Reads the first row only, fills its vouchers and encounters, and links each back to the
     ''' claim. Returns Nothing when no row matches.
     ''' </summary>
-    Private Shared Function GetSingle(ByVal sql As String, Optional ByVal hdlr As OBROVIKCommon.IDBHandler = Nothing) As Claim
-        Dim handlr As OBROVIKCommon.IDBHandler = Nothing
+    Private Shared Function GetSingle(ByVal sql As String, Optional ByVal hdlr As HWSCommon.IDBHandler = Nothing) As Claim
+        Dim handlr As HWSCommon.IDBHandler = Nothing
         Dim clm As Claim = Nothing
 
         If hdlr Is Nothing Then
-            handlr = OBROVIKCommon.DBPoolHandlerFactory.GetInstance.getNewHandler
+            handlr = HWSCommon.DBPoolHandlerFactory.GetInstance.getNewHandler
             hdlr = handlr
         End If
 
@@ -47,11 +47,11 @@ Public Class ClaimDBLayer
             End If
             myReader.Close()
 
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, False)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, False)
 
             Return clm
         Catch ex As Exception
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, True)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, True)
             Throw
         End Try
 
@@ -61,12 +61,12 @@ Public Class ClaimDBLayer
     ''' <summary>
     ''' Claim rows only; Vouchers and ACIREncounters are left empty.
     ''' </summary>
-    Private Shared Function GetCollectionHeaderOnly(ByVal sql As String, Optional ByVal hdlr As OBROVIKCommon.IDBHandler = Nothing) As HList(Of Claim)
-        Dim handlr As OBROVIKCommon.IDBHandler = Nothing
+    Private Shared Function GetCollectionHeaderOnly(ByVal sql As String, Optional ByVal hdlr As HWSCommon.IDBHandler = Nothing) As HList(Of Claim)
+        Dim handlr As HWSCommon.IDBHandler = Nothing
         Dim col As New HList(Of Claim)
         Dim clm As Claim = Nothing
         If hdlr Is Nothing Then
-            handlr = OBROVIKCommon.DBPoolHandlerFactory.GetInstance.getNewHandler
+            handlr = HWSCommon.DBPoolHandlerFactory.GetInstance.getNewHandler
             hdlr = handlr
         End If
         Try
@@ -78,10 +78,10 @@ Public Class ClaimDBLayer
             End While
             myReader.Close()
 
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, False)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, False)
             Return col
         Catch ex As Exception
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, True)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, True)
             Throw
         End Try
     End Function
@@ -89,12 +89,12 @@ Public Class ClaimDBLayer
     ''' <summary>
     ''' Works like GetSingle for every row, costing one pair of child queries per claim.
     ''' </summary>
-    Private Shared Function GetCollectionRecur(ByVal sql As String, Optional ByVal hdlr As OBROVIKCommon.IDBHandler = Nothing) As HList(Of Claim)
-        Dim handlr As OBROVIKCommon.IDBHandler = Nothing
+    Private Shared Function GetCollectionRecur(ByVal sql As String, Optional ByVal hdlr As HWSCommon.IDBHandler = Nothing) As HList(Of Claim)
+        Dim handlr As HWSCommon.IDBHandler = Nothing
         Dim col As New HList(Of Claim)
         Dim clm As Claim = Nothing
         If hdlr Is Nothing Then
-            handlr = OBROVIKCommon.DBPoolHandlerFactory.GetInstance().getNewHandler()
+            handlr = HWSCommon.DBPoolHandlerFactory.GetInstance().getNewHandler()
             hdlr = handlr
         End If
 
@@ -118,10 +118,10 @@ Public Class ClaimDBLayer
             End While
             myReader.Close()
 
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, False)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, False)
             Return col
         Catch ex As Exception
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, True)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, True)
             Throw
         End Try
     End Function
@@ -267,7 +267,7 @@ Public Class ClaimDBLayer
     ''' rows through CLAIM_UPD, both selectable procedures that return a row; getting no row back is
     ''' treated as failure.
     ''' </summary>
-    Overloads Shared Sub Save(ByVal item As Claim, Optional ByVal hdlr As OBROVIKCommon.IDBHandler = Nothing)
+    Overloads Shared Sub Save(ByVal item As Claim, Optional ByVal hdlr As HWSCommon.IDBHandler = Nothing)
 
 
         If item.RowState = ObjectState.Unchanged Then
@@ -276,9 +276,9 @@ Public Class ClaimDBLayer
         If item.RowState = ObjectState.Deleted Then
             Return
         End If
-        Dim handlr As OBROVIKCommon.IDBHandler = Nothing
+        Dim handlr As HWSCommon.IDBHandler = Nothing
         If hdlr Is Nothing Then
-            handlr = OBROVIKCommon.DBPoolHandlerFactory.GetInstance().getNewHandler()
+            handlr = HWSCommon.DBPoolHandlerFactory.GetInstance().getNewHandler()
             hdlr = handlr
         End If
         Try
@@ -387,9 +387,9 @@ Public Class ClaimDBLayer
             End If
 
 
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, False)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, False)
         Catch ex As Exception
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, True)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, True)
             Throw
         End Try
     End Sub
@@ -446,7 +446,7 @@ Public Class ClaimDBLayer
     ''' </summary>
     Public Overloads Shared Function GetACIREncounterCount(ByVal clmID As Integer) As Integer
         Dim sql As String = "select count(*) from ACIR_ENCOUNTER where ACIR_EN_ACIR_CLAIM_ID = " & clmID
-        Dim myReader As OBROVIKCommon.IDBHandler = OBROVIKCommon.DBPoolHandlerFactory.GetInstance.getNewHandler
+        Dim myReader As HWSCommon.IDBHandler = HWSCommon.DBPoolHandlerFactory.GetInstance.getNewHandler
         Dim count As Integer = 0
 
         Try
@@ -457,9 +457,9 @@ Public Class ClaimDBLayer
 
             End If
 
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(myReader, False)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(myReader, False)
         Catch ex As Exception
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(myReader, True)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(myReader, True)
             Throw
         End Try
 
@@ -581,12 +581,12 @@ Public Class ClaimDBLayer
     ''' not rolled back, so a value drawn in a failed transaction is not reused. seq is pasted into
     ''' the SQL and only ever comes from the fixed names in this class.
     ''' </summary>
-    Private Shared Function GetClaimID(ByVal seq As String, Optional ByVal hdlr As OBROVIKCommon.IDBHandler = Nothing) As Integer
-        Dim handlr As OBROVIKCommon.IDBHandler = Nothing
+    Private Shared Function GetClaimID(ByVal seq As String, Optional ByVal hdlr As HWSCommon.IDBHandler = Nothing) As Integer
+        Dim handlr As HWSCommon.IDBHandler = Nothing
         Dim sql As String = "select gen_id(" & seq & ",1)  from RDB$Database"
         Dim id As Integer = 0
         If hdlr Is Nothing Then
-            handlr = OBROVIKCommon.DBPoolHandlerFactory.GetInstance.getNewHandler
+            handlr = HWSCommon.DBPoolHandlerFactory.GetInstance.getNewHandler
             hdlr = handlr
         End If
         Try
@@ -599,9 +599,9 @@ Public Class ClaimDBLayer
             End If
             myReader.Close()
 
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, False)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, False)
         Catch ex As Exception
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, True)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, True)
             Throw
         End Try
         Return id
@@ -633,7 +633,7 @@ Public Class ClaimDBLayer
     ''' </summary>
     Public Sub Commit(ByVal obj As Object) Implements ClaimFactory.Commit
 
-        OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(obj, False)
+        HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(obj, False)
 
     End Sub
 
@@ -660,7 +660,7 @@ Public Class ClaimDBLayer
 
 
     Public Sub Rollback(ByVal obj As Object) Implements ClaimFactory.Rollback
-        OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(obj, True)
+        HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(obj, True)
     End Sub
 
     ''' <summary>
@@ -670,7 +670,7 @@ Public Class ClaimDBLayer
     ''' ClaimBenefitPaid less the sum of these allotments decides whether adjustment bills are
     ''' needed.
     ''' </summary>
-    Private Sub CreatePaymentsForClaim(ByVal vclm As Claim, ByVal hdlr As OBROVIKCommon.IDBHandler)
+    Private Sub CreatePaymentsForClaim(ByVal vclm As Claim, ByVal hdlr As HWSCommon.IDBHandler)
         Dim amt As Decimal = 0
         Dim totalUsed As Decimal = 0
         Dim total As Decimal = 0
@@ -774,7 +774,7 @@ Public Class ClaimDBLayer
 
     End Sub
 
-    Private Sub CreatePaymentsForClaimOld(ByVal vclm As Claim, ByVal hdlr As OBROVIKCommon.IDBHandler)
+    Private Sub CreatePaymentsForClaimOld(ByVal vclm As Claim, ByVal hdlr As HWSCommon.IDBHandler)
         Dim totalUsed As Decimal = 0
         Dim total As Decimal = 0
 
@@ -827,7 +827,7 @@ Public Class ClaimDBLayer
 
     End Sub
 
-    Private Shared Function SaveAllAdjVouchers(ByVal arr As ArrayList, ByVal hdlr As OBROVIKCommon.IDBHandler)
+    Private Shared Function SaveAllAdjVouchers(ByVal arr As ArrayList, ByVal hdlr As HWSCommon.IDBHandler)
         For Each v In arr
             VoucherDBLayer.Save(CType(v, Voucher), True, hdlr, False)
         Next
@@ -839,7 +839,7 @@ Public Class ClaimDBLayer
     ''' is then paid its allotment, capped at its bill total, when that is above zero. Every payment
     ''' is dated with the claim's PaymentRunDate.
     ''' </summary>
-    Private Shared Sub MakeAllPayments(ByVal clm As Claim, ByVal arr As ArrayList, ByVal hdlr As OBROVIKCommon.IDBHandler)
+    Private Shared Sub MakeAllPayments(ByVal clm As Claim, ByVal arr As ArrayList, ByVal hdlr As HWSCommon.IDBHandler)
         For Each v As Voucher In arr
             If v.BillTotal > 0 Then
                 'pay all the adjusted vouchers fee
@@ -1027,7 +1027,7 @@ Public Class ClaimDBLayer
     ''' Reads all payment keys and closes the reader before any delete runs on the same handler. A
     ''' voucher without an ID is queried as BILL_ID 0.
     ''' </summary>
-    Private Sub DeleteCurrentPayments(ByVal vclm As Claim, ByRef hdlr As OBROVIKCommon.IDBHandler)
+    Private Sub DeleteCurrentPayments(ByVal vclm As Claim, ByRef hdlr As HWSCommon.IDBHandler)
 
         If vclm.PaymentFetched Then
             For Each v As Voucher In vclm.Vouchers
@@ -1057,7 +1057,7 @@ Public Class ClaimDBLayer
     ''' Service lines are deleted before their bill row. Only adjustment bills whose original is one
     ''' of the claim's vouchers are removed.
     ''' </summary>
-    Private Sub DeleteAdjBills(ByVal vclm As Claim, ByRef hdlr As OBROVIKCommon.IDBHandler)
+    Private Sub DeleteAdjBills(ByVal vclm As Claim, ByRef hdlr As HWSCommon.IDBHandler)
 
         If vclm.PaymentFetched Then
             For Each v As Voucher In vclm.Vouchers
@@ -1090,12 +1090,12 @@ Public Class ClaimDBLayer
     ''' </summary>
     Shared Sub AcceptException(ByVal bclaim As IClaimBase, ByRef obj As Object)
 
-        Dim handlr As OBROVIKCommon.IDBHandler = Nothing
-        Dim hdlr As OBROVIKCommon.IDBHandler = obj
+        Dim handlr As HWSCommon.IDBHandler = Nothing
+        Dim hdlr As HWSCommon.IDBHandler = obj
         Dim claim As IClaim = CType(bclaim, IClaim)
 
         If hdlr Is Nothing Then
-            handlr = OBROVIKCommon.DBPoolHandlerFactory.GetInstance.getNewHandler
+            handlr = HWSCommon.DBPoolHandlerFactory.GetInstance.getNewHandler
             hdlr = handlr
         End If
 
@@ -1124,9 +1124,9 @@ Public Class ClaimDBLayer
                 Next
             End If
 
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, False)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, False)
         Catch ex As Exception
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, True)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, True)
             claim.ClaimMessage = "Error:" & ex.Message
             Throw
 
@@ -1144,8 +1144,8 @@ Public Class ClaimDBLayer
         '       Each voucher is a different bill,
         'Each voucher, create a reimbursement if toPayMedicareReport it positive
         'c) Save the content with a new voucher 
-        Dim handlr As OBROVIKCommon.IDBHandler = Nothing
-        Dim hdlr As OBROVIKCommon.IDBHandler = obj
+        Dim handlr As HWSCommon.IDBHandler = Nothing
+        Dim hdlr As HWSCommon.IDBHandler = obj
         Dim claim As IClaim = CType(bclaim, IClaim)
         Dim vclm As Claim = claim
         Dim allOK As Boolean = True
@@ -1173,7 +1173,7 @@ Public Class ClaimDBLayer
         End If
         ' The handler is taken only after the PaymentFetched check, which works in memory alone.
         If hdlr Is Nothing Then
-            handlr = OBROVIKCommon.DBPoolHandlerFactory.GetInstance.getNewHandler
+            handlr = HWSCommon.DBPoolHandlerFactory.GetInstance.getNewHandler
             hdlr = handlr
         End If
         Try
@@ -1247,9 +1247,9 @@ Public Class ClaimDBLayer
                     Next
                 Next
             End If
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, False)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, False)
         Catch ex As Exception
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, True)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, True)
             claim.ClaimMessage = "Error:" & ex.Message
             Throw
         End Try
@@ -1262,15 +1262,15 @@ Public Class ClaimDBLayer
     ''' </summary>
     Public Sub SaveBatchClaim(ByVal bclaim As IClaimBase, ByRef obj As Object) Implements ClaimFactory.SaveBatchClaim
 
-        Dim handlr As OBROVIKCommon.IDBHandler = Nothing
-        Dim hdlr As OBROVIKCommon.IDBHandler = obj
+        Dim handlr As HWSCommon.IDBHandler = Nothing
+        Dim hdlr As HWSCommon.IDBHandler = obj
         Dim claim As IClaim = CType(bclaim, IClaim)
 
         If claim.ClaimStatus <> EClaimStatus.CanBeTransmitted AndAlso claim.ClaimStatus <> EClaimStatus.DVAVerify Then
             Throw New Exception("Error: Transmitted claim cannot be updated ")
         End If
         If hdlr Is Nothing Then
-            handlr = OBROVIKCommon.DBPoolHandlerFactory.GetInstance.getNewHandler
+            handlr = HWSCommon.DBPoolHandlerFactory.GetInstance.getNewHandler
             hdlr = handlr
         End If
         Try
@@ -1337,10 +1337,10 @@ Public Class ClaimDBLayer
                     Next
                 Next
             End If
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, False)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, False)
 
         Catch ex As Exception
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, True)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, True)
 
             Throw
 
@@ -1353,15 +1353,15 @@ Public Class ClaimDBLayer
     ''' </summary>
     Public Sub UnbatchClaimAndDelete(ByVal bclaim As IClaimBase, ByRef obj As Object)
 
-        Dim handlr As OBROVIKCommon.IDBHandler = Nothing
-        Dim hdlr As OBROVIKCommon.IDBHandler = obj
+        Dim handlr As HWSCommon.IDBHandler = Nothing
+        Dim hdlr As HWSCommon.IDBHandler = obj
         Dim claim As IClaim = CType(bclaim, IClaim)
 
         If claim.ClaimStatus <> EClaimStatus.CanBeTransmitted AndAlso claim.ClaimStatus <> EClaimStatus.DVAVerify Then
             Throw New Exception("Error: Transmitted claim cannot be updated ")
         End If
         If hdlr Is Nothing Then
-            handlr = OBROVIKCommon.DBPoolHandlerFactory.GetInstance.getNewHandler
+            handlr = HWSCommon.DBPoolHandlerFactory.GetInstance.getNewHandler
             hdlr = handlr
         End If
         Try
@@ -1414,10 +1414,10 @@ Public Class ClaimDBLayer
             ' Runs only after every voucher and encounter has been detached, so no line still
             ' points at the deleted claim.
             hdlr.executeCmd("Delete from Claim where CLAIM_ID = " & claim.ID.GetValueOrDefault)
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, False)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, False)
 
         Catch ex As Exception
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, True)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, True)
             Throw
         End Try
     End Sub
@@ -1457,8 +1457,8 @@ Public Class ClaimDBLayer
     ''' </summary>
     Public Sub StoreContentSave(ByVal bclaim As IClaimBase, ByRef obj As Object) Implements ClaimFactory.StoreContentSave
 
-        Dim handlr As OBROVIKCommon.IDBHandler = Nothing
-        Dim hdlr As OBROVIKCommon.IDBHandler = obj
+        Dim handlr As HWSCommon.IDBHandler = Nothing
+        Dim hdlr As HWSCommon.IDBHandler = obj
         Dim claim As IClaim = CType(bclaim, IClaim)
 
         If claim.ClaimStatus <> EClaimStatus.CanBeTransmitted AndAlso claim.ClaimStatus <> EClaimStatus.DVAVerify Then
@@ -1468,7 +1468,7 @@ Public Class ClaimDBLayer
             Throw New Exception("Error: Store Content Missing ")
         End If
         If hdlr Is Nothing Then
-            handlr = OBROVIKCommon.DBPoolHandlerFactory.GetInstance.getNewHandler
+            handlr = HWSCommon.DBPoolHandlerFactory.GetInstance.getNewHandler
             hdlr = handlr
         End If
         Try
@@ -1488,10 +1488,10 @@ Public Class ClaimDBLayer
 
             Next
 
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, False)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, False)
 
         Catch ex As Exception
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, True)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, True)
             Throw
         End Try
     End Sub
@@ -1502,8 +1502,8 @@ Public Class ClaimDBLayer
     ''' Verify.
     ''' </summary>
     Public Sub StoreContentACIRSave(ByVal claim As IACIRClaim, ByRef obj As Object) Implements ClaimFactory.StoreContentACIRSave
-        Dim handlr As OBROVIKCommon.IDBHandler = Nothing
-        Dim hdlr As OBROVIKCommon.IDBHandler = obj
+        Dim handlr As HWSCommon.IDBHandler = Nothing
+        Dim hdlr As HWSCommon.IDBHandler = obj
 
         If CType(claim, IClaim).ClaimStatus <> EClaimStatus.CanBeTransmitted AndAlso CType(claim, IClaim).ClaimStatus <> EClaimStatus.DVAVerify Then
             Throw New Exception("Error: Transmitted claim cannot be updated ")
@@ -1512,7 +1512,7 @@ Public Class ClaimDBLayer
             Throw New Exception("Error: Store Content Missing ")
         End If
         If hdlr Is Nothing Then
-            handlr = OBROVIKCommon.DBPoolHandlerFactory.GetInstance.getNewHandler
+            handlr = HWSCommon.DBPoolHandlerFactory.GetInstance.getNewHandler
             hdlr = handlr
         End If
 
@@ -1535,22 +1535,22 @@ Public Class ClaimDBLayer
                     ACIREpisodeDBLayer.Save(e, hdlr)
                 Next
             Next
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, False)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, False)
 
         Catch ex As Exception
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, True)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, True)
             Throw
         End Try
     End Sub
 
-    Private Shared Function UNUSEDGetCollectionWithSub(ByVal sql As String, Optional ByVal hdlr As OBROVIKCommon.IDBHandler = Nothing) As HList(Of Claim)
+    Private Shared Function UNUSEDGetCollectionWithSub(ByVal sql As String, Optional ByVal hdlr As HWSCommon.IDBHandler = Nothing) As HList(Of Claim)
 
 
-        Dim handlr As OBROVIKCommon.IDBHandler = Nothing
+        Dim handlr As HWSCommon.IDBHandler = Nothing
         Dim col As New HList(Of Claim)
         Dim clm As Claim = Nothing
         If hdlr Is Nothing Then
-            handlr = OBROVIKCommon.DBPoolHandlerFactory.GetInstance().getNewHandler
+            handlr = HWSCommon.DBPoolHandlerFactory.GetInstance().getNewHandler
             hdlr = handlr
         End If
 
@@ -1588,10 +1588,10 @@ Public Class ClaimDBLayer
 
             myReader.Close()
 
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, False)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, False)
             Return col
         Catch ex As Exception
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, True)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, True)
             Throw
         End Try
     End Function
@@ -1608,10 +1608,10 @@ Public Class ClaimDBLayer
             Throw New Exception("Claim already transmitted of transmiting")
         End If
 
-        Dim handlr As OBROVIKCommon.IDBHandler = Nothing
-        Dim hdlr As OBROVIKCommon.IDBHandler
+        Dim handlr As HWSCommon.IDBHandler = Nothing
+        Dim hdlr As HWSCommon.IDBHandler
         If obj Is Nothing Then
-            hdlr = OBROVIKCommon.DBPoolHandlerFactory.GetInstance.getNewHandler
+            hdlr = HWSCommon.DBPoolHandlerFactory.GetInstance.getNewHandler
             handlr = hdlr
         Else
             hdlr = obj
@@ -1673,11 +1673,11 @@ Public Class ClaimDBLayer
                 v.EndEdit()
             Next
             DirectCast(claim, IEditableObject).EndEdit()
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, False)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, False)
         Catch ex As Exception
             ' On failure the edits are cancelled so the objects drop the statuses set above.
             DirectCast(claim, IEditableObject).CancelEdit()
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, True)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, True)
             vclm.CancelEdit()
             For Each v As Voucher In vclm.Vouchers
                 v.CancelEdit()
@@ -1701,10 +1701,10 @@ Public Class ClaimDBLayer
         If claim.ClaimStatus <> EClaimStatus.CanBeTransmitted AndAlso claim.ClaimStatus <> EClaimStatus.DVAVerify Then
             Throw New Exception("Claim already transmitted of transmiting")
         End If
-        Dim handlr As OBROVIKCommon.IDBHandler = Nothing
-        Dim hdlr As OBROVIKCommon.IDBHandler
+        Dim handlr As HWSCommon.IDBHandler = Nothing
+        Dim hdlr As HWSCommon.IDBHandler
         If obj Is Nothing Then
-            hdlr = OBROVIKCommon.DBPoolHandlerFactory.GetInstance.getNewHandler
+            hdlr = HWSCommon.DBPoolHandlerFactory.GetInstance.getNewHandler
             handlr = hdlr
         Else
             hdlr = obj
@@ -1738,10 +1738,10 @@ Public Class ClaimDBLayer
                 v.EndEdit()
             Next
             DirectCast(claim, IEditableObject).EndEdit()
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, False)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, False)
         Catch ex As Exception
             DirectCast(claim, IEditableObject).CancelEdit()
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, True)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, True)
             vclm.CancelEdit()
             For Each v As Voucher In vclm.Vouchers
                 v.CancelEdit()
@@ -1764,11 +1764,11 @@ Public Class ClaimDBLayer
             Throw New Exception("Claim already transmitted of transmiting")
         End If
 
-        Dim handlr As OBROVIKCommon.IDBHandler = Nothing
-        Dim hdlr As OBROVIKCommon.IDBHandler
+        Dim handlr As HWSCommon.IDBHandler = Nothing
+        Dim hdlr As HWSCommon.IDBHandler
 
         If obj Is Nothing Then
-            hdlr = OBROVIKCommon.DBPoolHandlerFactory.GetInstance.getNewHandler
+            hdlr = HWSCommon.DBPoolHandlerFactory.GetInstance.getNewHandler
             handlr = hdlr
         Else
             hdlr = obj
@@ -1829,10 +1829,10 @@ Public Class ClaimDBLayer
                 v.EndEdit()
             Next
             DirectCast(claim, IEditableObject).EndEdit()
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, False)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, False)
         Catch ex As Exception
             DirectCast(claim, IEditableObject).CancelEdit()
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, True)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, True)
             vclm.CancelEdit()
             For Each v As Voucher In vclm.Vouchers
                 v.CancelEdit()
@@ -1842,25 +1842,25 @@ Public Class ClaimDBLayer
 
     End Sub
 
-    Private Shared Sub LogTransmitting(ByVal c As Claim, ByVal hdlr As OBROVIKCommon.IDBHandler)
+    Private Shared Sub LogTransmitting(ByVal c As Claim, ByVal hdlr As HWSCommon.IDBHandler)
     End Sub
 
-    Private Shared Sub LogTransmittingFail(ByVal c As Claim, ByVal hdlr As OBROVIKCommon.IDBHandler)
+    Private Shared Sub LogTransmittingFail(ByVal c As Claim, ByVal hdlr As HWSCommon.IDBHandler)
     End Sub
 
 
-    Private Shared Sub LogTransmitted(ByVal c As Claim, ByVal hdlr As OBROVIKCommon.IDBHandler)
+    Private Shared Sub LogTransmitted(ByVal c As Claim, ByVal hdlr As HWSCommon.IDBHandler)
     End Sub
 
     ''' <summary>
     ''' Deletes children before parents: service lines, bills, encounter episodes, encounters, then
     ''' the claim. No status is checked, and a claim without an ID is deleted as ID 0.
     ''' </summary>
-    Public Shared Sub DeleteClaim(ByVal c As Claim, ByVal hdlr As OBROVIKCommon.IDBHandler)
+    Public Shared Sub DeleteClaim(ByVal c As Claim, ByVal hdlr As HWSCommon.IDBHandler)
 
-        Dim handlr As OBROVIKCommon.IDBHandler = Nothing
+        Dim handlr As HWSCommon.IDBHandler = Nothing
         If hdlr Is Nothing Then
-            handlr = OBROVIKCommon.DBPoolHandlerFactory.GetInstance.getNewHandler
+            handlr = HWSCommon.DBPoolHandlerFactory.GetInstance.getNewHandler
             hdlr = handlr
         End If
 
@@ -1875,10 +1875,10 @@ Public Class ClaimDBLayer
             hdlr.executeCmd(sql)
             sql = "delete from CLAIM where CLAIM_ID =" & c.ID.GetValueOrDefault()
             hdlr.executeCmd(sql)
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, False)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, False)
 
         Catch ex As Exception
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, True)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, True)
             Throw
 
         End Try
@@ -1888,14 +1888,14 @@ Public Class ClaimDBLayer
     ''' <summary>
     ''' Only Created vouchers can be deleted; the service lines go before the bill.
     ''' </summary>
-    Public Shared Sub DeleteVoucher(ByVal v As Voucher, ByVal hdlr As OBROVIKCommon.IDBHandler)
-        Dim handlr As OBROVIKCommon.IDBHandler = Nothing
+    Public Shared Sub DeleteVoucher(ByVal v As Voucher, ByVal hdlr As HWSCommon.IDBHandler)
+        Dim handlr As HWSCommon.IDBHandler = Nothing
         If v.VoucherStatus <> VoucherStatus.Created Then
             Throw New Exception("This Voucher cannot be deleted")
         End If
 
         If hdlr Is Nothing Then
-            handlr = OBROVIKCommon.DBPoolHandlerFactory.GetInstance.getNewHandler
+            handlr = HWSCommon.DBPoolHandlerFactory.GetInstance.getNewHandler
             hdlr = handlr
         End If
 
@@ -1904,9 +1904,9 @@ Public Class ClaimDBLayer
             hdlr.executeCmd(sql)
             sql = "delete from BILL where BILL_ID = " & v.ID.GetValueOrDefault()
             hdlr.executeCmd(sql)
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, False)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, False)
         Catch ex As Exception
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, True)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, True)
             Throw
         End Try
     End Sub
@@ -1915,7 +1915,7 @@ Public Class ClaimDBLayer
     ''' The caller owns the returned handler and ends it with Commit or Rollback.
     ''' </summary>
     Public Function StartTransaction() As Object Implements ClaimFactory.StartTransaction
-        Return OBROVIKCommon.DBPoolHandlerFactory.GetInstance.getNewHandler
+        Return HWSCommon.DBPoolHandlerFactory.GetInstance.getNewHandler
 
     End Function
 
@@ -1934,11 +1934,11 @@ Public Class ClaimDBLayer
             Throw New Exception("Claim already transmitted of transmiting")
         End If
 
-        Dim handlr As OBROVIKCommon.IDBHandler = Nothing
-        Dim hdlr As OBROVIKCommon.IDBHandler
+        Dim handlr As HWSCommon.IDBHandler = Nothing
+        Dim hdlr As HWSCommon.IDBHandler
 
         If obj Is Nothing Then
-            hdlr = OBROVIKCommon.DBPoolHandlerFactory.GetInstance.getNewHandler
+            hdlr = HWSCommon.DBPoolHandlerFactory.GetInstance.getNewHandler
             handlr = hdlr
         Else
             hdlr = obj
@@ -1962,10 +1962,10 @@ Public Class ClaimDBLayer
 
             claimobj.EndEdit()
             DirectCast(claimobj, IEditableObject).EndEdit()
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, False)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, False)
         Catch ex As Exception
             DirectCast(claimobj, IEditableObject).CancelEdit()
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, True)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, True)
             claimobj.CancelEdit()
             For Each v As Voucher In claimobj.Vouchers
                 v.CancelEdit()
@@ -2005,7 +2005,7 @@ Public Class ClaimDBLayer
         End If
 
 
-        Dim handlr As OBROVIKCommon.IDBHandler = OBROVIKCommon.DBPoolHandlerFactory.GetInstance.getNewHandler()
+        Dim handlr As HWSCommon.IDBHandler = HWSCommon.DBPoolHandlerFactory.GetInstance.getNewHandler()
         Try
             Dim dtable As DataTable = handlr.getDataTable(sql)
 
@@ -2024,7 +2024,7 @@ Public Class ClaimDBLayer
         Catch ex As Exception
             ' do nothing
         Finally
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, False)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, False)
         End Try
 
 

@@ -4,8 +4,8 @@ Imports System.Windows.Forms
 Imports FirebirdSql.Data.FirebirdClient
 
 Imports System.IO.Path
-Imports OBROVIKCommon
-Imports OBMELIA.Application.Common.MModule
+Imports HWSCommon
+Imports GPC.Application.Common.MModule
 
 Public Class CorrespondenceDBLayer
 

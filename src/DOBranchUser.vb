@@ -1,5 +1,5 @@
 Imports System.ComponentModel
-Imports OBROVIKCommon
+Imports HWSCommon
 
 
 <Serializable()> Public MustInherit Class DOBase

@@ -1,5 +1,5 @@
 Imports searchobject
-Imports OBROVIKCommon
+Imports HWSCommon
 
 ''' <summary>
 ''' Builds a DataSet for a report. It holds one root table from the report's projections and filter,

@@ -1,6 +1,6 @@
 Option Compare Text
 
-Imports OBROVIKCommon
+Imports HWSCommon
 
 ''' <summary>
 ''' An editable result-file record that tracks new and dirty state. Property change notices are held

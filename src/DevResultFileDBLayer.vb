@@ -1,4 +1,4 @@
-Imports OBROVIKCommon
+Imports HWSCommon
 
 Public Class DevResultFileDBLayer
 #Region "Constants"

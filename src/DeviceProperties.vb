@@ -1,4 +1,4 @@
-Imports OBROVIKCommon
+Imports HWSCommon
 
 ''' <summary>
 ''' Settings for one measuring device. Most setters raise IsDirty only when the value actually

@@ -1,6 +1,6 @@
 Option Strict Off
 
-Imports OBROVIKCommon
+Imports HWSCommon
 
 Public Class DevicesDBLayer
 #Region "Public Methods"

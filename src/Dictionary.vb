@@ -67,13 +67,13 @@ Public Class Dictionary
         ' The cache entry goes in before the insert, so an existing key throws
         ' ArgumentException before any database call is made.
         mHash.Add(Trim(UCase(kStr)), d)
-        Dim db As OBROVIKCommon.IDBHandler
+        Dim db As HWSCommon.IDBHandler
         Dim qryStr As String
         Dim dr As IDataReader
         qryStr = "select * from dictionary_insert({0},{1},{2})"
 
-        qryStr = String.Format(qryStr, mv_staff.ID, OBROVIKCommon.DBFunction.StringToDB(kStr, False, True, True), OBROVIKCommon.DBFunction.StringToDB(vStr, False, False, True))
-        db = OBROVIKCommon.DBPoolHandlerFactory.GetInstance.getNewHandler
+        qryStr = String.Format(qryStr, mv_staff.ID, HWSCommon.DBFunction.StringToDB(kStr, False, True, True), HWSCommon.DBFunction.StringToDB(vStr, False, False, True))
+        db = HWSCommon.DBPoolHandlerFactory.GetInstance.getNewHandler
         Try
             dr = db.executeQry(qryStr)
             ' The new row id is the first column of the insert function's result. If no row
@@ -83,9 +83,9 @@ Public Class Dictionary
             End If
             ' The handler goes back to the pool on both paths. The second argument is True
             ' only after a failure, and the exception is then rethrown.
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(db, False)
+            HWSCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(db, False)
         Catch ex As Exception
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(db, True)
+            HWSCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(db, True)
             Throw ex
         End Try
 
@@ -97,16 +97,16 @@ Public Class Dictionary
             Dim d As DictObj
             d = mHash.Item(kStr)
             d.Value = vStr
-            Dim db As OBROVIKCommon.IDBHandler
+            Dim db As HWSCommon.IDBHandler
 
             Dim qryStr As String = "execute procedure dictionary_update({0},{1},{2},{3})"
-            qryStr = String.Format(qryStr, d.Id, mv_staff.ID, OBROVIKCommon.DBFunction.StringToDB(kStr, False, True, True), OBROVIKCommon.DBFunction.StringToDB(vStr, False, False, True))
-            db = OBROVIKCommon.DBPoolHandlerFactory.GetInstance.getNewHandler
+            qryStr = String.Format(qryStr, d.Id, mv_staff.ID, HWSCommon.DBFunction.StringToDB(kStr, False, True, True), HWSCommon.DBFunction.StringToDB(vStr, False, False, True))
+            db = HWSCommon.DBPoolHandlerFactory.GetInstance.getNewHandler
             Try
                 db.executeCmd(qryStr)
-                OBROVIKCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(db, False)
+                HWSCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(db, False)
             Catch ex As Exception
-                OBROVIKCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(db, True)
+                HWSCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(db, True)
                 Throw ex
             End Try
 
@@ -126,16 +126,16 @@ Public Class Dictionary
             Dim d As DictObj
             d = mHash.Item(key)
             mHash.Remove(key)
-            Dim db As OBROVIKCommon.IDBHandler
+            Dim db As HWSCommon.IDBHandler
 
             Dim qryStr As String = "execute procedure dictionary_delete({0})"
             qryStr = String.Format(qryStr, d.Id)
-            db = OBROVIKCommon.DBPoolHandlerFactory.GetInstance.getNewHandler
+            db = HWSCommon.DBPoolHandlerFactory.GetInstance.getNewHandler
             Try
                 db.executeCmd(qryStr)
-                OBROVIKCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(db, False)
+                HWSCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(db, False)
             Catch ex As Exception
-                OBROVIKCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(db, True)
+                HWSCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(db, True)
                 Throw ex
             End Try
 
@@ -148,17 +148,17 @@ Public Class Dictionary
     ''' </summary>
     Private Shared Function ReadFromFile(ByVal staffId As Integer) As DataSet
         Dim qryStr As String = "select * from dictionary where staff_id=" & staffId
-        Dim db As OBROVIKCommon.IDBHandler
+        Dim db As HWSCommon.IDBHandler
         Try
-            db = OBROVIKCommon.DBPoolHandlerFactory.GetInstance.getNewHandler
+            db = HWSCommon.DBPoolHandlerFactory.GetInstance.getNewHandler
 
             Dim dt As DataTable = db.getDataTable(qryStr)
             Dim ds As New DataSet
             ds.Tables.Add(dt)
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(db, False)
+            HWSCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(db, False)
             Return ds
         Catch ex As Exception
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(db, True)
+            HWSCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(db, True)
         End Try
 
     End Function

@@ -1,4 +1,4 @@
-Imports OBROVIKCommon
+Imports HWSCommon
 
 ''' <summary>
 ''' Fetches the single staff row used to merge doctor fields. Once that row is chosen, MyRec holds

@@ -1,4 +1,4 @@
-Imports OBROVIKCommon
+Imports HWSCommon
 
 ''' <summary>
 ''' Supplies the "Doctor" merge fields. Each field is stored in FieldHash under its DisplayName, and

@@ -5,7 +5,7 @@ Imports System.IO
 Imports System.Data
 Imports System.Threading
 Imports System.ComponentModel
-Imports OBROVIKCommon
+Imports HWSCommon
 ''' <summary>
 ''' Singleton list of Downloader entries for one staff member. The XML file holds entries for all
 ''' staff, and Load keeps only the current staff member's rows.

@@ -1,4 +1,4 @@
-Imports OBROVIKCommon
+Imports HWSCommon
 
 ''' <summary>
 ''' Lower-layer manager class for the DvResultCardio object collection
@@ -175,7 +175,7 @@ Public Class DvResultCardioDBLayer
             Dim ext As String = System.IO.Path.GetExtension(item.LocalFileName)
             Dim fs As New System.IO.FileStream(item.LocalFileName, IO.FileMode.Open)
 
-            dbfilename = OBROVIKCommon.DocumentStoreManager.storeDocument(fs, item.PatientNumber, ext)
+            dbfilename = HWSCommon.DocumentStoreManager.storeDocument(fs, item.PatientNumber, ext)
             dbfilenumber = CorrespondenceDBLayer.GetFileNumber(dbfilename)
             fs.Close()
 

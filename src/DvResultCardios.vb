@@ -1,4 +1,4 @@
-Imports OBROVIKCommon
+Imports HWSCommon
 
 ''' <summary>
 ''' Contains a collection of DvResultCardio business objects

@@ -1,4 +1,4 @@
-Imports OBROVIKCommon
+Imports HWSCommon
 
 ''' <summary>
 ''' Lower-layer manager class for the DvResultSpiro object collection
@@ -170,7 +170,7 @@ Public Class DvResultSpiroDBLayer
                     Dim ext As String = System.IO.Path.GetExtension(filename)
                     Dim fs As New System.IO.FileStream(filename, IO.FileMode.Open)
 
-                    dbfilename = OBROVIKCommon.DocumentStoreManager.storeDocument(fs, item.PatientNumber, ext)
+                    dbfilename = HWSCommon.DocumentStoreManager.storeDocument(fs, item.PatientNumber, ext)
                     dbfilenumber = CorrespondenceDBLayer.GetFileNumber(dbfilename)
                     fs.Close()
 

@@ -9,13 +9,13 @@ Public Class EmailLogDB
     ''' <summary>
     ''' Returns Nothing when the query yields no row. Only the first row is read.
     ''' </summary>
-    Private Shared Function GetSingle(ByVal sql As String, Optional ByVal hdlr As OBROVIKCommon.IDBHandler = Nothing) As EmailLogItem
-        Dim localHandle As OBROVIKCommon.IDBHandler = Nothing
+    Private Shared Function GetSingle(ByVal sql As String, Optional ByVal hdlr As HWSCommon.IDBHandler = Nothing) As EmailLogItem
+        Dim localHandle As HWSCommon.IDBHandler = Nothing
         Dim item As EmailLogItem = Nothing
         ' localHandle stays Nothing when the caller supplies hdlr, so a caller's handler is never
         ' what gets passed to freeDBHandler. The caller keeps ownership of it.
         If hdlr Is Nothing Then
-            localHandle = OBROVIKCommon.DBPoolHandlerFactory.GetInstance.getNewHandler()
+            localHandle = HWSCommon.DBPoolHandlerFactory.GetInstance.getNewHandler()
             hdlr = localHandle
         End If
         Try
@@ -26,10 +26,10 @@ Public Class EmailLogDB
 
             End If
             reader.Close()
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(localHandle)
+            HWSCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(localHandle)
         Catch ex As Exception
             ' The True flag is passed only on the failure path, for a handler taken here.
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(localHandle, True)
+            HWSCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(localHandle, True)
             Throw
         End Try
         Return item
@@ -38,12 +38,12 @@ Public Class EmailLogDB
     ''' <summary>
     ''' Returns an empty list, never Nothing, when no row matches.
     ''' </summary>
-    Private Shared Function GetCollection(ByVal sql As String, Optional ByVal hdlr As OBROVIKCommon.IDBHandler = Nothing) As List(Of EmailLogItem)
-        Dim localHandle As OBROVIKCommon.IDBHandler = Nothing
+    Private Shared Function GetCollection(ByVal sql As String, Optional ByVal hdlr As HWSCommon.IDBHandler = Nothing) As List(Of EmailLogItem)
+        Dim localHandle As HWSCommon.IDBHandler = Nothing
         Dim items As New List(Of EmailLogItem)
         Dim item As EmailLogItem = Nothing
         If hdlr Is Nothing Then
-            localHandle = OBROVIKCommon.DBPoolHandlerFactory.GetInstance.getNewHandler()
+            localHandle = HWSCommon.DBPoolHandlerFactory.GetInstance.getNewHandler()
             hdlr = localHandle
         End If
         Try
@@ -54,9 +54,9 @@ Public Class EmailLogDB
                 items.Add(item)
             Loop
             reader.Close()
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(localHandle)
+            HWSCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(localHandle)
         Catch ex As Exception
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(localHandle, True)
+            HWSCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(localHandle, True)
             Throw
         End Try
         Return items
@@ -67,25 +67,25 @@ Public Class EmailLogDB
         Return GetSingle(strSql)
     End Function
 
-    Public Shared Sub Save(ByVal item As EmailLogItem, Optional ByVal hdlr As OBROVIKCommon.IDBHandler = Nothing)
+    Public Shared Sub Save(ByVal item As EmailLogItem, Optional ByVal hdlr As HWSCommon.IDBHandler = Nothing)
         Dim cmd As IDbCommand
-        Dim localHandle As OBROVIKCommon.IDBHandler = Nothing
+        Dim localHandle As HWSCommon.IDBHandler = Nothing
         ' Items in state None or Unchanged are never written, and no handler is taken for them.
-        If item.RowState = OBMELIA.Application.Common.ObjectState.None Then
+        If item.RowState = GPC.Application.Common.ObjectState.None Then
             Exit Sub
         End If
-        If item.RowState = OBMELIA.Application.Common.ObjectState.Unchanged Then
+        If item.RowState = GPC.Application.Common.ObjectState.Unchanged Then
             Exit Sub
         End If
         If hdlr Is Nothing Then
-            localHandle = OBROVIKCommon.DBPoolHandlerFactory.GetInstance.getNewHandler()
+            localHandle = HWSCommon.DBPoolHandlerFactory.GetInstance.getNewHandler()
             hdlr = localHandle
         End If
 
         Try
             cmd = hdlr.getCommand
             Dim sql As String
-            If item.RowState = OBMELIA.Application.Common.ObjectState.Create Then
+            If item.RowState = GPC.Application.Common.ObjectState.Create Then
                 sql = "select * from EMAIL_LOG_INS (@EMAILDATE,@EMAILTIME,@PATIENTID,@PATEINTNAME,@STAFFID,@STAFFNAME,@EMAILFROMTOID,@EMAILFROMTONAME,@EMAILISPRIMARY,@EMAILDIRECTION,@EMAILMSGTYPE,@EMAILMSGCONTROLID,@CORRID,@EMAILSTATUS,@EMAILPLACERORDERNO,@EMAILFILERORDERNO,@EMAILERRORMESSAGE,@EMAILFILEPATH,@LOGDELETED)"
             Else
                 sql = "execute procedure EMAIL_LOG_UPD (@EMAILLOGID,@EMAILDATE,@EMAILTIME,@PATIENTID,@PATEINTNAME,@STAFFID,@STAFFNAME,@EMAILFROMTOID,@EMAILFROMTONAME,@EMAILISPRIMARY,@EMAILDIRECTION,@EMAILMSGTYPE,@EMAILMSGCONTROLID,@CORRID,@EMAILSTATUS,@EMAILPLACERORDERNO,@EMAILFILERORDERNO,@EMAILERRORMESSAGE,@EMAILFILEPATH,@LOGDELETED)"
@@ -117,7 +117,7 @@ Public Class EmailLogDB
             cmd.CommandText = sql
             ' The insert procedure is selectable and returns the new key in its first column.
             ' Without a row the item would keep no usable ID, so the insert is treated as failed.
-            If item.RowState = OBMELIA.Application.Common.ObjectState.Create Then
+            If item.RowState = GPC.Application.Common.ObjectState.Create Then
                 Dim reader As IDataReader = hdlr.executeQry(cmd)
                 If reader.Read Then
                     item.EmailLogId = CInt(reader(0))
@@ -125,12 +125,12 @@ Public Class EmailLogDB
                     Throw New Exception("Insert ID Not retrieved")
                 End If
                 item.AcceptChanges()
-            ElseIf item.RowState = OBMELIA.Application.Common.ObjectState.Update Then
+            ElseIf item.RowState = GPC.Application.Common.ObjectState.Update Then
                 hdlr.executeCmd(cmd)
             End If
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(localHandle)
+            HWSCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(localHandle)
         Catch ex As Exception
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(localHandle, True)
+            HWSCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(localHandle, True)
             Throw
         End Try
 
@@ -178,28 +178,28 @@ Public Class EmailLogDB
     End Function
 
     Public Shared Sub SetDelete(ByVal item As EmailLogItem)
-        Dim localHandle As OBROVIKCommon.IDBHandler = Nothing
+        Dim localHandle As HWSCommon.IDBHandler = Nothing
         Try
-            localHandle = OBROVIKCommon.DBPoolHandlerFactory.GetInstance.getNewHandler()
+            localHandle = HWSCommon.DBPoolHandlerFactory.GetInstance.getNewHandler()
             ' The row is updated before the in-memory item, so the item shows LogDeleted only
             ' after the database call has returned.
             localHandle.executeCmd("update EMAIL_LOG set LOG_DELETED = '1' where EMAIL_LOG_ID = " & item.EmailLogId)
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(localHandle)
+            HWSCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(localHandle)
             item.BeginEdit()
             item.LogDeleted = True
             item.EndEdit()
         Catch ex As Exception
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(localHandle, True)
+            HWSCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(localHandle, True)
             Throw
         End Try
 
     End Sub
 
     Public Shared Function MessageIDExist(ByVal msgid As String) As Boolean
-        Dim localHandle As OBROVIKCommon.IDBHandler = Nothing
+        Dim localHandle As HWSCommon.IDBHandler = Nothing
         MessageIDExist = False
         Try
-            localHandle = OBROVIKCommon.DBPoolHandlerFactory.GetInstance.getNewHandler()
+            localHandle = HWSCommon.DBPoolHandlerFactory.GetInstance.getNewHandler()
             Dim reader As IDataReader
             Dim cmd As FirebirdSql.Data.FirebirdClient.FbCommand = localHandle.getCommand
             cmd.Parameters.Add(New FirebirdSql.Data.FirebirdClient.FbParameter("@EMAIL_MSG_CONTROL_ID", FBDBFunction.StringToDBParam(msgid, True)))
@@ -210,9 +210,9 @@ Public Class EmailLogDB
             If reader.Read Then
                 MessageIDExist = True
             End If
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(localHandle)
+            HWSCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(localHandle)
         Catch ex As Exception
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(localHandle, True)
+            HWSCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(localHandle, True)
             Throw
         End Try
 
@@ -229,9 +229,9 @@ Public Class EmailLogDB
             newstatus = EmailStatus.AckError
         End If
 
-        Dim localHandle As OBROVIKCommon.IDBHandler = Nothing
+        Dim localHandle As HWSCommon.IDBHandler = Nothing
         Try
-            localHandle = OBROVIKCommon.DBPoolHandlerFactory.GetInstance.getNewHandler()
+            localHandle = HWSCommon.DBPoolHandlerFactory.GetInstance.getNewHandler()
             Dim cmd As FirebirdSql.Data.FirebirdClient.FbCommand = localHandle.getCommand
             cmd.Parameters.Add(New FirebirdSql.Data.FirebirdClient.FbParameter("@EMAIL_STATUS", FBDBFunction.IntToDBParam(newstatus)))
             cmd.Parameters.Add(New FirebirdSql.Data.FirebirdClient.FbParameter("@EMAIL_ERROR_MESSAGE", FBDBFunction.StringToDBParam(message, True)))
@@ -254,19 +254,19 @@ Public Class EmailLogDB
                 cmd.CommandText = "update EMAIL_LOG set EMAIL_STATUS = @EMAIL_STATUS, EMAIL_ERROR_MESSAGE = @EMAIL_ERROR_MESSAGE where EMAIL_MSG_CONTROL_ID = @EMAIL_MSG_CONTROL_ID and EMAIL_DIRECTION = 1"
                 localHandle.executeCmd(cmd)
             End If
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(localHandle)
+            HWSCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(localHandle)
         Catch ex As Exception
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(localHandle, True)
+            HWSCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(localHandle, True)
             Throw
         End Try
 
     End Sub
 
     Public Shared Sub SetDeleted(ByVal list As List(Of EmailLogItem))
-        Dim localHandle As OBROVIKCommon.IDBHandler = Nothing
+        Dim localHandle As HWSCommon.IDBHandler = Nothing
 
         Try
-            localHandle = OBROVIKCommon.DBPoolHandlerFactory.GetInstance.getNewHandler()
+            localHandle = HWSCommon.DBPoolHandlerFactory.GetInstance.getNewHandler()
             Dim cmd As FirebirdSql.Data.FirebirdClient.FbCommand = localHandle.getCommand
             ' Unlike SetDelete, this leaves each item's LogDeleted value as it was. The items must
             ' be reloaded to see the flag.
@@ -279,9 +279,9 @@ Public Class EmailLogDB
                 localHandle.executeCmd(cmd)
             Next
 
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(localHandle)
+            HWSCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(localHandle)
         Catch ex As Exception
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(localHandle, True)
+            HWSCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(localHandle, True)
             Throw
         End Try
     End Sub

@@ -1,5 +1,5 @@
 Imports System.ComponentModel
-Imports OBMELIA.Application.Common
+Imports GPC.Application.Common
 Imports System.Runtime.Serialization
 
 Partial Public Class EmailLogItem
@@ -35,7 +35,7 @@ Partial Public Class EmailLogItem
 #End Region
 
 #Region " Mark Delete/Modified "
-    Private _RowState As OBMELIA.Application.Common.ObjectState
+    Private _RowState As GPC.Application.Common.ObjectState
 
     Private _ItemsDeleted As Boolean = False
     ''' <summary>
@@ -81,18 +81,18 @@ Partial Public Class EmailLogItem
     ''' travels through that property instead.
     ''' </summary>
     <Runtime.Serialization.IgnoreDataMember()> _
-    Public ReadOnly Property RowState() As OBMELIA.Application.Common.ObjectState
+    Public ReadOnly Property RowState() As GPC.Application.Common.ObjectState
         Get
             Return _RowState
         End Get
     End Property
 
     ' For WCF Use
-    Public Property RowStateWCF() As OBMELIA.Application.Common.ObjectState
+    Public Property RowStateWCF() As GPC.Application.Common.ObjectState
         Get
             Return _RowState
         End Get
-        Set(ByVal value As OBMELIA.Application.Common.ObjectState)
+        Set(ByVal value As GPC.Application.Common.ObjectState)
             _RowState = value
         End Set
     End Property

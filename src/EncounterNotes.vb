@@ -1,4 +1,4 @@
-Imports OBROVIKCommon
+Imports HWSCommon
 Imports System.ComponentModel
 
 Public Class EncounterNotes

@@ -1,7 +1,7 @@
 Public Class EncounterRules
 
     Public Function canUpadte(ByVal enc As EncounterNote, _
-                              ByVal hdlr As OBROVIKCommon.IDBHandler _
+                              ByVal hdlr As HWSCommon.IDBHandler _
                               ) As Boolean
         Dim qry As String
         Dim curDate As Date, daysToAdd As Integer
@@ -14,23 +14,23 @@ Public Class EncounterRules
         qry = "select cast('today' as DATE) from rdb$database"
          rdr = hdlr.executeQry( qry)
         rdr.Read()
-        curDate = OBROVIKCommon.DBFunction.DBToDate(rdr(0))
+        curDate = HWSCommon.DBFunction.DBToDate(rdr(0))
 
         qry = "select cast('now' as TIME) from rdb$database"
          rdr = hdlr.executeQry( qry)
         rdr.Read()
-        Dim sTime As Date = OBROVIKCommon.DBFunction.DBToTime(rdr(0))
+        Dim sTime As Date = HWSCommon.DBFunction.DBToTime(rdr(0))
 
         qry = "select patient_e_date, patient_e_create_time from patient_encounter where patient_e_id = " & enc.ID
          rdr = hdlr.executeQry( qry)
         rdr.Read()
-        encDate = OBROVIKCommon.DBFunction.DBToDate(rdr(0))
-        srvDate = OBROVIKCommon.DBFunction.DBToTime(rdr(1))
+        encDate = HWSCommon.DBFunction.DBToDate(rdr(0))
+        srvDate = HWSCommon.DBFunction.DBToTime(rdr(1))
 
         qry = "select system_pref_encounter_edit_hr from system_preferences"
          rdr = hdlr.executeQry( qry)
         rdr.Read()
-        hrsToAdd = OBROVIKCommon.DBFunction.DBToInt(rdr, 0, False)
+        hrsToAdd = HWSCommon.DBFunction.DBToInt(rdr, 0, False)
         ' The hour limit is split into days and hours, e.g. 50 gives 2 days plus 2 hours.
         daysToAdd = CInt(Math.Floor(hrsToAdd / 24))
         hrsToAdd = hrsToAdd Mod 24

@@ -8,7 +8,7 @@ Imports System.Xml.XPath
 Imports System.Reflection
 Imports System.Windows.Forms
 Imports CustomControls
-Imports OBROVIKCommon
+Imports HWSCommon
 Imports System.Data
 Imports System.Data.OleDb
 Public Class EncounterTextManager
@@ -270,7 +270,7 @@ Public Class EncounterTextManager
             ' Any read or parse failure yields Nothing instead of a path.
             Return Nothing
         End Try
-        Return GetPath(OBROVIKCommon.MdlCommon.Paths.FileRTFImages) & id
+        Return GetPath(HWSCommon.MdlCommon.Paths.FileRTFImages) & id
     End Function
     Private Function FormatForPicture(ByVal enc As AllDataObjects.EncounterNote, ByVal str As String) As String
 

@@ -1,4 +1,4 @@
-Imports OBROVIKCommon
+Imports HWSCommon
 
 ''' <summary>
 ''' Editable record of one cardiovascular examination. Each setter raises its own Changed event plus

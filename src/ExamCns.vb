@@ -39,21 +39,21 @@ Public Class ExamCns
     ''' <summary>
     ''' Enum fields start at 0, which the Str properties and IsEmpty read as not recorded.
     ''' </summary>
-    Private mvarCranial As OBROVIKCommon.Enums.NormalAbnormal
+    Private mvarCranial As HWSCommon.Enums.NormalAbnormal
     Private mvarCranialNotes As String
-    Private mvarMotor As OBROVIKCommon.Enums.NormalAbnormal
+    Private mvarMotor As HWSCommon.Enums.NormalAbnormal
     Private mvarMotorNotes As String
-    Private mvarSensation As OBROVIKCommon.Enums.NormalAbnormal
+    Private mvarSensation As HWSCommon.Enums.NormalAbnormal
     Private mvarSensationNotes As String
-    Private mvarTone As OBROVIKCommon.Enums.NormalAbnormal
+    Private mvarTone As HWSCommon.Enums.NormalAbnormal
     Private mvarToneNotes As String
-    Private mvarTremor As OBROVIKCommon.Enums.NormalAbnormal
+    Private mvarTremor As HWSCommon.Enums.NormalAbnormal
     Private mvarTremorNotes As String
-    Private mvarCoordination As OBROVIKCommon.Enums.NormalAbnormal
+    Private mvarCoordination As HWSCommon.Enums.NormalAbnormal
     Private mvarCoordinationNotes As String
-    Private mvarGait As OBROVIKCommon.Enums.NormalAbnormal
+    Private mvarGait As HWSCommon.Enums.NormalAbnormal
     Private mvarGaitNotes As String
-    Private mvarRomberg As OBROVIKCommon.Enums.NormalAbnormal
+    Private mvarRomberg As HWSCommon.Enums.NormalAbnormal
     Private mvarRombergNotes As String
     ''' <summary>
     ''' -1 marks a score that was not recorded. 0 is a real value and is exported as "0".
@@ -130,7 +130,7 @@ Public Class ExamCns
             ' Only the file name is stored; the folder comes from the CNS path on each read.
             ' Nothing is returned when no file is chosen, including when only annotation bytes
             ' exist.
-            If DBImg IsNot Nothing Then Return OBROVIKCommon.MdlCommon.GetPath(OBROVIKCommon.MdlCommon.Paths.CNS) + DBImg Else Return Nothing
+            If DBImg IsNot Nothing Then Return HWSCommon.MdlCommon.GetPath(HWSCommon.MdlCommon.Paths.CNS) + DBImg Else Return Nothing
         End Get
     End Property
 
@@ -179,11 +179,11 @@ Public Class ExamCns
         End Set
     End Property
 
-    Public Property Cranial() As OBROVIKCommon.Enums.NormalAbnormal
+    Public Property Cranial() As HWSCommon.Enums.NormalAbnormal
         Get
             Cranial = mvarCranial
         End Get
-        Set(ByVal Value As OBROVIKCommon.Enums.NormalAbnormal)
+        Set(ByVal Value As HWSCommon.Enums.NormalAbnormal)
             If mvarCranial = Value Then Return
             mvarCranial = Value
             mvarIsDirty = True
@@ -208,11 +208,11 @@ Public Class ExamCns
         End Set
     End Property
 
-    Public Property Motor() As OBROVIKCommon.Enums.NormalAbnormal
+    Public Property Motor() As HWSCommon.Enums.NormalAbnormal
         Get
             Motor = mvarMotor
         End Get
-        Set(ByVal Value As OBROVIKCommon.Enums.NormalAbnormal)
+        Set(ByVal Value As HWSCommon.Enums.NormalAbnormal)
             If mvarMotor = Value Then Return
             mvarMotor = Value
             mvarIsDirty = True
@@ -234,11 +234,11 @@ Public Class ExamCns
         End Set
     End Property
 
-    Public Property Sensation() As OBROVIKCommon.Enums.NormalAbnormal
+    Public Property Sensation() As HWSCommon.Enums.NormalAbnormal
         Get
             Sensation = mvarSensation
         End Get
-        Set(ByVal Value As OBROVIKCommon.Enums.NormalAbnormal)
+        Set(ByVal Value As HWSCommon.Enums.NormalAbnormal)
             If mvarSensation = Value Then Return
             mvarSensation = Value
             mvarIsDirty = True
@@ -260,11 +260,11 @@ Public Class ExamCns
         End Set
     End Property
 
-    Public Property Tone() As OBROVIKCommon.Enums.NormalAbnormal
+    Public Property Tone() As HWSCommon.Enums.NormalAbnormal
         Get
             Tone = mvarTone
         End Get
-        Set(ByVal Value As OBROVIKCommon.Enums.NormalAbnormal)
+        Set(ByVal Value As HWSCommon.Enums.NormalAbnormal)
             If mvarTone = Value Then Return
             mvarTone = Value
             mvarIsDirty = True
@@ -286,11 +286,11 @@ Public Class ExamCns
         End Set
     End Property
 
-    Public Property Tremor() As OBROVIKCommon.Enums.NormalAbnormal
+    Public Property Tremor() As HWSCommon.Enums.NormalAbnormal
         Get
             Tremor = mvarTremor
         End Get
-        Set(ByVal Value As OBROVIKCommon.Enums.NormalAbnormal)
+        Set(ByVal Value As HWSCommon.Enums.NormalAbnormal)
             If mvarTremor = Value Then Return
             mvarTremor = Value
             mvarIsDirty = True
@@ -312,11 +312,11 @@ Public Class ExamCns
         End Set
     End Property
 
-    Public Property Coordination() As OBROVIKCommon.Enums.NormalAbnormal
+    Public Property Coordination() As HWSCommon.Enums.NormalAbnormal
         Get
             Coordination = mvarCoordination
         End Get
-        Set(ByVal Value As OBROVIKCommon.Enums.NormalAbnormal)
+        Set(ByVal Value As HWSCommon.Enums.NormalAbnormal)
             If mvarCoordination = Value Then Return
             mvarCoordination = Value
             mvarIsDirty = True
@@ -338,11 +338,11 @@ Public Class ExamCns
         End Set
     End Property
 
-    Public Property Gait() As OBROVIKCommon.Enums.NormalAbnormal
+    Public Property Gait() As HWSCommon.Enums.NormalAbnormal
         Get
             Gait = mvarGait
         End Get
-        Set(ByVal Value As OBROVIKCommon.Enums.NormalAbnormal)
+        Set(ByVal Value As HWSCommon.Enums.NormalAbnormal)
             If mvarGait = Value Then Return
             mvarGait = Value
             mvarIsDirty = True
@@ -364,11 +364,11 @@ Public Class ExamCns
         End Set
     End Property
 
-    Public Property Romberg() As OBROVIKCommon.Enums.NormalAbnormal
+    Public Property Romberg() As HWSCommon.Enums.NormalAbnormal
         Get
             Romberg = mvarRomberg
         End Get
-        Set(ByVal Value As OBROVIKCommon.Enums.NormalAbnormal)
+        Set(ByVal Value As HWSCommon.Enums.NormalAbnormal)
             If mvarRomberg = Value Then Return
             mvarRomberg = Value
             mvarIsDirty = True
@@ -429,7 +429,7 @@ Public Class ExamCns
     End Property
 
 
-    Private mvarReflexes As OBROVIKCommon.Enums.NormalAbnormal
+    Private mvarReflexes As HWSCommon.Enums.NormalAbnormal
     ''' <summary>
     ''' -1 marks a reflex not yet graded. 0 is a valid grade, shown as "Absent" (or as nothing for
     ''' plantars).
@@ -448,11 +448,11 @@ Public Class ExamCns
     Private mvarReflexPlantarsRight As Integer = -1
     Private mvarCNSNotes As String
 
-    Public Property Reflexes() As OBROVIKCommon.Enums.NormalAbnormal
+    Public Property Reflexes() As HWSCommon.Enums.NormalAbnormal
         Get
             Reflexes = mvarReflexes
         End Get
-        Set(ByVal Value As OBROVIKCommon.Enums.NormalAbnormal)
+        Set(ByVal Value As HWSCommon.Enums.NormalAbnormal)
             If mvarReflexes = Value Then Return
             mvarReflexes = Value
             mvarIsDirty = True
@@ -928,27 +928,27 @@ Public Class ExamCns
     Private mID As Integer
     Private mEncounterID As Integer
     Private mPatientID As Integer
-    Private mCranial As OBROVIKCommon.Enums.NormalAbnormal
+    Private mCranial As HWSCommon.Enums.NormalAbnormal
     Private mCranialNotes As String
-    Private mMotor As OBROVIKCommon.Enums.NormalAbnormal
+    Private mMotor As HWSCommon.Enums.NormalAbnormal
     Private mMotorNotes As String
-    Private mSensation As OBROVIKCommon.Enums.NormalAbnormal
+    Private mSensation As HWSCommon.Enums.NormalAbnormal
     Private mSensationNotes As String
-    Private mTone As OBROVIKCommon.Enums.NormalAbnormal
+    Private mTone As HWSCommon.Enums.NormalAbnormal
     Private mToneNotes As String
-    Private mTremor As OBROVIKCommon.Enums.NormalAbnormal
+    Private mTremor As HWSCommon.Enums.NormalAbnormal
     Private mTremorNotes As String
-    Private mCoordination As OBROVIKCommon.Enums.NormalAbnormal
+    Private mCoordination As HWSCommon.Enums.NormalAbnormal
     Private mCoordinationNotes As String
-    Private mGait As OBROVIKCommon.Enums.NormalAbnormal
+    Private mGait As HWSCommon.Enums.NormalAbnormal
     Private mGaitNotes As String
-    Private mRomberg As OBROVIKCommon.Enums.NormalAbnormal
+    Private mRomberg As HWSCommon.Enums.NormalAbnormal
     Private mRombergNotes As String
     Private mGCS As Integer
     Private mMSQ As Integer
     Private mIsDirty As Boolean
     Private mIsNew As Boolean
-    Private mReflexes As OBROVIKCommon.Enums.NormalAbnormal
+    Private mReflexes As HWSCommon.Enums.NormalAbnormal
     Private mReflexSjLeft As Integer
     Private mReflexSjRight As Integer
     Private mReflexBjLeft As Integer
@@ -1092,49 +1092,49 @@ Public Class ExamCns
             ' Enum.GetName returns Nothing for a value with no named member, so an undefined
             ' non-zero value also exports as nothing.
             If Cranial = CInt(0) Then Return Nothing
-            StrCranial = System.Enum.GetName(GetType(OBROVIKCommon.Enums.NormalAbnormal), Cranial)
+            StrCranial = System.Enum.GetName(GetType(HWSCommon.Enums.NormalAbnormal), Cranial)
         End Get
     End Property
 
     Public ReadOnly Property StrMotor() As String
         Get
             If Motor = CInt(0) Then Return Nothing
-            StrMotor = System.Enum.GetName(GetType(OBROVIKCommon.Enums.NormalAbnormal), Motor)
+            StrMotor = System.Enum.GetName(GetType(HWSCommon.Enums.NormalAbnormal), Motor)
         End Get
     End Property
 
     Public ReadOnly Property StrSensation() As String
         Get
             If Sensation = CInt(0) Then Return Nothing
-            StrSensation = System.Enum.GetName(GetType(OBROVIKCommon.Enums.NormalAbnormal), Sensation)
+            StrSensation = System.Enum.GetName(GetType(HWSCommon.Enums.NormalAbnormal), Sensation)
         End Get
     End Property
 
     Public ReadOnly Property StrTone() As String
         Get
             If Tone = CInt(0) Then Return Nothing
-            StrTone = System.Enum.GetName(GetType(OBROVIKCommon.Enums.NormalAbnormal), Tone)
+            StrTone = System.Enum.GetName(GetType(HWSCommon.Enums.NormalAbnormal), Tone)
         End Get
     End Property
 
     Public ReadOnly Property StrTremor() As String
         Get
             If Tremor = CInt(0) Then Return Nothing
-            StrTremor = System.Enum.GetName(GetType(OBROVIKCommon.Enums.NormalAbnormal), Tremor)
+            StrTremor = System.Enum.GetName(GetType(HWSCommon.Enums.NormalAbnormal), Tremor)
         End Get
     End Property
 
     Public ReadOnly Property StrCoordination() As String
         Get
             If Coordination = CInt(0) Then Return Nothing
-            StrCoordination = System.Enum.GetName(GetType(OBROVIKCommon.Enums.NormalAbnormal), Coordination)
+            StrCoordination = System.Enum.GetName(GetType(HWSCommon.Enums.NormalAbnormal), Coordination)
         End Get
     End Property
 
     Public ReadOnly Property StrGait() As String
         Get
             If Gait = CInt(0) Then Return Nothing
-            StrGait = System.Enum.GetName(GetType(OBROVIKCommon.Enums.NormalAbnormal), Gait)
+            StrGait = System.Enum.GetName(GetType(HWSCommon.Enums.NormalAbnormal), Gait)
         End Get
     End Property
 
@@ -1146,9 +1146,9 @@ Public Class ExamCns
     Public ReadOnly Property StrRomberg() As String
         Get
             If Romberg = CInt(0) Then Return Nothing
-            If Romberg = CInt(OBROVIKCommon.Enums.NormalAbnormal.Normal) Then
+            If Romberg = CInt(HWSCommon.Enums.NormalAbnormal.Normal) Then
                 Return "Normal (-)"
-            ElseIf Romberg = CInt(OBROVIKCommon.Enums.NormalAbnormal.Abnormal) Then
+            ElseIf Romberg = CInt(HWSCommon.Enums.NormalAbnormal.Abnormal) Then
                 Return "Abnormal (+)"
             End If
         End Get
@@ -1172,7 +1172,7 @@ Public Class ExamCns
     Public ReadOnly Property StrReflexes() As String
         Get
             If Reflexes = CInt(0) Then Return Nothing
-            StrReflexes = System.Enum.GetName(GetType(OBROVIKCommon.Enums.NormalAbnormal), Reflexes)
+            StrReflexes = System.Enum.GetName(GetType(HWSCommon.Enums.NormalAbnormal), Reflexes)
         End Get
     End Property
 

@@ -1,5 +1,5 @@
 Public Class ExamCnss
-    Inherits OBROVIKCommon.BindingListAdapter
+    Inherits HWSCommon.BindingListAdapter
 
     Public Sub Add(ByVal item As ExamCns)
         List.Add(item)

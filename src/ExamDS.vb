@@ -1,5 +1,5 @@
 Imports System.ComponentModel
-Imports OBROVIKCommon
+Imports HWSCommon
 Imports System.Xml
 Imports System.Xml.XPath
 Imports System.IO

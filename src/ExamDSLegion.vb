@@ -427,7 +427,7 @@ End Class
 ''' item is in the list.
 ''' </summary>
 Public Class ExamDSLegions
-    Inherits OBROVIKCommon.BindingListAdapter
+    Inherits HWSCommon.BindingListAdapter
 
     Public Overloads Sub Add(ByVal item As ExamDSLegion)
         List.Add(item)

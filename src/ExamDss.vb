@@ -4,7 +4,7 @@ Imports System.ComponentModel
 ''' A bindable list of examinations. Items are hooked on insert and unhooked on remove.
 ''' </summary>
 Public Class ExamDss
-    Inherits OBROVIKCommon.BindingListAdapter
+    Inherits HWSCommon.BindingListAdapter
     Public Overloads Sub Add(ByVal item As ExamDS)
         List.Add(item)
     End Sub

@@ -1,5 +1,5 @@
-Imports OBROVIKCommon
-Imports OBROVIKCommon.ErrorHandler
+Imports HWSCommon
+Imports HWSCommon.ErrorHandler
 Imports System.Drawing.Imaging
 Imports System.Text
 Imports System.Data

@@ -2,7 +2,7 @@
 ''' Bindable list of exam records. Each item's events are hooked only while it is in the list.
 ''' </summary>
 Public Class ExamEnts
-    Inherits OBROVIKCommon.BindingListAdapter
+    Inherits HWSCommon.BindingListAdapter
 
     Public Sub Add(ByVal item As ExamEnt)
         MyBase.List.Add(item)

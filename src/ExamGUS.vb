@@ -1,9 +1,9 @@
 Option Strict On
 Option Explicit On
 
-Imports OBROVIKCommon.DBFuncs
-Imports OBROVIKCommon.MdlCommon
-Imports OBROVIKCommon
+Imports HWSCommon.DBFuncs
+Imports HWSCommon.MdlCommon
+Imports HWSCommon
 
 ''' <summary>
 ''' Editable record of one urinary and genital examination. Each setter updates the live field,

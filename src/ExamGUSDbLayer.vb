@@ -1,7 +1,7 @@
 Option Strict On
 Option Explicit On
 
-Imports OBROVIKCommon
+Imports HWSCommon
 Imports System.ComponentModel
 
 Public Class ExamGUSDbLayer
@@ -19,22 +19,22 @@ Public Class ExamGUSDbLayer
         item.BeginEdit()
         item.ID = DBFunction.DBToInt(reader, ID_FIELD, False)
         item.EncounterID = DBFunction.DBToInt(reader, ENC_ID, False)
-        item.PatientID = OBROVIKCommon.DBFunction.DBToInt(reader, "PATIENT_ID", False)
-        item.Blood = OBROVIKCommon.DBFunction.DBToInt(reader, "ENGUS_BLOOD", False)
-        item.Protein = OBROVIKCommon.DBFunction.DBToInt(reader, "ENGUS_PROTEIN", False)
-        item.Glucose = OBROVIKCommon.DBFunction.DBToInt(reader, "ENGUS_GLUCOSE", False)
-        item.Ketones = OBROVIKCommon.DBFunction.DBToInt(reader, "ENGUS_KETONES", False)
-        item.Leucocytes = OBROVIKCommon.DBFunction.DBToInt(reader, "ENGUS_LEUCOCYTES", False)
-        item.Bilirubin = OBROVIKCommon.DBFunction.DBToInt(reader, "ENGUS_BILIRUBIN", False)
-        item.Nitrites = OBROVIKCommon.DBFunction.dbIntToYesNo(reader("ENGUS_NITRITES").ToString())
-        item.KidneyExam = OBROVIKCommon.DBFunction.dbToNormalAbnormal(reader("ENGUS_KIDNEY_EXAM").ToString())
-        item.KidneyExamNotes = OBROVIKCommon.DBFunction.DBtoString(reader("ENGUS_KIDNEY_NOTES").ToString())
-        item.GenitalExam = OBROVIKCommon.DBFunction.dbToNormalAbnormal(reader("ENGUS_GENETAL_EXAM").ToString())
-        item.GenitalExamNotes = OBROVIKCommon.DBFunction.DBtoString(reader("ENGUS_GENETAL_NOTES").ToString())
-        item.ProstateExam = OBROVIKCommon.DBFunction.dbToNormalAbnormal(reader("ENGUS_PROSTATE_EXAM").ToString())
-        item.ProstateExamNotes = OBROVIKCommon.DBFunction.DBtoString(reader("ENGUS_PROSTATE_NOTES").ToString())
-        item.PelvisExam = OBROVIKCommon.DBFunction.dbToNormalAbnormal(reader("ENGUS_PELVIS").ToString())
-        item.PelvisExamNotes = OBROVIKCommon.DBFunction.DBtoString(reader("ENGUS_PELVIS_NOTES").ToString())
+        item.PatientID = HWSCommon.DBFunction.DBToInt(reader, "PATIENT_ID", False)
+        item.Blood = HWSCommon.DBFunction.DBToInt(reader, "ENGUS_BLOOD", False)
+        item.Protein = HWSCommon.DBFunction.DBToInt(reader, "ENGUS_PROTEIN", False)
+        item.Glucose = HWSCommon.DBFunction.DBToInt(reader, "ENGUS_GLUCOSE", False)
+        item.Ketones = HWSCommon.DBFunction.DBToInt(reader, "ENGUS_KETONES", False)
+        item.Leucocytes = HWSCommon.DBFunction.DBToInt(reader, "ENGUS_LEUCOCYTES", False)
+        item.Bilirubin = HWSCommon.DBFunction.DBToInt(reader, "ENGUS_BILIRUBIN", False)
+        item.Nitrites = HWSCommon.DBFunction.dbIntToYesNo(reader("ENGUS_NITRITES").ToString())
+        item.KidneyExam = HWSCommon.DBFunction.dbToNormalAbnormal(reader("ENGUS_KIDNEY_EXAM").ToString())
+        item.KidneyExamNotes = HWSCommon.DBFunction.DBtoString(reader("ENGUS_KIDNEY_NOTES").ToString())
+        item.GenitalExam = HWSCommon.DBFunction.dbToNormalAbnormal(reader("ENGUS_GENETAL_EXAM").ToString())
+        item.GenitalExamNotes = HWSCommon.DBFunction.DBtoString(reader("ENGUS_GENETAL_NOTES").ToString())
+        item.ProstateExam = HWSCommon.DBFunction.dbToNormalAbnormal(reader("ENGUS_PROSTATE_EXAM").ToString())
+        item.ProstateExamNotes = HWSCommon.DBFunction.DBtoString(reader("ENGUS_PROSTATE_NOTES").ToString())
+        item.PelvisExam = HWSCommon.DBFunction.dbToNormalAbnormal(reader("ENGUS_PELVIS").ToString())
+        item.PelvisExamNotes = HWSCommon.DBFunction.DBtoString(reader("ENGUS_PELVIS_NOTES").ToString())
 
         item.Annotation = Encoder.GetBytes(reader("ENGUS_IMG").ToString())
 
@@ -71,7 +71,7 @@ Public Class ExamGUSDbLayer
                 populateObject(item, reader)
             End If
         Catch ex As Exception
-            Trace.WriteLineIf(OBROVIKCommon.ErrorHandler.traceBS.Enabled, "Error reader ExamGUS method getSingle:" & ex.Message)
+            Trace.WriteLineIf(HWSCommon.ErrorHandler.traceBS.Enabled, "Error reader ExamGUS method getSingle:" & ex.Message)
 
             Throw ex
         Finally
@@ -96,7 +96,7 @@ Public Class ExamGUSDbLayer
                 collection.Add(item)
             End While
         Catch ex As Exception
-            Trace.WriteLineIf(OBROVIKCommon.ErrorHandler.traceBS.Enabled, "Error reader ExamGUS method getCollection:" & ex.Message)
+            Trace.WriteLineIf(HWSCommon.ErrorHandler.traceBS.Enabled, "Error reader ExamGUS method getCollection:" & ex.Message)
 
             Throw ex
         Finally
@@ -204,7 +204,7 @@ Public Class ExamGUSDbLayer
         Catch ex As Exception
             ' The error path frees the handler with True, while the success path passes False.
             DBPoolHandlerFactory.GetInstance.freeDBHandler(handler, True)
-            Trace.WriteLineIf(OBROVIKCommon.ErrorHandler.traceBS.Enabled, "Error saving ExamGUS method save:" & ex.Message)
+            Trace.WriteLineIf(HWSCommon.ErrorHandler.traceBS.Enabled, "Error saving ExamGUS method save:" & ex.Message)
 
             Throw ex
         End Try
@@ -214,7 +214,7 @@ Public Class ExamGUSDbLayer
 End Class
 
 Public Class ExamGUSs
-    Inherits OBROVIKCommon.BindingListAdapter
+    Inherits HWSCommon.BindingListAdapter
 
 #Region " Methods "
     Public Sub Add(ByVal item As ExamGUS)

@@ -1,9 +1,9 @@
 Imports System.ComponentModel
 Imports System.Data.SqlClient
-Imports OBROVIKCommon.Strings
-Imports OBROVIKCommon.Logs
-Imports OBROVIKCommon.MdlCommon
-Imports OBROVIKCommon.Enums
+Imports HWSCommon.Strings
+Imports HWSCommon.Logs
+Imports HWSCommon.MdlCommon
+Imports HWSCommon.Enums
 ''' <summary>
 ''' This class holds one patient's haematology and lymph examination for an encounter. It supports
 ''' IEditableObject edit and undo, raises a change event for each field, and can produce XML.
@@ -124,7 +124,7 @@ Public Class ExamHPS
             End If
             ' The result is the master images folder joined with the file name, for example that
             ' folder plus the value of HPS_IMG_M1 for "M".
-            If DBImg IsNot Nothing Then Return OBROVIKCommon.MdlCommon.GetPath(Paths.PATH_MASTER_IMAGES) & DBImg
+            If DBImg IsNot Nothing Then Return HWSCommon.MdlCommon.GetPath(Paths.PATH_MASTER_IMAGES) & DBImg
             Return Nothing
         End Get
     End Property

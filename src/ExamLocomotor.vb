@@ -1,4 +1,4 @@
-Imports OBROVIKCommon
+Imports HWSCommon
 
 ''' <summary>
 ''' One musculoskeletal exam. Most fields exist twice: mvar* holds the live value, and m* holds the
@@ -97,7 +97,7 @@ Public Class ExamLocomotor
             If Not DBImg Is Nothing Then
                 ' The file name is appended straight to the directory path; no separator is
                 ' inserted here.
-                Return OBROVIKCommon.MdlCommon.GetPath(OBROVIKCommon.MdlCommon.Paths.LCM_IMG_DIR) & DBImg
+                Return HWSCommon.MdlCommon.GetPath(HWSCommon.MdlCommon.Paths.LCM_IMG_DIR) & DBImg
             Else
                 Return Nothing
             End If

@@ -1,8 +1,8 @@
 Option Explicit On 
 
 Imports System.ComponentModel
-Imports OBROVIKCommon.Enums
-Imports OBROVIKCommon.MdlCommon
+Imports HWSCommon.Enums
+Imports HWSCommon.MdlCommon
 
 ''' <summary>
 ''' Respiratory findings for one encounter. Implements IEditableObject so a bound grid or form can

@@ -2,8 +2,8 @@ Option Strict Off
 Option Explicit On 
 
 Imports GPC.SMShared.HL7Model
-Imports OBROVIKCommon
-Imports OBROVIKCommon.Enums
+Imports HWSCommon
+Imports HWSCommon.Enums
 Imports GPC.SMShared.Common.Enums
 Imports GPC.SMShared
 Imports System.Text
@@ -226,7 +226,7 @@ Public Class HL7GeneratorREF
     ''' then name only. A practice entry always uses its HPIO, even if a provider number is set.
     ''' </summary>
     Protected Function GetXCNAddBook(ByVal addressee As AddBook) As String
-        If addressee.AddressBookType = OBROVIKCommon.AddressBookType.Practice Then
+        If addressee.AddressBookType = HWSCommon.AddressBookType.Practice Then
             Return addressee.HPIO & "^" & _
                     addressee.DisplayCompany & "^^^^^^^AUSHICPR^L^^^NOI"
         ElseIf Not String.IsNullOrEmpty(addressee.ProvNo) Then
@@ -241,7 +241,7 @@ Public Class HL7GeneratorREF
                     addressee.firstName & "^^^" & _
                     getTitle(addressee.title) & _
                     "^^^AUSHIC^^^^NPI"
-        ElseIf addressee.MessageType = OBROVIKCommon.Enums.AddBookMessageType.SECURE_XML AndAlso _
+        ElseIf addressee.MessageType = HWSCommon.Enums.AddBookMessageType.SECURE_XML AndAlso _
              Not String.IsNullOrEmpty(addressee.MessageId) Then
             Return addressee.MessageId & "^" & _
                     addressee.lastName & "^" & _

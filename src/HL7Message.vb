@@ -115,7 +115,7 @@ Public Class HL7Message
 End Class
 
 Public Class HL7MessageCollection
-    Inherits OBROVIKCommon.BindingListAdapter
+    Inherits HWSCommon.BindingListAdapter
     Public Sub Add(ByVal item As HL7Message)
         Me.List.Add(item)
     End Sub

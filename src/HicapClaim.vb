@@ -1,11 +1,11 @@
-Imports gpc = GPC.Application.Common
+Imports GPCCommon = GPC.Application.Common
 Imports GPC.Interfaces
 
 Imports GPC.HIC.Interfaces
 
 Partial Public Class HicapClaim
     Implements System.ComponentModel.INotifyPropertyChanged, System.ComponentModel.IEditableObject
-    Implements gpc.IHDataObject
+    Implements GPCCommon.IHDataObject
     Implements GPC.HIC.Interfaces.IHicapClaim
 
 #Region " Class Level Variables"
@@ -34,9 +34,9 @@ Partial Public Class HicapClaim
     ''' <summary>
     ''' Created with the object, so a new claim starts with empty lists rather than Nothing.
     ''' </summary>
-    Private _Vouchers As New gpc.HList(Of Voucher)
+    Private _Vouchers As New GPCCommon.HList(Of Voucher)
 
-    Private _ClaimDetails As New gpc.HList(Of HicapClaimDetail)
+    Private _ClaimDetails As New GPCCommon.HList(Of HicapClaimDetail)
 
 #End Region
 
@@ -47,19 +47,19 @@ Partial Public Class HicapClaim
     ''' Unchanged to Modified.
     ''' </summary>
     Public Sub SetDelete() Implements GPC.Application.Common.IGPCDataObject.SetDelete
-        _RowState = gpc.ObjectState.Deleted
+        _RowState = GPCCommon.ObjectState.Deleted
     End Sub
 
     Public Sub SetModified() Implements GPC.Application.Common.IGPCDataObject.SetModified
-        _RowState = gpc.ObjectState.Modified
+        _RowState = GPCCommon.ObjectState.Modified
     End Sub
 
     Public Sub SetAdded() Implements GPC.Application.Common.IGPCDataObject.SetAdded
-        _RowState = gpc.ObjectState.Added
+        _RowState = GPCCommon.ObjectState.Added
     End Sub
 
-    Private _RowState As gpc.ObjectState
-    Public ReadOnly Property RowState As gpc.ObjectState Implements gpc.IGPCDataObject.RowState
+    Private _RowState As GPCCommon.ObjectState
+    Public ReadOnly Property RowState As GPCCommon.ObjectState Implements GPCCommon.IGPCDataObject.RowState
         Get
             Return _RowState
         End Get
@@ -71,7 +71,7 @@ Partial Public Class HicapClaim
     ''' which is what EndEdit checks.
     ''' </summary>
     Protected Sub RowUpdated()
-        If _RowState = gpc.ObjectState.Unchanged Then _RowState = gpc.ObjectState.Modified
+        If _RowState = GPCCommon.ObjectState.Unchanged Then _RowState = GPCCommon.ObjectState.Modified
         _IsEditableDirty = True
     End Sub
 
@@ -79,7 +79,7 @@ Partial Public Class HicapClaim
     ''' Resets only the row state; the edit flags and the snapshot are left as they are.
     ''' </summary>
     Public Sub AcceptChanges() Implements GPC.Application.Common.IGPCDataObject.AcceptChanges
-        _RowState = gpc.ObjectState.Unchanged
+        _RowState = GPCCommon.ObjectState.Unchanged
     End Sub
 
 #End Region
@@ -323,7 +323,7 @@ Partial Public Class HicapClaim
     ''' <summary>
     ''' Private, so reachable only through the IHDataObject interface.
     ''' </summary>
-    Private ReadOnly Property IsEditing() As Boolean Implements gpc.IHDataObject.IsEditing
+    Private ReadOnly Property IsEditing() As Boolean Implements GPCCommon.IHDataObject.IsEditing
         Get
             Return _IsEditing
         End Get
@@ -333,7 +333,7 @@ Partial Public Class HicapClaim
     ''' Return if object is in an editable state and has not been saved at all. i.e. a new unsaved row
     ''' EditableNew would be also be true after a BeginEdit / CancelEdit cycle
     ''' </summary>
-    Private ReadOnly Property IsEditableNew() As Boolean Implements gpc.IHDataObject.IsEditableNew
+    Private ReadOnly Property IsEditableNew() As Boolean Implements GPCCommon.IHDataObject.IsEditableNew
         Get
             Return _IsEditableNew
         End Get

@@ -1,5 +1,5 @@
 Imports System.IO
-Imports OBROVIKCommon.MdlCommon
+Imports HWSCommon.MdlCommon
 
 ''' <summary>
 ''' Loads patient immunisation rows and merges the first remaining row (MyRec).

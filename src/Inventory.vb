@@ -1,5 +1,5 @@
 Imports SearchObject
-Imports OBROVIKCommon
+Imports HWSCommon
 Public Class Inventory
     Implements ISearchableObjectProvider
 
@@ -451,7 +451,7 @@ Public Class Inventory
 End Class
 
 Public Class InventoryCollection
-    Inherits OBROVIKCommon.BindingListAdapter
+    Inherits HWSCommon.BindingListAdapter
     Public Sub New()
         MyBase.New()
     End Sub

@@ -35,7 +35,7 @@ Public Class InventoryHashTable
             populateHash()
             onHashRefreshed(New EventArgs)
         Catch ex As Exception
-            Trace.WriteLineIf(OBROVIKCommon.ErrorHandler.TraceBS.Enabled, "InventoryHastable:refresh: " & ex.Message)
+            Trace.WriteLineIf(HWSCommon.ErrorHandler.TraceBS.Enabled, "InventoryHastable:refresh: " & ex.Message)
             Throw ex
         End Try
     End Sub
@@ -51,7 +51,7 @@ Public Class InventoryHashTable
             Next
 
         Catch e As Exception
-                    Trace.WriteLineIf(OBROVIKCommon.ErrorHandler.TraceBS.Enabled, e.Message)
+                    Trace.WriteLineIf(HWSCommon.ErrorHandler.TraceBS.Enabled, e.Message)
                     Throw e
         End Try
     End Sub

@@ -3,11 +3,11 @@ Option Explicit On
 
 
 Imports SearchObject
-Imports OBROVIKCommon.ErrorHandler
-Imports OBROVIKCommon.Constants
+Imports HWSCommon.ErrorHandler
+Imports HWSCommon.Constants
 Imports System.Data.SqlClient
 Imports System.Data.SqlTypes
-Imports OBROVIKCommon
+Imports HWSCommon
 
 ''' <summary>
 ''' One stock item used in one appointment. It tracks new and dirty state for the data layer and

@@ -1,6 +1,6 @@
 Imports TXTextControl
-Imports OBROVIKCommon.DocumentStoreManager
-Imports OBROVIKCommon.MdlCommon
+Imports HWSCommon.DocumentStoreManager
+Imports HWSCommon.MdlCommon
 
 ''' <summary>
 ''' Letter built from a template, string, file or past correspondence, with record IDs that field

@@ -24,16 +24,16 @@ Public Class LicenseManager
     ''' not listed here keeps the previous values.
     ''' </summary>
     Private Shared Function SetProdCode()
-        Select Case OBROVIKCommon.MdlCommon.ProductType
-            Case OBROVIKCommon.MdlCommon.Product.General
+        Select Case HWSCommon.MdlCommon.ProductType
+            Case HWSCommon.MdlCommon.Product.General
                 ENC_PROD = "GP Complete"
                 ENC_PROD_GUID = "{EC7F1903-C582-436A-9CEF-98FAD7F5844A}"
                 ENC_PROD_ID = 1
-            Case OBROVIKCommon.MdlCommon.Product.Specialist
+            Case HWSCommon.MdlCommon.Product.Specialist
                 ENC_PROD = "SP Complete"
                 ENC_PROD_GUID = "{C2465041-200F-4F70-937A-E7765E385565}"
                 ENC_PROD_ID = 4
-            Case OBROVIKCommon.MdlCommon.Product.AllieidHealth
+            Case HWSCommon.MdlCommon.Product.AllieidHealth
                 ENC_PROD = "AH Complete"
                 ENC_PROD_GUID = "{EF5EEDEB-1EC3-48EC-8448-9639398BE455}"
                 ENC_PROD_ID = 3
@@ -49,11 +49,11 @@ Public Class LicenseManager
         Dim bFull As Boolean = False
         Dim nNoOfUser, nNoOfStaff As Integer
         Dim rd As IDataReader
-        Dim dbm As OBROVIKCommon.IDBHandler
+        Dim dbm As HWSCommon.IDBHandler
         nNoOfStaff = 1
 
         Try
-            dbm = OBROVIKCommon.DBPoolHandlerFactory.getInstance().getNewHandler()
+            dbm = HWSCommon.DBPoolHandlerFactory.getInstance().getNewHandler()
             ' Counts active providers only. Blank, placeholder and nurse provider numbers, deleted
             ' staff and staff ids up to DEMO_STAFF_MAX are left out.
             rd = dbm.executeQry("select count(*) from staff where STAFF_PROVIDER_NO is not null and STAFF_PROVIDER_NO <> '' and STAFF_PROVIDER_NO <> '12345678' and STAFF_PROVIDER_NO <> '" & StaffFactory.NURSE_PROV_NO & "' and staff_id > " & DEMO_STAFF_MAX & " and (staff_deleted <> '1' or staff_deleted is null)")
@@ -69,7 +69,7 @@ Public Class LicenseManager
             End If
         Catch ex As Exception
         Finally
-            OBROVIKCommon.DBPoolHandlerFactory.getInstance().freeDBHandler(dbm, False)
+            HWSCommon.DBPoolHandlerFactory.getInstance().freeDBHandler(dbm, False)
         End Try
         Return bFull
     End Function
@@ -83,10 +83,10 @@ Public Class LicenseManager
         Dim expdate As Date = Nothing
         Dim bts As Byte()
         Dim rd As IDataReader
-        Dim dbm As OBROVIKCommon.IDBHandler
+        Dim dbm As HWSCommon.IDBHandler
         Try
             If (ss_key Is Nothing) Then
-                dbm = OBROVIKCommon.DBPoolHandlerFactory.getInstance().getNewHandler()
+                dbm = HWSCommon.DBPoolHandlerFactory.getInstance().getNewHandler()
                 rd = dbm.executeQry("select ss_key,SS_PRACTICE_ID from system_settings where ss_id=1")
                 If rd.Read() AndAlso Not rd.IsDBNull(0) Then
                     bts = CType(rd(0), Byte())
@@ -97,7 +97,7 @@ Public Class LicenseManager
             expdate = LicenseManager.GetExpiryDate(ss_key, SS_PRACTICE_ID)
         Catch ex As Exception
         Finally
-            OBROVIKCommon.DBPoolHandlerFactory.getInstance().freeDBHandler(dbm, False)
+            HWSCommon.DBPoolHandlerFactory.getInstance().freeDBHandler(dbm, False)
         End Try
         Return expdate
     End Function
@@ -135,10 +135,10 @@ Public Class LicenseManager
         Dim nNoOfUser As Integer = 0
         Dim bts As Byte()
         Dim rd As IDataReader
-        Dim dbm As OBROVIKCommon.IDBHandler
+        Dim dbm As HWSCommon.IDBHandler
         Try
             If (ss_key Is Nothing) Then
-                dbm = OBROVIKCommon.DBPoolHandlerFactory.getInstance().getNewHandler()
+                dbm = HWSCommon.DBPoolHandlerFactory.getInstance().getNewHandler()
                 rd = dbm.executeQry("select ss_key,SS_PRACTICE_ID from system_settings where ss_id=1")
                 If rd.Read() AndAlso Not rd.IsDBNull(0) Then
                     bts = CType(rd(0), Byte())
@@ -149,7 +149,7 @@ Public Class LicenseManager
             nNoOfUser = GetNoOfUsers(ss_key, SS_PRACTICE_ID)
         Catch ex As Exception
         Finally
-            OBROVIKCommon.DBPoolHandlerFactory.getInstance().freeDBHandler(dbm, False)
+            HWSCommon.DBPoolHandlerFactory.getInstance().freeDBHandler(dbm, False)
         End Try
         Return nNoOfUser
     End Function
@@ -215,10 +215,10 @@ Public Class LicenseManager
         Dim _success As Boolean
         Dim byt As Byte() = getEncrypted(key)
         Dim cmd As FirebirdSql.Data.FirebirdClient.FbCommand
-        Dim sSQL As String = "execute procedure KEY_SAVE (" + OBROVIKCommon.DBFunction.StringToDB(pracid, False, True, True) + ",@VKEY)"
-        Dim dbm As OBROVIKCommon.IDBHandler
+        Dim sSQL As String = "execute procedure KEY_SAVE (" + HWSCommon.DBFunction.StringToDB(pracid, False, True, True) + ",@VKEY)"
+        Dim dbm As HWSCommon.IDBHandler
         Try
-            dbm = OBROVIKCommon.DBPoolHandlerFactory.getInstance().getNewHandler()
+            dbm = HWSCommon.DBPoolHandlerFactory.getInstance().getNewHandler()
             cmd = dbm.getCommand()
             cmd.CommandText = sSQL
             cmd.CommandType = CommandType.Text
@@ -229,12 +229,12 @@ Public Class LicenseManager
                 cmd.Parameters.Add("@VKEY", FirebirdSql.Data.FirebirdClient.FbDbType.Binary).Value = byt
             End If
             dbm.executeCmd(cmd)
-            OBROVIKCommon.DBPoolHandlerFactory.getInstance().freeDBHandler(dbm, False)
+            HWSCommon.DBPoolHandlerFactory.getInstance().freeDBHandler(dbm, False)
         Catch ex As Exception
             ' The handler is released with True only on this failure path. The error is then
             ' traced and rethrown.
-            OBROVIKCommon.DBPoolHandlerFactory.getInstance().freeDBHandler(dbm, True)
-            Trace.WriteLineIf(OBROVIKCommon.ErrorHandler.TraceBS.Enabled, "Error saving key :" + ex.Message)
+            HWSCommon.DBPoolHandlerFactory.getInstance().freeDBHandler(dbm, True)
+            Trace.WriteLineIf(HWSCommon.ErrorHandler.TraceBS.Enabled, "Error saving key :" + ex.Message)
             Throw ex
         End Try
         Return _success
@@ -242,10 +242,10 @@ Public Class LicenseManager
 
     Shared Function GetLicenseDetail() As LicenseDetail
         Dim license As LicenseDetail
-        Dim dbm As OBROVIKCommon.IDBHandler
+        Dim dbm As HWSCommon.IDBHandler
         Try
             If (ss_key Is Nothing) Then
-                dbm = OBROVIKCommon.DBPoolHandlerFactory.getInstance().getNewHandler()
+                dbm = HWSCommon.DBPoolHandlerFactory.getInstance().getNewHandler()
                 Dim rd As IDataReader
                 Dim bts As Byte()
                 rd = dbm.executeQry("select ss_practice_id,ss_key from system_settings where ss_id=1")
@@ -263,7 +263,7 @@ Public Class LicenseManager
             license.NoOfUser = LicenseManager.GetNoOfUsers(ss_key, UCase(Trim(SS_PRACTICE_ID)))
         Catch ex As Exception
         Finally
-            OBROVIKCommon.DBPoolHandlerFactory.getInstance().freeDBHandler(dbm, False)
+            HWSCommon.DBPoolHandlerFactory.getInstance().freeDBHandler(dbm, False)
         End Try
         Return license
     End Function

@@ -6,7 +6,7 @@ Imports MIMS.Abbreviated.Interfaces
 Imports System.ComponentModel
 
 
-Imports OBROVIKCommon
+Imports HWSCommon
 Imports System.Diagnostics
 
 ''' <summary>

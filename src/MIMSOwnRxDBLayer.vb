@@ -1,4 +1,4 @@
-Imports OBROVIKCommon
+Imports HWSCommon
 Imports MIMS.Abbreviated.Interfaces
 Imports MIMS.Abbreviated
 Imports System

@@ -1,5 +1,5 @@
 Imports System.IO
-Imports OBROVIKCommon.MdlCommon
+Imports HWSCommon.MdlCommon
 
 ''' <summary>
 ''' Loads recall rows and merges the first remaining row (MyRec) into the document.

@@ -24,12 +24,12 @@ Public Class Measurement
     ''' Enum fields start at 0. StrWeightDresses and StrIschiara treat 0 as not set, and
     ''' StrPulseIsReg returns Nothing for any value outside its four cases.
     ''' </summary>
-    Private mvarPulseIsReg As OBROVIKCommon.Enums.PulseRegularity
+    Private mvarPulseIsReg As HWSCommon.Enums.PulseRegularity
     Private mvarTemperature As Decimal = -1
     Private mvarRespiratoryRate As Integer = -1
     Private mvarHeight As Decimal = -1
     Private mvarWeight As Decimal = -1
-    Private mvarWeightDresses As OBROVIKCommon.Enums.YesNo
+    Private mvarWeightDresses As HWSCommon.Enums.YesNo
     Private mvarChestIns As Decimal = -1
     Private mvarChestExp As Decimal = -1
     Private mvarAbdomen As Decimal = -1
@@ -41,7 +41,7 @@ Public Class Measurement
     ''' </summary>
     Private mvarVisionR As String
     Private mvarVisionL As String
-    Private mvarIschiara As OBROVIKCommon.Enums.NormalAbnormal
+    Private mvarIschiara As HWSCommon.Enums.NormalAbnormal
     Private mvarIschiaraNotes As String
     Private mvarHDL As Decimal = -1
     Private mvarLDL As Decimal = -1
@@ -86,12 +86,12 @@ Public Class Measurement
     Private mBPSysSitting As Integer
     Private mBPDiaSitting As Integer
     Private mPulse As Integer
-    Private mPulseIsReg As OBROVIKCommon.Enums.PulseRegularity
+    Private mPulseIsReg As HWSCommon.Enums.PulseRegularity
     Private mTemperature As Decimal
     Private mRespiratoryRate As Integer
     Private mHeight As Decimal
     Private mWeight As Decimal
-    Private mWeightDresses As OBROVIKCommon.Enums.YesNo
+    Private mWeightDresses As HWSCommon.Enums.YesNo
     Private mChestIns As Decimal
     Private mChestExp As Decimal
     Private mAbdomen As Decimal
@@ -99,7 +99,7 @@ Public Class Measurement
     Private mWaist As Decimal
     Private mVisionR As String
     Private mVisionL As String
-    Private mIschiara As OBROVIKCommon.Enums.NormalAbnormal
+    Private mIschiara As HWSCommon.Enums.NormalAbnormal
     Private mIschiaraNotes As String
     Private mHDL As Decimal
     Private mLDL As Decimal
@@ -551,11 +551,11 @@ Public Class Measurement
     ''' <summary>
     ''' Compared as an enum, so assigning the same member again is a no-op.
     ''' </summary>
-    Public Property PulseIsReg() As OBROVIKCommon.Enums.PulseRegularity
+    Public Property PulseIsReg() As HWSCommon.Enums.PulseRegularity
         Get
             PulseIsReg = mvarPulseIsReg
         End Get
-        Set(ByVal Value As OBROVIKCommon.Enums.PulseRegularity)
+        Set(ByVal Value As HWSCommon.Enums.PulseRegularity)
             If mvarPulseIsReg <> Value Then
                 mvarPulseIsReg = Value
                 mvarIsDirty = True
@@ -623,11 +623,11 @@ Public Class Measurement
         End Set
     End Property
 
-    Public Property WeightDresses() As OBROVIKCommon.Enums.YesNo
+    Public Property WeightDresses() As HWSCommon.Enums.YesNo
         Get
             WeightDresses = mvarWeightDresses
         End Get
-        Set(ByVal Value As OBROVIKCommon.Enums.YesNo)
+        Set(ByVal Value As HWSCommon.Enums.YesNo)
             If mvarWeightDresses <> Value Then
                 mvarWeightDresses = Value
                 mvarIsDirty = True
@@ -738,11 +738,11 @@ Public Class Measurement
         End Set
     End Property
 
-    Public Property Ischiara() As OBROVIKCommon.Enums.NormalAbnormal
+    Public Property Ischiara() As HWSCommon.Enums.NormalAbnormal
         Get
             Ischiara = mvarIschiara
         End Get
-        Set(ByVal Value As OBROVIKCommon.Enums.NormalAbnormal)
+        Set(ByVal Value As HWSCommon.Enums.NormalAbnormal)
             If mvarIschiara <> Value Then
                 mvarIschiara = Value
                 mvarIsDirty = True
@@ -1326,13 +1326,13 @@ Public Class Measurement
             ' The default 0, or any value not listed, returns Nothing, so IsEmpty and GetXML treat
             ' it as not recorded.
             Select Case PulseIsReg
-                Case OBROVIKCommon.Enums.PulseRegularity.Irregular
+                Case HWSCommon.Enums.PulseRegularity.Irregular
                     StrPulseIsReg = "Irregular"
-                Case OBROVIKCommon.Enums.PulseRegularity.IrregularlyIrregular
+                Case HWSCommon.Enums.PulseRegularity.IrregularlyIrregular
                     StrPulseIsReg = "Irregularly irregular"
-                Case OBROVIKCommon.Enums.PulseRegularity.Regular
+                Case HWSCommon.Enums.PulseRegularity.Regular
                     StrPulseIsReg = "Regular"
-                Case OBROVIKCommon.Enums.PulseRegularity.RegularlyIrregular
+                Case HWSCommon.Enums.PulseRegularity.RegularlyIrregular
                     StrPulseIsReg = "Regularly irregular"
                 Case Else
                     StrPulseIsReg = Nothing
@@ -1344,13 +1344,13 @@ Public Class Measurement
             ' it.
             Select Case UCase(Value)
                 Case "IRREGULAR"
-                    PulseIsReg = OBROVIKCommon.Enums.PulseRegularity.Irregular
+                    PulseIsReg = HWSCommon.Enums.PulseRegularity.Irregular
                 Case "IRREGULARLY IRREGULAR"
-                    PulseIsReg = OBROVIKCommon.Enums.PulseRegularity.IrregularlyIrregular
+                    PulseIsReg = HWSCommon.Enums.PulseRegularity.IrregularlyIrregular
                 Case "REGULAR"
-                    PulseIsReg = OBROVIKCommon.Enums.PulseRegularity.Regular
+                    PulseIsReg = HWSCommon.Enums.PulseRegularity.Regular
                 Case "REGULARLY IRREGULAR"
-                    PulseIsReg = OBROVIKCommon.Enums.PulseRegularity.RegularlyIrregular
+                    PulseIsReg = HWSCommon.Enums.PulseRegularity.RegularlyIrregular
             End Select
         End Set
     End Property
@@ -1404,7 +1404,7 @@ Public Class Measurement
             If WeightDresses = 0 Then
                 StrWeightDresses = Nothing
             Else
-                StrWeightDresses = System.Enum.GetName(GetType(OBROVIKCommon.Enums.YesNo), WeightDresses)
+                StrWeightDresses = System.Enum.GetName(GetType(HWSCommon.Enums.YesNo), WeightDresses)
             End If
         End Get
     End Property
@@ -1466,7 +1466,7 @@ Public Class Measurement
             If Ischiara = 0 Then
                 StrIschiara = Nothing
             Else
-                StrIschiara = System.Enum.GetName(GetType(OBROVIKCommon.Enums.NormalAbnormal), Ischiara)
+                StrIschiara = System.Enum.GetName(GetType(HWSCommon.Enums.NormalAbnormal), Ischiara)
             End If
         End Get
     End Property

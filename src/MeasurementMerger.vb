@@ -14,7 +14,7 @@ Public Class MeasurementMerger
     ''' field is dereferenced without a check, so callers must pass it. Fields that are not links,
     ''' and links naming no known measurement, return "" with isRtf unchanged.
     ''' </summary>
-    Public Function GetText(ByVal rec As Object, ByRef isRtf As Boolean, Optional ByVal merger As HWSCommon.IFieldMerger = Nothing, Optional ByVal field As HWSCommon.TemplateField = Nothing) As String Implements HWSCommon.IComplexFieldMerger.GetText
+    Public Function GetText(ByVal rec As Object, ByRef isRtf As Boolean, Optional ByVal merger As IFieldMerger = Nothing, Optional ByVal field As TemplateField = Nothing) As String Implements IComplexFieldMerger.GetText
         Dim lst As IList
         Dim tbl As DataTable
         Dim hlink As Object

@@ -38,7 +38,7 @@ Public Class MedicalHistoryList
 
     End Sub
 
-    Public Function GetText(ByVal rec As Object, ByRef isRtf As Boolean, Optional ByVal merger As HWSCommon.IFieldMerger = Nothing, Optional ByVal field As HWSCommon.TemplateField = Nothing) As String Implements HWSCommon.IComplexFieldMerger.GetText
+    Public Function GetText(ByVal rec As Object, ByRef isRtf As Boolean, Optional ByVal merger As IFieldMerger = Nothing, Optional ByVal field As TemplateField = Nothing) As String Implements IComplexFieldMerger.GetText
         Dim strText As String
 
         strText = ""

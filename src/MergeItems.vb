@@ -36,7 +36,7 @@ Public MustInherit Class BaseMerger
         End Set
     End Property
 
-    Protected Overridable Sub OnFindID(ByVal data As HWSCommon.returndata)
+    Protected Overridable Sub OnFindID(ByVal data As returndata)
         RaiseEvent FindID(Me, data)
     End Sub
 
@@ -367,7 +367,7 @@ Public MustInherit Class BaseMerger
     ''' <summary>
     ''' The Collection is one-based. A supplied row is used as is and skips the patient lookup.
     ''' </summary>
-    Public Function Merge(ByVal content As String, ByVal txtflds As Microsoft.VisualBasic.Collection, ByVal recids As HWSCommon.RecordIDs, Optional ByVal row As DataRow = Nothing) As String Implements IFieldMerger.Merge
+    Public Function Merge(ByVal content As String, ByVal txtflds As Microsoft.VisualBasic.Collection, ByVal recids As RecordIDs, Optional ByVal row As DataRow = Nothing) As String Implements IFieldMerger.Merge
         If row Is Nothing Then
             GetData(recids, True)
         Else
@@ -683,14 +683,14 @@ Public Class ClinicalDetailsProvider
     End Sub
 
 
-    Public Overrides Function getByTextField(ByVal txt As TXTextControl.TextField) As HWSCommon.TemplateField
+    Public Overrides Function getByTextField(ByVal txt As TXTextControl.TextField) As TemplateField
         Return getByTextField(txt.Text)
     End Function
     ''' <summary>
     ''' Looks up the field by exact DisplayName match on the parsed field name. Returns Nothing when
     ''' no field matches.
     ''' </summary>
-    Public Overrides Function getByTextField(ByVal text As String) As HWSCommon.TemplateField
+    Public Overrides Function getByTextField(ByVal text As String) As TemplateField
         Dim tlfd As DisplayField
 
         For Each tlfd In FieldList
@@ -739,9 +739,9 @@ Public Class ClinicalDetailsMerger
     ''' The fetch runs at most once per merger instance. If several PatientId entries are present,
     ''' the last one wins.
     ''' </summary>
-    Protected Overrides Sub GetData(ByVal recids As HWSCommon.RecordIDs, ByVal IsSuppress As Boolean)
+    Protected Overrides Sub GetData(ByVal recids As RecordIDs, ByVal IsSuppress As Boolean)
         If Not DataRetrieved Then
-            Dim recid As HWSCommon.RecordID
+            Dim recid As RecordID
 
             For Each recid In recids
                 If recid.RecordIDType = RecordIdType.PatientId Then

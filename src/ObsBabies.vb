@@ -1,5 +1,5 @@
 Imports System.ComponentModel
-Imports OBROVIKCommon
+Imports HWSCommon
 
 Public Class ObsBabies
     Inherits BindingListAdapter

@@ -1,4 +1,4 @@
-Imports OBROVIKCommon
+Imports HWSCommon
 
 ''' <summary>
 ''' Shared data access for pregnancies and their pathology results, scans and babies. Public methods

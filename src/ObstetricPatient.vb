@@ -1,6 +1,6 @@
 Imports System.ComponentModel
-Imports OBROVIKCommon
-Imports OBMELIA.Interfaces
+Imports HWSCommon
+Imports GPC.Interfaces
 
 ''' <summary>
 ''' Patient row for the obstetric list. The mvar fields hold the live values and the m fields of

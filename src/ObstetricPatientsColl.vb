@@ -1,5 +1,5 @@
 Imports System.ComponentModel
-Imports OBROVIKCommon
+Imports HWSCommon
 
 ''' <summary>
 ''' Bindable list of ObstetricPatient that passes each item's change and removal notifications

@@ -1,8 +1,8 @@
 Imports System.ComponentModel
-Imports OBMELIA.Application.Common
+Imports GPC.Application.Common
 
 Partial Public Class PCEHRDraft
-    Implements INotifyPropertyChanged, IEditableObject, IHDataObject, OBMELIA.Interfaces.IPCEHRDraft
+    Implements INotifyPropertyChanged, IEditableObject, IHDataObject, GPC.Interfaces.IPCEHRDraft
 
     Private _ID As System.Nullable(Of Integer)
     Private _PatientID As System.Nullable(Of Integer)
@@ -10,7 +10,7 @@ Partial Public Class PCEHRDraft
     Private _AppointmentID As System.Nullable(Of Integer)
     Private _CreateDate As System.Nullable(Of Date)
     Private _CreateTime As System.Nullable(Of Date)
-    Private _DocType As OBMELIA.Interfaces.EPCEHRDocType
+    Private _DocType As GPC.Interfaces.EPCEHRDocType
     Private _DataSet As String
     Private _LastUpdatedByCode As String
     Private _CreatedTimestamp As System.Nullable(Of Date)
@@ -26,23 +26,23 @@ Partial Public Class PCEHRDraft
     Private E_AppointmentID As System.Nullable(Of Integer)
     Private E_CreateDate As System.Nullable(Of Date)
     Private E_CreateTime As System.Nullable(Of Date)
-    Private E_DocType As OBMELIA.Interfaces.EPCEHRDocType
+    Private E_DocType As GPC.Interfaces.EPCEHRDocType
     Private E_DataSet As String
     Private E_LastUpdatedByCode As String
     Private E_CreatedTimestamp As System.Nullable(Of Date)
     Private E_LastUpdatedTimestamp As System.Nullable(Of Date)
 
-    Private _RowState As OBMELIA.Application.Common.ObjectState
-    Public Sub SetDelete() Implements OBMELIA.Interfaces.IPCEHRDraft.SetDelete
-        _RowState = OBMELIA.Application.Common.ObjectState.Deleted
+    Private _RowState As GPC.Application.Common.ObjectState
+    Public Sub SetDelete() Implements GPC.Interfaces.IPCEHRDraft.SetDelete
+        _RowState = GPC.Application.Common.ObjectState.Deleted
     End Sub
-    Public Sub SetModified() Implements OBMELIA.Interfaces.IPCEHRDraft.SetModified
-        _RowState = OBMELIA.Application.Common.ObjectState.Modified
+    Public Sub SetModified() Implements GPC.Interfaces.IPCEHRDraft.SetModified
+        _RowState = GPC.Application.Common.ObjectState.Modified
     End Sub
-    Public Sub SetAdded() Implements OBMELIA.Interfaces.IPCEHRDraft.SetAdded
-        _RowState = OBMELIA.Application.Common.ObjectState.Added
+    Public Sub SetAdded() Implements GPC.Interfaces.IPCEHRDraft.SetAdded
+        _RowState = GPC.Application.Common.ObjectState.Added
     End Sub
-    Public ReadOnly Property RowState() As OBMELIA.Application.Common.ObjectState Implements OBMELIA.Interfaces.IPCEHRDraft.RowState
+    Public ReadOnly Property RowState() As GPC.Application.Common.ObjectState Implements GPC.Interfaces.IPCEHRDraft.RowState
         Get
             Return _RowState
         End Get
@@ -54,15 +54,15 @@ Partial Public Class PCEHRDraft
     ''' before its first save still goes to the insert.
     ''' </summary>
     Protected Sub RowUpdated()
-        If _RowState = OBMELIA.Application.Common.ObjectState.UnChanged Then _RowState = OBMELIA.Application.Common.ObjectState.Modified
+        If _RowState = GPC.Application.Common.ObjectState.UnChanged Then _RowState = GPC.Application.Common.ObjectState.Modified
         _IsEditableDirty = True
     End Sub
 
     ''' <summary>
     ''' Save skips UnChanged rows, so call this only after the row is stored or freshly loaded.
     ''' </summary>
-    Public Sub AcceptChanges() Implements OBMELIA.Interfaces.IPCEHRDraft.AcceptChanges
-        _RowState = OBMELIA.Application.Common.ObjectState.UnChanged
+    Public Sub AcceptChanges() Implements GPC.Interfaces.IPCEHRDraft.AcceptChanges
+        _RowState = GPC.Application.Common.ObjectState.UnChanged
     End Sub
 
     ''' <summary>
@@ -91,7 +91,7 @@ Partial Public Class PCEHRDraft
         RaiseEvent PropertyChanged(Me, New PropertyChangedEventArgs(propName))
     End Sub
 
-    Public Property ID() As System.Nullable(Of Integer) Implements OBMELIA.Interfaces.IPCEHRDraft.ID
+    Public Property ID() As System.Nullable(Of Integer) Implements GPC.Interfaces.IPCEHRDraft.ID
         Get
             Return _ID
         End Get
@@ -99,7 +99,7 @@ Partial Public Class PCEHRDraft
             SetNullable(_ID, value, "ID")
         End Set
     End Property
-    Public Property PatientID() As System.Nullable(Of Integer) Implements OBMELIA.Interfaces.IPCEHRDraft.PatientID
+    Public Property PatientID() As System.Nullable(Of Integer) Implements GPC.Interfaces.IPCEHRDraft.PatientID
         Get
             Return _PatientID
         End Get
@@ -107,7 +107,7 @@ Partial Public Class PCEHRDraft
             SetNullable(_PatientID, value, "PatientID")
         End Set
     End Property
-    Public Property StaffID() As System.Nullable(Of Integer) Implements OBMELIA.Interfaces.IPCEHRDraft.StaffID
+    Public Property StaffID() As System.Nullable(Of Integer) Implements GPC.Interfaces.IPCEHRDraft.StaffID
         Get
             Return _StaffID
         End Get
@@ -115,7 +115,7 @@ Partial Public Class PCEHRDraft
             SetNullable(_StaffID, value, "StaffID")
         End Set
     End Property
-    Public Property AppointmentID() As System.Nullable(Of Integer) Implements OBMELIA.Interfaces.IPCEHRDraft.AppointmentID
+    Public Property AppointmentID() As System.Nullable(Of Integer) Implements GPC.Interfaces.IPCEHRDraft.AppointmentID
         Get
             Return _AppointmentID
         End Get
@@ -123,7 +123,7 @@ Partial Public Class PCEHRDraft
             SetNullable(_AppointmentID, value, "AppointmentID")
         End Set
     End Property
-    Public Property CreateDate() As System.Nullable(Of Date) Implements OBMELIA.Interfaces.IPCEHRDraft.CreateDate
+    Public Property CreateDate() As System.Nullable(Of Date) Implements GPC.Interfaces.IPCEHRDraft.CreateDate
         Get
             Return _CreateDate
         End Get
@@ -131,7 +131,7 @@ Partial Public Class PCEHRDraft
             SetNullable(_CreateDate, value, "CreateDate")
         End Set
     End Property
-    Public Property CreateTime() As System.Nullable(Of Date) Implements OBMELIA.Interfaces.IPCEHRDraft.CreateTime
+    Public Property CreateTime() As System.Nullable(Of Date) Implements GPC.Interfaces.IPCEHRDraft.CreateTime
         Get
             Return _CreateTime
         End Get
@@ -139,23 +139,23 @@ Partial Public Class PCEHRDraft
             SetNullable(_CreateTime, value, "CreateTime")
         End Set
     End Property
-    Public Property DocType() As OBMELIA.Interfaces.EPCEHRDocType Implements OBMELIA.Interfaces.IPCEHRDraft.DocType
+    Public Property DocType() As GPC.Interfaces.EPCEHRDocType Implements GPC.Interfaces.IPCEHRDraft.DocType
         Get
             Return _DocType
         End Get
-        Set(ByVal value As OBMELIA.Interfaces.EPCEHRDocType)
+        Set(ByVal value As GPC.Interfaces.EPCEHRDocType)
             [Set](_DocType, value, "DocType")
         End Set
     End Property
-    Public ReadOnly Property DocTypeStr() As String Implements OBMELIA.Interfaces.IPCEHRDraft.DocTypeStr
+    Public ReadOnly Property DocTypeStr() As String Implements GPC.Interfaces.IPCEHRDraft.DocTypeStr
         Get
             ' Any other DocType gives Nothing.
-            If DocType = OBMELIA.Interfaces.EPCEHRDocType.EventSummary Then Return "Event Summary"
-            If DocType = OBMELIA.Interfaces.EPCEHRDocType.SharedHealthSummary Then Return "Shared Health Summary"
+            If DocType = GPC.Interfaces.EPCEHRDocType.EventSummary Then Return "Event Summary"
+            If DocType = GPC.Interfaces.EPCEHRDocType.SharedHealthSummary Then Return "Shared Health Summary"
             Return Nothing
         End Get
     End Property
-    Public Property DataSet() As String Implements OBMELIA.Interfaces.IPCEHRDraft.DataSet
+    Public Property DataSet() As String Implements GPC.Interfaces.IPCEHRDraft.DataSet
         Get
             Return _DataSet
         End Get
@@ -167,7 +167,7 @@ Partial Public Class PCEHRDraft
     ''' Staff fields are plain assignments, with no PropertyChanged and no row-state change. They
     ''' come from the STAFF join and are never saved.
     ''' </summary>
-    Public Property StaffCode() As String Implements OBMELIA.Interfaces.IPCEHRDraft.StaffCode
+    Public Property StaffCode() As String Implements GPC.Interfaces.IPCEHRDraft.StaffCode
         Get
             Return _StaffCode
         End Get
@@ -175,7 +175,7 @@ Partial Public Class PCEHRDraft
             _StaffCode = value
         End Set
     End Property
-    Public Property StaffFName() As String Implements OBMELIA.Interfaces.IPCEHRDraft.StaffFName
+    Public Property StaffFName() As String Implements GPC.Interfaces.IPCEHRDraft.StaffFName
         Get
             Return _StaffFName
         End Get
@@ -183,7 +183,7 @@ Partial Public Class PCEHRDraft
             _StaffFName = value
         End Set
     End Property
-    Public Property StaffLName() As String Implements OBMELIA.Interfaces.IPCEHRDraft.StaffLName
+    Public Property StaffLName() As String Implements GPC.Interfaces.IPCEHRDraft.StaffLName
         Get
             Return _StaffLName
         End Get
@@ -191,7 +191,7 @@ Partial Public Class PCEHRDraft
             _StaffLName = value
         End Set
     End Property
-    Public ReadOnly Property StaffName() As String Implements OBMELIA.Interfaces.IPCEHRDraft.StaffName
+    Public ReadOnly Property StaffName() As String Implements GPC.Interfaces.IPCEHRDraft.StaffName
         Get
             ' Last name upper-cased, then first name in proper case: "lee" and "ANN" give "LEE
             ' Ann".

@@ -8,21 +8,21 @@ Public Class PCEHRDraftDBLayer
     ''' freed here, and freeDBHandler then receives Nothing. The flag is True only on the failure
     ''' path.
     ''' </summary>
-    Public Shared Sub Delete(ByVal id As Integer, Optional ByVal hdlr As OBROVIKCommon.IDBHandler = Nothing)
+    Public Shared Sub Delete(ByVal id As Integer, Optional ByVal hdlr As HWSCommon.IDBHandler = Nothing)
 
-        Dim ObrovikDbCon As OBROVIKCommon.IDBHandler = Nothing
+        Dim ObrovikDbCon As HWSCommon.IDBHandler = Nothing
         Dim itm As PCEHRDraft = Nothing
         If hdlr Is Nothing Then
-            ObrovikDbCon = OBROVIKCommon.DBPoolHandlerFactory.GetInstance().getNewHandler()
+            ObrovikDbCon = HWSCommon.DBPoolHandlerFactory.GetInstance().getNewHandler()
             hdlr = ObrovikDbCon
         End If
         Try
             ' id is an Integer, so only digits reach the SQL text.
             Dim sql As String = "delete from PCEHR_DRAFT where PCD_ID = " & (id)
             hdlr.executeCmd(sql)
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(ObrovikDbCon, False)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(ObrovikDbCon, False)
         Catch ex As Exception
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(ObrovikDbCon, True)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(ObrovikDbCon, True)
             Throw
         End Try
 
@@ -30,12 +30,12 @@ Public Class PCEHRDraftDBLayer
     ''' <summary>
     ''' Returns Nothing when no row matches. Only the first row is read.
     ''' </summary>
-    Private Shared Function GetSingle(ByVal sql As String, Optional ByVal hdlr As OBROVIKCommon.IDBHandler = Nothing) As PCEHRDraft
+    Private Shared Function GetSingle(ByVal sql As String, Optional ByVal hdlr As HWSCommon.IDBHandler = Nothing) As PCEHRDraft
 
-        Dim ObrovikDbCon As OBROVIKCommon.IDBHandler = Nothing
+        Dim ObrovikDbCon As HWSCommon.IDBHandler = Nothing
         Dim itm As PCEHRDraft = Nothing
         If hdlr Is Nothing Then
-            ObrovikDbCon = OBROVIKCommon.DBPoolHandlerFactory.GetInstance().getNewHandler()
+            ObrovikDbCon = HWSCommon.DBPoolHandlerFactory.GetInstance().getNewHandler()
             hdlr = ObrovikDbCon
         End If
         Try
@@ -45,9 +45,9 @@ Public Class PCEHRDraftDBLayer
                 SetData(itm, reader)
             End If
             reader.Close()
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(ObrovikDbCon, False)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(ObrovikDbCon, False)
         Catch ex As Exception
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(ObrovikDbCon, True)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(ObrovikDbCon, True)
             Throw
         End Try
         Return itm
@@ -57,15 +57,15 @@ Public Class PCEHRDraftDBLayer
     ''' <summary>
     ''' Returns an empty list, never Nothing, when no rows match.
     ''' </summary>
-    Private Shared Function GetCollection(ByVal sql As String, Optional ByVal hdlr As OBROVIKCommon.IDBHandler = Nothing) _
-                As OBMELIA.Application.Common.HList(Of PCEHRDraft)
+    Private Shared Function GetCollection(ByVal sql As String, Optional ByVal hdlr As HWSCommon.IDBHandler = Nothing) _
+                As GPC.Application.Common.HList(Of PCEHRDraft)
 
-        Dim ObrovikDbCon As OBROVIKCommon.IDBHandler = Nothing
-        Dim GotItmColn As New OBMELIA.Application.Common.HList(Of PCEHRDraft)
+        Dim ObrovikDbCon As HWSCommon.IDBHandler = Nothing
+        Dim GotItmColn As New GPC.Application.Common.HList(Of PCEHRDraft)
         Dim itm As PCEHRDraft = Nothing
 
         If hdlr Is Nothing Then
-            ObrovikDbCon = OBROVIKCommon.DBPoolHandlerFactory.GetInstance().getNewHandler()
+            ObrovikDbCon = HWSCommon.DBPoolHandlerFactory.GetInstance().getNewHandler()
             hdlr = ObrovikDbCon
         End If
         Try
@@ -76,9 +76,9 @@ Public Class PCEHRDraftDBLayer
                 GotItmColn.Add(itm)
             End While
             reader.Close()
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(ObrovikDbCon, False)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(ObrovikDbCon, False)
         Catch ex As Exception
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(ObrovikDbCon, True)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(ObrovikDbCon, True)
             Throw
         End Try
         Return GotItmColn
@@ -93,7 +93,7 @@ Public Class PCEHRDraftDBLayer
 
     End Function
 
-    Public Shared Function GetAllDraftByPatient(ByVal ID As Integer, ByVal type As OBMELIA.Interfaces.EPCEHRDocType) As OBMELIA.Application.Common.HList(Of PCEHRDraft)
+    Public Shared Function GetAllDraftByPatient(ByVal ID As Integer, ByVal type As GPC.Interfaces.EPCEHRDocType) As GPC.Application.Common.HList(Of PCEHRDraft)
 
         ' The inner join leaves out drafts with no matching STAFF row. The enum concatenates as
         ' its numeric value, matching the integer written by Save.
@@ -102,21 +102,21 @@ Public Class PCEHRDraftDBLayer
 
     End Function
 
-    Public Shared Sub Save(ByVal item As PCEHRDraft, Optional ByVal hdlr As OBROVIKCommon.IDBHandler = Nothing)
+    Public Shared Sub Save(ByVal item As PCEHRDraft, Optional ByVal hdlr As HWSCommon.IDBHandler = Nothing)
 
         ' Deleted rows fall through to the update text, but neither branch below runs for them.
         ' Removing a row is done only by Delete.
-        If item.RowState = OBMELIA.Application.Common.ObjectState.UnChanged Then Return
-        If item.RowState = OBMELIA.Application.Common.ObjectState.UnKnown Then Return
-        Dim ObrovikDbCon As OBROVIKCommon.IDBHandler = Nothing
+        If item.RowState = GPC.Application.Common.ObjectState.UnChanged Then Return
+        If item.RowState = GPC.Application.Common.ObjectState.UnKnown Then Return
+        Dim ObrovikDbCon As HWSCommon.IDBHandler = Nothing
         If hdlr Is Nothing Then
-            ObrovikDbCon = OBROVIKCommon.DBPoolHandlerFactory.GetInstance().getNewHandler()
+            ObrovikDbCon = HWSCommon.DBPoolHandlerFactory.GetInstance().getNewHandler()
             hdlr = ObrovikDbCon
         End If
         Try
             Dim objCmd As System.Data.IDbCommand = hdlr.getCommand
             Dim sql As String
-            If item.RowState = OBMELIA.Application.Common.ObjectState.Added Then
+            If item.RowState = GPC.Application.Common.ObjectState.Added Then
                 ' Insert uses a selectable procedure whose first column is the new ID. @PCD_ID is
                 ' added for both statements, and only the update uses it.
                 sql = "select * from PCEHR_DRAFT_INS (@PCD_PATIENT_ID,@PCD_STAFF_ID,@PCD_APPOINTMENT_ID,@PCD_CREATE_DATE,@PCD_CREATE_TIME,@PCD_DOC_TYPE,@PCD_DATA_SET)"
@@ -133,7 +133,7 @@ Public Class PCEHRDraftDBLayer
             objCmd.Parameters.Add(New FirebirdSql.Data.FirebirdClient.FbParameter("@PCD_DOC_TYPE", FBDBFunction.IntNullToDBParam(CType(item.DocType, Integer))))
             objCmd.Parameters.Add(New FirebirdSql.Data.FirebirdClient.FbParameter("@PCD_DATA_SET", FBDBFunction.BlobToDBParam(item.DataSet)))
             objCmd.CommandText = sql
-            If item.RowState = OBMELIA.Application.Common.ObjectState.Added Then
+            If item.RowState = GPC.Application.Common.ObjectState.Added Then
                 Dim reader As System.Data.IDataReader = hdlr.executeQry(objCmd)
                 If reader.Read Then
                     ' ID is set before AcceptChanges. While the row is Added, setting ID does not
@@ -146,13 +146,13 @@ Public Class PCEHRDraftDBLayer
                     ' True and the item stays Added.
                     Throw New Exception("Insert ID Not retrieved")
                 End If
-            ElseIf item.RowState = OBMELIA.Application.Common.ObjectState.Modified Then
+            ElseIf item.RowState = GPC.Application.Common.ObjectState.Modified Then
                 ' The row is left Modified after an update, so saving it again repeats the update.
                 hdlr.executeCmd(objCmd)
             End If
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(ObrovikDbCon, False)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(ObrovikDbCon, False)
         Catch ex As Exception
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(ObrovikDbCon, True)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(ObrovikDbCon, True)
             Throw
         End Try
 
@@ -170,7 +170,7 @@ Public Class PCEHRDraftDBLayer
         item.AppointmentID = FBDBFunction.DBToNullInt(reader, "PCD_APPOINTMENT_ID")
         item.CreateDate = FBDBFunction.DBToNullDate(reader("PCD_CREATE_DATE"))
         item.CreateTime = FBDBFunction.DBToNullTime(reader("PCD_CREATE_TIME"))
-        item.DocType = CType(FBDBFunction.DBToInt(reader, "PCD_DOC_TYPE"), OBMELIA.Interfaces.EPCEHRDocType)
+        item.DocType = CType(FBDBFunction.DBToInt(reader, "PCD_DOC_TYPE"), GPC.Interfaces.EPCEHRDocType)
         item.DataSet = FBDBFunction.DBtoString(reader("PCD_DATA_SET"))
         ' Staff columns exist only in the joined query from GetAllDraftByPatient.
         If ColumnExists(reader, "STAFF_FNAME") Then

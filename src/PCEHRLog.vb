@@ -5,28 +5,28 @@
 Public Class PCEHRLog
 
     Private _IsEditableDirty As Boolean
-    Private _RowState As OBMELIA.Application.Common.ObjectState
+    Private _RowState As GPC.Application.Common.ObjectState
 
     Public Sub SetDelete()
-        _RowState = OBMELIA.Application.Common.ObjectState.Deleted
+        _RowState = GPC.Application.Common.ObjectState.Deleted
     End Sub
     Public Sub SetModified()
-        _RowState = OBMELIA.Application.Common.ObjectState.Modified
+        _RowState = GPC.Application.Common.ObjectState.Modified
     End Sub
     Public Sub SetAdded()
-        _RowState = OBMELIA.Application.Common.ObjectState.Added
+        _RowState = GPC.Application.Common.ObjectState.Added
     End Sub
-    Public ReadOnly Property RowState() As OBMELIA.Application.Common.ObjectState
+    Public ReadOnly Property RowState() As GPC.Application.Common.ObjectState
         Get
             Return _RowState
         End Get
     End Property
     Protected Sub RowUpdated()
-        If _RowState = OBMELIA.Application.Common.ObjectState.UnChanged Then _RowState = OBMELIA.Application.Common.ObjectState.Modified
+        If _RowState = GPC.Application.Common.ObjectState.UnChanged Then _RowState = GPC.Application.Common.ObjectState.Modified
         _IsEditableDirty = True
     End Sub
     Public Sub AcceptChanges()
-        _RowState = OBMELIA.Application.Common.ObjectState.UnChanged
+        _RowState = GPC.Application.Common.ObjectState.UnChanged
     End Sub
     ''' <summary>
     ''' Same rule as the draft: values with equal ToString text count as unchanged.

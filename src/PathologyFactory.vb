@@ -1,4 +1,4 @@
-Imports OBROVIKCommon
+Imports HWSCommon
 
 ''' <summary>
 ''' Loads and saves PD_PATHOLOGY rows as Pathology objects and describes the table's fields to the
@@ -123,23 +123,23 @@ Public Class PathologyFactory
             Dim sql As String = "select * from PD_PATHOLOGY_INSERT("
             ' Code is sent only on insert. The update procedure takes no code, so a code changed
             ' on an existing object is not saved.
-            sql &= OBROVIKCommon.DBFunction.StringToDB(path.Code, True, True, True) & ","
-            sql &= OBROVIKCommon.DBFunction.StringToDB(path.Name, True, True, True) & ","
-            sql &= OBROVIKCommon.DBFunction.StringToDB(path.address.addr1, True, True, True) & ","
-            sql &= OBROVIKCommon.DBFunction.StringToDB(path.address.addr2, True, True, True) & ","
-            sql &= OBROVIKCommon.DBFunction.StringToDB(path.address.suburb, True, True, True) & ","
-            sql &= OBROVIKCommon.DBFunction.StringToDB(path.address.state, True, True, True) & ","
-            sql &= OBROVIKCommon.DBFunction.StringToDB(path.address.pCode, True, True, True) & ","
-            sql &= OBROVIKCommon.DBFunction.StringToDB(path.address.country, True, True, True) & ","
-            sql &= OBROVIKCommon.DBFunction.StringToDB(path.Phone1, True, True, True) & ","
-            sql &= OBROVIKCommon.DBFunction.StringToDB(path.Phone2, True, True, True) & ","
-            sql &= OBROVIKCommon.DBFunction.StringToDB(path.Fax, True, True, True) & ","
-            sql &= OBROVIKCommon.DBFunction.StringToDB(path.Email, True, True, True) & ","
-            sql &= OBROVIKCommon.DBFunction.StringToDB(path.Web, True, True, True) & ","
-            sql &= OBROVIKCommon.DBFunction.BoolToDB(path.isDefault) & ","
-            sql &= OBROVIKCommon.DBFunction.BoolToDB(path.PrintSpecimen) & ","
-            sql &= OBROVIKCommon.DBFunction.IntToDB(path.MarginOffsetLeft) & ","
-            sql &= OBROVIKCommon.DBFunction.IntToDB(path.MarginOffsetTop) & ","
+            sql &= HWSCommon.DBFunction.StringToDB(path.Code, True, True, True) & ","
+            sql &= HWSCommon.DBFunction.StringToDB(path.Name, True, True, True) & ","
+            sql &= HWSCommon.DBFunction.StringToDB(path.address.addr1, True, True, True) & ","
+            sql &= HWSCommon.DBFunction.StringToDB(path.address.addr2, True, True, True) & ","
+            sql &= HWSCommon.DBFunction.StringToDB(path.address.suburb, True, True, True) & ","
+            sql &= HWSCommon.DBFunction.StringToDB(path.address.state, True, True, True) & ","
+            sql &= HWSCommon.DBFunction.StringToDB(path.address.pCode, True, True, True) & ","
+            sql &= HWSCommon.DBFunction.StringToDB(path.address.country, True, True, True) & ","
+            sql &= HWSCommon.DBFunction.StringToDB(path.Phone1, True, True, True) & ","
+            sql &= HWSCommon.DBFunction.StringToDB(path.Phone2, True, True, True) & ","
+            sql &= HWSCommon.DBFunction.StringToDB(path.Fax, True, True, True) & ","
+            sql &= HWSCommon.DBFunction.StringToDB(path.Email, True, True, True) & ","
+            sql &= HWSCommon.DBFunction.StringToDB(path.Web, True, True, True) & ","
+            sql &= HWSCommon.DBFunction.BoolToDB(path.isDefault) & ","
+            sql &= HWSCommon.DBFunction.BoolToDB(path.PrintSpecimen) & ","
+            sql &= HWSCommon.DBFunction.IntToDB(path.MarginOffsetLeft) & ","
+            sql &= HWSCommon.DBFunction.IntToDB(path.MarginOffsetTop) & ","
 
             sql &= FBDBFunction.IntNullToDB(path.EorderPathType)
 
@@ -168,25 +168,25 @@ Public Class PathologyFactory
             ' code, with the deleted flag placed after the web field.
             Dim sql As String = "execute procedure PD_PATHOLOGY_UPDATE("
             sql &= path.ID & ","
-            sql &= OBROVIKCommon.DBFunction.StringToDB(path.Name, True, True, True) & ","
-            sql &= OBROVIKCommon.DBFunction.StringToDB(path.address.addr1, True, True, True) & ","
-            sql &= OBROVIKCommon.DBFunction.StringToDB(path.address.addr2, True, True, True) & ","
-            sql &= OBROVIKCommon.DBFunction.StringToDB(path.address.suburb, True, True, True) & ","
-            sql &= OBROVIKCommon.DBFunction.StringToDB(path.address.state, True, True, True) & ","
-            sql &= OBROVIKCommon.DBFunction.StringToDB(path.address.pCode, True, True, True) & ","
-            sql &= OBROVIKCommon.DBFunction.StringToDB(path.address.country, True, True, True) & ","
-            sql &= OBROVIKCommon.DBFunction.StringToDB(path.Phone1, True, True, True) & ","
-            sql &= OBROVIKCommon.DBFunction.StringToDB(path.Phone2, True, True, True) & ","
-            sql &= OBROVIKCommon.DBFunction.StringToDB(path.Fax, True, True, True) & ","
-            sql &= OBROVIKCommon.DBFunction.StringToDB(path.Email, True, True, True) & ","
-            sql &= OBROVIKCommon.DBFunction.StringToDB(path.Web, True, True, True) & ","
+            sql &= HWSCommon.DBFunction.StringToDB(path.Name, True, True, True) & ","
+            sql &= HWSCommon.DBFunction.StringToDB(path.address.addr1, True, True, True) & ","
+            sql &= HWSCommon.DBFunction.StringToDB(path.address.addr2, True, True, True) & ","
+            sql &= HWSCommon.DBFunction.StringToDB(path.address.suburb, True, True, True) & ","
+            sql &= HWSCommon.DBFunction.StringToDB(path.address.state, True, True, True) & ","
+            sql &= HWSCommon.DBFunction.StringToDB(path.address.pCode, True, True, True) & ","
+            sql &= HWSCommon.DBFunction.StringToDB(path.address.country, True, True, True) & ","
+            sql &= HWSCommon.DBFunction.StringToDB(path.Phone1, True, True, True) & ","
+            sql &= HWSCommon.DBFunction.StringToDB(path.Phone2, True, True, True) & ","
+            sql &= HWSCommon.DBFunction.StringToDB(path.Fax, True, True, True) & ","
+            sql &= HWSCommon.DBFunction.StringToDB(path.Email, True, True, True) & ","
+            sql &= HWSCommon.DBFunction.StringToDB(path.Web, True, True, True) & ","
             ' isDeleted is a string, read back from PD_PATHOLOGY_DELETED as text. getAllPathology
             ' hides a row only when this value is '1'.
-            sql &= OBROVIKCommon.DBFunction.StringToDB(path.isDeleted, False, True, True) & ","
-            sql &= OBROVIKCommon.DBFunction.BoolToDB(path.isDefault) & ","
-            sql &= OBROVIKCommon.DBFunction.BoolToDB(path.printSpecimen) & ","
-            sql &= OBROVIKCommon.DBFunction.IntToDB(path.MarginOffsetLeft) & ","
-            sql &= OBROVIKCommon.DBFunction.IntToDB(path.MarginOffsetTop) & ","
+            sql &= HWSCommon.DBFunction.StringToDB(path.isDeleted, False, True, True) & ","
+            sql &= HWSCommon.DBFunction.BoolToDB(path.isDefault) & ","
+            sql &= HWSCommon.DBFunction.BoolToDB(path.printSpecimen) & ","
+            sql &= HWSCommon.DBFunction.IntToDB(path.MarginOffsetLeft) & ","
+            sql &= HWSCommon.DBFunction.IntToDB(path.MarginOffsetTop) & ","
 
             sql &= FBDBFunction.IntNullToDB(path.EorderPathType)
 
@@ -235,7 +235,7 @@ Public Class PathologyFactory
         p.MarginOffsetTop = DBFunction.DBToInt(reader, "PD_PATHOLOGY_MARGIN_TOP", True)
         ' Any stored number is cast to the enum without a range check, so an undefined value is
         ' kept as it is.
-        p.EorderPathType = DirectCast(FBDBFunction.DBToIntZero(reader, "PD_PATHOLOGY_EORDER_TYPE"), OBROVIKCommon.Enums.PathologyEorderType)
+        p.EorderPathType = DirectCast(FBDBFunction.DBToIntZero(reader, "PD_PATHOLOGY_EORDER_TYPE"), HWSCommon.Enums.PathologyEorderType)
     End Sub
 
     ''' <summary>

@@ -1,5 +1,5 @@
 Imports SearchObject
-Imports OBMELIA.Interfaces
+Imports GPC.Interfaces
 
 ''' <summary>
 ''' Each setter marks the request dirty, except the upload and result fields. String setters that

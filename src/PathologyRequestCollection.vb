@@ -1,5 +1,5 @@
 Public Class PathologyRequestCollection
-    Inherits OBROVIKCommon.BindingListAdapter
+    Inherits HWSCommon.BindingListAdapter
 
     Public Sub New()
         MyBase.New()

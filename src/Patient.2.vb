@@ -1,7 +1,7 @@
 Imports System.Runtime.Serialization
-Imports OBMELIA.Application
-Imports OBMELIA.Application.Common
-Imports OBMELIA.HIC.Interfaces
+Imports GPC.Application
+Imports GPC.Application.Common
+Imports GPC.HIC.Interfaces
 
 ''' <summary>
 ''' Registers Name with the data contract serializer for the name member. The IgnoreDataMember

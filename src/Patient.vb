@@ -76,9 +76,9 @@ Public Class PatientProvider
         ' title case. The same preference decides whether the suburb entry in Full Address,
         ' Full Address (Postal) and Full Details carries the "1^" prefix, so all four places
         ' should change together.
-        With OBROVIKCommon.UserPreferences.getInstance()
+        With HWSCommon.UserPreferences.getInstance()
 
-            If .SysPrefItemValue(OBROVIKCommon.SysPrefNew.CommonFix, 0) = 1 Then
+            If .SysPrefItemValue(HWSCommon.SysPrefNew.CommonFix, 0) = 1 Then
                 df.Casing = LetterCasing.UPPER
             Else
                 df.Casing = LetterCasing.Title
@@ -232,11 +232,11 @@ Public Class PatientProvider
         afm.NewLines.Add(1)
         afm.FieldList.Add("1^PATIENT_R_ADDRESS2")
         afm.NewLines.Add(1)
-        With OBROVIKCommon.UserPreferences.getInstance()
+        With HWSCommon.UserPreferences.getInstance()
 
             ' Only the suburb entry varies with CommonFix. State and postcode are added
             ' without the prefix either way.
-            If .SysPrefItemValue(OBROVIKCommon.SysPrefNew.CommonFix, 0) = 1 Then
+            If .SysPrefItemValue(HWSCommon.SysPrefNew.CommonFix, 0) = 1 Then
                 afm.FieldList.Add("PATIENT_R_SUBURB")
             Else
                 afm.FieldList.Add("1^PATIENT_R_SUBURB")
@@ -260,9 +260,9 @@ Public Class PatientProvider
         afm.NewLines.Add(1)
 
 
-        With OBROVIKCommon.UserPreferences.getInstance()
+        With HWSCommon.UserPreferences.getInstance()
 
-            If .SysPrefItemValue(OBROVIKCommon.SysPrefNew.CommonFix, 0) = 1 Then
+            If .SysPrefItemValue(HWSCommon.SysPrefNew.CommonFix, 0) = 1 Then
                 afm.FieldList.Add("PATIENT_P_SUBURB")
             Else
                 afm.FieldList.Add("1^PATIENT_P_SUBURB")
@@ -296,9 +296,9 @@ Public Class PatientProvider
         afm.NewLines.Add(1)
         afm.FieldList.Add("1^PATIENT_R_ADDRESS2")
         afm.NewLines.Add(1)
-        With OBROVIKCommon.UserPreferences.getInstance()
+        With HWSCommon.UserPreferences.getInstance()
 
-            If .SysPrefItemValue(OBROVIKCommon.SysPrefNew.CommonFix, 0) = 1 Then
+            If .SysPrefItemValue(HWSCommon.SysPrefNew.CommonFix, 0) = 1 Then
                 afm.FieldList.Add("PATIENT_R_SUBURB")
             Else
                 afm.FieldList.Add("1^PATIENT_R_SUBURB")

@@ -1,5 +1,5 @@
 Imports System.ComponentModel
-Imports OBMELIA.Application.Common
+Imports GPC.Application.Common
 
 Public Class PatientBills
     Private mvarPatient As Patient

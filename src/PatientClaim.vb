@@ -1,6 +1,6 @@
 Imports System.ComponentModel
 Imports System.Runtime.Serialization
-Imports G = OBMELIA.Application.Common
+Imports G = GPC.Application.Common
 
 <KnownType(GetType(BillItemCost))> _
 <KnownType(GetType(PatientVoucherService))> _
@@ -9,7 +9,7 @@ Imports G = OBMELIA.Application.Common
 Partial Public Class PatientClaim
 Implements INotifyPropertyChanged, IEditableObject
 Implements G.IHDataObject
-Implements OBMELIA.HIC.Interfaces.IPatientClaim
+Implements GPC.HIC.Interfaces.IPatientClaim
 Implements G.IGPCDataObject
 
     ''' <summary>
@@ -88,12 +88,12 @@ Implements G.IGPCDataObject
     Private _StoredContent As String
     Private _DateOfTransmission As Nullable(Of DateTime)
     Private _TimeOfTransmission As Nullable(Of DateTime)
-    Private _ClaimType As OBMELIA.HIC.Interfaces.EClaimTypes
+    Private _ClaimType As GPC.HIC.Interfaces.EClaimTypes
     Private _ServicingProviderNum As String
     ''' <summary>
     ''' A newly built claim starts with status CstatusOpen.
     ''' </summary>
-    Private _ClaimStatus As OBMELIA.HIC.Interfaces.EClaimStatus = OBMELIA.HIC.Interfaces.EClaimStatus.CstatusOpen
+    Private _ClaimStatus As GPC.HIC.Interfaces.EClaimStatus = GPC.HIC.Interfaces.EClaimStatus.CstatusOpen
     Private _ClaimChargeAmount As Decimal
     Private _ClaimDate As Nullable(Of DateTime)
     Private _ClaimBenefitPaid As Decimal
@@ -218,7 +218,7 @@ Implements G.IGPCDataObject
         RaiseEvent PropertyChanged(Me, New PropertyChangedEventArgs(propName))
     End Sub
 
-    Public Overloads Property ID() As Nullable(Of Integer) Implements OBMELIA.HIC.Interfaces.IPatientClaim.ID
+    Public Overloads Property ID() As Nullable(Of Integer) Implements GPC.HIC.Interfaces.IPatientClaim.ID
         Get
             Return _ID
         End Get
@@ -227,7 +227,7 @@ Implements G.IGPCDataObject
         End Set
     End Property
 
-    Public Overloads Property AuthorisationDate() As Nullable(Of DateTime) Implements OBMELIA.HIC.Interfaces.IPatientClaim.AuthorisationDate
+    Public Overloads Property AuthorisationDate() As Nullable(Of DateTime) Implements GPC.HIC.Interfaces.IPatientClaim.AuthorisationDate
         Get
             Return _AuthorisationDate
         End Get
@@ -236,7 +236,7 @@ Implements G.IGPCDataObject
         End Set
     End Property
 
-    Public Overloads Property TransactionId() As String Implements OBMELIA.HIC.Interfaces.IPatientClaim.TransactionId
+    Public Overloads Property TransactionId() As String Implements GPC.HIC.Interfaces.IPatientClaim.TransactionId
         Get
             Return _TransactionId
         End Get
@@ -245,7 +245,7 @@ Implements G.IGPCDataObject
         End Set
     End Property
 
-    Public Overloads Property TransmissionId() As String Implements OBMELIA.HIC.Interfaces.IPatientClaim.TransmissionId
+    Public Overloads Property TransmissionId() As String Implements GPC.HIC.Interfaces.IPatientClaim.TransmissionId
         Get
             Return _TransmissionId
         End Get
@@ -254,7 +254,7 @@ Implements G.IGPCDataObject
         End Set
     End Property
 
-    Public Overloads Property PayeeProviderNum() As String Implements OBMELIA.HIC.Interfaces.IPatientClaim.PayeeProviderNum
+    Public Overloads Property PayeeProviderNum() As String Implements GPC.HIC.Interfaces.IPatientClaim.PayeeProviderNum
         Get
             Return _PayeeProviderNum
         End Get
@@ -263,7 +263,7 @@ Implements G.IGPCDataObject
         End Set
     End Property
 
-    Public Overloads Property StoredContent() As String Implements OBMELIA.HIC.Interfaces.IPatientClaim.StoredContent
+    Public Overloads Property StoredContent() As String Implements GPC.HIC.Interfaces.IPatientClaim.StoredContent
         Get
             Return _StoredContent
         End Get
@@ -272,7 +272,7 @@ Implements G.IGPCDataObject
         End Set
     End Property
 
-    Public Overloads Property DateOfTransmission() As Nullable(Of DateTime) Implements OBMELIA.HIC.Interfaces.IPatientClaim.DateOfTransmission
+    Public Overloads Property DateOfTransmission() As Nullable(Of DateTime) Implements GPC.HIC.Interfaces.IPatientClaim.DateOfTransmission
         Get
             Return _DateOfTransmission
         End Get
@@ -281,7 +281,7 @@ Implements G.IGPCDataObject
         End Set
     End Property
 
-    Public Overloads Property TimeOfTransmission() As Nullable(Of DateTime) Implements OBMELIA.HIC.Interfaces.IPatientClaim.TimeOfTransmission
+    Public Overloads Property TimeOfTransmission() As Nullable(Of DateTime) Implements GPC.HIC.Interfaces.IPatientClaim.TimeOfTransmission
         Get
             Return _TimeOfTransmission
         End Get
@@ -290,11 +290,11 @@ Implements G.IGPCDataObject
         End Set
     End Property
 
-    Public Overloads Property ClaimType() As OBMELIA.HIC.Interfaces.EClaimTypes Implements OBMELIA.HIC.Interfaces.IPatientClaim.ClaimType
+    Public Overloads Property ClaimType() As GPC.HIC.Interfaces.EClaimTypes Implements GPC.HIC.Interfaces.IPatientClaim.ClaimType
         Get
             Return _ClaimType
         End Get
-        Set(ByVal Value As OBMELIA.HIC.Interfaces.EClaimTypes)
+        Set(ByVal Value As GPC.HIC.Interfaces.EClaimTypes)
             [Set](_ClaimType, value, "ClaimType")
         End Set
     End Property
@@ -318,13 +318,13 @@ Implements G.IGPCDataObject
     ''' same list.
     ''' </summary>
     <Xml.Serialization.XmlIgnore()> _
-    Public ReadOnly Property Vouchers() As IList Implements OBMELIA.HIC.Interfaces.IPatientClaim.Vouchers
+    Public ReadOnly Property Vouchers() As IList Implements GPC.HIC.Interfaces.IPatientClaim.Vouchers
         Get
             Return _Vouchers
         End Get
     End Property
 
-    Public Overloads Property ServicingProviderNum() As String Implements OBMELIA.HIC.Interfaces.IPatientClaim.ServicingProviderNum
+    Public Overloads Property ServicingProviderNum() As String Implements GPC.HIC.Interfaces.IPatientClaim.ServicingProviderNum
         Get
             Return _ServicingProviderNum
         End Get
@@ -333,16 +333,16 @@ Implements G.IGPCDataObject
         End Set
     End Property
 
-    Public Overloads Property ClaimStatus() As OBMELIA.HIC.Interfaces.EClaimStatus Implements OBMELIA.HIC.Interfaces.IPatientClaim.ClaimStatus
+    Public Overloads Property ClaimStatus() As GPC.HIC.Interfaces.EClaimStatus Implements GPC.HIC.Interfaces.IPatientClaim.ClaimStatus
         Get
             Return _ClaimStatus
         End Get
-        Set(ByVal Value As OBMELIA.HIC.Interfaces.EClaimStatus)
+        Set(ByVal Value As GPC.HIC.Interfaces.EClaimStatus)
             [Set](_ClaimStatus, value, "ClaimStatus")
         End Set
     End Property
 
-    Public Overloads Property ClaimChargeAmount() As Decimal Implements OBMELIA.HIC.Interfaces.IPatientClaim.ClaimChargeAmount
+    Public Overloads Property ClaimChargeAmount() As Decimal Implements GPC.HIC.Interfaces.IPatientClaim.ClaimChargeAmount
         Get
             Return _ClaimChargeAmount
         End Get
@@ -351,7 +351,7 @@ Implements G.IGPCDataObject
         End Set
     End Property
 
-    Public Overloads Property ClaimDate() As Nullable(Of DateTime) Implements OBMELIA.HIC.Interfaces.IPatientClaim.ClaimDate
+    Public Overloads Property ClaimDate() As Nullable(Of DateTime) Implements GPC.HIC.Interfaces.IPatientClaim.ClaimDate
         Get
             Return _ClaimDate
         End Get
@@ -360,7 +360,7 @@ Implements G.IGPCDataObject
         End Set
     End Property
 
-    Public Overloads Property ClaimBenefitPaid() As Decimal Implements OBMELIA.HIC.Interfaces.IPatientClaim.ClaimBenefitPaid
+    Public Overloads Property ClaimBenefitPaid() As Decimal Implements GPC.HIC.Interfaces.IPatientClaim.ClaimBenefitPaid
         Get
             Return _ClaimBenefitPaid
         End Get
@@ -369,7 +369,7 @@ Implements G.IGPCDataObject
         End Set
     End Property
 
-    Public Overloads Property RptClaimChargeAmount() As Decimal Implements OBMELIA.HIC.Interfaces.IPatientClaim.RptClaimChargeAmount
+    Public Overloads Property RptClaimChargeAmount() As Decimal Implements GPC.HIC.Interfaces.IPatientClaim.RptClaimChargeAmount
         Get
             Return _RptClaimChargeAmount
         End Get
@@ -378,7 +378,7 @@ Implements G.IGPCDataObject
         End Set
     End Property
 
-    Public Overloads Property DepositAmount() As Decimal Implements OBMELIA.HIC.Interfaces.IPatientClaim.DepositAmount
+    Public Overloads Property DepositAmount() As Decimal Implements GPC.HIC.Interfaces.IPatientClaim.DepositAmount
         Get
             Return _DepositAmount
         End Get
@@ -387,7 +387,7 @@ Implements G.IGPCDataObject
         End Set
     End Property
 
-    Public Overloads Property PaymentRunDate() As Nullable(Of DateTime) Implements OBMELIA.HIC.Interfaces.IPatientClaim.PaymentRunDate
+    Public Overloads Property PaymentRunDate() As Nullable(Of DateTime) Implements GPC.HIC.Interfaces.IPatientClaim.PaymentRunDate
         Get
             Return _PaymentRunDate
         End Get
@@ -396,7 +396,7 @@ Implements G.IGPCDataObject
         End Set
     End Property
 
-    Public Overloads Property PaymentRunNum() As String Implements OBMELIA.HIC.Interfaces.IPatientClaim.PaymentRunNum
+    Public Overloads Property PaymentRunNum() As String Implements GPC.HIC.Interfaces.IPatientClaim.PaymentRunNum
         Get
             Return _PaymentRunNum
         End Get
@@ -410,7 +410,7 @@ Implements G.IGPCDataObject
     ''' property over the same object.
     ''' </summary>
     <Xml.Serialization.XmlIgnore()> _
-    Public ReadOnly Property TransmissionResult() As OBMELIA.HIC.Interfaces.ITransmissionResult Implements OBMELIA.HIC.Interfaces.IPatientClaim.TransmissionResult
+    Public ReadOnly Property TransmissionResult() As GPC.HIC.Interfaces.ITransmissionResult Implements GPC.HIC.Interfaces.IPatientClaim.TransmissionResult
         Get
             Return _TransmissionResult
         End Get
@@ -429,7 +429,7 @@ Implements G.IGPCDataObject
         End Set
     End Property
 
-    Public Overloads Property AccountPaidInd() As Boolean Implements OBMELIA.HIC.Interfaces.IPatientClaim.AccountPaidInd
+    Public Overloads Property AccountPaidInd() As Boolean Implements GPC.HIC.Interfaces.IPatientClaim.AccountPaidInd
         Get
             Return _AccountPaidInd
         End Get
@@ -438,7 +438,7 @@ Implements G.IGPCDataObject
         End Set
     End Property
 
-    Public Overloads Property AccountReferenceId() As String Implements OBMELIA.HIC.Interfaces.IPatientClaim.AccountReferenceId
+    Public Overloads Property AccountReferenceId() As String Implements GPC.HIC.Interfaces.IPatientClaim.AccountReferenceId
         Get
             Return _AccountReferenceId
         End Get
@@ -447,7 +447,7 @@ Implements G.IGPCDataObject
         End Set
     End Property
 
-    Public Overloads Property BSBCode() As String Implements OBMELIA.HIC.Interfaces.IPatientClaim.BSBCode
+    Public Overloads Property BSBCode() As String Implements GPC.HIC.Interfaces.IPatientClaim.BSBCode
         Get
             Return _BSBCode
         End Get
@@ -456,7 +456,7 @@ Implements G.IGPCDataObject
         End Set
     End Property
 
-    Public Overloads Property BankAccountName() As String Implements OBMELIA.HIC.Interfaces.IPatientClaim.BankAccountName
+    Public Overloads Property BankAccountName() As String Implements GPC.HIC.Interfaces.IPatientClaim.BankAccountName
         Get
             Return _BankAccountName
         End Get
@@ -465,7 +465,7 @@ Implements G.IGPCDataObject
         End Set
     End Property
 
-    Public Overloads Property BankAccountNum() As String Implements OBMELIA.HIC.Interfaces.IPatientClaim.BankAccountNum
+    Public Overloads Property BankAccountNum() As String Implements GPC.HIC.Interfaces.IPatientClaim.BankAccountNum
         Get
             Return _BankAccountNum
         End Get
@@ -474,7 +474,7 @@ Implements G.IGPCDataObject
         End Set
     End Property
 
-    Public Overloads Property ClaimSubmissionAuthorised() As Boolean Implements OBMELIA.HIC.Interfaces.IPatientClaim.ClaimSubmissionAuthorised
+    Public Overloads Property ClaimSubmissionAuthorised() As Boolean Implements GPC.HIC.Interfaces.IPatientClaim.ClaimSubmissionAuthorised
         Get
             Return _ClaimSubmissionAuthorised
         End Get
@@ -483,7 +483,7 @@ Implements G.IGPCDataObject
         End Set
     End Property
 
-    Public Overloads Property ClaimantAddressLine1() As String Implements OBMELIA.HIC.Interfaces.IPatientClaim.ClaimantAddressLine1
+    Public Overloads Property ClaimantAddressLine1() As String Implements GPC.HIC.Interfaces.IPatientClaim.ClaimantAddressLine1
         Get
             Return _ClaimantAddressLine1
         End Get
@@ -492,7 +492,7 @@ Implements G.IGPCDataObject
         End Set
     End Property
 
-    Public Overloads Property ClaimantAddressLine2() As String Implements OBMELIA.HIC.Interfaces.IPatientClaim.ClaimantAddressLine2
+    Public Overloads Property ClaimantAddressLine2() As String Implements GPC.HIC.Interfaces.IPatientClaim.ClaimantAddressLine2
         Get
             Return _ClaimantAddressLine2
         End Get
@@ -501,7 +501,7 @@ Implements G.IGPCDataObject
         End Set
     End Property
 
-    Public Overloads Property ClaimantAddressLocality() As String Implements OBMELIA.HIC.Interfaces.IPatientClaim.ClaimantAddressLocality
+    Public Overloads Property ClaimantAddressLocality() As String Implements GPC.HIC.Interfaces.IPatientClaim.ClaimantAddressLocality
         Get
             Return _ClaimantAddressLocality
         End Get
@@ -510,7 +510,7 @@ Implements G.IGPCDataObject
         End Set
     End Property
 
-    Public Overloads Property ClaimantAddressPostcode() As String Implements OBMELIA.HIC.Interfaces.IPatientClaim.ClaimantAddressPostcode
+    Public Overloads Property ClaimantAddressPostcode() As String Implements GPC.HIC.Interfaces.IPatientClaim.ClaimantAddressPostcode
         Get
             Return _ClaimantAddressPostcode
         End Get
@@ -519,7 +519,7 @@ Implements G.IGPCDataObject
         End Set
     End Property
 
-    Public Overloads Property ClaimantDateOfBirth() As Nullable(Of DateTime) Implements OBMELIA.HIC.Interfaces.IPatientClaim.ClaimantDateOfBirth
+    Public Overloads Property ClaimantDateOfBirth() As Nullable(Of DateTime) Implements GPC.HIC.Interfaces.IPatientClaim.ClaimantDateOfBirth
         Get
             Return _ClaimantDateOfBirth
         End Get
@@ -528,7 +528,7 @@ Implements G.IGPCDataObject
         End Set
     End Property
 
-    Public Overloads Property ClaimantFamilyName() As String Implements OBMELIA.HIC.Interfaces.IPatientClaim.ClaimantFamilyName
+    Public Overloads Property ClaimantFamilyName() As String Implements GPC.HIC.Interfaces.IPatientClaim.ClaimantFamilyName
         Get
             Return _ClaimantFamilyName
         End Get
@@ -537,7 +537,7 @@ Implements G.IGPCDataObject
         End Set
     End Property
 
-    Public Overloads Property ClaimantFirstName() As String Implements OBMELIA.HIC.Interfaces.IPatientClaim.ClaimantFirstName
+    Public Overloads Property ClaimantFirstName() As String Implements GPC.HIC.Interfaces.IPatientClaim.ClaimantFirstName
         Get
             Return _ClaimantFirstName
         End Get
@@ -546,7 +546,7 @@ Implements G.IGPCDataObject
         End Set
     End Property
 
-    Public Overloads Property ClaimantMedicareCardNum() As String Implements OBMELIA.HIC.Interfaces.IPatientClaim.ClaimantMedicareCardNum
+    Public Overloads Property ClaimantMedicareCardNum() As String Implements GPC.HIC.Interfaces.IPatientClaim.ClaimantMedicareCardNum
         Get
             Return _ClaimantMedicareCardNum
         End Get
@@ -555,7 +555,7 @@ Implements G.IGPCDataObject
         End Set
     End Property
 
-    Public Overloads Property ClaimantReferenceNum() As String Implements OBMELIA.HIC.Interfaces.IPatientClaim.ClaimantReferenceNum
+    Public Overloads Property ClaimantReferenceNum() As String Implements GPC.HIC.Interfaces.IPatientClaim.ClaimantReferenceNum
         Get
             Return _ClaimantReferenceNum
         End Get
@@ -564,7 +564,7 @@ Implements G.IGPCDataObject
         End Set
     End Property
 
-    Public Overloads Property ContactPhoneNum() As String Implements OBMELIA.HIC.Interfaces.IPatientClaim.ContactPhoneNum
+    Public Overloads Property ContactPhoneNum() As String Implements GPC.HIC.Interfaces.IPatientClaim.ContactPhoneNum
         Get
             Return _ContactPhoneNum
         End Get
@@ -573,7 +573,7 @@ Implements G.IGPCDataObject
         End Set
     End Property
 
-    Public Overloads Property DateOfLodgement() As Nullable(Of DateTime) Implements OBMELIA.HIC.Interfaces.IPatientClaim.DateOfLodgement
+    Public Overloads Property DateOfLodgement() As Nullable(Of DateTime) Implements GPC.HIC.Interfaces.IPatientClaim.DateOfLodgement
         Get
             Return _DateOfLodgement
         End Get
@@ -582,7 +582,7 @@ Implements G.IGPCDataObject
         End Set
     End Property
 
-    Public Overloads Property PatientDateOfBirth() As Nullable(Of DateTime) Implements OBMELIA.HIC.Interfaces.IPatientClaim.PatientDateOfBirth
+    Public Overloads Property PatientDateOfBirth() As Nullable(Of DateTime) Implements GPC.HIC.Interfaces.IPatientClaim.PatientDateOfBirth
         Get
             Return _PatientDateOfBirth
         End Get
@@ -591,7 +591,7 @@ Implements G.IGPCDataObject
         End Set
     End Property
 
-    Public Overloads Property PatientFamilyName() As String Implements OBMELIA.HIC.Interfaces.IPatientClaim.PatientFamilyName
+    Public Overloads Property PatientFamilyName() As String Implements GPC.HIC.Interfaces.IPatientClaim.PatientFamilyName
         Get
             Return _PatientFamilyName
         End Get
@@ -600,7 +600,7 @@ Implements G.IGPCDataObject
         End Set
     End Property
 
-    Public Overloads Property PatientFirstName() As String Implements OBMELIA.HIC.Interfaces.IPatientClaim.PatientFirstName
+    Public Overloads Property PatientFirstName() As String Implements GPC.HIC.Interfaces.IPatientClaim.PatientFirstName
         Get
             Return _PatientFirstName
         End Get
@@ -609,7 +609,7 @@ Implements G.IGPCDataObject
         End Set
     End Property
 
-    Public Overloads Property PatientMedicareCardNum() As String Implements OBMELIA.HIC.Interfaces.IPatientClaim.PatientMedicareCardNum
+    Public Overloads Property PatientMedicareCardNum() As String Implements GPC.HIC.Interfaces.IPatientClaim.PatientMedicareCardNum
         Get
             Return _PatientMedicareCardNum
         End Get
@@ -618,7 +618,7 @@ Implements G.IGPCDataObject
         End Set
     End Property
 
-    Public Overloads Property PatientMedicareReferenceNum() As String Implements OBMELIA.HIC.Interfaces.IPatientClaim.PatientMedicareReferenceNum
+    Public Overloads Property PatientMedicareReferenceNum() As String Implements GPC.HIC.Interfaces.IPatientClaim.PatientMedicareReferenceNum
         Get
             Return _PatientMedicareReferenceNum
         End Get
@@ -627,7 +627,7 @@ Implements G.IGPCDataObject
         End Set
     End Property
 
-    Public Overloads Property TimeOfLodgement() As Nullable(Of DateTime) Implements OBMELIA.HIC.Interfaces.IPatientClaim.TimeOfLodgement
+    Public Overloads Property TimeOfLodgement() As Nullable(Of DateTime) Implements GPC.HIC.Interfaces.IPatientClaim.TimeOfLodgement
         Get
             Return _TimeOfLodgement
         End Get
@@ -636,7 +636,7 @@ Implements G.IGPCDataObject
         End Set
     End Property
 
-    Public Overloads Property ClaimErrorCode() As String Implements OBMELIA.HIC.Interfaces.IPatientClaim.ClaimErrorCode
+    Public Overloads Property ClaimErrorCode() As String Implements GPC.HIC.Interfaces.IPatientClaim.ClaimErrorCode
         Get
             Return _ClaimErrorCode
         End Get
@@ -645,7 +645,7 @@ Implements G.IGPCDataObject
         End Set
     End Property
 
-    Public Overloads Property ClaimErrorLevel() As String Implements OBMELIA.HIC.Interfaces.IPatientClaim.ClaimErrorLevel
+    Public Overloads Property ClaimErrorLevel() As String Implements GPC.HIC.Interfaces.IPatientClaim.ClaimErrorLevel
         Get
             Return _ClaimErrorLevel
         End Get
@@ -654,7 +654,7 @@ Implements G.IGPCDataObject
         End Set
     End Property
 
-    Public Overloads Property CurrentClaimantMedicareCardNum() As String Implements OBMELIA.HIC.Interfaces.IPatientClaim.CurrentClaimantMedicareCardNum
+    Public Overloads Property CurrentClaimantMedicareCardNum() As String Implements GPC.HIC.Interfaces.IPatientClaim.CurrentClaimantMedicareCardNum
         Get
             Return _CurrentClaimantMedicareCardNum
         End Get
@@ -663,7 +663,7 @@ Implements G.IGPCDataObject
         End Set
     End Property
 
-    Public Overloads Property CurrentClaimantReferenceNum() As String Implements OBMELIA.HIC.Interfaces.IPatientClaim.CurrentClaimantReferenceNum
+    Public Overloads Property CurrentClaimantReferenceNum() As String Implements GPC.HIC.Interfaces.IPatientClaim.CurrentClaimantReferenceNum
         Get
             Return _CurrentClaimantReferenceNum
         End Get
@@ -672,7 +672,7 @@ Implements G.IGPCDataObject
         End Set
     End Property
 
-    Public Overloads Property CurrentPatientMedicareCardNum() As String Implements OBMELIA.HIC.Interfaces.IPatientClaim.CurrentPatientMedicareCardNum
+    Public Overloads Property CurrentPatientMedicareCardNum() As String Implements GPC.HIC.Interfaces.IPatientClaim.CurrentPatientMedicareCardNum
         Get
             Return _CurrentPatientMedicareCardNum
         End Get
@@ -681,7 +681,7 @@ Implements G.IGPCDataObject
         End Set
     End Property
 
-    Public Overloads Property CurrentPatientReferenceNum() As String Implements OBMELIA.HIC.Interfaces.IPatientClaim.CurrentPatientReferenceNum
+    Public Overloads Property CurrentPatientReferenceNum() As String Implements GPC.HIC.Interfaces.IPatientClaim.CurrentPatientReferenceNum
         Get
             Return _CurrentPatientReferenceNum
         End Get
@@ -698,7 +698,7 @@ Implements G.IGPCDataObject
             [Set](_PmsClaimId, value, "PmsClaimID")
         End Set
     End Property
-    Public Overloads Property SDDCode() As String Implements OBMELIA.HIC.Interfaces.IPatientClaim.SDDCode
+    Public Overloads Property SDDCode() As String Implements GPC.HIC.Interfaces.IPatientClaim.SDDCode
         Get
             Return _SDDCode
         End Get
@@ -706,7 +706,7 @@ Implements G.IGPCDataObject
             [Set](_SDDCode, value, "SDDCode")
         End Set
     End Property
-    Public Overloads Property SDDReason() As String Implements OBMELIA.HIC.Interfaces.IPatientClaim.SDDReason
+    Public Overloads Property SDDReason() As String Implements GPC.HIC.Interfaces.IPatientClaim.SDDReason
         Get
             Return _SDDReason
         End Get
@@ -714,7 +714,7 @@ Implements G.IGPCDataObject
             [Set](_SDDReason, value, "SDDReason")
         End Set
     End Property
-    Public Overloads Property SDDTransactionId() As String Implements OBMELIA.HIC.Interfaces.IPatientClaim.SDDTransactionId
+    Public Overloads Property SDDTransactionId() As String Implements GPC.HIC.Interfaces.IPatientClaim.SDDTransactionId
         Get
             Return _SDDTransactionId
         End Get
@@ -722,7 +722,7 @@ Implements G.IGPCDataObject
             [Set](_SDDTransactionId, value, "SDDTransactionId")
         End Set
     End Property
-    Public Overloads Property LastUpdatedByCode() As String Implements OBMELIA.HIC.Interfaces.IPatientClaim.LastUpdatedByCode
+    Public Overloads Property LastUpdatedByCode() As String Implements GPC.HIC.Interfaces.IPatientClaim.LastUpdatedByCode
         Get
             Return _LastUpdatedByCode
         End Get
@@ -731,7 +731,7 @@ Implements G.IGPCDataObject
         End Set
     End Property
 
-    Public Overloads Property CreatedTimestamp() As Nullable(Of DateTime) Implements OBMELIA.HIC.Interfaces.IPatientClaim.CreatedTimestamp
+    Public Overloads Property CreatedTimestamp() As Nullable(Of DateTime) Implements GPC.HIC.Interfaces.IPatientClaim.CreatedTimestamp
         Get
             Return _CreatedTimestamp
         End Get
@@ -740,7 +740,7 @@ Implements G.IGPCDataObject
         End Set
     End Property
 
-    Public Overloads Property LastUpdatedTimestamp() As Nullable(Of DateTime) Implements OBMELIA.HIC.Interfaces.IPatientClaim.LastUpdatedTimestamp
+    Public Overloads Property LastUpdatedTimestamp() As Nullable(Of DateTime) Implements GPC.HIC.Interfaces.IPatientClaim.LastUpdatedTimestamp
         Get
             Return _LastUpdatedTimestamp
         End Get
@@ -749,7 +749,7 @@ Implements G.IGPCDataObject
         End Set
     End Property
 
-    Public Overloads Property AppointmentID() As Nullable(Of Integer) Implements OBMELIA.HIC.Interfaces.IPatientClaim.AppointmentID
+    Public Overloads Property AppointmentID() As Nullable(Of Integer) Implements GPC.HIC.Interfaces.IPatientClaim.AppointmentID
         Get
             Return _AppointmentID
         End Get
@@ -758,7 +758,7 @@ Implements G.IGPCDataObject
         End Set
     End Property
 
-    Public Overloads Property PatientID() As Nullable(Of Integer) Implements OBMELIA.HIC.Interfaces.IPatientClaim.PatientID
+    Public Overloads Property PatientID() As Nullable(Of Integer) Implements GPC.HIC.Interfaces.IPatientClaim.PatientID
         Get
             Return _PatientID
         End Get
@@ -767,7 +767,7 @@ Implements G.IGPCDataObject
         End Set
     End Property
 
-    Public Overloads Property ClaimantID() As Nullable(Of Integer) Implements OBMELIA.HIC.Interfaces.IPatientClaim.ClaimantID
+    Public Overloads Property ClaimantID() As Nullable(Of Integer) Implements GPC.HIC.Interfaces.IPatientClaim.ClaimantID
         Get
             Return _ClaimantID
         End Get
@@ -776,7 +776,7 @@ Implements G.IGPCDataObject
         End Set
     End Property
 
-    Public Overloads Property DoctorID() As Nullable(Of Integer) Implements OBMELIA.HIC.Interfaces.IPatientClaim.DoctorID
+    Public Overloads Property DoctorID() As Nullable(Of Integer) Implements GPC.HIC.Interfaces.IPatientClaim.DoctorID
         Get
             Return _DoctorID
         End Get
@@ -785,7 +785,7 @@ Implements G.IGPCDataObject
         End Set
     End Property
 
-    Public Overloads Property PayeeDoctorID() As Nullable(Of Integer) Implements OBMELIA.HIC.Interfaces.IPatientClaim.PayeeDoctorID
+    Public Overloads Property PayeeDoctorID() As Nullable(Of Integer) Implements GPC.HIC.Interfaces.IPatientClaim.PayeeDoctorID
         Get
             Return _PayeeDoctorID
         End Get
@@ -794,7 +794,7 @@ Implements G.IGPCDataObject
         End Set
     End Property
 
-    Public Overloads Property DoctorTitle() As String Implements OBMELIA.HIC.Interfaces.IPatientClaim.DoctorTitle
+    Public Overloads Property DoctorTitle() As String Implements GPC.HIC.Interfaces.IPatientClaim.DoctorTitle
         Get
             Return _DoctorTitle
         End Get
@@ -803,7 +803,7 @@ Implements G.IGPCDataObject
         End Set
     End Property
 
-    Public Overloads Property DoctorFname() As String Implements OBMELIA.HIC.Interfaces.IPatientClaim.DoctorFname
+    Public Overloads Property DoctorFname() As String Implements GPC.HIC.Interfaces.IPatientClaim.DoctorFname
         Get
             Return _DoctorFname
         End Get
@@ -812,7 +812,7 @@ Implements G.IGPCDataObject
         End Set
     End Property
 
-    Public Overloads Property DoctorLname() As String Implements OBMELIA.HIC.Interfaces.IPatientClaim.DoctorLname
+    Public Overloads Property DoctorLname() As String Implements GPC.HIC.Interfaces.IPatientClaim.DoctorLname
         Get
             Return _DoctorLname
         End Get
@@ -822,7 +822,7 @@ Implements G.IGPCDataObject
     End Property
 
 
-    Public Overloads Property DoctorMi() As String Implements OBMELIA.HIC.Interfaces.IPatientClaim.DoctorMi
+    Public Overloads Property DoctorMi() As String Implements GPC.HIC.Interfaces.IPatientClaim.DoctorMi
         Get
             Return _DoctorMi
         End Get
@@ -832,7 +832,7 @@ Implements G.IGPCDataObject
     End Property
 
 
-    Public Overloads Property PayeedoctorTitle() As String Implements OBMELIA.HIC.Interfaces.IPatientClaim.PayeedoctorTitle
+    Public Overloads Property PayeedoctorTitle() As String Implements GPC.HIC.Interfaces.IPatientClaim.PayeedoctorTitle
         Get
             Return _PayeedoctorTitle
         End Get
@@ -841,7 +841,7 @@ Implements G.IGPCDataObject
         End Set
     End Property
 
-    Public Overloads Property PayeedoctorFname() As String Implements OBMELIA.HIC.Interfaces.IPatientClaim.PayeedoctorFname
+    Public Overloads Property PayeedoctorFname() As String Implements GPC.HIC.Interfaces.IPatientClaim.PayeedoctorFname
         Get
             Return _PayeedoctorFname
         End Get
@@ -850,7 +850,7 @@ Implements G.IGPCDataObject
         End Set
     End Property
 
-    Public Overloads Property PayeedoctorLname() As String Implements OBMELIA.HIC.Interfaces.IPatientClaim.PayeedoctorLname
+    Public Overloads Property PayeedoctorLname() As String Implements GPC.HIC.Interfaces.IPatientClaim.PayeedoctorLname
         Get
             Return _PayeedoctorLname
         End Get
@@ -859,7 +859,7 @@ Implements G.IGPCDataObject
         End Set
     End Property
 
-    Public Overloads Property PayeedoctorMi() As String Implements OBMELIA.HIC.Interfaces.IPatientClaim.PayeedoctorMi
+    Public Overloads Property PayeedoctorMi() As String Implements GPC.HIC.Interfaces.IPatientClaim.PayeedoctorMi
         Get
             Return _PayeedoctorMi
         End Get
@@ -869,7 +869,7 @@ Implements G.IGPCDataObject
     End Property
 
 
-    Public Overloads Property PaymentVia() As String Implements OBMELIA.HIC.Interfaces.IPatientClaim.PaymentVia
+    Public Overloads Property PaymentVia() As String Implements GPC.HIC.Interfaces.IPatientClaim.PaymentVia
         Get
             Return _PaymentVia
         End Get
@@ -1146,10 +1146,10 @@ Implements G.IGPCDataObject
     Private E_StoredContent As String
     Private E_DateOfTransmission As Nullable(Of DateTime)
     Private E_TimeOfTransmission As Nullable(Of DateTime)
-    Private E_ClaimType As OBMELIA.HIC.Interfaces.EClaimTypes
+    Private E_ClaimType As GPC.HIC.Interfaces.EClaimTypes
     Private E_Vouchers As IList
     Private E_ServicingProviderNum As String
-    Private E_ClaimStatus As OBMELIA.HIC.Interfaces.EClaimStatus
+    Private E_ClaimStatus As GPC.HIC.Interfaces.EClaimStatus
     Private E_ClaimChargeAmount As Decimal
     Private E_ClaimDate As Nullable(Of DateTime)
     Private E_ClaimBenefitPaid As Decimal
@@ -1157,7 +1157,7 @@ Implements G.IGPCDataObject
     Private E_DepositAmount As Decimal
     Private E_PaymentRunDate As Nullable(Of DateTime)
     Private E_PaymentRunNum As String
-    Private E_TransmissionResult As OBMELIA.HIC.Interfaces.ITransmissionResult
+    Private E_TransmissionResult As GPC.HIC.Interfaces.ITransmissionResult
     Private E_AccountPaidInd As Boolean
     Private E_AccountReferenceId As String
     Private E_BSBCode As String
@@ -1221,7 +1221,7 @@ Implements G.IGPCDataObject
     ''' This is a plain field write. It raises no PropertyChanged, leaves the row state alone and is
     ''' not in the edit snapshot.
     ''' </summary>
-    Public Property ErrorAcceptable() As Boolean Implements OBMELIA.HIC.Interfaces.IPatientClaim.ErrorAcceptable
+    Public Property ErrorAcceptable() As Boolean Implements GPC.HIC.Interfaces.IPatientClaim.ErrorAcceptable
         Get
             Return _ErrorAcceptable
         End Get

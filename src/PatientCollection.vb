@@ -1,7 +1,7 @@
 Option Strict On
 Option Explicit On
 Imports System.ComponentModel
-Imports OBROVIKCommon
+Imports HWSCommon
 
 
 Public Class PatientCollection

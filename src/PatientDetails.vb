@@ -3,7 +3,7 @@ Imports System.Runtime.Serialization
 Imports Microsoft.VisualBasic
 Imports MIMS.modGeneral
 Imports Utilities
-Imports OBMELIA.HIC.Interfaces
+Imports GPC.HIC.Interfaces
 
 ''' <summary>
 ''' Address and ContactDetails are declared as known types for data contract serialization of the

@@ -1,4 +1,4 @@
-Imports OBROVIKCommon
+Imports HWSCommon
 Imports FirebirdSql.Data.FirebirdClient
 Imports SearchObject
 

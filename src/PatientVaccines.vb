@@ -1,5 +1,5 @@
 Public Class PatientVaccines
-    Inherits OBROVIKCommon.BindingListAdapter
+    Inherits HWSCommon.BindingListAdapter
 
     Default Public ReadOnly Property Item(ByVal index As Integer) As PatientVaccine
         Get

@@ -1,6 +1,6 @@
 Imports System.ComponentModel
-Imports OBROVIKCommon.UserPreferences
-Imports OBROVIKCommon
+Imports HWSCommon.UserPreferences
+Imports HWSCommon
 
 Public Class Payment
     Implements System.ComponentModel.IEditableObject, SearchObject.ISearchableObjectProvider

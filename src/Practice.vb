@@ -52,12 +52,12 @@ Public Class PracticeProvider
 
     End Sub
 
-    Public Overrides Function getByTextField(ByVal txt As TXTextControl.TextField) As OBMELIATemplateFields.TemplateField
+    Public Overrides Function getByTextField(ByVal txt As TXTextControl.TextField) As TemplateField
 
         Return getByTextField(txt.Text)
     End Function
 
-    Public Overrides Function getByTextField(ByVal Text As String) As OBMELIATemplateFields.TemplateField
+    Public Overrides Function getByTextField(ByVal Text As String) As TemplateField
         Dim df As DisplayField
 
         For Each df In FieldList
@@ -106,7 +106,7 @@ Public Class PracticeMerger
     ''' the four leaves AddressStr empty and still returns True. Handled is False only when tef
     ''' is Nothing.
     ''' </summary>
-    Protected Overrides Function ApplyRecord(ByVal doc As Document, ByVal rec As System.Data.DataRow, ByVal tf As TXTextControl.TextField, ByVal tef As OBMELIATemplateFields.TemplateField, ByVal hf As TXTextControl.HeaderFooter) As Boolean
+    Protected Overrides Function ApplyRecord(ByVal doc As Document, ByVal rec As System.Data.DataRow, ByVal tf As TXTextControl.TextField, ByVal tef As TemplateField, ByVal hf As TXTextControl.HeaderFooter) As Boolean
         Dim Handled As Boolean = False
 
         tf.Editable = True

@@ -1,6 +1,6 @@
-Imports OBROVIKCommon
-Imports OBROVIKCommon.DBFunction
-Imports OBROVIKCommon.ErrorHandler
+Imports HWSCommon
+Imports HWSCommon.DBFunction
+Imports HWSCommon.ErrorHandler
 
 Public Class PracticeRoomDBLayer
 
@@ -15,7 +15,7 @@ Public Class PracticeRoomDBLayer
 
         Dim Room As PracticeRoom
         Dim qryStr As String
-        Dim p As OBROVIKCommon.IDBHandler
+        Dim p As HWSCommon.IDBHandler
         Dim PopulateFromDB As Boolean = False
 
         list.Clear()
@@ -23,7 +23,7 @@ Public Class PracticeRoomDBLayer
         qryStr = "select * from " & PRACTICE_ROOM_TABLE & ""
 
         Try
-            p = OBROVIKCommon.DBPoolHandlerFactory.GetInstance().getNewHandler()
+            p = HWSCommon.DBPoolHandlerFactory.GetInstance().getNewHandler()
             Dim reader As System.Data.IDataReader = p.executeQry(qryStr)
 
             While reader.Read()
@@ -39,10 +39,10 @@ Public Class PracticeRoomDBLayer
                 PopulateFromDB = True
             End While
 
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(p, False)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(p, False)
 
         Catch sqlExcp As Exception
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(p, False)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(p, False)
             Trace.WriteLineIf(TraceBS.Enabled, "Class: PracticeRoomDBLayer Method: loadAllRooms " & sqlExcp.Message)
             Throw sqlExcp
         End Try
@@ -75,9 +75,9 @@ Public Class PracticeRoomDBLayer
             If room.IsNew Then
 
                 qryStr = "select * from " & PRACTICE_ROOM_INSERT & "("
-                qryStr = qryStr & OBROVIKCommon.DBFunction.StringToDB(room.Code, False, True, True) & ","
-                qryStr = qryStr & OBROVIKCommon.DBFunction.StringToDB(room.Name, False, True, True) & ","
-                qryStr = qryStr & OBROVIKCommon.DBFunction.BoolToDB(room.IsDeleted())
+                qryStr = qryStr & HWSCommon.DBFunction.StringToDB(room.Code, False, True, True) & ","
+                qryStr = qryStr & HWSCommon.DBFunction.StringToDB(room.Name, False, True, True) & ","
+                qryStr = qryStr & HWSCommon.DBFunction.BoolToDB(room.IsDeleted())
                 qryStr = qryStr & ")"
                 Dim reader As System.Data.IDataReader = p.executeQry(qryStr)
                 If reader.Read() Then
@@ -86,9 +86,9 @@ Public Class PracticeRoomDBLayer
             ElseIf room.IsDirty Then
                 ' The argument order must match the update procedure: ID, name, deleted flag.
                 qryStr = "execute procedure " & PRACTICE_ROOM_UPDATE & "("
-                qryStr = qryStr & OBROVIKCommon.DBFunction.IntToDB(room.ID) & ","
-                qryStr = qryStr & OBROVIKCommon.DBFunction.StringToDB(room.Name, False, True, True) & ","
-                qryStr = qryStr & OBROVIKCommon.DBFunction.BoolToDB(room.IsDeleted())
+                qryStr = qryStr & HWSCommon.DBFunction.IntToDB(room.ID) & ","
+                qryStr = qryStr & HWSCommon.DBFunction.StringToDB(room.Name, False, True, True) & ","
+                qryStr = qryStr & HWSCommon.DBFunction.BoolToDB(room.IsDeleted())
                 qryStr = qryStr & ")"
                 p.executeCmd(qryStr)
             End If

@@ -5,7 +5,7 @@ Imports System.ComponentModel
 ''' their deletion can still be carried out after they leave the list.
 ''' </summary>
 Public Class PrescriptionItems
-    Inherits OBROVIKCommon.BindingListAdapter
+    Inherits HWSCommon.BindingListAdapter
     Private mvarItemsDeleted As New ArrayList
     Private parent As Prescription
 

@@ -2,7 +2,7 @@
 ''' Marks itself dirty on any list change and stays dirty until clearDirty. Inserting or removing an
 ''' item hooks or unhooks its RemoveMe and PropertyChanged events.
 ''' </summary>
-Public Class RDItems : Inherits OBROVIKCommon.BindingListAdapter
+Public Class RDItems : Inherits HWSCommon.BindingListAdapter
 
 #Region "IsDirty"
   Private mvarIsDirty As Boolean = False

@@ -207,7 +207,7 @@ End Class
 ''' <summary>
 ''' Keeps the same dirty and hook rules as RDItems.
 ''' </summary>
-Public Class RDObsItems : Inherits OBROVIKCommon.BindingListAdapter
+Public Class RDObsItems : Inherits HWSCommon.BindingListAdapter
 
 #Region "IsDirty"
   Private mvarIsDirty As Boolean = False

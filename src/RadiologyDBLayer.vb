@@ -1,5 +1,5 @@
-Imports OBROVIKCommon.DBFunction
-Imports OBROVIKCommon
+Imports HWSCommon.DBFunction
+Imports HWSCommon
 Imports SearchObject
 
 ''' <summary>

@@ -1,8 +1,8 @@
 Option Explicit On 
 
-Imports OBROVIKCommon
-Imports OBROVIKCommon.DBFunction
-Imports OBROVIKCommon.ErrorHandler
+Imports HWSCommon
+Imports HWSCommon.DBFunction
+Imports HWSCommon.ErrorHandler
 
 Public Class ReferralDBLayer
 

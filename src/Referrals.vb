@@ -3,7 +3,7 @@
 ''' raise IsDirtyChanged.
 ''' </summary>
 Public Class Referrals
-Inherits OBROVIKCommon.BindingListAdapter
+Inherits HWSCommon.BindingListAdapter
 
     Private mvarIsDirty As Boolean = False
 

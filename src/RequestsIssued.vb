@@ -1,7 +1,7 @@
 Option Strict Off
 
 Imports System.Data
-Imports OBROVIKCommon
+Imports HWSCommon
 Imports SearchObject
 
 ''' <summary>

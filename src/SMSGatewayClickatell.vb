@@ -6,8 +6,8 @@ Imports System.Net
 Imports System.IO
 Imports System.Text
 Imports System.Windows.Forms
-Imports OBROVIKCommon.ErrorHandler
-Imports OBROVIKCommon.MdlCommon
+Imports HWSCommon.ErrorHandler
+Imports HWSCommon.MdlCommon
 
 
 Public Class SMSGatewayClickatell

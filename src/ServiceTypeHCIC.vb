@@ -1,6 +1,6 @@
 Imports System
 Imports System.Xml.Serialization
-Imports OBMELIA.ExceptionHandler
+Imports GPC.ExceptionHandler
 Imports HomeCare.CourseOfCare
 
 ''' <summary>

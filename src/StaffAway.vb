@@ -1,6 +1,6 @@
 Option Explicit On 
 Imports System
-Imports OBROVIKCommon
+Imports HWSCommon
 ''' <summary>
 ''' One away record for a staff member. IsNew and isDirty decide whether StaffAwayDBLayer.Save
 ''' inserts it, updates it or skips it.

@@ -2,7 +2,7 @@
 ''' Typed list of StaffAway. Item throws InvalidCastException if the list holds another type.
 ''' </summary>
 Public Class StaffAwayCollection
-    Inherits OBROVIKCommon.BindingListAdapter
+    Inherits HWSCommon.BindingListAdapter
 
     Public Sub Add(ByVal item As StaffAway)
         List.Add(item)

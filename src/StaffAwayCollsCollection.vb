@@ -2,7 +2,7 @@
 ''' Typed list of StaffAwayColls groups; this is the input to StaffAwayDBLayer.Save.
 ''' </summary>
 Public Class StaffAwayCollsCollection
-    Inherits OBROVIKCommon.BindingListAdapter
+    Inherits HWSCommon.BindingListAdapter
 
 
     Public Sub Add(ByVal item As StaffAwayColls)

@@ -14,10 +14,10 @@ Public Class StaffAwayDBLayer
     ''' </summary>
     Public Shared Function getAwayStaffById(ByVal id As Integer) As StaffAway
         Dim sql As String = "select * from staff_away where staff_away_id =" & id
-        Dim hdlr As OBROVIKCommon.IDBHandler
+        Dim hdlr As HWSCommon.IDBHandler
         Dim Away As StaffAway
         Try
-            hdlr = OBROVIKCommon.DBPoolHandlerFactory.GetInstance().getNewHandler
+            hdlr = HWSCommon.DBPoolHandlerFactory.GetInstance().getNewHandler
             Dim rdr As IDataReader = hdlr.executeQry(sql)
             While rdr.Read
                 Away = New StaffAway(id)
@@ -28,11 +28,11 @@ Public Class StaffAwayDBLayer
                 Away.clearDirty()
             End While
         Catch exp As Exception
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(hdlr, False)
-            Trace.WriteLineIf(OBROVIKCommon.ErrorHandler.TraceBS.Enabled, "Class: StaffAwayDBLayer Method: getAwayStaffById " & exp.Message)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(hdlr, False)
+            Trace.WriteLineIf(HWSCommon.ErrorHandler.TraceBS.Enabled, "Class: StaffAwayDBLayer Method: getAwayStaffById " & exp.Message)
             Throw New Exception("Could not retrieve staff by ID! (StaffAwayDBLayer)")
         Finally
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(hdlr, False)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(hdlr, False)
         End Try
         Return Away
     End Function
@@ -44,41 +44,41 @@ Public Class StaffAwayDBLayer
     Public Shared Function getSystemDate() As DateTime
         Dim d As DateTime
         Dim sql As String = "select * from system_date"
-        Dim hdlr As OBROVIKCommon.IDBHandler
+        Dim hdlr As HWSCommon.IDBHandler
         Try
-            hdlr = OBROVIKCommon.DBPoolHandlerFactory.GetInstance().getNewHandler
+            hdlr = HWSCommon.DBPoolHandlerFactory.GetInstance().getNewHandler
             Dim rdr As IDataReader = hdlr.executeQry(sql)
             While rdr.Read
-                d = OBROVIKCommon.DBFunction.DBToDate(rdr("v_date"))
+                d = HWSCommon.DBFunction.DBToDate(rdr("v_date"))
             End While
         Catch exp As Exception
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(hdlr, False)
-            Trace.WriteLineIf(OBROVIKCommon.ErrorHandler.TraceBS.Enabled, "Class: StaffAwayDBLayer Method: getSystemDate " & exp.Message)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(hdlr, False)
+            Trace.WriteLineIf(HWSCommon.ErrorHandler.TraceBS.Enabled, "Class: StaffAwayDBLayer Method: getSystemDate " & exp.Message)
             Throw New Exception("Could not retrieve system date! (StaffAwayDBLayer)")
         Finally
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(hdlr, False)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(hdlr, False)
         End Try
         Return d
     End Function
 
-    Public Shared Sub Delete(ByVal a_ID As Integer, ByVal s_id As Integer, ByVal hdlr As OBROVIKCommon.IDBHandler)
+    Public Shared Sub Delete(ByVal a_ID As Integer, ByVal s_id As Integer, ByVal hdlr As HWSCommon.IDBHandler)
         Dim cmdSql As String = "execute procedure staff_away_delete( " & a_ID & ", " & s_id & ")"
         Try
             hdlr.executeCmd(cmdSql)
         Catch exp As Exception
-            Trace.WriteLineIf(OBROVIKCommon.ErrorHandler.TraceBS.Enabled, "Class: StaffAwayDBLayer Method: Delete " & exp.Message)
+            Trace.WriteLineIf(HWSCommon.ErrorHandler.TraceBS.Enabled, "Class: StaffAwayDBLayer Method: Delete " & exp.Message)
             Throw New Exception("Could not delete staff details! (StaffAwayDBLayer)")
         End Try
     End Sub
 
-    Public Shared Sub Update(ByVal a_ID As Integer, ByVal s_id As Integer, dt1 As Date, dt2 As Date, seeResults As Boolean, ByVal hdlr As OBROVIKCommon.IDBHandler)
+    Public Shared Sub Update(ByVal a_ID As Integer, ByVal s_id As Integer, dt1 As Date, dt2 As Date, seeResults As Boolean, ByVal hdlr As HWSCommon.IDBHandler)
         ' dt1 is the away-from date and dt2 the return date, in the order Save passes them.
         ' The flag is sent as the text "True" or "False".
-        Dim cmdSql As String = "execute procedure staff_away_update( " & a_ID & ", " & s_id & ", " & OBROVIKCommon.DBFunction.DateToDB(dt1) & ", " & OBROVIKCommon.DBFunction.DateToDB(dt2) & ", " & OBROVIKCommon.DBFunction.BoolToDB(CStr(seeResults)) & ")"
+        Dim cmdSql As String = "execute procedure staff_away_update( " & a_ID & ", " & s_id & ", " & HWSCommon.DBFunction.DateToDB(dt1) & ", " & HWSCommon.DBFunction.DateToDB(dt2) & ", " & HWSCommon.DBFunction.BoolToDB(CStr(seeResults)) & ")"
         Try
             hdlr.executeCmd(cmdSql)
         Catch exp As Exception
-            Trace.WriteLineIf(OBROVIKCommon.ErrorHandler.TraceBS.Enabled, "Class: StaffAwayDBLayer Method: update " & exp.Message)
+            Trace.WriteLineIf(HWSCommon.ErrorHandler.TraceBS.Enabled, "Class: StaffAwayDBLayer Method: update " & exp.Message)
             Throw New Exception("Could not update staff details! (StaffAwayDBLayer)")
         End Try
     End Sub
@@ -87,12 +87,12 @@ Public Class StaffAwayDBLayer
     ''' ID and Key come from the StaffDetails, not from a StaffAway. The generated id is not
     ''' read back.
     ''' </summary>
-    Public Shared Sub Add(ByVal s As StaffDetails, ByVal fromD As DateTime, ByVal toD As DateTime, seeresults As Boolean, ByVal hdlr As OBROVIKCommon.IDBHandler)
-        Dim cmdSql As String = "execute procedure staff_away_insert( " & s.ID & ", " & OBROVIKCommon.DBFunction.StringToDB(s.Key, False, True, True) & ", " & OBROVIKCommon.DBFunction.DateToDB(fromD) & ", " & OBROVIKCommon.DBFunction.DateToDB(toD) & ", " & OBROVIKCommon.DBFunction.BoolToDB(CStr(seeresults)) & ")"
+    Public Shared Sub Add(ByVal s As StaffDetails, ByVal fromD As DateTime, ByVal toD As DateTime, seeresults As Boolean, ByVal hdlr As HWSCommon.IDBHandler)
+        Dim cmdSql As String = "execute procedure staff_away_insert( " & s.ID & ", " & HWSCommon.DBFunction.StringToDB(s.Key, False, True, True) & ", " & HWSCommon.DBFunction.DateToDB(fromD) & ", " & HWSCommon.DBFunction.DateToDB(toD) & ", " & HWSCommon.DBFunction.BoolToDB(CStr(seeresults)) & ")"
         Try
             hdlr.executeCmd(cmdSql)
         Catch exp As Exception
-            Trace.WriteLineIf(OBROVIKCommon.ErrorHandler.TraceBS.Enabled, "Class: StaffAwayDBLayer Method: Add " & exp.Message)
+            Trace.WriteLineIf(HWSCommon.ErrorHandler.TraceBS.Enabled, "Class: StaffAwayDBLayer Method: Add " & exp.Message)
             Throw New Exception("Could not add new record! (StaffAwayDBLayer)")
         End Try
     End Sub
@@ -105,9 +105,9 @@ Public Class StaffAwayDBLayer
     Public Shared Sub Save(ByVal AwayColls As StaffAwayCollsCollection, ByVal delColl As StaffAwayCollection)
         Dim i As Integer = 0
         Dim j As Integer = 0
-        Dim hdlr As OBROVIKCommon.IDBHandler
+        Dim hdlr As HWSCommon.IDBHandler
         Try
-            hdlr = OBROVIKCommon.DBPoolHandlerFactory.GetInstance().getNewHandler
+            hdlr = HWSCommon.DBPoolHandlerFactory.GetInstance().getNewHandler
             For i = 0 To AwayColls.Count - 1
                 For j = 0 To AwayColls(i).AwayCollection.Count - 1
                     ' New records are always inserted, even when unchanged. Stored records are
@@ -125,11 +125,11 @@ Public Class StaffAwayDBLayer
                 Delete(delColl(i).ID, delColl(i).StaffID, hdlr)
             Next
         Catch exp As Exception
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(hdlr, True)
-            Trace.WriteLineIf(OBROVIKCommon.ErrorHandler.TraceBS.Enabled, "Class: StaffAwayDBLayer Method: Save " & exp.Message)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(hdlr, True)
+            Trace.WriteLineIf(HWSCommon.ErrorHandler.TraceBS.Enabled, "Class: StaffAwayDBLayer Method: Save " & exp.Message)
             Throw New Exception("Error saving records")
         Finally
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(hdlr, False)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(hdlr, False)
         End Try
     End Sub
 
@@ -145,11 +145,11 @@ Public Class StaffAwayDBLayer
     ''' </summary>
     Public Shared Function getAwayStaffByStaffID(ByVal id As Integer) As StaffAwayCollection
         Dim sql As String
-        Dim hdlr As OBROVIKCommon.IDBHandler
+        Dim hdlr As HWSCommon.IDBHandler
         Dim c As New StaffAwayCollection
         sql = "select * from staff_away where staff_id = " & id
         Try
-            hdlr = OBROVIKCommon.DBPoolHandlerFactory.GetInstance().getNewHandler
+            hdlr = HWSCommon.DBPoolHandlerFactory.GetInstance().getNewHandler
             Dim rdr As IDataReader = hdlr.executeQry(sql)
             While rdr.Read
 
@@ -159,11 +159,11 @@ Public Class StaffAwayDBLayer
                 c.Add(Away)
             End While
         Catch exp As Exception
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(hdlr, False)
-            Trace.WriteLineIf(OBROVIKCommon.ErrorHandler.TraceBS.Enabled, "Class: StaffAwayDBLayer Method: getAwayStaffByStaffID " & exp.Message)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(hdlr, False)
+            Trace.WriteLineIf(HWSCommon.ErrorHandler.TraceBS.Enabled, "Class: StaffAwayDBLayer Method: getAwayStaffByStaffID " & exp.Message)
             Throw New Exception("Could not retrieve staff by names! (StaffAwayDBLayer)")
         Finally
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(hdlr, False)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(hdlr, False)
         End Try
         Return c
     End Function
@@ -175,16 +175,16 @@ Public Class StaffAwayDBLayer
     ''' </summary>
     Public Shared Function getFutureAwaysInStaffHash(ByVal staffs As Collection) As Hashtable
         Dim sql As String
-        Dim hdlr As OBROVIKCommon.IDBHandler
+        Dim hdlr As HWSCommon.IDBHandler
         Dim hash As New Hashtable
         sql = "select * from staff_away where "
         ' Today itself matches, so a record returning today still counts.
-        sql &= "  STAFF_AWAY_TO >= " & OBROVIKCommon.DBFunction.DateToDB(Today)
+        sql &= "  STAFF_AWAY_TO >= " & HWSCommon.DBFunction.DateToDB(Today)
         If staffs Is Nothing Then
             Return hash
         End If
         Try
-            hdlr = OBROVIKCommon.DBPoolHandlerFactory.GetInstance().getNewHandler
+            hdlr = HWSCommon.DBPoolHandlerFactory.GetInstance().getNewHandler
             Dim rdr As IDataReader = hdlr.executeQry(sql)
             While rdr.Read
                 ' These records are built with the no-argument constructor and never cleared,
@@ -219,11 +219,11 @@ Public Class StaffAwayDBLayer
                 Next
             End While
         Catch exp As Exception
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(hdlr, False)
-            Trace.WriteLineIf(OBROVIKCommon.ErrorHandler.TraceBS.Enabled, "Class: StaffAwayDBLayer Method: getAwayStaffByStaffID " & exp.Message)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(hdlr, False)
+            Trace.WriteLineIf(HWSCommon.ErrorHandler.TraceBS.Enabled, "Class: StaffAwayDBLayer Method: getAwayStaffByStaffID " & exp.Message)
             Throw New Exception("Could not retrieve staff by names! (StaffAwayDBLayer)")
         Finally
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(hdlr, False)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(hdlr, False)
         End Try
         Return hash
     End Function
@@ -234,12 +234,12 @@ Public Class StaffAwayDBLayer
     ''' </summary>
     Public Shared Function getFutureAwaysByStaffID(ByVal id As Integer) As StaffAwayCollection
         Dim sql As String
-        Dim hdlr As OBROVIKCommon.IDBHandler
+        Dim hdlr As HWSCommon.IDBHandler
         Dim c As New StaffAwayCollection
         sql = "select * from staff_away where staff_id = " & id
-        sql &= " and STAFF_AWAY_TO >= " & OBROVIKCommon.DBFunction.DateToDB(Today)
+        sql &= " and STAFF_AWAY_TO >= " & HWSCommon.DBFunction.DateToDB(Today)
         Try
-            hdlr = OBROVIKCommon.DBPoolHandlerFactory.GetInstance().getNewHandler
+            hdlr = HWSCommon.DBPoolHandlerFactory.GetInstance().getNewHandler
             Dim rdr As IDataReader = hdlr.executeQry(sql)
             While rdr.Read
 
@@ -249,11 +249,11 @@ Public Class StaffAwayDBLayer
                 c.Add(Away)
             End While
         Catch exp As Exception
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(hdlr, False)
-            Trace.WriteLineIf(OBROVIKCommon.ErrorHandler.TraceBS.Enabled, "Class: StaffAwayDBLayer Method: getAwayStaffByStaffID " & exp.Message)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(hdlr, False)
+            Trace.WriteLineIf(HWSCommon.ErrorHandler.TraceBS.Enabled, "Class: StaffAwayDBLayer Method: getAwayStaffByStaffID " & exp.Message)
             Throw New Exception("Could not retrieve staff by names! (StaffAwayDBLayer)")
         Finally
-            OBROVIKCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(hdlr, False)
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(hdlr, False)
         End Try
         Return c
     End Function
@@ -267,10 +267,10 @@ Public Class StaffAwayDBLayer
     Private Shared Sub setStaffAway(ByVal reader As IDataReader, ByVal s As StaffAway)
 
         s.StaffID = CInt(reader("staff_id"))
-        s.Code = OBROVIKCommon.DBFunction.DBtoString(reader("staff_code").ToString)
-        s.AwayDate = OBROVIKCommon.DBFunction.DBToDate(reader("staff_away_from"))
-        s.RetDate = OBROVIKCommon.DBFunction.DBToDate(reader("staff_away_to"))
-        s.AllowResults = OBROVIKCommon.DBFunction.DBToBool(reader("STAFF_AWAY_ALLOW_RESULTS"))
+        s.Code = HWSCommon.DBFunction.DBtoString(reader("staff_code").ToString)
+        s.AwayDate = HWSCommon.DBFunction.DBToDate(reader("staff_away_from"))
+        s.RetDate = HWSCommon.DBFunction.DBToDate(reader("staff_away_to"))
+        s.AllowResults = HWSCommon.DBFunction.DBToBool(reader("STAFF_AWAY_ALLOW_RESULTS"))
     End Sub
 
 End Class

@@ -1,5 +1,5 @@
 Public Class StaffCollection
-    Inherits OBROVIKCommon.BindingListAdapter
+    Inherits HWSCommon.BindingListAdapter
 
     Public Sub Add(ByVal item As Staff)
         List.Add(item)

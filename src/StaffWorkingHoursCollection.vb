@@ -2,7 +2,7 @@
 ''' Bindable list of StaffWorkingHours. IsError and IsDirty stop at the first matching item; an
 ''' empty collection reports neither.
 ''' </summary>
-Public Class StaffWorkingHoursCollection : Inherits OBROVIKCommon.BindingListAdapter
+Public Class StaffWorkingHoursCollection : Inherits HWSCommon.BindingListAdapter
     Public Sub New()
 
     End Sub

@@ -110,11 +110,11 @@ Public Class SummaryProvider
 
     End Sub
 
-    Public Overrides Function getByTextField(ByVal txt As TXTextControl.TextField) As OBMELIATemplateFields.TemplateField
+    Public Overrides Function getByTextField(ByVal txt As TXTextControl.TextField) As TemplateField
 
         Return getByTextField(txt.Text)
     End Function
-    Public Overrides Function getByTextField(ByVal text As String) As OBMELIATemplateFields.TemplateField
+    Public Overrides Function getByTextField(ByVal text As String) As TemplateField
         Dim df As DisplayField
         ' The first DisplayName match wins, and Nothing comes back when no field matches.
         For Each df In FieldList

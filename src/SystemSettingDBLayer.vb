@@ -1,4 +1,4 @@
-Imports OBROVIKCommon
+Imports HWSCommon
 Imports System.Data.SqlClient
 Imports Janus.Windows.GridEX
 

@@ -1,4 +1,4 @@
-Imports OBROVIKCommon
+Imports HWSCommon
 ''' <summary>
 ''' One action logged against a task: a note, SMS, recall or internal message. It carries
 ''' edit-time and ownership rules.

@@ -3,7 +3,7 @@
 ''' list notice.
 ''' </summary>
 Public Class TaskActions
-    Inherits OBROVIKCommon.BindingListAdapter
+    Inherits HWSCommon.BindingListAdapter
     Public Sub New()
         MyBase.New()
     End Sub

@@ -1,6 +1,6 @@
 Imports System
 Imports System.ComponentModel
-Imports OBROVIKCommon
+Imports HWSCommon
 ''' <summary>
 ''' Attachment to a task. Change notifications are held back during an edit and sent as one
 ''' "All" notice at EndEdit, and CancelEdit restores the values copied at BeginEdit.
@@ -8,7 +8,7 @@ Imports OBROVIKCommon
 Public Class TaskAttachment
     Implements IEditableObject
     Implements IDataErrorInfo
-    Implements OBROVIKCommon.IDataObject
+    Implements HWSCommon.IDataObject
     Implements IHaveFile
 
 #Region " Enums "
@@ -50,8 +50,8 @@ Public Class TaskAttachment
     Public Event AttachmenttypeidChanged As EventHandler
     Public Event AttachmentfilenameChanged As EventHandler
 
-    Public Event RemoveMe As OBROVIKCommon.IDataObject.RemoveMeEventHandler Implements OBROVIKCommon.IDataObject.RemoveMe
-    Public Event PropertyChanged As OBROVIKCommon.IDataObject.PropertyChangedEventHandler Implements OBROVIKCommon.IDataObject.PropertyChanged
+    Public Event RemoveMe As HWSCommon.IDataObject.RemoveMeEventHandler Implements HWSCommon.IDataObject.RemoveMe
+    Public Event PropertyChanged As HWSCommon.IDataObject.PropertyChangedEventHandler Implements HWSCommon.IDataObject.PropertyChanged
 #End Region
 
 #Region " Constructors"
@@ -157,7 +157,7 @@ Public Class TaskAttachment
     ''' This follows the same trim and case-insensitive rule as the display name. Listeners
     ''' receive the change under the name Attachmentfilename, not FileName.
     ''' </summary>
-    Public Property FileName() As String Implements OBROVIKCommon.IHaveFile.FileName
+    Public Property FileName() As String Implements HWSCommon.IHaveFile.FileName
         Get
             Return _Attachmentfilename
         End Get
@@ -172,7 +172,7 @@ Public Class TaskAttachment
     End Property
 
     ' Return true if this object is dirty
-    Public Property IsDirty() As Boolean Implements OBROVIKCommon.IDataObject.IsDirty
+    Public Property IsDirty() As Boolean Implements HWSCommon.IDataObject.IsDirty
         Get
             Return _IsDirty
         End Get
@@ -182,7 +182,7 @@ Public Class TaskAttachment
     End Property
 
     ' Return true if this object is being edited
-    Public Property IsEditing() As Boolean Implements OBROVIKCommon.IDataObject.IsEditing
+    Public Property IsEditing() As Boolean Implements HWSCommon.IDataObject.IsEditing
         Get
             Return _IsEditing
         End Get
@@ -191,7 +191,7 @@ Public Class TaskAttachment
         End Set
     End Property
 
-    Public Property IsEditableDirty() As Boolean Implements OBROVIKCommon.IDataObject.IsEditableDirty
+    Public Property IsEditableDirty() As Boolean Implements HWSCommon.IDataObject.IsEditableDirty
         Get
             Return _IsEditableDirty
         End Get
@@ -204,7 +204,7 @@ Public Class TaskAttachment
     ''' An Id of zero or less counts as unsaved. CancelEdit relies on this to decide whether to
     ''' raise RemoveMe.
     ''' </summary>
-    Public ReadOnly Property IsNew() As Boolean Implements OBROVIKCommon.IDataObject.IsNew
+    Public ReadOnly Property IsNew() As Boolean Implements HWSCommon.IDataObject.IsNew
         Get
             Return Id <= 0
         End Get
@@ -242,7 +242,7 @@ Public Class TaskAttachment
         OnPropertyChanged(New System.ComponentModel.PropertyChangedEventArgs("Attachmentfilename"))
     End Sub
 
-    Protected Sub OnRemoveMe(ByVal e As EventArgs) Implements OBROVIKCommon.IDataObject.OnRemoveMe
+    Protected Sub OnRemoveMe(ByVal e As EventArgs) Implements HWSCommon.IDataObject.OnRemoveMe
         RaiseEvent RemoveMe(Me, e)
     End Sub
 
@@ -250,7 +250,7 @@ Public Class TaskAttachment
     ''' During an edit the event is swallowed and only IsEditableDirty is set. EndEdit then
     ''' decides whether one combined notice is needed.
     ''' </summary>
-    Protected Overridable Sub OnPropertyChanged(ByVal e As System.ComponentModel.PropertyChangedEventArgs) Implements OBROVIKCommon.IDataObject.OnPropertyChanged
+    Protected Overridable Sub OnPropertyChanged(ByVal e As System.ComponentModel.PropertyChangedEventArgs) Implements HWSCommon.IDataObject.OnPropertyChanged
         If Not IsEditing Then
             RaiseEvent PropertyChanged(Me, e)
         Else

@@ -1,5 +1,5 @@
 Imports System.ComponentModel
-Imports OBROVIKCommon
+Imports HWSCommon
 Imports System
 ''' <summary>
 ''' Bindable list of attachments. It turns each item's PropertyChanged into an ItemChanged list

@@ -1,7 +1,7 @@
-Imports OBROVIKCommon
-Imports OBROVIKCommon.ErrorHandler
+Imports HWSCommon
+Imports HWSCommon.ErrorHandler
 Imports System.Web.Services
-Imports OBMELIA.Interfaces
+Imports GPC.Interfaces
 Imports System.Collections.Generic
 
 Public Class TaskDBlayer

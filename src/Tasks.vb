@@ -3,7 +3,7 @@
 ''' notification, so bound controls refresh that row.
 ''' </summary>
 Public Class Tasks
-    Inherits OBROVIKCommon.BindingListAdapter
+    Inherits HWSCommon.BindingListAdapter
     Implements ComponentModel.ITypedList
 
     Public Sub Add(ByVal item As Task)

@@ -1,5 +1,5 @@
-Imports OBROVIKCommon
-Imports OBROVIKCommon.ErrorHandler
+Imports HWSCommon
+Imports HWSCommon.ErrorHandler
 Imports FirebirdSql.Data.FirebirdClient
 
 ''' <summary>
@@ -173,8 +173,8 @@ Public Class TemplateMasterDBLayer
         Dim str As String
         str = " SELECT * "
         str &= " FROM TEMPLATE_MASTER WHERE TEMPLATE_MASTER_ID > 10 AND ((TEMPLATE_MASTER.TEMPLATE_MASTER_ID IN "
-        str &= " (SELECT TEMPLATE_SHARE.TEMPLATE_MASTER_ID FROM TEMPLATE_SHARE WHERE TEMPLATE_SHARE.LOGIN_ID = " & OBROVIKCommon.DBFunction.IntToDB(id) & ") "
-        str &= " OR TEMPLATE_MASTER.LOGIN_ID = " & OBROVIKCommon.DBFunction.IntToDB(id) & ") or TEMPLATE_MASTER_ISSYSTEM = '1' or TEMPLATE_MASTER_ISSYSTEM = '2' or TEMPLATE_MASTER_SHAREALL = '1') order by TEMPLATE_MASTER_NAME"
+        str &= " (SELECT TEMPLATE_SHARE.TEMPLATE_MASTER_ID FROM TEMPLATE_SHARE WHERE TEMPLATE_SHARE.LOGIN_ID = " & HWSCommon.DBFunction.IntToDB(id) & ") "
+        str &= " OR TEMPLATE_MASTER.LOGIN_ID = " & HWSCommon.DBFunction.IntToDB(id) & ") or TEMPLATE_MASTER_ISSYSTEM = '1' or TEMPLATE_MASTER_ISSYSTEM = '2' or TEMPLATE_MASTER_SHAREALL = '1') order by TEMPLATE_MASTER_NAME"
         Return getCollection(str)
     End Function
     ''' <summary>
@@ -192,22 +192,22 @@ Public Class TemplateMasterDBLayer
             If .isNew Then
                 sql = "select * from TEMPLATE_MASTER_INSERT("
                 sql &= .TAuthorID & ","
-                sql &= OBROVIKCommon.DBFunction.StringToDB(.TAuthorCode, False, True, True) & ","
+                sql &= HWSCommon.DBFunction.StringToDB(.TAuthorCode, False, True, True) & ","
                 isNew = True
             Else
                 sql = PR0C_TEMPLATE_MASTER_UPDATE & " ("
                 sql &= .TID & ","
             End If
-            sql &= OBROVIKCommon.DBFunction.StringToDB(.TName, False, True, True) & ","
-            sql &= OBROVIKCommon.DBFunction.StringToDB(.TType, False, True, True) & ","
-            sql &= OBROVIKCommon.DBFunction.StringToDB(.TStreamTypeStr, False, True, True) & ","
+            sql &= HWSCommon.DBFunction.StringToDB(.TName, False, True, True) & ","
+            sql &= HWSCommon.DBFunction.StringToDB(.TType, False, True, True) & ","
+            sql &= HWSCommon.DBFunction.StringToDB(.TStreamTypeStr, False, True, True) & ","
             ' Content, fields and query are bound as binary parameters rather than written into
             ' the text.
             sql &= "@CONTENT,"
             sql &= "@FieldsXML ,"
             sql &= "@QryXML ,"
-            sql &= OBROVIKCommon.DBFunction.StringToDB(.GetSystem, False, True, True) & " ,"
-            sql &= OBROVIKCommon.DBFunction.BoolToDB(CStr(.IsShareall))
+            sql &= HWSCommon.DBFunction.StringToDB(.GetSystem, False, True, True) & " ,"
+            sql &= HWSCommon.DBFunction.BoolToDB(CStr(.IsShareall))
             sql = sql.TrimEnd(","c)
             sql &= ")"
         End With
@@ -274,7 +274,7 @@ Public Class TemplateMasterDBLayer
         Dim hdl As IDBHandler
         Try
             hdl = DBPoolHandlerFactory.getInstance().getNewHandler()
-            hdl.executeCmd(String.Format("EXECUTE PROCEDURE TEMPLATE_MASTER_SHAREALL({0})", OBROVIKCommon.DBFunction.IntToDB(tm.TID)))
+            hdl.executeCmd(String.Format("EXECUTE PROCEDURE TEMPLATE_MASTER_SHAREALL({0})", HWSCommon.DBFunction.IntToDB(tm.TID)))
         Catch ex As Exception
             Trace.WriteLineIf(TraceBS.Enabled, "Error reader Referral method SAVESHARE WITH TEMPLATEMASTER:" & ex.Message)
             Throw ex

@@ -2,7 +2,7 @@
 ''' Bindable list of TemplateMaster items.
 ''' </summary>
 Public Class TemplateMasters
-    Inherits OBROVIKCommon.BindingListAdapter
+    Inherits HWSCommon.BindingListAdapter
     Public Sub Add(ByVal item As TemplateMaster)
         List.Add(item)
     End Sub

@@ -1,5 +1,5 @@
 Public Class TemplateShares
-    Inherits OBROVIKCommon.BindingListAdapter
+    Inherits HWSCommon.BindingListAdapter
 
     Public Event ShareChangedEvent As EventHandler
 

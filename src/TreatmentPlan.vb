@@ -1,7 +1,7 @@
-Imports OBMELIA.Application.Common
+Imports GPC.Application.Common
 Imports System.ComponentModel
 
-Partial Public Class TreatmentPlan : Implements INotifyPropertyChanged, IEditableObject, IHDataObject, OBMELIA.Interfaces.ITreatmentPlan
+Partial Public Class TreatmentPlan : Implements INotifyPropertyChanged, IEditableObject, IHDataObject, GPC.Interfaces.ITreatmentPlan
 
     'Fields
     Private _ID As Integer
@@ -11,7 +11,7 @@ Partial Public Class TreatmentPlan : Implements INotifyPropertyChanged, IEditabl
     Private _Deleted As Boolean
 
     'List Assignment
-    Private _Visits As New OBMELIA.Application.Common.HList(Of Visit)
+    Private _Visits As New GPC.Application.Common.HList(Of Visit)
 
     'Edit Variables
     Dim E_ID As Integer
@@ -218,13 +218,13 @@ Partial Public Class TreatmentPlan : Implements INotifyPropertyChanged, IEditabl
     ''' <summary>
     ''' Visits and VisitsList return the same list instance.
     ''' </summary>
-    Public ReadOnly Property Visits() As System.Collections.IList Implements OBMELIA.Interfaces.ITreatmentPlan.Visits
+    Public ReadOnly Property Visits() As System.Collections.IList Implements GPC.Interfaces.ITreatmentPlan.Visits
         Get
             Return _Visits
         End Get
     End Property
 
-    Public ReadOnly Property VisitsList() As OBMELIA.Application.Common.HList(Of AllDataObjects.Visit)
+    Public ReadOnly Property VisitsList() As GPC.Application.Common.HList(Of AllDataObjects.Visit)
         Get
             Return _Visits
         End Get

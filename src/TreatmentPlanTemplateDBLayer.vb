@@ -1,8 +1,8 @@
 Option Strict Off
 Option Explicit On
 
-Imports OBROVIKCommon
-Imports OBMELIA.Application.Common
+Imports HWSCommon
+Imports GPC.Application.Common
 ''' <summary>
 ''' Loads, saves and deletes treatment plan templates. Each method either uses the caller's handler
 ''' or borrows one from the pool, and only a borrowed handler is ever passed to freeDBHandler.

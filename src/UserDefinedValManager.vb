@@ -64,7 +64,7 @@ Public Class UserDefinedValManager
             ' This test must match the control choice below. A UserDefinedNotSelected field gets a
             ' multi-line text box whatever its DataType, so its row height is set the same way
             ' here.
-            If item.LetterFieldType = OBROVIKCommon.LetterFieldType.UserDefinedNotSelected _
+            If item.LetterFieldType = LetterFieldType.UserDefinedNotSelected _
                     OrElse item.DataType = FieldDataType.CharacterMultiLine Then
                 nTextWidth = TEXT_MULTI_HEIGHT
             ElseIf item.DataType = FieldDataType.ListMulti Then
@@ -84,7 +84,7 @@ Public Class UserDefinedValManager
             End If
 
             If _
-                    item.LetterFieldType = OBROVIKCommon.LetterFieldType.UserDefinedNotSelected _
+                    item.LetterFieldType = LetterFieldType.UserDefinedNotSelected _
                     OrElse item.DataType = FieldDataType.CharacterMultiLine Then
                 retTextBox = New CustomControls.CTextBox()
                 Dim nWidth As Integer

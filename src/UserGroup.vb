@@ -3,7 +3,7 @@ Option Explicit On
 
 Imports System
 Imports System.ComponentModel
-Imports OBROVIKCommon
+Imports HWSCommon
 ''' <summary>
 ''' A staff-to-group link with change tracking. Plain properties set IsDirty, and property
 ''' changes during an edit are held back until EndEdit.

@@ -1,5 +1,5 @@
-Imports OBROVIKCommon
-Imports OBMELIA.HIC.Interfaces
+Imports HWSCommon
+Imports GPC.HIC.Interfaces
 
 ''' <summary>
 ''' Each Shared method takes its own pooled handler, runs one statement and releases it. The
@@ -117,7 +117,7 @@ Public Class VaccineMasterDBLayer
 
 #Region " IVaccineProvider "
 
-    Public Function GetByCode(ByVal code As String) As OBMELIA.HIC.Interfaces.IVaccine Implements OBMELIA.HIC.Interfaces.IVaccineProvider.GetByCode
+    Public Function GetByCode(ByVal code As String) As GPC.HIC.Interfaces.IVaccine Implements GPC.HIC.Interfaces.IVaccineProvider.GetByCode
         Return Nothing
     End Function
 

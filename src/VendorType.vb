@@ -1,7 +1,7 @@
 Imports System
 Imports System.Xml.Serialization
-Imports OBMELIA.ExceptionHandler
-Imports OBMELIA.Application.Common
+Imports GPC.ExceptionHandler
+Imports GPC.Application.Common
 
 Public Enum EmployeeType
 	Clerical

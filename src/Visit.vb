@@ -1,12 +1,12 @@
 Imports System.ComponentModel
-Imports OBMELIA.Application.Common
-Imports OBMELIA.Interfaces
+Imports GPC.Application.Common
+Imports GPC.Interfaces
 
 Partial Public Class Visit
     Implements INotifyPropertyChanged
     Implements IEditableObject
     Implements IHDataObject
-    Implements OBMELIA.Interfaces.IVisit
+    Implements GPC.Interfaces.IVisit
     Implements IGPCDataObject
     ''' <summary>
     ''' Visit row with two separate trackers. RowState tells the data layer what to save, and the E_
@@ -23,9 +23,9 @@ Partial Public Class Visit
     Private _VisitItems As New HList(Of VisitItem)
     Private _Parent As TreatmentPlan
 
-    Public Sub SetDelete() Implements OBMELIA.Application.Common.IGPCDataObject.SetDelete
+    Public Sub SetDelete() Implements GPC.Application.Common.IGPCDataObject.SetDelete
         ' Only marks the state. The object stays in any list that holds it.
-        _RowState = OBMELIA.Application.Common.ObjectState.Deleted
+        _RowState = GPC.Application.Common.ObjectState.Deleted
     End Sub
     Public Sub SetModified()
         _RowState = ObjectState.Modified
@@ -34,8 +34,8 @@ Partial Public Class Visit
         _RowState = ObjectState.Added
     End Sub
 
-    Private _RowState As OBMELIA.Application.Common.ObjectState
-    Public ReadOnly Property RowState() As OBMELIA.Application.Common.ObjectState
+    Private _RowState As GPC.Application.Common.ObjectState
+    Public ReadOnly Property RowState() As GPC.Application.Common.ObjectState
 
         Get
             Return _RowState
@@ -48,14 +48,14 @@ Partial Public Class Visit
     ''' </summary>
     Protected Sub RowUpdated()
 
-        If _RowState = OBMELIA.Application.Common.ObjectState.Clean Then
-            _RowState = OBMELIA.Application.Common.ObjectState.Modified
+        If _RowState = GPC.Application.Common.ObjectState.Clean Then
+            _RowState = GPC.Application.Common.ObjectState.Modified
         End If
         _IsEditableDirty = True
     End Sub
 
     Public Sub AcceptChanges()
-        _RowState = OBMELIA.Application.Common.ObjectState.Clean
+        _RowState = GPC.Application.Common.ObjectState.Clean
     End Sub
 
     ''' <summary>
@@ -95,7 +95,7 @@ Partial Public Class Visit
         End Get
     End Property
 
-    Public Property ID() As Integer Implements OBMELIA.Application.Common.DALObjects.Visit.ID
+    Public Property ID() As Integer Implements GPC.Application.Common.DALObjects.Visit.ID
         Get
             Return _ID
         End Get
@@ -104,7 +104,7 @@ Partial Public Class Visit
             [Set](_ID, value, "ID")
         End Set
     End Property
-    Public Property TreatmentID() As Integer Implements OBMELIA.Application.Common.DALObjects.Visit.TreatmentID
+    Public Property TreatmentID() As Integer Implements GPC.Application.Common.DALObjects.Visit.TreatmentID
         Get
             Return _TreatmentID
         End Get
@@ -113,7 +113,7 @@ Partial Public Class Visit
         End Set
     End Property
 
-	Public Property VisitNo() As Integer Implements OBMELIA.Application.Common.DALObjects.Visit.VisitNo, OBMELIA.Interfaces.IVisit.VisitNo
+	Public Property VisitNo() As Integer Implements GPC.Application.Common.DALObjects.Visit.VisitNo, GPC.Interfaces.IVisit.VisitNo
 		Get
 			Return _VisitNo
 		End Get
@@ -136,7 +136,7 @@ Partial Public Class Visit
 		End Get
 	End Property
 
-	Public Property VisitComment() As String Implements OBMELIA.Application.Common.DALObjects.Visit.VisitComment
+	Public Property VisitComment() As String Implements GPC.Application.Common.DALObjects.Visit.VisitComment
 		Get
 			Return _VisitComment
 		End Get
@@ -144,7 +144,7 @@ Partial Public Class Visit
 			[Set](_VisitComment, value, "VisitComment")
 		End Set
 	End Property
-	Public Property VisitDue() As Nullable(Of Date) Implements OBMELIA.Application.Common.DALObjects.Visit.VisitDue
+	Public Property VisitDue() As Nullable(Of Date) Implements GPC.Application.Common.DALObjects.Visit.VisitDue
 		Get
 			Return _VisitDue
 		End Get
@@ -153,7 +153,7 @@ Partial Public Class Visit
 		End Set
 	End Property
 
-	Public Property LastUpdatedByCode() As String Implements OBMELIA.Application.Common.DALObjects.Visit.LastUpdatedByCode
+	Public Property LastUpdatedByCode() As String Implements GPC.Application.Common.DALObjects.Visit.LastUpdatedByCode
 		Get
 			Return _LastUpdatedByCode
 		End Get
@@ -161,7 +161,7 @@ Partial Public Class Visit
 			[Set](_LastUpdatedByCode, value, "LastUpdatedByCode")
 		End Set
 	End Property
-	Public Property CreatedTimestamp() As Nullable(Of Date) Implements OBMELIA.Application.Common.DALObjects.Visit.CreatedTimestamp
+	Public Property CreatedTimestamp() As Nullable(Of Date) Implements GPC.Application.Common.DALObjects.Visit.CreatedTimestamp
 		Get
 			Return _CreatedTimestamp
 		End Get
@@ -169,7 +169,7 @@ Partial Public Class Visit
 			SetNullable(_CreatedTimestamp, value, "CreatedTimestamp")
 		End Set
 	End Property
-	Public Property LastUpdatedTimestamp() As Nullable(Of Date) Implements OBMELIA.Application.Common.DALObjects.Visit.LastUpdatedTimestamp
+	Public Property LastUpdatedTimestamp() As Nullable(Of Date) Implements GPC.Application.Common.DALObjects.Visit.LastUpdatedTimestamp
 		Get
 			Return _LastUpdatedTimestamp
 		End Get
@@ -178,8 +178,8 @@ Partial Public Class Visit
 		End Set
 	End Property
 	Public Event PropertyChanged(ByVal sender As Object, ByVal e As System.ComponentModel.PropertyChangedEventArgs) Implements System.ComponentModel.INotifyPropertyChanged.PropertyChanged
-	Public Event RemoveMe(ByVal sender As Object, ByVal e As System.EventArgs) Implements OBMELIA.Application.Common.IHDataObject.RemoveMe
-	Public Event EditComplete(ByVal sender As Object, ByVal e As System.EventArgs) Implements OBMELIA.Application.Common.IHDataObject.EditComplete
+	Public Event RemoveMe(ByVal sender As Object, ByVal e As System.EventArgs) Implements GPC.Application.Common.IHDataObject.RemoveMe
+	Public Event EditComplete(ByVal sender As Object, ByVal e As System.EventArgs) Implements GPC.Application.Common.IHDataObject.EditComplete
 
 	'IEditableObject
 	'----------------------------------------------------------

@@ -3,7 +3,7 @@ Option Explicit On
 
 Imports System
 Imports System.Data
-Imports OBROVIKCommon
+Imports HWSCommon
 
 ''' <summary>
 ''' Shared data access for VISIT_TEMPLATE rows. Each method with an optional handler runs on the
@@ -53,9 +53,9 @@ Public Class VisitTemplateDBLayer
     ''' Returns a new list that holds one template per row. The list is empty when no row
     ''' matches. Visit items are not loaded here.
     ''' </summary>
-    Private Shared Function GetCollection(ByVal sql As String, Optional ByVal hdlr As IDBHandler = Nothing) As OBMELIA.Application.Common.HList(Of VisitTemplate)
+    Private Shared Function GetCollection(ByVal sql As String, Optional ByVal hdlr As IDBHandler = Nothing) As GPC.Application.Common.HList(Of VisitTemplate)
         Dim localHandler As IDBHandler = Nothing
-        Dim list As OBMELIA.Application.Common.HList(Of VisitTemplate) = New OBMELIA.Application.Common.HList(Of VisitTemplate)
+        Dim list As GPC.Application.Common.HList(Of VisitTemplate) = New GPC.Application.Common.HList(Of VisitTemplate)
         Dim t As VisitTemplate = Nothing
 
         If hdlr Is Nothing Then
@@ -91,9 +91,9 @@ Public Class VisitTemplateDBLayer
     ''' When vlist is given, rows are appended to that list and the same list is returned.
     ''' Otherwise a new list is used. Visit items are loaded for each template.
     ''' </summary>
-    Private Shared Function GetCollectionRecur(ByVal sql As String, Optional ByVal hdlr As IDBHandler = Nothing, Optional ByVal vlist As OBMELIA.Application.Common.HList(Of VisitTemplate) = Nothing) As OBMELIA.Application.Common.HList(Of VisitTemplate)
+    Private Shared Function GetCollectionRecur(ByVal sql As String, Optional ByVal hdlr As IDBHandler = Nothing, Optional ByVal vlist As GPC.Application.Common.HList(Of VisitTemplate) = Nothing) As GPC.Application.Common.HList(Of VisitTemplate)
         Dim localHandler As IDBHandler = Nothing
-        Dim list As OBMELIA.Application.Common.HList(Of VisitTemplate) = New OBMELIA.Application.Common.HList(Of VisitTemplate)
+        Dim list As GPC.Application.Common.HList(Of VisitTemplate) = New GPC.Application.Common.HList(Of VisitTemplate)
         Dim t As VisitTemplate = Nothing
         If Not vlist Is Nothing Then
             list = vlist
@@ -148,11 +148,11 @@ Public Class VisitTemplateDBLayer
     Public Shared Sub Save(ByVal item As VisitTemplate, Optional ByVal hdlr As IDBHandler = Nothing)
         Dim localHandler As IDBHandler = Nothing
 
-        If item.RowState <> OBMELIA.Application.Common.ObjectState.Clean Then
-            If item.RowState = OBMELIA.Application.Common.ObjectState.Deleted Then
+        If item.RowState <> GPC.Application.Common.ObjectState.Clean Then
+            If item.RowState = GPC.Application.Common.ObjectState.Deleted Then
                 Exit Sub
-            ElseIf item.RowState = OBMELIA.Application.Common.ObjectState.Modified _
-                OrElse item.RowState = OBMELIA.Application.Common.ObjectState.Added Then
+            ElseIf item.RowState = GPC.Application.Common.ObjectState.Modified _
+                OrElse item.RowState = GPC.Application.Common.ObjectState.Added Then
 
                 If hdlr Is Nothing Then
                     localHandler = DBPoolHandlerFactory.getInstance().getNewHandler()
@@ -166,7 +166,7 @@ Public Class VisitTemplateDBLayer
 
                     ' The insert procedure takes no ID, because the key comes back from it.
                     ' The update procedure takes @VS_ID first.
-                    If item.RowState = OBMELIA.Application.Common.ObjectState.Added Then
+                    If item.RowState = GPC.Application.Common.ObjectState.Added Then
                         query = "select * from VISIT_TEMPLATE_INS (@VS_TREATMENT_ID,@VS_VISIT_NO,@VS_VISIT_COMMENT,@VS_VISIT_DUE,@VS_VISIT_DUE_TYPE,@LASTUPDATEDBYCODE,@CREATEDTIMESTAMP,@LASTUPDATEDTIMESTAMP)"
                     Else
                         query = "select * from VISIT_TEMPLATE_UPD (@VS_ID,@VS_TREATMENT_ID,@VS_VISIT_NO,@VS_VISIT_COMMENT,@VS_VISIT_DUE,@VS_VISIT_DUE_TYPE,@LASTUPDATEDBYCODE,@CREATEDTIMESTAMP,@LASTUPDATEDTIMESTAMP)"
@@ -187,7 +187,7 @@ Public Class VisitTemplateDBLayer
 
                     cmd.CommandText = query
 
-                    If item.RowState = OBMELIA.Application.Common.ObjectState.Added Then
+                    If item.RowState = GPC.Application.Common.ObjectState.Added Then
                         Dim drnew As IDataReader = hdlr.executeQry(cmd)
                         If drnew.Read Then
                             ' The new key is read from the first column of the procedure's
@@ -205,7 +205,7 @@ Public Class VisitTemplateDBLayer
                             ' flag.
                             Throw New Exception("Insert ID Not retrieved")
                         End If
-                    ElseIf item.RowState = OBMELIA.Application.Common.ObjectState.Modified Then
+                    ElseIf item.RowState = GPC.Application.Common.ObjectState.Modified Then
                         Dim dr As IDataReader = hdlr.executeQry(cmd)
                         If dr.Read Then
                             item.LastUpdatedTimestamp = FBDBFunction.DBToNullTimestamp(dr("LastUpdated"))
@@ -236,11 +236,11 @@ Public Class VisitTemplateDBLayer
     Public Shared Sub SaveRecur(ByVal item As VisitTemplate, Optional ByVal hdlr As IDBHandler = Nothing)
         Dim localHandler As IDBHandler = Nothing
 
-        If item.RowState <> OBMELIA.Application.Common.ObjectState.Clean Then
-            If item.RowState = OBMELIA.Application.Common.ObjectState.Deleted Then
+        If item.RowState <> GPC.Application.Common.ObjectState.Clean Then
+            If item.RowState = GPC.Application.Common.ObjectState.Deleted Then
                 Exit Sub
-            ElseIf item.RowState = OBMELIA.Application.Common.ObjectState.Modified _
-                OrElse item.RowState = OBMELIA.Application.Common.ObjectState.Added Then
+            ElseIf item.RowState = GPC.Application.Common.ObjectState.Modified _
+                OrElse item.RowState = GPC.Application.Common.ObjectState.Added Then
 
                 If hdlr Is Nothing Then
                     localHandler = DBPoolHandlerFactory.getInstance().getNewHandler()
@@ -253,7 +253,7 @@ Public Class VisitTemplateDBLayer
                     Dim cmd As IDbCommand = hdlr.getCommand()
                     Dim query As String
 
-                    If item.RowState = OBMELIA.Application.Common.ObjectState.Added Then
+                    If item.RowState = GPC.Application.Common.ObjectState.Added Then
                         query = "select * from VISIT_TEMPLATE_INS (@VS_TREATMENT_ID,@VS_VISIT_NO,@VS_VISIT_COMMENT,@VS_VISIT_DUE,@VS_VISIT_DUE_TYPE,@LASTUPDATEDBYCODE,@CREATEDTIMESTAMP,@LASTUPDATEDTIMESTAMP)"
                     Else
                         query = "select * from VISIT_TEMPLATE_UPD (@VS_ID,@VS_TREATMENT_ID,@VS_VISIT_NO,@VS_VISIT_COMMENT,@VS_VISIT_DUE,@VS_VISIT_DUE_TYPE,@LASTUPDATEDBYCODE,@CREATEDTIMESTAMP,@LASTUPDATEDTIMESTAMP)"
@@ -272,7 +272,7 @@ Public Class VisitTemplateDBLayer
 
                     cmd.CommandText = query
 
-                    If item.RowState = OBMELIA.Application.Common.ObjectState.Added Then
+                    If item.RowState = GPC.Application.Common.ObjectState.Added Then
                         Dim drnew As IDataReader = hdlr.executeQry(cmd)
                         If drnew.Read Then
                             item.ID = CInt(drnew(0))
@@ -283,7 +283,7 @@ Public Class VisitTemplateDBLayer
                         Else
                             Throw New Exception("Insert ID Not retrieved")
                         End If
-                    ElseIf item.RowState = OBMELIA.Application.Common.ObjectState.Modified Then
+                    ElseIf item.RowState = GPC.Application.Common.ObjectState.Modified Then
                         Dim dr As IDataReader = hdlr.executeQry(cmd)
                         If dr.Read Then
                             item.LastUpdatedTimestamp = FBDBFunction.DBToNullTimestamp(dr("LastUpdated"))
@@ -304,7 +304,7 @@ Public Class VisitTemplateDBLayer
                     For Each vItem In item.VisitItemsList
                         ' Unchanged items and items marked Deleted are skipped. Removed items
                         ' are handled by the delete pass above.
-                        If vItem.RowState <> OBMELIA.Application.Common.ObjectState.Clean AndAlso vItem.RowState <> OBMELIA.Application.Common.ObjectState.Deleted Then
+                        If vItem.RowState <> GPC.Application.Common.ObjectState.Clean AndAlso vItem.RowState <> GPC.Application.Common.ObjectState.Deleted Then
                             ' The key is set just before each save, so new items carry the ID
                             ' that the insert assigned.
                             vItem.VisitID = item.ID
@@ -350,7 +350,7 @@ Public Class VisitTemplateDBLayer
     ''' <summary>
     ''' Appends to list when it is given. Each template comes back with its visit items loaded.
     ''' </summary>
-    Public Shared Function FillByTreatmentIDRecur(ByVal id As Integer, ByVal list As OBMELIA.Application.Common.HList(Of VisitTemplate), Optional ByVal hdlr As IDBHandler = Nothing, Optional ByVal GetSubItems As Boolean = False) As OBMELIA.Application.Common.HList(Of VisitTemplate)
+    Public Shared Function FillByTreatmentIDRecur(ByVal id As Integer, ByVal list As GPC.Application.Common.HList(Of VisitTemplate), Optional ByVal hdlr As IDBHandler = Nothing, Optional ByVal GetSubItems As Boolean = False) As GPC.Application.Common.HList(Of VisitTemplate)
         Dim sql As String = "select * from  " & TABLE_NAME & "  where VST_TREATMENT_ID = " & id
         Return GetCollectionRecur(sql, hdlr, list)
     End Function

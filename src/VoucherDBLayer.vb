@@ -1,7 +1,7 @@
 Imports FirebirdSql.Data.FirebirdClient
-Imports OBMELIA.Application.Common
-Imports OBMELIA.HIC.Interfaces
-Imports OBROVIKCommon
+Imports GPC.Application.Common
+Imports GPC.HIC.Interfaces
+Imports HWSCommon
 
 Public Class VoucherDBLayer
     Implements SearchObject.ISearchableObject

@@ -1,5 +1,5 @@
-Imports OBROVIKCommon
-Imports OBROVIKCommon.MdlCommon
+Imports HWSCommon
+Imports HWSCommon.MdlCommon
 
 ''' <summary>
 ''' Holds one ENT examination for an encounter. Every setter sets two dirty flags. mvarIsDirty stays

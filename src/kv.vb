@@ -138,7 +138,7 @@ Public Class KeyValue
 End Class
 
 Public Class KeyValues
-    Inherits OBROVIKCommon.BindingListAdapter
+    Inherits HWSCommon.BindingListAdapter
 
 
     Public Default Property Item(ByVal index As Integer) As KeyValue

@@ -1,6 +1,6 @@
 Option Strict On
 Option Explicit On 
-Imports OBROVIKCommon
+Imports HWSCommon
 
 Public Class PatientWarnings
 	Inherits BindingListAdapter
