@@ -6,7 +6,7 @@ Partial Public Class DSSuper
         Implements Global.System.Collections.IEnumerable
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
-        Public Function AddPatientRow( _
+        Public Overloads Function AddPatientRow( _
                     ByVal PATIENT_ID As Integer,  _
                     ByVal FAMILY_ID As Integer,  _
                     ByVal PATIENT_MEDICARE As String,  _

@@ -587,13 +587,5 @@ Partial Public Class DSSuper
         End Sub
     End Class
     
-    '''<summary>
-    '''Row event argument class
-    '''</summary>
-    <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "2.0.0.0")>  _
-    Partial Public Class MedicalHistoryRowChangeEvent
-        Inherits Global.System.EventArgs
-        
-    End Class
     
 End Class
