@@ -1,0 +1,9 @@
+-- Schema of the data-objects library for Firebird 3 (dialect 3).
+--
+-- The scripts in db/schema are applied in file-name order to a new, empty database: 000 holds
+-- what the common library (HWSCommon) itself needs, and each area adds its own numbered file
+-- (100_..., 200_...). Statements end with ";". Procedures and triggers, whose bodies hold ";",
+-- are written between "SET TERM ^ ;" and "SET TERM ; ^" and end with "^" there. Lines that
+-- start with "--" are comments.
+--
+-- tests/TestDatabase.vb creates a fresh database from these scripts for every test run.
