@@ -67,7 +67,7 @@ Public Class BillHeld : Implements IEnumFormatter
     ''' <summary>
     ''' Any code other than "1" displays as Held, including null or unknown codes.
     ''' </summary>
-    Public Function ToString(ByVal dbString As String) As String Implements SearchObject.IEnumFormatter.ToString
+    Public Overloads Function ToString(ByVal dbString As String) As String Implements SearchObject.IEnumFormatter.ToString
         If StrComp(dbString, PRINTEDDB, CompareMethod.Text) = 0 Then
             Return PRINTEDDISP
         Else

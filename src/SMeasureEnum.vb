@@ -72,7 +72,7 @@ Public Class SMeasureEnum : Implements IEnumFormatter
 		End If
 	End Function
 
-	Public Function ToString(ByVal dbString As String) As String Implements SearchObject.IEnumFormatter.ToString
+	Public Overloads Function ToString(ByVal dbString As String) As String Implements SearchObject.IEnumFormatter.ToString
 		Dim mt As HWSCommon.MeasureSelectType
 		For Each mt In data
 			If UCase(Trim(mt.Code)) = UCase(Trim(dbString)) Then

@@ -82,7 +82,7 @@ Public Class SSide : Implements IEnumFormatter
     ''' Works on side words, not on the numeric code. It lists the names found in the text in a
     ''' fixed order.
     ''' </summary>
-    Public Function ToString(ByVal dbString As String) As String Implements SearchObject.IEnumFormatter.ToString
+    Public Overloads Function ToString(ByVal dbString As String) As String Implements SearchObject.IEnumFormatter.ToString
         Dim conc As String = ""
         dbString = UCase(Trim(dbString))
         If dbString.IndexOf("LEFT") >= 0 Then

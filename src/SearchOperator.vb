@@ -1,15 +1,15 @@
 Public Class SearchOperator
-    Private op As [operator]
+    Private op As SearchObject.[operator]
 
-    Public Sub New(ByVal op As [operator])
+    Public Sub New(ByVal op As SearchObject.[operator])
         Me.op = op
     End Sub
 
-    Public Property [Operator]() As [operator]
+    Public Property [Operator]() As SearchObject.[operator]
         Get
             Return op
         End Get
-        Set(ByVal Value As [operator])
+        Set(ByVal Value As SearchObject.[operator])
             op = Value
         End Set
     End Property
@@ -20,17 +20,17 @@ Public Class SearchOperator
     ''' </summary>
     Public Overrides Function ToString() As String
         Select Case op
-            Case [operator].OEqual
+            Case SearchObject.[operator].OEqual
                 Return "="
-            Case [operator].OGreaterThan
+            Case SearchObject.[operator].OGreaterThan
                 Return ">"
-            Case [operator].OGreaterThanEqual
+            Case SearchObject.[operator].OGreaterThanEqual
                 Return ">="
-            Case [operator].OLessThan
+            Case SearchObject.[operator].OLessThan
                 Return "<"
-            Case [operator].OLessThanEqual
+            Case SearchObject.[operator].OLessThanEqual
                 Return "<="
-            Case [operator].OLike
+            Case SearchObject.[operator].OLike
                 Return "Like"
             Case Else
                 Return Nothing

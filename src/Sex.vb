@@ -109,7 +109,7 @@ Public Class Sex : Implements IEnumFormatter
     ''' Translates a code straight to its display word and leaves the stored value unchanged.
     ''' Unmatched codes give "".
     ''' </summary>
-    Public Function ToString(ByVal dbString As String) As String Implements SearchObject.IEnumFormatter.ToString
+    Public Overloads Function ToString(ByVal dbString As String) As String Implements SearchObject.IEnumFormatter.ToString
         If StrComp(dbString, MALEDB, CompareMethod.Text) = 0 Then
             Return MALEDISP
         ElseIf StrComp(dbString, FEMALEDB, CompareMethod.Text) = 0 Then
