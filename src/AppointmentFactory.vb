@@ -1991,7 +1991,7 @@ Public Class AppointmentFactory
     ''' Renders a condition as column, operator and value. Number and Currency values are inserted
     ''' as given, and any other field type yields Nothing.
     ''' </summary>
-    Private Function getDbString(ByVal sc As SearchCondition) As Object
+    Private Function getDbString(ByVal sc As SearchObject.SearchCondition) As Object
         Select Case sc.Field.FieldType
             Case FieldType.String
                 Return sc.Field.DBFieldName & " " & sc.Operator.ToString() & " " & StringToDB(sc.Value1)
@@ -2020,7 +2020,7 @@ Public Class AppointmentFactory
     ''' Returns the key plus patient_id, staff_id and sta_staff_id. These are the local join columns
     ''' of the patient and staff child relations, so result rows can be linked to those records.
     ''' </summary>
-    Public Function GetMandatoryFields() As Fields
+    Public Function GetMandatoryFields() As Fields Implements SearchObject.ISearchableObject.GetMandatoryFields
         Dim mFields As Fields = getPkFields()
         Dim mField As Field
 

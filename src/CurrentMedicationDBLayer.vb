@@ -653,7 +653,7 @@ Public Class CurrentMedicationDBLayer
     ''' The mandatory fields are the key plus MIMS_PATIENT_ID. That column's XmlName is PATIENT_ID,
     ''' not the column name, so consumers of the XML must use that name.
     ''' </summary>
-    Function GetMandatoryFields() As SearchObject.Fields
+    Function GetMandatoryFields() As SearchObject.Fields Implements SearchObject.ISearchableObject.GetMandatoryFields
         Dim mFlds As SearchObject.Fields = getPkFields()
         Dim mFld As SearchObject.Field
 

@@ -374,7 +374,7 @@ Public Class AllergyDBLayer
     ''' Starts from the primary key list and appends patient_id, so every result row carries
     ''' both the allergy and the patient it belongs to.
     ''' </summary>
-    Public Function GetMandatoryFields() As SearchObject.Fields
+    Public Function GetMandatoryFields() As SearchObject.Fields Implements SearchObject.ISearchableObject.GetMandatoryFields
         Dim soField As SearchObject.Field
         Dim soFields As SearchObject.Fields
 

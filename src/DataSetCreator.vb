@@ -280,7 +280,7 @@ Public Class DataSetCreator
         str = " 1=1 "
         Dim f As Field
         Dim i As Integer
-        Dim sc As SearchCondition
+        Dim sc As SearchObject.SearchCondition
         For Each sc In rpt.whereObject.conditions
             If sc.Field.TableName = tableName Then
                 str = str & " AND " & getDbString(sc)
@@ -308,7 +308,7 @@ Public Class DataSetCreator
     Private Function getWhereCond(ByVal fd As Field, ByVal tableName As String) As String
         Dim str As String = " 1=1 "
         Dim i As Integer
-        Dim sc As SearchCondition
+        Dim sc As SearchObject.SearchCondition
         Dim f As Field
         For Each sc In fd.WhereObject.conditions
             str = str & " AND " & getDbString(sc)
@@ -322,7 +322,7 @@ Public Class DataSetCreator
     Private Function getWhereCondChild(ByVal fd As Field, ByVal tableName As String) As String
         Dim str As String = " 1=1 "
         Dim i As Integer
-        Dim sc As SearchCondition
+        Dim sc As SearchObject.SearchCondition
         Dim f As Field
         For Each sc In fd.WhereObject.conditions
             str = str & " AND " & getDbString(sc)
@@ -348,7 +348,7 @@ Public Class DataSetCreator
     End Function
 
 
-    Public Shared Function getDbString(ByVal sc As SearchCondition) As String
+    Public Shared Function getDbString(ByVal sc As SearchObject.SearchCondition) As String
 
         If sc.Field.FieldType = FieldType.CalculatedField Then
             ' For calculated fields, both the operator and the value come from the formatter.
@@ -358,7 +358,7 @@ Public Class DataSetCreator
         End If
 
     End Function
-    Public Shared Function getDbStringVal(ByVal sc As SearchCondition) As String
+    Public Shared Function getDbStringVal(ByVal sc As SearchObject.SearchCondition) As String
 
         Dim str As String
         ' IsNull and IsNotNull take no operand, so the operator text alone completes the

@@ -551,7 +551,7 @@ Public Class PathologyFactory
 
 #Region "IBaseObject Members"
 
-    Public Overloads ReadOnly Property DisplayText() As String
+    Public Overloads ReadOnly Property DisplayText() As String Implements SearchObject.ISearchableObject.DisplayText
         Get
             Return "Pathology"
         End Get
@@ -577,7 +577,7 @@ Public Class PathologyFactory
     ''' Only the primary key is mandatory, so every report row can still be traced back to its
     ''' record.
     ''' </summary>
-    Public Function GetMandatoryFields() As SearchObject.Fields
+    Public Function GetMandatoryFields() As SearchObject.Fields Implements SearchObject.ISearchableObject.GetMandatoryFields
         Dim fields As SearchObject.Fields = getPkFields()
         Return fields
     End Function

@@ -798,7 +798,7 @@ Public Class PathologyRequestFactory
     ''' MyJoinFields of the Patient and Pathology children, so they must stay in this list for
     ''' those joins to find their values.
     ''' </summary>
-    Public Function GetMandatoryFields() As SearchObject.Fields
+    Public Function GetMandatoryFields() As SearchObject.Fields Implements SearchObject.ISearchableObject.GetMandatoryFields
         Dim fld As SearchObject.Field
 
         Dim flds As SearchObject.Fields = getPkFields()

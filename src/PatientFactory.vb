@@ -1577,7 +1577,7 @@ Public Class PatientFactory
     ''' times go through their own converters. Integer and money values are inserted as given, and
     ''' any other field type returns Nothing.
     ''' </summary>
-    Private Function getDbString(ByVal sc As SearchCondition) As Object
+    Private Function getDbString(ByVal sc As SearchObject.SearchCondition) As Object
         Select Case sc.Field.FieldType
             Case FieldType.TextBxType
                 Return sc.Field.DBFieldName & " " & sc.Operator.ToString & " " & DBFunction.StringToDB(sc.Value1)

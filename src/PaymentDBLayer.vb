@@ -1682,14 +1682,14 @@ Public Class PaymentDBLayer
     End Function
 
 
-    Public Function GetSelectableFields(Optional ByVal getChildren As Boolean = True) As SearchObject.Fields
+    Public Function GetSelectableFields(Optional ByVal getChildren As Boolean = True) As SearchObject.Fields Implements SearchObject.ISearchableObject.GetSelectableFields
 
         ' The selectable set is the same as the searchable set.
         Return GetSearchableFields(getChildren)
 
     End Function
 
-    Public Function GetWhereCond(ByVal rpt As SearchObject.Report) As String
+    Public Function GetWhereCond(ByVal rpt As SearchObject.Report) As String Implements SearchObject.ISearchableObject.GetWhereCond
         Dim vCreator As DataSetCreator = New DataSetCreator
 
 
@@ -1697,7 +1697,7 @@ Public Class PaymentDBLayer
 
     End Function
 
-    Public Function GetDataSet(ByVal rpt As SearchObject.Report) As System.Data.DataSet
+    Public Function GetDataSet(ByVal rpt As SearchObject.Report) As System.Data.DataSet Implements SearchObject.ISearchableObject.GetDataSet
         Dim vCreator As DataSetCreator = New DataSetCreator
 
         Return vCreator.GetDataSet(rpt)

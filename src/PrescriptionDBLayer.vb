@@ -687,7 +687,7 @@ Public Class PrescriptionDBLayer
     ''' Holds the key plus patient_id and staff_id, the same columns the Patient and Doctor
     ''' entries join on.
     ''' </summary>
-    Public Function GetMandatoryFields() As SearchObject.Fields
+    Public Function GetMandatoryFields() As SearchObject.Fields Implements SearchObject.ISearchableObject.GetMandatoryFields
         Dim fld As SearchObject.Field
         ' GetPkFields builds a new collection on each call, so adding to it here does not
         ' change later results.

@@ -420,7 +420,7 @@ Public Class RadiologyDBLayer
     ''' <summary>
     ''' The search tool always needs the key fields, so these are returned here.
     ''' </summary>
-    Public Function GetMandatoryFields() As SearchObject.Fields
+    Public Function GetMandatoryFields() As SearchObject.Fields Implements SearchObject.ISearchableObject.GetMandatoryFields
         Return Me.getPkFields
     End Function
 

@@ -768,7 +768,7 @@ Public Class RadiologyRequestDBLayer
     ''' fields join on, patient_id and RD_REQUEST_RADIOLOGY_ID. Without them those joins have no
     ''' value to match.
     ''' </summary>
-    Public Function GetMandatoryFields() As Fields
+    Public Function GetMandatoryFields() As Fields Implements SearchObject.ISearchableObject.GetMandatoryFields
         Dim cols As Fields
         Dim col As Field
 

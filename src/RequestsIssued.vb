@@ -263,7 +263,7 @@ Public Class RequestsIssuedDBLayer
             Return "PD_REQUEST_ISSUED"
         End Get
     End Property
-    Public Function GetMandatoryFields() As SearchObject.Fields
+    Public Function GetMandatoryFields() As SearchObject.Fields Implements SearchObject.ISearchableObject.GetMandatoryFields
         Dim fds As SearchObject.Fields = GetPkFields()
         Return fds
     End Function

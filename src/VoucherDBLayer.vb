@@ -2116,7 +2116,7 @@ Public Class VoucherDBLayer
     ''' The key plus the doctor, appointment and patient IDs, which match the MyJoinFields of the
     ''' Doctor, Appointment and Patient For child fields.
     ''' </summary>
-    Public Function GetMandatoryFields() As SearchObject.Fields
+    Public Function GetMandatoryFields() As SearchObject.Fields Implements SearchObject.ISearchableObject.GetMandatoryFields
         Dim mf As SearchObject.Fields = getPkFields()
         Dim f As SearchObject.Field
 
