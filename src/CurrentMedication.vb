@@ -80,6 +80,18 @@ Partial Public Class CurrentMedication
     End Sub
 
     ''' <summary>
+    ''' Twin of [Set] for Nullable fields: stores value and, only when it differs from the field
+    ''' (a value against Nothing, or two different values), raises the same notifications.
+    ''' </summary>
+    Private Sub SetNullable(Of T As Structure)(ByRef src As Nullable(Of T), ByVal value As Nullable(Of T), ByVal propName As String)
+        If Not Nullable.Equals(src, value) Then
+            src = value
+            OnPropertyChanged(propName)
+            RowUpdated()
+        End If
+    End Sub
+
+    ''' <summary>
     ''' Called by [Set]. Unlike the overload taking PropertyChangedEventArgs, this one does not
     ''' check mIsEditing, so it raises even while an edit is in progress.
     ''' </summary>

@@ -186,6 +186,18 @@ Partial Public Class PatientVoucherService
             RowUpdated()
         End If
     End Sub
+
+    ''' <summary>
+    ''' Twin of [Set] for Nullable fields: stores value and, only when it differs from the field
+    ''' (a value against Nothing, or two different values), raises the same notifications.
+    ''' </summary>
+    Private Sub SetNullable(Of T As Structure)(ByRef src As Nullable(Of T), ByVal value As Nullable(Of T), ByVal propName As String)
+        If Not Nullable.Equals(src, value) Then
+            src = value
+            OnPropertyChanged(propName)
+            RowUpdated()
+        End If
+    End Sub
     ''' <summary>
     ''' Every setter raises its event through here, so an override that does not call the base stops
     ''' PropertyChanged for all of them.

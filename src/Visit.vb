@@ -83,6 +83,18 @@ Partial Public Class Visit
         End If
 
     End Sub
+
+    ''' <summary>
+    ''' Twin of [Set] for Nullable fields: stores value and, only when it differs from the field
+    ''' (a value against Nothing, or two different values), raises the same notifications.
+    ''' </summary>
+    Private Sub SetNullable(Of T As Structure)(ByRef src As Nullable(Of T), ByVal value As Nullable(Of T), ByVal propName As String)
+        If Not Nullable.Equals(src, value) Then
+            src = value
+            OnPropertyChanged(propName)
+            RowUpdated()
+        End If
+    End Sub
     Protected Overridable Sub OnPropertyChanged(ByVal propName As String)
         RaiseEvent PropertyChanged(Me, New PropertyChangedEventArgs(propName))
     End Sub
