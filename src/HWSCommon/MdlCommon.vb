@@ -105,6 +105,27 @@ Namespace Global.HWSCommon
             Return text
         End Function
 
+        ''' <summary>Writes the bytes of base64 text into stream.</summary>
+        Public Sub FromBase64(ByVal text As String, ByVal stream As Stream)
+            Dim bytes As Byte() = Convert.FromBase64String(text)
+            stream.Write(bytes, 0, bytes.Length)
+        End Sub
+
+        ''' <summary>The practice's colour scheme, applied to the forms the library shows.</summary>
+        Public NotInheritable Class Theme
+            Private Sub New()
+            End Sub
+
+            ''' <summary>Back and fore colours of the scheme; Color.Empty leaves a form's own.</summary>
+            Public Shared BackColor As System.Drawing.Color = System.Drawing.Color.Empty
+            Public Shared ForeColor As System.Drawing.Color = System.Drawing.Color.Empty
+
+            Public Shared Sub LoadColorSchemeInSingleForm(ByVal frm As Form)
+                If BackColor <> System.Drawing.Color.Empty Then frm.BackColor = BackColor
+                If ForeColor <> System.Drawing.Color.Empty Then frm.ForeColor = ForeColor
+            End Sub
+        End Class
+
         ''' <summary>Shows a warning to the user.</summary>
         Public Sub showExclamation(ByVal message As String)
             Trace.WriteLineIf(ErrorHandler.TraceBS.Enabled, message)
