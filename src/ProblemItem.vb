@@ -5,7 +5,6 @@ Imports HWSCommon
 ''' other field.
 ''' </summary>
 Public Class ProblemItem
-    Implements HWSCommon.IDataObject
 
     Private mvarName As String
     Private mvarCode As String
@@ -53,8 +52,8 @@ Public Class ProblemItem
     ''' These are declared only to meet IDataObject. Nothing shown raises them, and the setters
     ''' above never fire PropertyChanged.
     ''' </summary>
-    Public Event RemoveMe(ByVal objero As HWSCommon.IDataObject) Implements HWSCommon.IDataObject.RemoveMe
-    Public Event PropertyChanged(ByVal propertyDescription As String) Implements HWSCommon.IDataObject.PropertyChanged
+    Public Event RemoveMe(ByVal objero As HWSCommon.IDataObject)
+    Public Event PropertyChanged(ByVal propertyDescription As String)
 #End Region
 
 End Class

@@ -154,7 +154,7 @@ Public Class SMSPayment
  End Property
 
 
- Public Property IsDirty() As Boolean
+ Public Property IsDirty() As Boolean Implements HWSCommon.IDataObject.IsDirty
    Get
      Return _IsDirty
    End Get
@@ -163,7 +163,7 @@ Public Class SMSPayment
    End Set
  End Property
 
- Public Property IsEditing() As Boolean
+ Public Property IsEditing() As Boolean Implements HWSCommon.IDataObject.IsEditing
    Get
      Return _IsEditing
    End Get
@@ -172,7 +172,7 @@ Public Class SMSPayment
    End Set
  End Property
 
- Public Property IsEditableDirty() As Boolean
+ Public Property IsEditableDirty() As Boolean Implements HWSCommon.IDataObject.IsEditableDirty
    Get
      Return _IsEditableDirty
    End Get
@@ -181,7 +181,7 @@ Public Class SMSPayment
    End Set
  End Property
 
- Public ReadOnly Property IsNew() As Boolean
+ Public ReadOnly Property IsNew() As Boolean Implements HWSCommon.IDataObject.IsNew
    Get
      ' An id of zero or less means the row has not been inserted yet. Save uses this to choose
      ' insert over update, and CancelEdit uses it to raise RemoveMe.

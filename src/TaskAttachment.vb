@@ -242,7 +242,7 @@ Public Class TaskAttachment
         OnPropertyChanged(New System.ComponentModel.PropertyChangedEventArgs("Attachmentfilename"))
     End Sub
 
-    Protected Sub OnRemoveMe(ByVal e As EventArgs) Implements HWSCommon.IDataObject.OnRemoveMe
+    Protected Sub OnRemoveMe(ByVal e As EventArgs)
         RaiseEvent RemoveMe(Me, e)
     End Sub
 
@@ -250,7 +250,7 @@ Public Class TaskAttachment
     ''' During an edit the event is swallowed and only IsEditableDirty is set. EndEdit then
     ''' decides whether one combined notice is needed.
     ''' </summary>
-    Protected Overridable Sub OnPropertyChanged(ByVal e As System.ComponentModel.PropertyChangedEventArgs) Implements HWSCommon.IDataObject.OnPropertyChanged
+    Protected Overridable Sub OnPropertyChanged(ByVal e As System.ComponentModel.PropertyChangedEventArgs)
         If Not IsEditing Then
             RaiseEvent PropertyChanged(Me, e)
         Else

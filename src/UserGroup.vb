@@ -93,7 +93,7 @@ Public Class UserGroup
         End Set
     End Property
 
-    Public Property IsEditableDirty() As Boolean
+    Public Property IsEditableDirty() As Boolean Implements IDataObject.IsEditableDirty
         Get
             Return _IsEditableDirty
         End Get
@@ -145,7 +145,7 @@ Public Class UserGroup
     End Sub
 
 
-    Public Sub BeginEdit() Implements IEditableObject.BeginEdit, IDataObject.BeginEdit
+    Public Sub BeginEdit() Implements IEditableObject.BeginEdit
         ' A repeated BeginEdit keeps the first snapshot, so CancelEdit returns to the values
         ' from before the first call.
         If Not IsEditing Then
@@ -156,7 +156,7 @@ Public Class UserGroup
         End If
     End Sub
 
-    Public Sub CancelEdit() Implements IEditableObject.CancelEdit, IDataObject.CancelEdit
+    Public Sub CancelEdit() Implements IEditableObject.CancelEdit
         ' Values are restored without raising change events.
         If IsEditing Then
             IsEditing = False
@@ -171,7 +171,7 @@ Public Class UserGroup
         End If
     End Sub
 
-    Public Sub EndEdit() Implements IEditableObject.EndEdit, IDataObject.EndEdit
+    Public Sub EndEdit() Implements IEditableObject.EndEdit
         If IsEditing Then
             IsEditing = False
             If IsEditableDirty Then

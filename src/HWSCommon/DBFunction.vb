@@ -339,6 +339,22 @@ Namespace Global.HWSCommon
             Return CType(dbToEnum(value), Enums.ICPCCodeType)
         End Function
 
+        Public Function ReferralTypeToDB(ByVal value As Enums.ReferralType) As String
+            Return enumToDB(value)
+        End Function
+
+        Public Function DBToReferralType(ByVal value As Object) As Enums.ReferralType
+            Return CType(dbToEnum(value), Enums.ReferralType)
+        End Function
+
+        Public Function ReferralPeriodTypeToDB(ByVal value As Enums.ReferralPeriodType) As String
+            Return enumToDB(value)
+        End Function
+
+        Public Function DBToReferralPeriodType(ByVal value As Object) As Enums.ReferralPeriodType
+            Return CType(dbToEnum(value), Enums.ReferralPeriodType)
+        End Function
+
         Public Function dbToPulse(ByVal value As Object) As Enums.PulseRegularity
             Return CType(dbToEnum(value), Enums.PulseRegularity)
         End Function

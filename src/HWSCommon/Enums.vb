@@ -84,6 +84,27 @@ Namespace Global.HWSCommon
             SECURE_XML = 3
         End Enum
 
+        ''' <summary>The format of an address-book entry's electronic messages (AB_ELECTRONIC_MSG_FORMAT).</summary>
+        Public Enum AddBookMessageFormat
+            None = 0
+        End Enum
+
+        ''' <summary>How a pathology provider takes electronic orders (PD_PATHOLOGY_EORDER_TYPE).</summary>
+        Public Enum PathologyEorderType
+            None = 0
+        End Enum
+
+        Public Enum ReferralType
+            GeneralReferral = 0
+        End Enum
+
+        ''' <summary>The period a referral is valid for.</summary>
+        Public Enum ReferralPeriodType
+            Standard = 0
+            NonStandard = 1
+            Indefinite = 2
+        End Enum
+
         ''' <summary>0 is no diagnosis given.</summary>
         Public Enum EncDiagType
             Normal = 1
