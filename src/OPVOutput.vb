@@ -19,10 +19,10 @@ Partial Public Class OPVOutput
     Public Sub SetDelete() Implements GPC.Application.Common.IGPCDataObject.SetDelete
         _RowState = ObjectState.Deleted
     End Sub
-    Public Sub SetModified()
+    Public Sub SetModified() Implements GPC.Application.Common.IGPCDataObject.SetModified
         _RowState = ObjectState.Modified
     End Sub
-    Public Sub SetAdded()
+    Public Sub SetAdded() Implements GPC.Application.Common.IGPCDataObject.SetAdded
         _RowState = ObjectState.Added
     End Sub
     Public ReadOnly Property RowState() As ObjectState Implements GPC.Application.Common.IGPCDataObject.RowState
@@ -43,7 +43,7 @@ Partial Public Class OPVOutput
     ''' <summary>
     ''' Resets only RowState; the edit flags are not touched.
     ''' </summary>
-    Public Sub AcceptChanges()
+    Public Sub AcceptChanges() Implements GPC.Application.Common.IGPCDataObject.AcceptChanges
         _RowState = ObjectState.Unchanged
     End Sub
 

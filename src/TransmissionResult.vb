@@ -11,7 +11,7 @@ Public Class TransmissionResult
     ''' Resets the code to 0, the message to "" and the type to the enum's zero value, so one
     ''' instance can be reused for the next send.
     ''' </summary>
-    Public Sub ClearResult()
+    Public Sub ClearResult() Implements GPC.HIC.Interfaces.ITransmissionResult.ClearResult
         ResultCode = 0
         ResultMessage = ""
         _ResultType = 0

@@ -16,7 +16,7 @@ Partial Public Class VisitItem
 #Region "Base properties"
     Private _RowState As GPC.Application.Common.ObjectState
 
-    Public Sub SetDelete() Implements GPC.Application.Common.IGPCDataObject.SetDeleted
+    Public Sub SetDelete() Implements GPC.Application.Common.IGPCDataObject.SetDelete
         _RowState = GPC.Application.Common.ObjectState.Deleted
     End Sub
 
@@ -93,8 +93,8 @@ Partial Public Class VisitItem
         End Set
     End Property
 
-    Public Event RemoveMe As EventHandler    'for a "new" object that is cancelled..tell parent to remove me
-    Public Event EditComplete As EventHandler
+    Public Event RemoveMe As EventHandler Implements GPC.Application.Common.IHDataObject.RemoveMe    'for a "new" object that is cancelled..tell parent to remove me
+    Public Event EditComplete As EventHandler Implements GPC.Application.Common.IHDataObject.EditComplete
     Private _IsEditing As Boolean
     Private _IsEditableNew As Boolean = True
     Private _IsEditableDirty As Boolean
