@@ -105,12 +105,12 @@ Namespace Global.HWSCommon
             End Get
         End Property
 
-        Friend Shared Function NameOf(ByVal m As MeasurementEnum) As String
+        Friend Shared Function MeasureName(ByVal m As MeasurementEnum) As String
             Return Names(Array.IndexOf(Measurements, m))
         End Function
 
         Friend Shared Function CodeOf(ByVal m As MeasurementEnum) As String
-            Return NameOf(m).ToUpperInvariant()
+            Return MeasureName(m).ToUpperInvariant()
         End Function
 
         ''' <summary>The stored code of each measurement (keyed by MeasurementEnum).</summary>
@@ -144,7 +144,7 @@ Namespace Global.HWSCommon
         Private Sub New(ByVal type As MeasurementEnum)
             mType = type
             mCode = MeasurementType.CodeOf(type)
-            mName = MeasurementType.NameOf(type).Replace("_", " ")
+            mName = MeasurementType.MeasureName(type).Replace("_", " ")
         End Sub
 
         Public ReadOnly Property Name() As String
