@@ -146,15 +146,15 @@ Partial Public Class ACIREncounter
     ''' SetDelete, SetModified and SetAdded overwrite the row state whatever it was before. They
     ''' raise no PropertyChanged and do not mark the object dirty.
     ''' </summary>
-    Public Sub SetDelete()
+    Public Sub SetDelete() Implements GPC.Application.Common.IGPCDataObject.SetDelete
         _RowState = ObjectState.Deleted
     End Sub
 
-    Public Sub SetModified()
+    Public Sub SetModified() Implements GPC.Application.Common.IGPCDataObject.SetModified
         _RowState = ObjectState.Modified
     End Sub
 
-    Public Sub SetAdded()
+    Public Sub SetAdded() Implements GPC.Application.Common.IGPCDataObject.SetAdded
         _RowState = ObjectState.Added
     End Sub
 

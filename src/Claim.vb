@@ -18,15 +18,15 @@ Partial Public Class Claim
 
     Private _RowState As ObjectState
 
-    Public Sub SetDelete()
+    Public Sub SetDelete() Implements GPC.Application.Common.IGPCDataObject.SetDelete
         _RowState = ObjectState.Deleted
     End Sub
 
-    Public Sub SetModified()
+    Public Sub SetModified() Implements GPC.Application.Common.IGPCDataObject.SetModified
         _RowState = ObjectState.Modified
     End Sub
 
-    Public Sub SetAdded()
+    Public Sub SetAdded() Implements GPC.Application.Common.IGPCDataObject.SetAdded
         _RowState = ObjectState.Added
     End Sub
 
@@ -133,7 +133,7 @@ Partial Public Class Claim
 
 
     Private _ClaimMessage As String
-    Public Property ClaimMessage As String Implements IHDataObject.ClaimMessage
+    Public Property ClaimMessage As String Implements IClaim.ClaimMessage
         Get
             Return _ClaimMessage
         End Get
@@ -623,8 +623,8 @@ Partial Public Class Claim
 
 #Region " Edit "
 
-    Public Event RemoveMe As EventHandler
-    Public Event EditComplete As EventHandler
+    Public Event RemoveMe As EventHandler Implements GPC.Application.Common.IHDataObject.RemoveMe
+    Public Event EditComplete As EventHandler Implements GPC.Application.Common.IHDataObject.EditComplete
 
     Private _IsEditing As Boolean
     <IgnoreDataMember()> _
@@ -1008,7 +1008,7 @@ Partial Public Class Claim
     ''' property so the change is tracked. Example: 45.50 and 30.00 give 75.50, and an empty list
     ''' gives 0.
     ''' </summary>
-    Public Sub UpdateTotal()
+    Public Sub UpdateTotal() Implements IClaim.UpdateTotal
         Dim total As Decimal
 
         For Each v As IVoucher In Vouchers

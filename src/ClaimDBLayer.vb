@@ -1138,7 +1138,7 @@ Public Class ClaimDBLayer
     ''' Running this again for the same claim first removes the payments and adjustment bills of the
     ''' earlier run, so repeated fetches do not pile up payments.
     ''' </summary>
-    Public Sub SaveFetchedClaim(ByVal bclaim As IClaimBase, ByRef obj As Object) Implements ClaimFactory.SaveFetchedClaim
+    Public Sub SaveFetchedClaim(ByVal bclaim As IClaimBase, ByRef obj As Object)
         'a) Delete the content so far
         'b) Create bills for reimbursements for each bill into
         '       Each voucher is a different bill,

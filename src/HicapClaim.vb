@@ -319,8 +319,8 @@ Partial Public Class HicapClaim
 
 #Region " Event Declarations "
     Public Event PropertyChanged(ByVal sender As Object, ByVal e As System.ComponentModel.PropertyChangedEventArgs) Implements System.ComponentModel.INotifyPropertyChanged.PropertyChanged
-    Public Event RemoveMe As EventHandler
-    Public Event EditComplete As EventHandler
+    Public Event RemoveMe As EventHandler Implements GPC.Application.Common.IHDataObject.RemoveMe
+    Public Event EditComplete As EventHandler Implements GPC.Application.Common.IHDataObject.EditComplete
 #End Region
 
 #Region " IEditableObject Interface "

@@ -118,7 +118,7 @@ Partial Public Class HicapClaimDetail
 	End Sub
 
 
-    Public Property ID() As Nullable(Of Integer) Implements GPC.Application.Common.IGPCDataObject.ID
+    Public Property ID() As Nullable(Of Integer)
         Get
             Return _ID
         End Get
@@ -126,7 +126,7 @@ Partial Public Class HicapClaimDetail
             Me.SetNullable(_ID, value, "ID")
         End Set
     End Property
-    Public Property ClaimID() As Nullable(Of Integer) Implements GPC.HIC.Interfaces.IHiCapClaimDetail.ClaimId, GPC.Application.Common.IGPCDataObject.ClaimID
+    Public Property ClaimID() As Nullable(Of Integer) Implements GPC.HIC.Interfaces.IHiCapClaimDetail.ClaimId
         Get
             Return _ClaimID
         End Get
@@ -134,7 +134,7 @@ Partial Public Class HicapClaimDetail
             Me.SetNullable(_ClaimID, value, "ClaimID")
         End Set
     End Property
-    Public Property VoucherID() As Nullable(Of Integer) Implements GPC.HIC.Interfaces.IHiCapClaimDetail.VoucherId, GPC.Application.Common.IGPCDataObject.VoucherID
+    Public Property VoucherID() As Nullable(Of Integer) Implements GPC.HIC.Interfaces.IHiCapClaimDetail.VoucherId
         Get
             Return _VoucherID
         End Get
@@ -142,7 +142,7 @@ Partial Public Class HicapClaimDetail
             Me.SetNullable(_VoucherID, value, "VoucherID")
         End Set
     End Property
-    Public Property ServiceID() As Nullable(Of Integer) Implements GPC.Application.Common.IGPCDataObject.ServiceID
+    Public Property ServiceID() As Nullable(Of Integer)
         Get
             Return _ServiceID
         End Get
@@ -158,7 +158,7 @@ Partial Public Class HicapClaimDetail
             Me.Set(_PatientID, value, "PatientID")
         End Set
     End Property
-    Public Property ItemNum() As String Implements GPC.Application.Common.IGPCDataObject.ItemNum
+    Public Property ItemNum() As String
         Get
             Return _ItemNum
         End Get
@@ -198,7 +198,7 @@ Partial Public Class HicapClaimDetail
             Me.Set(_BenefitAmount, value, "BenefitAmount")
         End Set
     End Property
-    Public Property ResponseCode() As String Implements GPC.HIC.Interfaces.IHiCapClaimDetail.ResponseCode, GPC.Application.Common.IGPCDataObject.ResponseCode
+    Public Property ResponseCode() As String Implements GPC.HIC.Interfaces.IHiCapClaimDetail.ResponseCode
         Get
             Return _ResponseCode
         End Get
@@ -206,7 +206,7 @@ Partial Public Class HicapClaimDetail
             Me.Set(_ResponseCode, value, "ResponseCode")
         End Set
     End Property
-    Public Property LastUpdatedByCode() As String Implements GPC.Application.Common.IGPCDataObject.LastUpdatedByCode
+    Public Property LastUpdatedByCode() As String
         Get
             Return _LastUpdatedByCode
         End Get
@@ -214,7 +214,7 @@ Partial Public Class HicapClaimDetail
             Me.Set(_LastUpdatedByCode, value, "LastUpdatedByCode")
         End Set
     End Property
-    Public Property CreatedTimestamp() As Nullable(Of DateTime) Implements GPC.Application.Common.IGPCDataObject.CreatedTimestamp
+    Public Property CreatedTimestamp() As Nullable(Of DateTime)
         Get
             Return _CreatedTimestamp
         End Get
@@ -222,7 +222,7 @@ Partial Public Class HicapClaimDetail
             Me.SetNullable(_CreatedTimestamp, value, "CreatedTimestamp")
         End Set
     End Property
-    Public Property LastUpdatedTimestamp() As Nullable(Of DateTime) Implements GPC.Application.Common.IGPCDataObject.LastUpdatedTimestamp
+    Public Property LastUpdatedTimestamp() As Nullable(Of DateTime)
         Get
             Return _LastUpdatedTimestamp
         End Get

@@ -40,15 +40,15 @@ Public Class Instrument
     ''' </summary>
     Private _rowstate As ObjectState
     ' set state to deleted
-    Public Sub SetDelete()
+    Public Sub SetDelete() Implements GPC.Application.Common.IHDataObject.SetDelete
         _RowState = ObjectState.Deleted
     End Sub
     ' set state to modified
-    Public Sub SetModified()
+    Public Sub SetModified() Implements GPC.Application.Common.IHDataObject.SetModified
         _RowState = ObjectState.Modified
     End Sub
     ' set state to added
-    Public Sub SetAdded()
+    Public Sub SetAdded() Implements GPC.Application.Common.IHDataObject.SetAdded
         _RowState = ObjectState.Added
     End Sub
     ' get the rowstate
@@ -69,7 +69,7 @@ Public Class Instrument
         _IsEditableDirty = True
     End Sub
     ' set state to unchanged - used by database layer
-    Public Sub AcceptChanges()
+    Public Sub AcceptChanges() Implements GPC.Application.Common.IHDataObject.AcceptChanges
         _rowstate = ObjectState.Unchanged
     End Sub
 

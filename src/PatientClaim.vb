@@ -23,15 +23,15 @@ Implements G.IGPCDataObject
     ''' These three setters overwrite whatever state is held, including Added, without checking the
     ''' previous state.
     ''' </summary>
-    Public Sub SetDelete()
+    Public Sub SetDelete() Implements G.IHDataObject.SetDelete
         _RowState = G.ObjectState.Deleted
     End Sub
 
-    Public Sub SetModified()
+    Public Sub SetModified() Implements G.IHDataObject.SetModified
         _RowState = G.ObjectState.Modified
     End Sub
 
-    Public Sub SetAdded()
+    Public Sub SetAdded() Implements G.IHDataObject.SetAdded
         _RowState = G.ObjectState.Added
     End Sub
 
@@ -46,7 +46,7 @@ Implements G.IGPCDataObject
     ''' stores the state exactly as given. It does not raise PropertyChanged or touch the edit dirty
     ''' flag.
     ''' </summary>
-    Public Property RowStateWCF() As G.ObjectState Implements G.IGPCDataObject.RowState
+    Public Property RowStateWCF() As G.ObjectState
         Get
             Return _RowState
         End Get
@@ -74,7 +74,7 @@ Implements G.IGPCDataObject
     ''' Only resets the row state. The edit snapshot, the dirty flag and the new-item flag are left
     ''' as they are.
     ''' </summary>
-    Public Sub AcceptChanges()
+    Public Sub AcceptChanges() Implements G.IHDataObject.AcceptChanges
         _RowState = G.ObjectState.Unmodified
     End Sub
 

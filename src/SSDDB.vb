@@ -3,46 +3,46 @@ Imports GPC.HIC.Interfaces
 Imports GPC.HIC.Core
 
 Public Class SSDDB
-    Inherits ClaimFactory
+    Implements ClaimFactory
 
 
-    Public Sub LogTransmission(ByVal claimId As String, ByVal dateOfTrans As Date, ByVal timeOfTran As Date, ByVal result As String, ByVal Message As String, ByRef id As Integer)
-
-    End Sub
-    Public Sub Rollback(ByVal obj As Object)
+    Public Sub LogTransmission(ByVal claimId As String, ByVal dateOfTrans As Date, ByVal timeOfTran As Date, ByVal result As String, ByVal Message As String, ByRef id As Integer) Implements ClaimFactory.LogTransmission
 
     End Sub
+    Public Sub Rollback(ByVal obj As Object) Implements ClaimFactory.Rollback
 
-    Public Sub Commit(ByVal obj As Object)
+    End Sub
+
+    Public Sub Commit(ByVal obj As Object) Implements ClaimFactory.Commit
 
     End Sub
 
     ''' <summary>
     ''' These empty functions return Nothing.
     ''' </summary>
-    Public Function CreateDVAClaim() As IDVAClaim
+    Public Function CreateDVAClaim() As IDVAClaim Implements ClaimFactory.CreateDVAClaim
 
     End Function
 
-    Public Function CreateBBClaim() As IBBClaim
+    Public Function CreateBBClaim() As IBBClaim Implements ClaimFactory.CreateBBClaim
 
     End Function
-    Public Function StartTransaction() As Object
+    Public Function StartTransaction() As Object Implements ClaimFactory.StartTransaction
 
     End Function
 
-    Public Sub SaveBatchClaim(ByVal claim As IClaimBase, ByRef obj As Object)
+    Public Sub SaveBatchClaim(ByVal claim As IClaimBase, ByRef obj As Object) Implements ClaimFactory.SaveBatchClaim
 
     End Sub
 
-    Public Sub SaveUnBatchVoucher(ByVal v As IVoucher, ByRef obj As Object)
+    Public Sub SaveUnBatchVoucher(ByVal v As IVoucher, ByRef obj As Object) Implements ClaimFactory.SaveUnBatchVoucher
 
     End Sub
     ''' <summary>
     ''' Marks a patient claim transmitted and saves it. On any failure it cancels edits to the claim
     ''' and its vouchers, then rethrows.
     ''' </summary>
-    Public Sub SetTransmitted(ByVal bc As IClaimBase, ByRef obj As Object)
+    Public Sub SetTransmitted(ByVal bc As IClaimBase, ByRef obj As Object) Implements ClaimFactory.SetTransmitted
 
         ' bc must be a PatientClaim, and c and dbClaim are then the same object. Any other type
         ' fails here, before the Try, so nothing is rolled back.
@@ -90,17 +90,17 @@ Public Class SSDDB
         End Try
     End Sub
     
-    Public Sub SetTransmitting(ByVal c As IClaimBase, ByRef obj As Object)
+    Public Sub SetTransmitting(ByVal c As IClaimBase, ByRef obj As Object) Implements ClaimFactory.SetTransmitting
 
     End Sub
-    Public Sub SetTransmittingFailed(ByVal c As IClaimBase, ByRef obj As Object)
+    Public Sub SetTransmittingFailed(ByVal c As IClaimBase, ByRef obj As Object) Implements ClaimFactory.SetTransmittingFailed
 
     End Sub
-    Public Sub SetUnacceptableError(ByVal c As IClaimBase, ByRef obj As Object)
+    Public Sub SetUnacceptableError(ByVal c As IClaimBase, ByRef obj As Object) Implements ClaimFactory.SetUnacceptableError
 
     End Sub
 
-    Public Sub StoreContentSave(ByVal c As IClaimBase, ByRef obj As Object)
+    Public Sub StoreContentSave(ByVal c As IClaimBase, ByRef obj As Object) Implements ClaimFactory.StoreContentSave
 
     End Sub
 
@@ -108,7 +108,7 @@ Public Class SSDDB
 
     End Sub
 
-    Public Function GetDVAClaimID(ByRef obj As Object) As String
+    Public Function GetDVAClaimID(ByRef obj As Object) As String Implements ClaimFactory.GetDVAClaimID
 
 
     End Function
@@ -118,7 +118,7 @@ Public Class SSDDB
 
     End Function
 
-    Public Function GetDVAHospitalClaimID(ByRef obj As Object) As String
+    Public Function GetDVAHospitalClaimID(ByRef obj As Object) As String Implements ClaimFactory.GetDVAHospitalClaimID
 
 
     End Function
@@ -128,27 +128,27 @@ Public Class SSDDB
 
     End Function
 
-    Public Function GetClaimByID(ByVal id As Integer, ByRef obj As Object) As GPC.HIC.Interfaces.IClaim
+    Public Function GetClaimByID(ByVal id As Integer, ByRef obj As Object) As GPC.HIC.Interfaces.IClaim Implements ClaimFactory.GetClaimByID
     End Function
 
-    Public Function CreateACIRClaim() As GPC.HIC.Interfaces.IACIRClaim
+    Public Function CreateACIRClaim() As GPC.HIC.Interfaces.IACIRClaim Implements ClaimFactory.CreateACIRClaim
     End Function
 
     Public Function GetACIRClaimID(ByRef obj As Object) As String
     End Function
 
-    Public Function GetACIRClaimByID(ByVal id As Integer, ByRef obj As Object) As GPC.HIC.Interfaces.IACIRClaim
+    Public Function GetACIRClaimByID(ByVal id As Integer, ByRef obj As Object) As GPC.HIC.Interfaces.IACIRClaim Implements ClaimFactory.GetACIRClaimByID
     End Function
 
     Public Sub SaveBatchACIRClaim(ByVal claim As GPC.HIC.Interfaces.IClaimBase, ByRef obj As Object)
     End Sub
 
-    Public Sub SaveUnBatchACIREncounter(ByVal v As GPC.HIC.Interfaces.IACIREncounter, ByRef obj As Object)
+    Public Sub SaveUnBatchACIREncounter(ByVal v As GPC.HIC.Interfaces.IACIREncounter, ByRef obj As Object) Implements ClaimFactory.SaveUnBatchACIREncounter
     End Sub
 
-    Public Sub StoreContentACIRSave(ByVal c As GPC.HIC.Interfaces.IACIRClaim, ByRef obj As Object)
+    Public Sub StoreContentACIRSave(ByVal c As GPC.HIC.Interfaces.IACIRClaim, ByRef obj As Object) Implements ClaimFactory.StoreContentACIRSave
     End Sub
 
-    Public Function CreateDVAAlliedClaim() As GPC.HIC.Interfaces.IDVAAlliedClaim
+    Public Function CreateDVAAlliedClaim() As GPC.HIC.Interfaces.IDVAAlliedClaim Implements ClaimFactory.CreateDVAAlliedClaim
     End Function
 End Class

@@ -27,15 +27,15 @@ Partial Public Class Visit
         ' Only marks the state. The object stays in any list that holds it.
         _RowState = GPC.Application.Common.ObjectState.Deleted
     End Sub
-    Public Sub SetModified()
+    Public Sub SetModified() Implements GPC.Application.Common.IGPCDataObject.SetModified
         _RowState = ObjectState.Modified
     End Sub
-    Public Sub SetAdded()
+    Public Sub SetAdded() Implements GPC.Application.Common.IGPCDataObject.SetAdded
         _RowState = ObjectState.Added
     End Sub
 
     Private _RowState As GPC.Application.Common.ObjectState
-    Public ReadOnly Property RowState() As GPC.Application.Common.ObjectState
+    Public ReadOnly Property RowState() As GPC.Application.Common.ObjectState Implements GPC.Application.Common.IGPCDataObject.RowState
 
         Get
             Return _RowState
@@ -54,7 +54,7 @@ Partial Public Class Visit
         _IsEditableDirty = True
     End Sub
 
-    Public Sub AcceptChanges()
+    Public Sub AcceptChanges() Implements GPC.Application.Common.IGPCDataObject.AcceptChanges
         _RowState = GPC.Application.Common.ObjectState.Clean
     End Sub
 

@@ -20,7 +20,6 @@ Namespace Global.GPC.HIC.Core
         Sub Commit(ByVal obj As Object)
         Sub Rollback(ByVal obj As Object)
         Sub SaveBatchClaim(ByVal bclaim As IClaimBase, ByRef obj As Object)
-        Sub SaveFetchedClaim(ByVal bclaim As IClaimBase, ByRef obj As Object)
         Sub SaveUnBatchVoucher(ByVal v As IVoucher, ByRef obj As Object)
         Sub SaveUnBatchACIREncounter(ByVal v As IACIREncounter, ByRef obj As Object)
         Sub StoreContentSave(ByVal bclaim As IClaimBase, ByRef obj As Object)
