@@ -12,6 +12,11 @@ Imports HWSCommon
 Partial Public Class Voucher
     Implements INotifyPropertyChanged
     Implements IEditableObject
+    Implements IHDataObject
+    Implements IGPCDataObject
+    Implements IBBVoucher
+    Implements IDVAVoucher
+    Implements IGPCBill
     Implements SearchObject.ISearchableObjectProvider
 
     Private _ID As Integer?
@@ -38,7 +43,7 @@ Partial Public Class Voucher
     Private _BillDate As Date?
     Private _BillSubTotal As Decimal?
     Private _BillGST As Decimal?
-    Private _BillTotal As Decimal?
+    Private _BillTotal As Decimal
     Private _DateOfService As Date?
     Private _HospitalInd As Boolean
     Private _HospitalIndText As String
@@ -172,7 +177,7 @@ Partial Public Class Voucher
     Private E_BillDate As Date?
     Private E_BillSubTotal As Decimal?
     Private E_BillGST As Decimal?
-    Private E_BillTotal As Decimal?
+    Private E_BillTotal As Decimal
     Private E_DateOfService As Date?
     Private E_HospitalInd As Boolean
     Private E_HospitalIndText As String
@@ -272,19 +277,19 @@ Partial Public Class Voucher
 
     Private _RowState As ObjectState
 
-    Public Sub SetDelete()
+    Public Sub SetDelete() Implements IHDataObject.SetDelete
         _RowState = ObjectState.Deleted
     End Sub
 
-    Public Sub SetModified()
+    Public Sub SetModified() Implements IHDataObject.SetModified
         _RowState = ObjectState.Modified
     End Sub
 
-    Public Sub SetAdded()
+    Public Sub SetAdded() Implements IHDataObject.SetAdded
         _RowState = ObjectState.Added
     End Sub
 
-    Public ReadOnly Property RowState As ObjectState
+    Public ReadOnly Property RowState As ObjectState Implements IHDataObject.RowState
         Get
             Return _RowState
         End Get
@@ -308,7 +313,7 @@ Partial Public Class Voucher
         _IsEditableDirty = True
     End Sub
 
-    Public Sub AcceptChanges()
+    Public Sub AcceptChanges() Implements IHDataObject.AcceptChanges
         _RowState = ObjectState.Unchanged
     End Sub
 
@@ -357,7 +362,7 @@ Partial Public Class Voucher
         End Set
     End Property
 
-    Public Property ClaimID As Integer?
+    Public Property ClaimID As Integer? Implements IVoucher.ClaimID
         Get
             Return _ClaimID
         End Get
@@ -366,7 +371,7 @@ Partial Public Class Voucher
         End Set
     End Property
 
-    Public Property MedicareVoucherNum As String
+    Public Property MedicareVoucherNum As String Implements IVoucher.MedicareVoucherNum
         Get
             Return _MedicareVoucherNum
         End Get
@@ -492,7 +497,7 @@ Partial Public Class Voucher
         End Set
     End Property
 
-    Public Property ServiceTypeCde As String
+    Public Property ServiceTypeCde As String Implements IVoucher.ServiceTypeCde
         Get
             Return _ServiceTypeCde
         End Get
@@ -501,7 +506,7 @@ Partial Public Class Voucher
         End Set
     End Property
 
-    Public Property ServicingProviderNum As String
+    Public Property ServicingProviderNum As String Implements IVoucher.ServicingProviderNum
         Get
             Return _ServicingProviderNum
         End Get
@@ -510,7 +515,7 @@ Partial Public Class Voucher
         End Set
     End Property
 
-    Public Property PayeeProviderNum As String
+    Public Property PayeeProviderNum As String Implements IVoucher.PayeeProviderNum
         Get
             Return _PayeeProviderNum
         End Get
@@ -564,12 +569,12 @@ Partial Public Class Voucher
         End Set
     End Property
 
-    Public Property BillTotal As Decimal?
+    Public Property BillTotal As Decimal
         Get
             Return _BillTotal
         End Get
-        Set(ByVal value As Decimal?)
-            SetNullable(_BillTotal, value, "BillTotal")
+        Set(ByVal value As Decimal)
+            [Set](_BillTotal, value, "BillTotal")
         End Set
     End Property
 
@@ -582,7 +587,7 @@ Partial Public Class Voucher
         End Set
     End Property
 
-    Public Property HospitalInd As Boolean
+    Public Property HospitalInd As Boolean Implements IVoucher.HospitalInd
         Get
             Return _HospitalInd
         End Get
@@ -600,7 +605,7 @@ Partial Public Class Voucher
         End Set
     End Property
 
-    Public Property PmsClaimID As String
+    Public Property PmsClaimID As String Implements IVoucher.PmsClaimID
         Get
             Return _PmsClaimID
         End Get
@@ -609,7 +614,7 @@ Partial Public Class Voucher
         End Set
     End Property
 
-    Public Property DateOfTransmission As Date?
+    Public Property DateOfTransmission As Date? Implements IVoucher.DateOfTransmission
         Get
             Return _DateOfTransmission
         End Get
@@ -735,7 +740,7 @@ Partial Public Class Voucher
         End Set
     End Property
 
-    Public Property VoucherStatus As VoucherStatus
+    Public Property VoucherStatus As VoucherStatus Implements IVoucher.VoucherStatus
         Get
             Return _VoucherStatus
         End Get
@@ -1445,16 +1450,16 @@ Partial Public Class Voucher
     ''' <summary>
     ''' Raised by CancelEdit while the object is still new; the owner takes it out of its list.
     ''' </summary>
-    Public Event RemoveMe As EventHandler
+    Public Event RemoveMe As EventHandler Implements IEditableDataObject.RemoveMe
 
     ''' <summary>
     ''' Raised by EndEdit only when a value changed during the edit.
     ''' </summary>
-    Public Event EditComplete As EventHandler
+    Public Event EditComplete As EventHandler Implements IEditableDataObject.EditComplete
 
     Private _IsEditing As Boolean
     <IgnoreDataMember()> _
-    Public ReadOnly Property IsEditing As Boolean
+    Public ReadOnly Property IsEditing As Boolean Implements IHDataObject.IsEditing
         Get
             Return _IsEditing
         End Get
@@ -1462,7 +1467,7 @@ Partial Public Class Voucher
 
     Private _IsEditableNew As Boolean = True
     <IgnoreDataMember()> _
-    Public ReadOnly Property IsEditableNew As Boolean
+    Public ReadOnly Property IsEditableNew As Boolean Implements IHDataObject.IsEditableNew
         Get
             Return _IsEditableNew
         End Get
@@ -1941,6 +1946,18 @@ Partial Public Class Voucher
     Public Function getSearchableObject(ByVal typ As System.Type) As SearchObject.ISearchableObject Implements SearchObject.ISearchableObjectProvider.getSearchableObject
         Return New VoucherDBLayer
     End Function
+
+    Private ReadOnly Property IVoucher_BillTotal As Decimal Implements IVoucher.BillTotal
+        Get
+            Return BillTotal
+        End Get
+    End Property
+
+    Private ReadOnly Property IGPCBill_DoctorID As Integer? Implements IGPCBill.DoctorID
+        Get
+            Return DoctorID
+        End Get
+    End Property
 
     Public Sub New()
 

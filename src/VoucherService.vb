@@ -195,20 +195,20 @@ Partial Public Class VoucherService
     ''' <summary>
     ''' Unconditional, unlike RowUpdated, so an Added row can be marked Deleted directly.
     ''' </summary>
-    Public Sub SetDelete()
+    Public Sub SetDelete() Implements IHDataObject.SetDelete
 
         _RowState = ObjectState.Deleted
     End Sub
-    Public Sub SetModified()
+    Public Sub SetModified() Implements IHDataObject.SetModified
 
         _RowState = ObjectState.Modified
     End Sub
-    Public Sub SetAdded()
+    Public Sub SetAdded() Implements IHDataObject.SetAdded
 
         _RowState = ObjectState.Added
     End Sub
 
-    Public ReadOnly Property RowState() As ObjectState
+    Public ReadOnly Property RowState() As ObjectState Implements IHDataObject.RowState
 
         Get
             Return _RowState
@@ -243,7 +243,7 @@ Partial Public Class VoucherService
     ''' <summary>
     ''' Only the row state changes here; the edit snapshot and the dirty flag are left as they are.
     ''' </summary>
-    Public Sub AcceptChanges()
+    Public Sub AcceptChanges() Implements IHDataObject.AcceptChanges
 
         ''Set row state to Unchanged
         _RowState = ObjectState.Unchanged
@@ -292,7 +292,7 @@ Partial Public Class VoucherService
         RaiseEvent PropertyChanged(Me, New PropertyChangedEventArgs(propName))
     End Sub
 
-    Public Property ID() As Int32? Implements IHDataObject.ID, IDVAAlliedService.ID
+    Public Property ID() As Int32? Implements IDVAAlliedService.ID
         Get
             Return _ID
         End Get
@@ -301,7 +301,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property ServiceID() As Int32? Implements IHDataObject.ServiceID
+    Public Property ServiceID() As Int32?
         Get
             Return _ServiceID
         End Get
@@ -310,7 +310,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property VoucherID() As Int32? Implements IHDataObject.VoucherID
+    Public Property VoucherID() As Int32?
         Get
             Return _VoucherID
         End Get
@@ -319,7 +319,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property MedicareVoucherNum() As String Implements IHDataObject.MedicareVoucherNum
+    Public Property MedicareVoucherNum() As String
         Get
             Return _MedicareVoucherNum
         End Get
@@ -328,7 +328,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property MedicareServiceNum() As String Implements IHDataObject.MedicareServiceNum
+    Public Property MedicareServiceNum() As String
         Get
             Return _MedicareServiceNum
         End Get
@@ -337,7 +337,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property AccessionDateTime() As DateTime? Implements IHDataObject.AccessionDateTime
+    Public Property AccessionDateTime() As DateTime?
         Get
             Return _AccessionDateTime
         End Get
@@ -356,7 +356,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property AfterCareOverrideInd() As Boolean Implements IHDataObject.AfterCareOverrideInd, IDVAVoucherService.AfterCareOverrideInd, IBBVoucherService.AfterCareOverrideInd, IDVAAlliedService.AfterCareOverrideInd
+    Public Property AfterCareOverrideInd() As Boolean Implements IDVAVoucherService.AfterCareOverrideInd, IBBVoucherService.AfterCareOverrideInd, IDVAAlliedService.AfterCareOverrideInd
         Get
             Return _AfterCareOverrideInd
         End Get
@@ -365,7 +365,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property ChargeAmount() As Decimal Implements IHDataObject.ChargeAmount, IDVAVoucherService.ChargeAmount, IBBVoucherService.ChargeAmount, IDVAAlliedService.ChargeAmount
+    Public Property ChargeAmount() As Decimal Implements IDVAVoucherService.ChargeAmount, IBBVoucherService.ChargeAmount, IDVAAlliedService.ChargeAmount
         Get
             Return _ChargeAmount
         End Get
@@ -378,7 +378,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property CollectionDateTime() As DateTime? Implements IHDataObject.CollectionDateTime
+    Public Property CollectionDateTime() As DateTime?
         Get
             Return _CollectionDateTime
         End Get
@@ -395,7 +395,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property DuplicateServiceOverrideInd() As Boolean Implements IHDataObject.DuplicateServiceOverrideInd, IDVAVoucherService.DuplicateServiceOverrideInd, IBBVoucherService.DuplicateServiceOverrideInd, IDVAAlliedService.DuplicateServiceOverrideInd
+    Public Property DuplicateServiceOverrideInd() As Boolean Implements IDVAVoucherService.DuplicateServiceOverrideInd, IBBVoucherService.DuplicateServiceOverrideInd, IDVAAlliedService.DuplicateServiceOverrideInd
         Get
             Return _DuplicateServiceOverrideInd
         End Get
@@ -404,7 +404,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property EquipmentId() As Int32? Implements IHDataObject.EquipmentId, IBBVoucherService.EquipmentId
+    Public Property EquipmentId() As Int32? Implements IBBVoucherService.EquipmentId
         Get
             Return _EquipmentId
         End Get
@@ -413,7 +413,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property FieldQuantity() As Int32? Implements IHDataObject.FieldQuantity
+    Public Property FieldQuantity() As Int32?
         Get
             Return _FieldQuantity
         End Get
@@ -422,7 +422,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property ItemNum() As String Implements IHDataObject.ItemNum
+    Public Property ItemNum() As String
         Get
             Return _ItemNum
         End Get
@@ -431,7 +431,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property LSPNum() As String Implements IHDataObject.LSPNum
+    Public Property LSPNum() As String
         Get
             Return _LSPNum
         End Get
@@ -440,7 +440,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property MultipleProcedureOverrideInd() As Boolean Implements IHDataObject.MultipleProcedureOverrideInd, IDVAVoucherService.MultipleProcedureOverrideInd, IGPCVoucherService.MultipleProcedureOverrideInd, IBBVoucherService.MultipleProcedureOverrideInd, IDVAAlliedService.MultipleProcedureOverrideInd
+    Public Property MultipleProcedureOverrideInd() As Boolean Implements IDVAVoucherService.MultipleProcedureOverrideInd, IGPCVoucherService.MultipleProcedureOverrideInd, IBBVoucherService.MultipleProcedureOverrideInd, IDVAAlliedService.MultipleProcedureOverrideInd
         Get
             Return _MultipleProcedureOverrideInd
         End Get
@@ -449,7 +449,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property NoOfPatientsSeen() As Int32? Implements IHDataObject.NoOfPatientsSeen
+    Public Property NoOfPatientsSeen() As Int32?
         Get
             Return _NoOfPatientsSeen
         End Get
@@ -458,7 +458,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property NumberOfServices() As Int32? Implements IHDataObject.NumberOfServices
+    Public Property NumberOfServices() As Int32?
         Get
             Return _NumberOfServices
         End Get
@@ -467,7 +467,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property Rule3ExemptInd() As Boolean Implements IHDataObject.Rule3ExemptInd, IDVAVoucherService.Rule3ExemptInd, IGPCVoucherService.Rule3ExemptInd, IBBVoucherService.Rule3ExemptInd, IDVAAlliedService.Rule3ExemptInd
+    Public Property Rule3ExemptInd() As Boolean Implements IDVAVoucherService.Rule3ExemptInd, IGPCVoucherService.Rule3ExemptInd, IBBVoucherService.Rule3ExemptInd, IDVAAlliedService.Rule3ExemptInd
         Get
             Return _Rule3ExemptInd
         End Get
@@ -476,7 +476,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property S4b3ExemptInd() As Boolean Implements IHDataObject.S4b3ExemptInd, IIHVoucherService.S4b3ExemptInd, IDVAVoucherService.S4b3ExemptInd, IBBVoucherService.S4b3ExemptInd, IGPCVoucherService.S4b3ExemptInd
+    Public Property S4b3ExemptInd() As Boolean Implements IIHVoucherService.S4b3ExemptInd, IDVAVoucherService.S4b3ExemptInd, IBBVoucherService.S4b3ExemptInd, IGPCVoucherService.S4b3ExemptInd
         Get
             Return _S4b3ExemptInd
         End Get
@@ -485,7 +485,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property SelfDeemedCde() As String Implements IHDataObject.SelfDeemedCde
+    Public Property SelfDeemedCde() As String
         Get
             Return _SelfDeemedCde
         End Get
@@ -498,7 +498,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property SelfDeemedCdeEnum() As ESelfDeemedCde Implements IHDataObject.SelfDeemedCdeEnum
+    Public Property SelfDeemedCdeEnum() As ESelfDeemedCde
         Get
             Return _SelfDeemedCdeEnum
         End Get
@@ -513,7 +513,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property SCPId() As String Implements IHDataObject.SCPId
+    Public Property SCPId() As String
         Get
             Return _SCPId
         End Get
@@ -522,7 +522,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property ServiceText() As String Implements IHDataObject.ServiceText
+    Public Property ServiceText() As String
         Get
             Return _ServiceText
         End Get
@@ -551,7 +551,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property TimeDuration() As Int32? Implements IHDataObject.TimeDuration
+    Public Property TimeDuration() As Int32?
         Get
             Return _TimeDuration
         End Get
@@ -560,7 +560,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property ServiceDetail() As IServiceItem Implements IHDataObject.ServiceDetail
+    Public Property ServiceDetail() As IServiceItem
         Get
             Return _ServiceDetail
         End Get
@@ -569,7 +569,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property HospitalInd() As Boolean Implements IHDataObject.HospitalInd, IDVAVoucherService.HospitalInd, IBBVoucherService.HospitalInd, IDVAAlliedService.HospitalInd
+    Public Property HospitalInd() As Boolean Implements IDVAVoucherService.HospitalInd, IBBVoucherService.HospitalInd, IDVAAlliedService.HospitalInd
         Get
             Return _HospitalInd
         End Get
@@ -578,7 +578,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property RestrictiveOverrideCde() As String Implements IHDataObject.RestrictiveOverrideCde
+    Public Property RestrictiveOverrideCde() As String
         Get
             Return _RestrictiveOverrideCde
         End Get
@@ -588,7 +588,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property RestrictiveOverrideCdeEnum() As ERestrictiveOverrideCde Implements IHDataObject.RestrictiveOverrideCdeEnum
+    Public Property RestrictiveOverrideCdeEnum() As ERestrictiveOverrideCde
         Get
             Return _RestrictiveOverrideCdeEnum
         End Get
@@ -638,7 +638,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property LastUpdatedByCode() As String Implements IHDataObject.LastUpdatedByCode
+    Public Property LastUpdatedByCode() As String
         Get
             Return _LastUpdatedByCode
         End Get
@@ -647,7 +647,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property CreatedTimestamp() As DateTime? Implements IHDataObject.CreatedTimestamp
+    Public Property CreatedTimestamp() As DateTime?
         Get
             Return _CreatedTimestamp
         End Get
@@ -656,7 +656,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property LastUpdatedTimestamp() As DateTime? Implements IHDataObject.LastUpdatedTimestamp
+    Public Property LastUpdatedTimestamp() As DateTime?
         Get
             Return _LastUpdatedTimestamp
         End Get
@@ -665,7 +665,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property ItemGST() As Decimal Implements IGPCDataObject.ItemGST
+    Public Property ItemGST() As Decimal
         Get
             Return _ItemGST
         End Get
@@ -674,7 +674,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property ItemTotal() As Decimal Implements IGPCDataObject.ItemTotal
+    Public Property ItemTotal() As Decimal
         Get
             ' Always derived on read as ChargeAmount + ItemGST, for example 100.00 + 10.00 =
             ' 110.00.
@@ -685,7 +685,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property ItemPaid() As Boolean Implements IGPCDataObject.ItemPaid
+    Public Property ItemPaid() As Boolean
         Get
             Return _ItemPaid
         End Get
@@ -694,7 +694,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property ItemPaidAmount() As Decimal Implements IGPCDataObject.ItemPaidAmount
+    Public Property ItemPaidAmount() As Decimal
         Get
             Return _ItemPaidAmount
         End Get
@@ -703,7 +703,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property ItemDesc() As String Implements IGPCDataObject.ItemDesc
+    Public Property ItemDesc() As String
         Get
             Return _ItemDesc
         End Get
@@ -712,7 +712,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property ItemGstApplicable() As Boolean Implements IGPCDataObject.ItemGstApplicable
+    Public Property ItemGstApplicable() As Boolean
         Get
             Return _ItemGstApplicable
         End Get
@@ -732,7 +732,7 @@ Partial Public Class VoucherService
             SetNullable(_RptServiceChargeAmount, Value, "RptServiceChargeAmount")
         End Set
     End Property
-    Public Property ServiceBenefitAmount() As Decimal? Implements IHDataObject.ServiceBenefitAmount, IGPCVoucherService.ServiceBenefitAmount, IBBVoucherService.ServiceBenefitAmount
+    Public Property ServiceBenefitAmount() As Decimal? Implements IGPCVoucherService.ServiceBenefitAmount, IBBVoucherService.ServiceBenefitAmount
         Get
             Return _ServiceBenefitAmount
         End Get
@@ -741,7 +741,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property ServiceExplanationCode() As String Implements IHDataObject.ServiceExplanationCode
+    Public Property ServiceExplanationCode() As String
         Get
             Return _ServiceExplanationCode
         End Get
@@ -750,7 +750,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property ADLCognitiveBehaviouralInd() As Boolean Implements IHDataObject.ADLCognitiveBehaviouralInd, IIHVoucherService.ADLCognitiveBehaviouralInd
+    Public Property ADLCognitiveBehaviouralInd() As Boolean Implements IIHVoucherService.ADLCognitiveBehaviouralInd
         Get
             Return _ADLCognitiveBehaviouralInd
         End Get
@@ -759,7 +759,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property ADLEatingInd() As Boolean Implements IHDataObject.ADLEatingInd, IIHVoucherService.ADLEatingInd
+    Public Property ADLEatingInd() As Boolean Implements IIHVoucherService.ADLEatingInd
         Get
             Return _ADLEatingInd
         End Get
@@ -768,7 +768,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property ADLPersonalHygieneInd() As Boolean Implements IHDataObject.ADLPersonalHygieneInd, IIHVoucherService.ADLPersonalHygieneInd
+    Public Property ADLPersonalHygieneInd() As Boolean Implements IIHVoucherService.ADLPersonalHygieneInd
         Get
             Return _ADLPersonalHygieneInd
         End Get
@@ -777,7 +777,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property ADLToiletingContinenceInd() As Boolean Implements IHDataObject.ADLToiletingContinenceInd, IIHVoucherService.ADLToiletingContinenceInd
+    Public Property ADLToiletingContinenceInd() As Boolean Implements IIHVoucherService.ADLToiletingContinenceInd
         Get
             Return _ADLToiletingContinenceInd
         End Get
@@ -786,7 +786,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property ADLToolEnum() As EADLTool Implements IHDataObject.ADLToolEnum
+    Public Property ADLToolEnum() As EADLTool
         Get
             Return _ADLToolEnum
         End Get
@@ -798,7 +798,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property ADLTransferMobilityInd() As Boolean Implements IHDataObject.ADLTransferMobilityInd, IIHVoucherService.ADLTransferMobilityInd
+    Public Property ADLTransferMobilityInd() As Boolean Implements IIHVoucherService.ADLTransferMobilityInd
         Get
             Return _ADLTransferMobilityInd
         End Get
@@ -807,7 +807,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property AdmissionDate() As DateTime? Implements IHDataObject.AdmissionDate, IIHVoucherService.AdmissionDate
+    Public Property AdmissionDate() As DateTime? Implements IIHVoucherService.AdmissionDate
         Get
             Return _AdmissionDate
         End Get
@@ -816,7 +816,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property BreakInEpisodeOfCareEnum() As EBreakInEpisodeOfCare Implements IHDataObject.BreakInEpisodeOfCareEnum
+    Public Property BreakInEpisodeOfCareEnum() As EBreakInEpisodeOfCare
         Get
             Return _BreakInEpisodeOfCareEnum
         End Get
@@ -828,7 +828,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property CarerInd() As Boolean Implements IHDataObject.CarerInd, IIHVoucherService.CarerInd
+    Public Property CarerInd() As Boolean Implements IIHVoucherService.CarerInd
         Get
             Return _CarerInd
         End Get
@@ -837,7 +837,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property DischargeDate() As DateTime? Implements IHDataObject.DischargeDate, IIHVoucherService.DischargeDate
+    Public Property DischargeDate() As DateTime? Implements IIHVoucherService.DischargeDate
         Get
             Return _DischargeDate
         End Get
@@ -846,7 +846,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property EndDateBreakInEpisode() As DateTime? Implements IHDataObject.EndDateBreakInEpisode, IIHVoucherService.EndDateBreakInEpisode
+    Public Property EndDateBreakInEpisode() As DateTime? Implements IIHVoucherService.EndDateBreakInEpisode
         Get
             Return _EndDateBreakInEpisode
         End Get
@@ -855,7 +855,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property LivesAloneInd() As Boolean Implements IHDataObject.LivesAloneInd, IIHVoucherService.LivesAloneInd
+    Public Property LivesAloneInd() As Boolean Implements IIHVoucherService.LivesAloneInd
         Get
             Return _LivesAloneInd
         End Get
@@ -864,7 +864,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property NumberOfCNCHours() As HourMin Implements IHDataObject.NumberOfCNCHours
+    Public Property NumberOfCNCHours() As HourMin
         Get
             Return _NumberOfCNCHours
         End Get
@@ -873,7 +873,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property NumberOfCNCVisits() As Int32? Implements IHDataObject.NumberOfCNCVisits
+    Public Property NumberOfCNCVisits() As Int32?
         Get
             Return _NumberOfCNCVisits
         End Get
@@ -882,7 +882,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property NumberOfENHours() As HourMin Implements IHDataObject.NumberOfENHours
+    Public Property NumberOfENHours() As HourMin
         Get
             Return _NumberOfENHours
         End Get
@@ -891,7 +891,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property NumberOfENVisits() As Int32? Implements IHDataObject.NumberOfENVisits
+    Public Property NumberOfENVisits() As Int32?
         Get
             Return _NumberOfENVisits
         End Get
@@ -900,7 +900,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property NumberOfNSSHours() As HourMin Implements IHDataObject.NumberOfNSSHours
+    Public Property NumberOfNSSHours() As HourMin
         Get
             Return _NumberOfNSSHours
         End Get
@@ -909,7 +909,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property NumberOfNSSVisits() As Int32? Implements IHDataObject.NumberOfNSSVisits
+    Public Property NumberOfNSSVisits() As Int32?
         Get
             Return _NumberOfNSSVisits
         End Get
@@ -918,7 +918,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property NumberOfTeeth() As Int32? Implements IHDataObject.NumberOfTeeth
+    Public Property NumberOfTeeth() As Int32?
         Get
             Return _NumberOfTeeth
         End Get
@@ -927,7 +927,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property NumberOfRNHours() As HourMin Implements IHDataObject.NumberOfRNHours
+    Public Property NumberOfRNHours() As HourMin
         Get
             Return _NumberOfRNHours
         End Get
@@ -936,7 +936,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property NumberOfRNVisits() As Int32? Implements IHDataObject.NumberOfRNVisits
+    Public Property NumberOfRNVisits() As Int32?
         Get
             Return _NumberOfRNVisits
         End Get
@@ -945,7 +945,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property OpticalScript() As String Implements IHDataObject.OpticalScript
+    Public Property OpticalScript() As String
         Get
             Return _OpticalScript
         End Get
@@ -954,7 +954,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property OpticalScriptEnum() As EOpticalScript Implements IHDataObject.OpticalScriptEnum
+    Public Property OpticalScriptEnum() As EOpticalScript
         Get
             Return _OpticalScriptEnum
         End Get
@@ -969,7 +969,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property SecondDeviceInd() As Boolean Implements IHDataObject.SecondDeviceInd, IIHVoucherService.SecondDeviceInd
+    Public Property SecondDeviceInd() As Boolean Implements IIHVoucherService.SecondDeviceInd
         Get
             Return _SecondDeviceInd
         End Get
@@ -978,7 +978,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property StartDateBreakInEpisode() As DateTime? Implements IHDataObject.StartDateBreakInEpisode, IIHVoucherService.StartDateBreakInEpisode
+    Public Property StartDateBreakInEpisode() As DateTime? Implements IIHVoucherService.StartDateBreakInEpisode
         Get
             Return _StartDateBreakInEpisode
         End Get
@@ -987,7 +987,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property ToothNum() As Int32? Implements IHDataObject.ToothNum
+    Public Property ToothNum() As Int32?
         Get
             Return _ToothNum
         End Get
@@ -996,7 +996,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property UpperLowerJawCde() As String Implements IHDataObject.UpperLowerJawCde
+    Public Property UpperLowerJawCde() As String
         Get
             Return _UpperLowerJawCde
         End Get
@@ -1006,7 +1006,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property UpperLowerJawCdeEnum() As EUpperLowerJawCde Implements IHDataObject.UpperLowerJawCdeEnum
+    Public Property UpperLowerJawCdeEnum() As EUpperLowerJawCde
         Get
             Return _UpperLowerJawCdeEnum
         End Get
@@ -1019,7 +1019,7 @@ Partial Public Class VoucherService
         End Set
     End Property
 
-    Public Property RepGSTIND() As String Implements IHDataObject.RepGSTIND
+    Public Property RepGSTIND() As String
         Get
             Return _RepGSTIND
         End Get
