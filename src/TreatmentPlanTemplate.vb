@@ -18,15 +18,15 @@ Partial Public Class TreatmentPlanTemplate
 
 
 #Region "RowState Behavior"
-    Public Sub SetDelete()
+    Public Sub SetDelete() Implements IHDataObject.SetDelete
         _RowState = ObjectState.Deleted
     End Sub
     
-    Public Sub SetModified()
+    Public Sub SetModified() Implements IHDataObject.SetModified
         _RowState = ObjectState.Modified
     End Sub
     
-    Public Sub SetAdded()
+    Public Sub SetAdded() Implements IHDataObject.SetAdded
         _RowState = ObjectState.Added
     End Sub
     
@@ -144,8 +144,8 @@ Partial Public Class TreatmentPlanTemplate
 
 #Region "Exposed Events"
     Public Event PropertyChanged As PropertyChangedEventHandler Implements INotifyPropertyChanged.PropertyChanged
-    Public Event RemoveMe As EventHandler
-    Public Event EditComplete As EventHandler
+    Public Event RemoveMe As EventHandler Implements IHDataObject.RemoveMe
+    Public Event EditComplete As EventHandler Implements IHDataObject.EditComplete
 
 #End Region
 
@@ -164,7 +164,7 @@ Partial Public Class TreatmentPlanTemplate
         End Get
     End Property
     
-    Public Sub BeginEdit() Implements IHDataObject.BeginEdit, IEditableObject.BeginEdit
+    Public Sub BeginEdit() Implements IEditableObject.BeginEdit
         ' A nested BeginEdit keeps the first snapshot, so CancelEdit goes back to the state before
         ' the outer edit.
         If (Not Me._IsEditing) Then
@@ -173,7 +173,7 @@ Partial Public Class TreatmentPlanTemplate
         Me._IsEditing = True
     End Sub
     
-    Public Sub CancelEdit() Implements IHDataObject.CancelEdit, IEditableObject.CancelEdit
+    Public Sub CancelEdit() Implements IEditableObject.CancelEdit
         ' Until the first EndEdit the object counts as new, so cancel raises RemoveMe and restores
         ' nothing.
         If Me._IsEditableNew Then
@@ -185,7 +185,7 @@ Partial Public Class TreatmentPlanTemplate
         Me._IsEditableDirty = False
     End Sub
     
-    Public Sub EndEdit() Implements IHDataObject.EndEdit, IEditableObject.EndEdit
+    Public Sub EndEdit() Implements IEditableObject.EndEdit
         Me._IsEditing = False
         ' EditComplete is raised only if some setter changed a value since the snapshot.
         If Me._IsEditableDirty Then

@@ -27,15 +27,15 @@ Partial Public Class Visit
         ' Only marks the state. The object stays in any list that holds it.
         _RowState = GPC.Application.Common.ObjectState.Deleted
     End Sub
-    Public Sub SetModified()
+    Public Sub SetModified() Implements IHDataObject.SetModified
         _RowState = ObjectState.Modified
     End Sub
-    Public Sub SetAdded()
+    Public Sub SetAdded() Implements IHDataObject.SetAdded
         _RowState = ObjectState.Added
     End Sub
 
     Private _RowState As GPC.Application.Common.ObjectState
-    Public ReadOnly Property RowState() As GPC.Application.Common.ObjectState
+    Public ReadOnly Property RowState() As GPC.Application.Common.ObjectState Implements IHDataObject.RowState
 
         Get
             Return _RowState
@@ -54,7 +54,7 @@ Partial Public Class Visit
         _IsEditableDirty = True
     End Sub
 
-    Public Sub AcceptChanges()
+    Public Sub AcceptChanges() Implements IHDataObject.AcceptChanges
         _RowState = GPC.Application.Common.ObjectState.Clean
     End Sub
 

@@ -1,109 +1,48 @@
 Imports System.ComponentModel
-Imports System.Runtime.Serialization
 Imports GPC.Application.Common
 
 ''' <summary>
-''' One planned visit of a treatment-plan template (VISIT_TEMPLATE row): its number, comment, when it
-''' is due, and the items it bills. Held by TreatmentPlanTemplate.VisitsList; VisitTemplateDBLayer
-''' loads and stores it.
+''' One planned visit of a treatment-plan template (VISIT_TEMPLATE row). It is a Visit whose due
+''' point is a count of VisitDueType units after the plan starts instead of a date, so
+''' TreatmentPlanTemplate.VisitsList can be handled as visits; its items are the Visit's
+''' VisitItems. VisitTemplateDBLayer loads and stores it.
 ''' </summary>
 Partial Public Class VisitTemplate
-    Implements INotifyPropertyChanged
-    Implements IEditableObject
-    Implements IHDataObject
-    Implements IGPCDataObject
+    Inherits Visit
 
-    Private _ID As Integer
-    Private _TreatmentID As Integer?
-    Private _VisitNo As Integer?
-    Private _VisitComment As String
-    Private _VisitDue As Integer?
-    Private _VisitDueType As Integer?
-    Private _LastUpdatedByCode As String
-    Private _CreatedTimestamp As Date?
-    Private _LastUpdatedTimestamp As Date?
-    Private _VisitItems As New HList(Of VisitItem)
-    Private _VisitItemsDirty As Boolean
+    Private _VisitDue As Nullable(Of Integer)
+    Private _VisitDueType As Nullable(Of Integer)
+
+    Private E_VisitDue As Nullable(Of Integer)
+    Private E_VisitDueType As Nullable(Of Integer)
 
     ''' <summary>
-    ''' Snapshot taken by SaveState at the start of an edit and written back by RestoreState on
-    ''' cancel.
+    ''' How many VisitDueType units after the plan starts the visit is due.
     ''' </summary>
-    Private E_ID As Integer
-    Private E_TreatmentID As Integer?
-    Private E_VisitNo As Integer?
-    Private E_VisitComment As String
-    Private E_VisitDue As Integer?
-    Private E_VisitDueType As Integer?
-    Private E_LastUpdatedByCode As String
-    Private E_CreatedTimestamp As Date?
-    Private E_LastUpdatedTimestamp As Date?
-
-    Private _RowState As ObjectState
-
-    Public Sub SetDelete() Implements IHDataObject.SetDelete
-        _RowState = ObjectState.Deleted
-    End Sub
-
-    Public Sub SetModified() Implements IHDataObject.SetModified
-        _RowState = ObjectState.Modified
-    End Sub
-
-    Public Sub SetAdded() Implements IHDataObject.SetAdded
-        _RowState = ObjectState.Added
-    End Sub
-
-    Public ReadOnly Property RowState As ObjectState Implements IHDataObject.RowState
+    Public Shadows Property VisitDue() As Nullable(Of Integer)
         Get
-            Return _RowState
+            Return _VisitDue
         End Get
-    End Property
-
-    ''' <summary>
-    ''' Writable counterpart of RowState over the same field, for serialisation.
-    ''' </summary>
-    Public Property RowStateWCF As ObjectState
-        Get
-            Return _RowState
-        End Get
-        Set(value As ObjectState)
-            _RowState = value
+        Set(ByVal value As Nullable(Of Integer))
+            SetNullable(_VisitDue, value, "VisitDue")
         End Set
     End Property
 
-    Protected Sub RowUpdated()
-        ' Only Unchanged moves to Modified; Added and Deleted are kept.
-        If _RowState = ObjectState.Unchanged Then _RowState = ObjectState.Modified
-        _IsEditableDirty = True
-    End Sub
-
-    Public Sub AcceptChanges() Implements IHDataObject.AcceptChanges
-        _RowState = ObjectState.Unchanged
-    End Sub
-
     ''' <summary>
-    ''' Stores value and, only when it differs from the current field (compared by ToString; two
-    ''' Nothings are equal), raises PropertyChanged and marks the row updated.
+    ''' A VisitDueType value (days, weeks, months, years).
     ''' </summary>
-    Private Sub [Set](Of TField)(ByRef src As TField, ByVal value As TField, ByVal propName As String)
-        If src Is Nothing AndAlso value Is Nothing Then
-        ElseIf src Is Nothing AndAlso Not value Is Nothing Then
-            src = value
-            OnPropertyChanged(propName)
-            RowUpdated()
-        ElseIf value Is Nothing AndAlso Not src Is Nothing Then
-            src = value
-            OnPropertyChanged(propName)
-            RowUpdated()
-        ElseIf src.ToString <> value.ToString Then
-            src = value
-            OnPropertyChanged(propName)
-            RowUpdated()
-        End If
-    End Sub
+    Public Property VisitDueType() As Nullable(Of Integer)
+        Get
+            Return _VisitDueType
+        End Get
+        Set(ByVal value As Nullable(Of Integer))
+            SetNullable(_VisitDueType, value, "VisitDueType")
+        End Set
+    End Property
 
     ''' <summary>
-    ''' Twin of [Set] for Nullable fields.
+    ''' Stores value and, only when it differs from the field, raises PropertyChanged and marks
+    ''' the row updated, as the Visit's own setters do.
     ''' </summary>
     Private Sub SetNullable(Of T As Structure)(ByRef src As Nullable(Of T), ByVal value As Nullable(Of T), ByVal propName As String)
         If Not Nullable.Equals(src, value) Then
@@ -113,220 +52,19 @@ Partial Public Class VisitTemplate
         End If
     End Sub
 
-    Protected Overridable Sub OnPropertyChanged(ByVal propName As String)
-        RaiseEvent PropertyChanged(Me, New PropertyChangedEventArgs(propName))
-    End Sub
-
-    Public Property ID As Integer
-        Get
-            Return _ID
-        End Get
-        Set(ByVal value As Integer)
-            [Set](_ID, value, "ID")
-        End Set
-    End Property
-
-    ''' <summary>
-    ''' The treatment-plan template (TREATMENT_PLAN_TEMPLATE row) the visit belongs to.
-    ''' </summary>
-    Public Property TreatmentID As Integer?
-        Get
-            Return _TreatmentID
-        End Get
-        Set(ByVal value As Integer?)
-            SetNullable(_TreatmentID, value, "TreatmentID")
-        End Set
-    End Property
-
-    Public Property VisitNo As Integer?
-        Get
-            Return _VisitNo
-        End Get
-        Set(ByVal value As Integer?)
-            SetNullable(_VisitNo, value, "VisitNo")
-        End Set
-    End Property
-
-    Public Property VisitComment As String
-        Get
-            Return _VisitComment
-        End Get
-        Set(ByVal value As String)
-            [Set](_VisitComment, value, "VisitComment")
-        End Set
-    End Property
-
-    ''' <summary>
-    ''' How long after the plan starts the visit is due, in VisitDueType units.
-    ''' </summary>
-    Public Property VisitDue As Integer?
-        Get
-            Return _VisitDue
-        End Get
-        Set(ByVal value As Integer?)
-            SetNullable(_VisitDue, value, "VisitDue")
-        End Set
-    End Property
-
-    ''' <summary>
-    ''' A VisitDueType value.
-    ''' </summary>
-    Public Property VisitDueType As Integer?
-        Get
-            Return _VisitDueType
-        End Get
-        Set(ByVal value As Integer?)
-            SetNullable(_VisitDueType, value, "VisitDueType")
-        End Set
-    End Property
-
-    Public Property LastUpdatedByCode As String
-        Get
-            Return _LastUpdatedByCode
-        End Get
-        Set(ByVal value As String)
-            [Set](_LastUpdatedByCode, value, "LastUpdatedByCode")
-        End Set
-    End Property
-
-    Public Property CreatedTimestamp As Date?
-        Get
-            Return _CreatedTimestamp
-        End Get
-        Set(ByVal value As Date?)
-            SetNullable(_CreatedTimestamp, value, "CreatedTimestamp")
-        End Set
-    End Property
-
-    Public Property LastUpdatedTimestamp As Date?
-        Get
-            Return _LastUpdatedTimestamp
-        End Get
-        Set(ByVal value As Date?)
-            SetNullable(_LastUpdatedTimestamp, value, "LastUpdatedTimestamp")
-        End Set
-    End Property
-
-    Public Event PropertyChanged As PropertyChangedEventHandler Implements INotifyPropertyChanged.PropertyChanged
-
-    ''' <summary>
-    ''' Raised by CancelEdit while the object is still new; the owner takes it out of its list.
-    ''' </summary>
-    Public Event RemoveMe As EventHandler Implements IEditableDataObject.RemoveMe
-
-    ''' <summary>
-    ''' Raised by EndEdit only when a value changed during the edit.
-    ''' </summary>
-    Public Event EditComplete As EventHandler Implements IEditableDataObject.EditComplete
-
-    Private _IsEditing As Boolean
-    <IgnoreDataMember()> _
-    Public ReadOnly Property IsEditing As Boolean Implements IHDataObject.IsEditing
-        Get
-            Return _IsEditing
-        End Get
-    End Property
-
-    Private _IsEditableNew As Boolean = True
-    <IgnoreDataMember()> _
-    Public ReadOnly Property IsEditableNew As Boolean Implements IHDataObject.IsEditableNew
-        Get
-            Return _IsEditableNew
-        End Get
-    End Property
-
-    Private _IsEditableDirty As Boolean
-
-    Public Sub BeginEdit() Implements IEditableObject.BeginEdit
-        If Not _IsEditing Then
-            SaveState()
-        End If
-        _IsEditing = True
-    End Sub
-
-    Public Sub CancelEdit() Implements IEditableObject.CancelEdit
-        If _IsEditableNew Then
-            ' Never confirmed by EndEdit: the owner drops it.
-            RaiseEvent RemoveMe(Me, EventArgs.Empty)
-        Else
-            If _IsEditing Then
-                RestoreState()
-                _IsEditing = False
-            End If
-        End If
-        _IsEditableDirty = False
-    End Sub
-
-    Public Sub EndEdit() Implements IEditableObject.EndEdit
-        _IsEditing = False
-        If _IsEditableDirty Then
-            RaiseEvent EditComplete(Me, EventArgs.Empty)
-        End If
-        _IsEditableDirty = False
-        _IsEditableNew = False
-    End Sub
-
-    Protected Overridable Sub SaveState()
-        E_ID = _ID
-        E_TreatmentID = _TreatmentID
-        E_VisitNo = _VisitNo
-        E_VisitComment = _VisitComment
+    Protected Overrides Sub SaveState()
+        MyBase.SaveState()
         E_VisitDue = _VisitDue
         E_VisitDueType = _VisitDueType
-        E_LastUpdatedByCode = _LastUpdatedByCode
-        E_CreatedTimestamp = _CreatedTimestamp
-        E_LastUpdatedTimestamp = _LastUpdatedTimestamp
-        _IsEditableDirty = False
     End Sub
 
-    ''' <summary>
-    ''' Writes the snapshot back through the setters, so reverted fields raise PropertyChanged.
-    ''' </summary>
-    Protected Overridable Sub RestoreState()
-        ID = E_ID
-        TreatmentID = E_TreatmentID
-        VisitNo = E_VisitNo
-        VisitComment = E_VisitComment
+    Protected Overrides Sub RestoreState()
+        MyBase.RestoreState()
         VisitDue = E_VisitDue
         VisitDueType = E_VisitDueType
-        LastUpdatedByCode = E_LastUpdatedByCode
-        CreatedTimestamp = E_CreatedTimestamp
-        LastUpdatedTimestamp = E_LastUpdatedTimestamp
-        _IsEditableDirty = False
     End Sub
 
-
-    ''' <summary>
-    ''' The items the visit is planned to bill; VisitItemTemplateDBLayer loads them.
-    ''' </summary>
-    Public ReadOnly Property VisitItems() As IList
-        Get
-            Return _VisitItems
-        End Get
-    End Property
-
-    ''' <summary>
-    ''' The same list as VisitItems, typed.
-    ''' </summary>
-    Public ReadOnly Property VisitItemsList() As HList(Of VisitItem)
-        Get
-            Return _VisitItems
-        End Get
-    End Property
-
-    ''' <summary>
-    ''' Set when the items need saving; cleared after they are loaded.
-    ''' </summary>
-    Public Property VisitItemsDirty() As Boolean
-        Get
-            Return _VisitItemsDirty
-        End Get
-        Set(ByVal Value As Boolean)
-            _VisitItemsDirty = Value
-        End Set
-    End Property
-
     Public Sub New()
-
+        MyBase.New()
     End Sub
 End Class
