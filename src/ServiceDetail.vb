@@ -300,15 +300,15 @@ Partial Public Class ServiceDetail
     ''' These three overwrite RowState whatever its current value is. Setter changes afterwards do
     ''' not move an Added or Deleted row back to Modified.
     ''' </summary>
-    Public Sub SetDelete()
+    Public Sub SetDelete() Implements GPC.Application.Common.IHDataObject.SetDelete
         _RowState = GPC.Application.Common.ObjectState.Deleted
     End Sub
 
-    Public Sub SetModified()
+    Public Sub SetModified() Implements GPC.Application.Common.IHDataObject.SetModified
         _RowState = GPC.Application.Common.ObjectState.Modified
     End Sub
 
-    Public Sub SetAdded()
+    Public Sub SetAdded() Implements GPC.Application.Common.IHDataObject.SetAdded
         _RowState = GPC.Application.Common.ObjectState.Added
     End Sub
     Public ReadOnly Property RowState() As GPC.Application.Common.ObjectState Implements GPC.Application.Common.IGPCDataObject.RowState
@@ -331,7 +331,7 @@ Partial Public Class ServiceDetail
     ''' <summary>
     ''' Sets Unchanged without touching the edit snapshot or the edit flags.
     ''' </summary>
-    Public Sub AcceptChanges()
+    Public Sub AcceptChanges() Implements GPC.Application.Common.IHDataObject.AcceptChanges
         _RowState = GPC.Application.Common.ObjectState.Unchanged
     End Sub
 #End Region
@@ -1444,13 +1444,13 @@ Partial Public Class ServiceDetail
     Public Event PropertyChanged As System.ComponentModel.PropertyChangedEventHandler Implements System.ComponentModel.INotifyPropertyChanged.PropertyChanged
 
     '//Event that triggers objects removal from collection
-    Public Event RemoveMe As System.EventHandler
+    Public Event RemoveMe As System.EventHandler Implements GPC.Application.Common.IHDataObject.RemoveMe
 
     ''' <summary>
     ''' Raised only by EndEdit, and only when a setter changed a value since the snapshot or the
     ''' last end or cancel.
     ''' </summary>
-    Public Event EditComplete As System.EventHandler
+    Public Event EditComplete As System.EventHandler Implements GPC.Application.Common.IHDataObject.EditComplete
 
     Private _IsEditing As Boolean
     ''' <summary>
