@@ -1,0 +1,235 @@
+''' <summary>
+''' One radiology examination that can be asked for (an RD_REQUEST_MASTER row). Side is the side
+''' picked for it on the request screen; RadiologyRequest.SelectedRequests copies ID, Name and Side into
+''' the request's lines. Selected goes with the pick list (BindingListAdapter), as on RDObsItem.
+''' </summary>
+Public Class RDItem
+    Implements System.ComponentModel.IEditableObject
+
+#Region " Protected Storage "
+    Private mvarID As Integer
+    Private mvarName As String
+    Private mvarSide As HWSCommon.Enums.Side
+    Private mvarSelected As Boolean
+    Private mvarIsDirty As Boolean = False
+    Private mvarIsNew As Boolean = True
+#End Region
+
+#Region " Constructors "
+    Public Sub New()
+    End Sub
+
+    ''' <summary>
+    ''' For a row that already exists: it keeps the given ID and is not new. The field is set
+    ''' directly, so the object stays clean and no events are raised.
+    ''' </summary>
+    Public Sub New(ByVal id As Integer)
+        mvarID = id
+        mvarIsNew = False
+    End Sub
+
+#End Region
+
+#Region " Properties "
+    Public Property ID() As Integer
+        Get
+            Return mvarID
+        End Get
+        Set(ByVal Value As Integer)
+            If mvarID <> Value Then
+                mvarID = Value
+                mvarIsDirty = True
+                mIsEditableDirty = True
+                OnIDChanged(EventArgs.Empty)
+            End If
+        End Set
+    End Property
+
+    Public Property Name() As String
+        Get
+            Return mvarName
+        End Get
+        Set(ByVal Value As String)
+            If StrComp(mvarName, Value, CompareMethod.Text) <> 0 Then
+                mvarName = Value
+                mvarIsDirty = True
+                mIsEditableDirty = True
+                OnNameChanged(EventArgs.Empty)
+            End If
+        End Set
+    End Property
+
+    Public Property Side() As HWSCommon.Enums.Side
+        Get
+            Return mvarSide
+        End Get
+        Set(ByVal Value As HWSCommon.Enums.Side)
+            If mvarSide <> Value Then
+                mvarSide = Value
+                mvarIsDirty = True
+                mIsEditableDirty = True
+                OnSideChanged(EventArgs.Empty)
+            End If
+        End Set
+    End Property
+
+    Public Property Selected() As Boolean
+        Get
+            Return mvarSelected
+        End Get
+        Set(ByVal Value As Boolean)
+            If mvarSelected <> Value Then
+                mvarSelected = Value
+                mvarIsDirty = True
+                mIsEditableDirty = True
+                OnSelectedChanged(EventArgs.Empty)
+            End If
+        End Set
+    End Property
+
+    Public ReadOnly Property IsNew() As Boolean
+        Get
+            Return mvarIsNew
+        End Get
+    End Property
+
+    Public ReadOnly Property IsDirty() As Boolean
+        Get
+            Return mvarIsDirty
+        End Get
+    End Property
+#End Region
+
+#Region " Property Changed Events "
+    Public Event PropertyChanged As System.ComponentModel.PropertyChangedEventHandler
+    Public Event RemoveMe As EventHandler
+    Public Event IDChanged As EventHandler
+    Public Event NameChanged As EventHandler
+    Public Event SideChanged As EventHandler
+    Public Event SelectedChanged As EventHandler
+
+    Protected Sub OnPropertyChanged(ByVal e As System.ComponentModel.PropertyChangedEventArgs)
+        ' While an edit is open, per-property notices are held back; EndEdit sends one "All".
+        If Not mIsEditing Then
+            RaiseEvent PropertyChanged(Me, e)
+        End If
+    End Sub
+
+    Protected Sub OnRemoveMe(ByVal e As EventArgs)
+        RaiseEvent RemoveMe(Me, e)
+    End Sub
+
+    Private Sub OnPropertyChangedMethod(ByVal propertyName As String)
+        OnPropertyChanged(New System.ComponentModel.PropertyChangedEventArgs(propertyName))
+    End Sub
+
+    Protected Sub OnIDChanged(ByVal e As EventArgs)
+        RaiseEvent IDChanged(Me, e)
+        OnPropertyChangedMethod("ID")
+    End Sub
+
+    Protected Sub OnNameChanged(ByVal e As EventArgs)
+        RaiseEvent NameChanged(Me, e)
+        OnPropertyChangedMethod("Name")
+    End Sub
+
+    Protected Sub OnSideChanged(ByVal e As EventArgs)
+        RaiseEvent SideChanged(Me, e)
+        OnPropertyChangedMethod("Side")
+    End Sub
+
+    Protected Sub OnSelectedChanged(ByVal e As EventArgs)
+        RaiseEvent SelectedChanged(Me, e)
+        OnPropertyChangedMethod("Selected")
+    End Sub
+
+#End Region
+
+#Region " Commands "
+    ''' <summary>
+    ''' Called by the data layer once the values it read or wrote are the stored state.
+    ''' </summary>
+    Public Sub clearDirty()
+        mvarIsDirty = False
+    End Sub
+
+    Public Sub clearNew()
+        mvarIsNew = False
+    End Sub
+
+    ''' <summary>
+    ''' Changes the ID without marking the object dirty or raising events.
+    ''' </summary>
+    Public Sub setId(ByVal id As Integer)
+        mvarID = id
+    End Sub
+#End Region
+
+#Region " IEditableObject "
+    Private mIsEditing As Boolean = False
+    Private mIsEditableDirty As Boolean = False
+    ''' <summary>
+    ''' Stays True until the first EndEdit. While it is True, CancelEdit removes the object from its
+    ''' list instead of restoring values.
+    ''' </summary>
+    Private mIsEditableNew As Boolean = True
+
+    Public Overridable Sub BeginEdit() Implements System.ComponentModel.IEditableObject.BeginEdit
+        ' A nested BeginEdit is ignored so the first snapshot is kept.
+        If Not mIsEditing Then
+            SaveState()
+            mIsEditableDirty = False
+        End If
+    End Sub
+
+    Public Overridable Sub CancelEdit() Implements System.ComponentModel.IEditableObject.CancelEdit
+        If mIsEditing Then
+            If mIsEditableNew Then
+                OnRemoveMe(New EventArgs)
+                mIsEditing = False
+            Else
+                RestoreState()
+            End If
+        End If
+    End Sub
+
+    Public Overridable Sub EndEdit() Implements System.ComponentModel.IEditableObject.EndEdit
+        mIsEditing = False
+        mIsEditableNew = False
+        If mIsEditableDirty Then
+            OnPropertyChanged(New System.ComponentModel.PropertyChangedEventArgs("All"))
+        End If
+        mIsEditableDirty = False
+    End Sub
+
+    Private mID As Integer
+    Private mName As String
+    Private mSide As HWSCommon.Enums.Side
+    Private mSelected As Boolean
+    Private mIsDirty As Boolean
+    Private mIsNew As Boolean
+
+    Private Sub SaveState()
+        mIsEditing = True
+        mID = mvarID
+        mName = mvarName
+        mSide = mvarSide
+        mSelected = mvarSelected
+        mIsDirty = mvarIsDirty
+        mIsNew = mvarIsNew
+    End Sub
+
+    ''' <summary>
+    ''' Puts back the snapshot silently and ends the edit.
+    ''' </summary>
+    Private Sub RestoreState()
+        mvarID = mID
+        mvarName = mName
+        mvarSide = mSide
+        mvarSelected = mSelected
+        mvarIsDirty = mIsDirty
+        mvarIsNew = mIsNew
+        mIsEditing = False
+    End Sub
+#End Region
+End Class
