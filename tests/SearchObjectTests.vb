@@ -1,0 +1,90 @@
+Imports System.Collections.Generic
+Imports System.Linq
+Imports HWSCommon
+Imports SearchObject
+Imports Xunit
+
+' The report engine (SearchObject with DataSetCreator) and the search-form controls
+' (CustomControls) as the data layers use them.
+<Collection("Database")>
+Public Class SearchObjectTests
+
+    Private ReadOnly db As TestDatabase
+
+    Public Sub New(ByVal fixture As TestDatabase)
+        db = fixture
+    End Sub
+
+    Private Shared Function TextBox(ByVal name As String, ByVal text As String) As CustomControls.CTextBox
+        Dim t As New CustomControls.CTextBox()
+        t.Name = name
+        t.Text = text
+        Return t
+    End Function
+
+    Private Shared Function DateBox(ByVal name As String, ByVal text As String) As CustomControls.CDateTextBox
+        Dim d As New CustomControls.CDateTextBox()
+        d.Name = name
+        d.Text = text
+        Return d
+    End Function
+
+    ' A condition on an enumerated field is entered as display text; the field's formatter turns
+    ' it into the stored code that the SQL compares with, and turns stored codes back into text.
+    <Fact>
+    Public Sub EnumeratedConditionComparesTheStoredCodeAndShowsTheDisplayText()
+        Dim f As New Field()
+        f.DBFieldName = "PATIENT_SEX"
+        f.TableName = "PATIENT"
+        f.FieldType = FieldType.Enumeration
+        f.EnumFormatter = New Sex()
+
+        Dim sc As New SearchObject.SearchCondition(f, [operator].Equals, "Female")
+        Assert.Equal("PATIENT_SEX =('F')", DataSetCreator.getDbString(sc))
+        Assert.Equal("Male", f.ToDisplayString("M"))
+        Assert.Equal("", f.ToDisplayString(DBNull.Value))
+
+        ' Operators without an operand and list operators.
+        Dim t As New Field()
+        t.DBFieldName = "AGENCY_CODE"
+        t.FieldType = FieldType.String
+        Assert.Equal("AGENCY_CODE is null", DataSetCreator.getDbString(New SearchObject.SearchCondition(t, [operator].IsNull, Nothing)))
+        Assert.Equal("AGENCY_CODE in('A1','B2')", DataSetCreator.getDbString(New SearchObject.SearchCondition(t, [operator].InList, "a1,b2")))
+    End Sub
+
+    ' BankingDetailDBLayer.search reads the search form's controls: the bank-code box and the
+    ' from/to date boxes; a "to" box left empty (its default text) leaves the range open.
+    <Fact>
+    Public Sub ControlCollectionSearchGivesTheLinesOfTheSelectedBankings()
+        db.RunScript(
+            "insert into BANKING (BK_ID, BKC_CODE, DT_OPEN) values (1, 'NAB', '2026-03-05');" & vbLf &
+            "insert into BANKING (BK_ID, BKC_CODE, DT_OPEN) values (2, 'NAB', '2026-02-01');" & vbLf &
+            "insert into BANKING (BK_ID, BKC_CODE, DT_OPEN) values (3, 'CBA', '2026-03-10');" & vbLf &
+            "insert into BANKING (BK_ID, BKC_CODE, DT_OPEN) values (4, 'NAB', '2026-04-20');" & vbLf &
+            "insert into BANKING_DETAILS (BKD_ID, BK_ID, BKD_PAYMENT, PATIENT_NAME) values (11, 1, 10, 'A');" & vbLf &
+            "insert into BANKING_DETAILS (BKD_ID, BK_ID, BKD_PAYMENT, PATIENT_NAME) values (12, 1, 20, 'B');" & vbLf &
+            "insert into BANKING_DETAILS (BKD_ID, BK_ID, BKD_PAYMENT, PATIENT_NAME) values (21, 2, 30, 'C');" & vbLf &
+            "insert into BANKING_DETAILS (BKD_ID, BK_ID, BKD_PAYMENT, PATIENT_NAME) values (31, 3, 40, 'D');" & vbLf &
+            "insert into BANKING_DETAILS (BKD_ID, BK_ID, BKD_PAYMENT, PATIENT_NAME) values (41, 4, 50, 'E');")
+        Try
+            Dim c As New CustomControls.CustomControlCollection()
+            c.Add(TextBox("txtBkCode", "nab"))
+            Dim dates As New CustomControls.CustomControlCollection()
+            dates.Add(DateBox("dtFrom", "01/03/2026"))
+            Dim dtTo As CustomControls.CDateTextBox = DateBox("dtTo", "")
+            dates.Add(dtTo)
+
+            Dim found = BankingDetailDBLayer.search(c, dates, True)
+            Dim ids = Enumerable.Range(0, found.Count).Select(Function(i) found(i).ID).OrderBy(Function(i) i).ToArray()
+            Assert.Equal(New Integer() {11, 12, 41}, ids)
+
+            dtTo.Text = "31/03/2026"
+            found = BankingDetailDBLayer.search(c, dates, True)
+            ids = Enumerable.Range(0, found.Count).Select(Function(i) found(i).ID).OrderBy(Function(i) i).ToArray()
+            Assert.Equal(New Integer() {11, 12}, ids)
+        Finally
+            db.RunScript("delete from BANKING_DETAILS;" & vbLf & "delete from BANKING;")
+        End Try
+    End Sub
+
+End Class
