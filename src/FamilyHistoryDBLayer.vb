@@ -297,7 +297,7 @@ Public Class FamilyHistoryDBLayer
     ''' The key plus patient_id, so every result row can be tied back to both the record and its
     ''' patient.
     ''' </summary>
-    Public Function GetMandatoryFields() As SearchObject.Fields
+    Public Function GetMandatoryFields() As SearchObject.Fields Implements SearchObject.ISearchableObject.GetMandatoryFields
         Dim retVal As SearchObject.Fields
         Dim field As SearchObject.Field
         retVal = getPkFields()
