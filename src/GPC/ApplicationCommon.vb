@@ -99,6 +99,16 @@ Namespace Global.GPC.Application.Common
         End Sub
     End Class
 
+    ''' <summary>
+    ''' A medical specialty with its code in a coding system.
+    ''' </summary>
+    Public Interface ISpecialty
+        Property ID() As Int32
+        Property SpecialtyName() As String
+        Property SpecialtyCode() As String
+        Property SpecialtyCodeType() As String
+    End Interface
+
     Namespace DALObjects
 
         ''' <summary>

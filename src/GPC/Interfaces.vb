@@ -65,12 +65,4 @@ Namespace Global.GPC.Interfaces
         CurrentMedication = 2
     End Enum
 
-    ''' <summary>
-    ''' Whether a medication names a product (brand) or a molecule (generic).
-    ''' </summary>
-    Public Enum MedType
-        Product = 0
-        Molecule = 1
-    End Enum
-
 End Namespace
