@@ -58,7 +58,7 @@ Public MustInherit Class FieldProviderAdapter
 
     ' returns true if doc control has any fields
     ' from our Provider
-    Protected Overridable Function containAny(ByVal doc As Document, ByVal headFoot As HeaderFooter) As Boolean
+    Protected Overridable Overloads Function containAny(ByVal doc As Document, ByVal headFoot As HeaderFooter) As Boolean
         Dim tf As TextField
         ' try field/hyperlink
         For Each tf In doc.TextControl.TextFields
