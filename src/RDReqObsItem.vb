@@ -18,15 +18,6 @@ Public Class RDReqObsItem
     Public Sub New()
     End Sub
 
-    ''' <summary>
-    ''' For a row that already exists: it keeps the given ID and is not new. The field is set
-    ''' directly, so the object stays clean and no events are raised.
-    ''' </summary>
-    Public Sub New(ByVal id As Integer)
-        mvarID = id
-        mvarIsNew = False
-    End Sub
-
 #End Region
 
 #Region " Properties "
