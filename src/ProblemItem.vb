@@ -53,8 +53,12 @@ Public Class ProblemItem
     ''' These are declared only to meet IDataObject. Nothing shown raises them, and the setters
     ''' above never fire PropertyChanged.
     ''' </summary>
-    Public Event RemoveMe(ByVal objero As HWSCommon.IDataObject) Implements HWSCommon.IDataObject.RemoveMe
-    Public Event PropertyChanged(ByVal propertyDescription As String) Implements HWSCommon.IDataObject.PropertyChanged
+    Public Event RemoveMe As HWSCommon.IDataObject.RemoveMeEventHandler Implements HWSCommon.IDataObject.RemoveMe
+    Public Event PropertyChanged As HWSCommon.IDataObject.PropertyChangedEventHandler Implements HWSCommon.IDataObject.PropertyChanged
 #End Region
+    Public Property IsDirty As Boolean Implements HWSCommon.IDataObject.IsDirty
+    Public Property IsEditing As Boolean Implements HWSCommon.IDataObject.IsEditing
+    Public Property IsEditableDirty As Boolean Implements HWSCommon.IDataObject.IsEditableDirty
+    Public ReadOnly Property IsNew As Boolean Implements HWSCommon.IDataObject.IsNew
 
 End Class
