@@ -226,7 +226,7 @@ Public Class HL7GeneratorREF
     ''' then name only. A practice entry always uses its HPIO, even if a provider number is set.
     ''' </summary>
     Protected Function GetXCNAddBook(ByVal addressee As AddBook) As String
-        If addressee.AddressBookType = HWSCommon.AddressBookType.Practice Then
+        If addressee.AddressBookType = AddressBookType.Practice Then
             Return addressee.HPIO & "^" & _
                     addressee.DisplayCompany & "^^^^^^^AUSHICPR^L^^^NOI"
         ElseIf Not String.IsNullOrEmpty(addressee.ProvNo) Then
