@@ -22,7 +22,7 @@ Public Class AddresseeProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Character
-                .DBDataType = HWSCommon.DBDataType.Character
+                .DBDataType = DBDataType.Character
                 .DBFieldName = "AB_ADDRESS1"
                 .DisplayName = "Address 1"
                 .UniqueProviderName = Me.UniqueName
@@ -35,7 +35,7 @@ Public Class AddresseeProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Character
-                .DBDataType = HWSCommon.DBDataType.Character
+                .DBDataType = DBDataType.Character
                 .DBFieldName = "AB_ADDRESS2"
                 .DisplayName = "Address 2"
                 .UniqueProviderName = Me.UniqueName
@@ -48,7 +48,7 @@ Public Class AddresseeProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Character
-                .DBDataType = HWSCommon.DBDataType.Character
+                .DBDataType = DBDataType.Character
                 .DBFieldName = "AB_SUBURB"
                 .DisplayName = "City"
                 .UniqueProviderName = Me.UniqueName
@@ -67,7 +67,7 @@ Public Class AddresseeProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Character
-                .DBDataType = HWSCommon.DBDataType.Character
+                .DBDataType = DBDataType.Character
                 .DBFieldName = "AB_EMAIL"
                 .DisplayName = "E-Mail"
                 .UniqueProviderName = Me.UniqueName
@@ -78,7 +78,7 @@ Public Class AddresseeProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Character
-                .DBDataType = HWSCommon.DBDataType.Character
+                .DBDataType = DBDataType.Character
                 .DBFieldName = "AB_FAX"
                 .DisplayName = "Fax"
                 .UniqueProviderName = Me.UniqueName
@@ -93,7 +93,7 @@ Public Class AddresseeProvider
                 .DataType = FieldDataType.Character
                 ' Complex fields have no DBFieldName. Their text is assembled by the
                 ' AggregareFieldMerger from the AddBook properties listed in FieldList.
-                .DBDataType = HWSCommon.DBDataType.Complex
+                .DBDataType = DBDataType.Complex
                 .DBFieldName = ""
                 .DisplayName = "Full Address"
                 .UniqueProviderName = Me.UniqueName
@@ -125,7 +125,7 @@ Public Class AddresseeProvider
             Dim f2 As AggregareFieldMerger
             With f1
                 .DataType = FieldDataType.Character
-                .DBDataType = HWSCommon.DBDataType.Complex
+                .DBDataType = DBDataType.Complex
                 .DBFieldName = ""
                 .DisplayName = "Full Address (Second)"
                 .UniqueProviderName = Me.UniqueName
@@ -154,7 +154,7 @@ Public Class AddresseeProvider
             Dim amergerDetails As AggregareFieldMerger
             With fdetails
                 .DataType = FieldDataType.Character
-                .DBDataType = HWSCommon.DBDataType.Complex
+                .DBDataType = DBDataType.Complex
                 .DBFieldName = ""
                 .DisplayName = "Full Details"
                 .UniqueProviderName = Me.UniqueName
@@ -203,7 +203,7 @@ Public Class AddresseeProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Character
-                .DBDataType = HWSCommon.DBDataType.Character
+                .DBDataType = DBDataType.Character
                 .DisplayName = "Name"
                 .UniqueProviderName = Me.UniqueName
 
@@ -216,7 +216,7 @@ Public Class AddresseeProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Character
-                .DBDataType = HWSCommon.DBDataType.Character
+                .DBDataType = DBDataType.Character
                 ' DisplayNameNormal is read from AddBook by property name, so the property must
                 ' exist with exactly this spelling.
                 .DisplayName = "Company or Name"
@@ -230,7 +230,7 @@ Public Class AddresseeProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Character
-                .DBDataType = HWSCommon.DBDataType.Complex
+                .DBDataType = DBDataType.Complex
                 .DBFieldName = ""
                 ' This display name is the key getByTextField matches. Changing its spelling
                 ' changes which template text finds this field.
@@ -247,7 +247,7 @@ Public Class AddresseeProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Character
-                .DBDataType = HWSCommon.DBDataType.Character
+                .DBDataType = DBDataType.Character
                 .DBFieldName = "AB_LNAME"
                 .DisplayName = "Last Name"
                 .UniqueProviderName = Me.UniqueName
@@ -259,7 +259,7 @@ Public Class AddresseeProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Character
-                .DBDataType = HWSCommon.DBDataType.Character
+                .DBDataType = DBDataType.Character
                 .DBFieldName = "AB_FNAME"
                 .DisplayName = "First Name"
                 .UniqueProviderName = Me.UniqueName
@@ -271,7 +271,7 @@ Public Class AddresseeProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Character
-                .DBDataType = HWSCommon.DBDataType.Character
+                .DBDataType = DBDataType.Character
                 .DBFieldName = "AB_TITLE"
                 .DisplayName = "Greeting"
                 .UniqueProviderName = Me.UniqueName
@@ -283,7 +283,7 @@ Public Class AddresseeProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Character
-                .DBDataType = HWSCommon.DBDataType.Character
+                .DBDataType = DBDataType.Character
                 .DBFieldName = "AB_COMPANY"
                 ' The Organization field reads DisplayCompany rather than a property named after
                 ' AB_COMPANY.
@@ -297,7 +297,7 @@ Public Class AddresseeProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Character
-                .DBDataType = HWSCommon.DBDataType.Character
+                .DBDataType = DBDataType.Character
                 .DBFieldName = "AB_W_PHONE"
                 ' "Phone" merges the work number. After-hours and mobile numbers are separate
                 ' fields below.
@@ -310,7 +310,7 @@ Public Class AddresseeProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Character
-                .DBDataType = HWSCommon.DBDataType.Character
+                .DBDataType = DBDataType.Character
                 .DBFieldName = "AB_H_PHONE"
                 .DisplayName = "Phone (After Hours)"
                 .UniqueProviderName = Me.UniqueName
@@ -321,7 +321,7 @@ Public Class AddresseeProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Character
-                .DBDataType = HWSCommon.DBDataType.Character
+                .DBDataType = DBDataType.Character
                 .DBFieldName = "AB_MOBILE"
                 .DisplayName = "Phone (Mobile)"
                 .UniqueProviderName = Me.UniqueName
@@ -332,7 +332,7 @@ Public Class AddresseeProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Character
-                .DBDataType = HWSCommon.DBDataType.Character
+                .DBDataType = DBDataType.Character
                 .DBFieldName = "AB_PCODE"
                 .DisplayName = "Postcode"
                 .UniqueProviderName = Me.UniqueName
@@ -343,7 +343,7 @@ Public Class AddresseeProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Character
-                .DBDataType = HWSCommon.DBDataType.Character
+                .DBDataType = DBDataType.Character
                 .DBFieldName = "AB_CATEGORY"
                 .DisplayName = "Speciality"
                 .UniqueProviderName = Me.UniqueName
@@ -355,7 +355,7 @@ Public Class AddresseeProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Character
-                .DBDataType = HWSCommon.DBDataType.Character
+                .DBDataType = DBDataType.Character
                 .DBFieldName = "AB_STATE"
                 .DisplayName = "State"
                 .UniqueProviderName = Me.UniqueName

@@ -25,7 +25,7 @@ Public Class AppointmentProvider
                 ' Made Date is DateLong, while For Date below is DateShort. DataType decides which
                 ' date format the field is given.
                 .DataType = FieldDataType.DateLong
-                .DBDataType = HWSCommon.DBDataType.DBDate
+                .DBDataType = DBDataType.DBDate
                 .DBFieldName = "APPOINTMENT_MADE_DATE"
                 .DisplayName = "Made Date"
                 .UniqueProviderName = Me.UniqueName
@@ -40,7 +40,7 @@ Public Class AppointmentProvider
                 ' The time fields use FieldDataType.Time with DBTime. They hold a time of day,
                 ' separate from the date fields.
                 .DataType = FieldDataType.Time
-                .DBDataType = HWSCommon.DBDataType.DBTime
+                .DBDataType = DBDataType.DBTime
                 .DBFieldName = "APPOINTMENT_MADE_TIME"
                 .DisplayName = "Made Time"
                 .UniqueProviderName = Me.UniqueName
@@ -53,7 +53,7 @@ Public Class AppointmentProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.DateShort
-                .DBDataType = HWSCommon.DBDataType.DBDate
+                .DBDataType = DBDataType.DBDate
                 .DBFieldName = "APPOINTMENT_FOR_DATE"
                 .DisplayName = "For Date"
                 .UniqueProviderName = Me.UniqueName
@@ -66,7 +66,7 @@ Public Class AppointmentProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Time
-                .DBDataType = HWSCommon.DBDataType.DBTime
+                .DBDataType = DBDataType.DBTime
                 .DBFieldName = "APPOINTMENT_FOR_TIME_FROM"
                 .DisplayName = "For Time From"
                 .UniqueProviderName = Me.UniqueName
@@ -79,7 +79,7 @@ Public Class AppointmentProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Time
-                .DBDataType = HWSCommon.DBDataType.DBTime
+                .DBDataType = DBDataType.DBTime
                 .DBFieldName = "APPOINTMENT_FOR_TIME_TO"
                 .DisplayName = "For Time To"
                 .UniqueProviderName = Me.UniqueName
@@ -92,7 +92,7 @@ Public Class AppointmentProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Character
-                .DBDataType = HWSCommon.DBDataType.Character
+                .DBDataType = DBDataType.Character
                 .DBFieldName = "APPOINTMENT_PROCEDURE"
                 .DisplayName = "Procedure"
                 .UniqueProviderName = Me.UniqueName
@@ -105,7 +105,7 @@ Public Class AppointmentProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Character
-                .DBDataType = HWSCommon.DBDataType.Character
+                .DBDataType = DBDataType.Character
                 .DBFieldName = "APPOINTMENTTYPE_NAME"
                 .DisplayName = "Type"
                 .UniqueProviderName = Me.UniqueName
@@ -118,7 +118,7 @@ Public Class AppointmentProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Character
-                .DBDataType = HWSCommon.DBDataType.Character
+                .DBDataType = DBDataType.Character
                 .DBFieldName = "APPOINTMENT_PATIENT_TITLE"
                 .DisplayName = "Patient Title"
                 .UniqueProviderName = Me.UniqueName
@@ -131,7 +131,7 @@ Public Class AppointmentProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Character
-                .DBDataType = HWSCommon.DBDataType.Character
+                .DBDataType = DBDataType.Character
                 .DBFieldName = "APPOINTMENT_PATIENT_FNAME"
                 .DisplayName = "Patient First Name"
                 .UniqueProviderName = Me.UniqueName
@@ -144,7 +144,7 @@ Public Class AppointmentProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Character
-                .DBDataType = HWSCommon.DBDataType.Character
+                .DBDataType = DBDataType.Character
                 .DBFieldName = "APPOINTMENT_PATIENT_MI"
                 .DisplayName = "Patient MI"
                 .UniqueProviderName = Me.UniqueName
@@ -157,7 +157,7 @@ Public Class AppointmentProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Character
-                .DBDataType = HWSCommon.DBDataType.Character
+                .DBDataType = DBDataType.Character
                 .DBFieldName = "APPOINTMENT_PATIENT_LNAME"
                 ' This display name, including its spelling, is the key templates are matched
                 ' against. Changing it stops existing template text from resolving.
@@ -172,7 +172,7 @@ Public Class AppointmentProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Character
-                .DBDataType = HWSCommon.DBDataType.Character
+                .DBDataType = DBDataType.Character
                 .DBFieldName = "APPOINTMENT_PATIENT_PREF_NAME"
                 .DisplayName = "Patient Pref name"
                 .UniqueProviderName = Me.UniqueName
@@ -185,7 +185,7 @@ Public Class AppointmentProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Character
-                .DBDataType = HWSCommon.DBDataType.Character
+                .DBDataType = DBDataType.Character
                 .DBFieldName = "APPOINTMENT_DOCTOR_TITLE"
                 .DisplayName = "Doctor Title"
                 .UniqueProviderName = Me.UniqueName
@@ -198,7 +198,7 @@ Public Class AppointmentProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Character
-                .DBDataType = HWSCommon.DBDataType.Character
+                .DBDataType = DBDataType.Character
                 .DBFieldName = "APPOINTMENT_DOCTOR_FNAME"
                 .DisplayName = "Doctor First Name"
                 .UniqueProviderName = Me.UniqueName
@@ -211,7 +211,7 @@ Public Class AppointmentProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Character
-                .DBDataType = HWSCommon.DBDataType.Character
+                .DBDataType = DBDataType.Character
                 .DBFieldName = "APPOINTMENT_DOCTOR_MI"
                 .DisplayName = "Doctor MI"
                 .UniqueProviderName = Me.UniqueName
@@ -224,7 +224,7 @@ Public Class AppointmentProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Character
-                .DBDataType = HWSCommon.DBDataType.Character
+                .DBDataType = DBDataType.Character
                 .DBFieldName = "APPOINTMENT_DOCTOR_LNAME"
                 .DisplayName = "Doctor Last Name"
                 .UniqueProviderName = Me.UniqueName
@@ -237,7 +237,7 @@ Public Class AppointmentProvider
             f = New DisplayField
             With f
                 .DataType = FieldDataType.Character
-                .DBDataType = HWSCommon.DBDataType.Character
+                .DBDataType = DBDataType.Character
                 .DBFieldName = "APPOINTMENT_DOCTOR_CODE"
                 .DisplayName = "Doctor Code"
                 .UniqueProviderName = Me.UniqueName

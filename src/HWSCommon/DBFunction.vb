@@ -16,6 +16,11 @@ Namespace Global.HWSCommon
             EndOfTheDay = 2
         End Enum
 
+        ''' <summary>The start of the patient, agency and bill searches; the caller appends the condition.</summary>
+        Public Const basePatQry As String = "select * from PATIENT where "
+        Public Const baseAgQry As String = "select * from AGENCY where "
+        Public Const baseBillQry As String = "select * from BILL where "
+
         Private ReadOnly Inv As CultureInfo = CultureInfo.InvariantCulture
 
         Private Function isNull(ByVal value As Object) As Boolean
