@@ -146,15 +146,15 @@ Partial Public Class ACIREncounter
     ''' SetDelete, SetModified and SetAdded overwrite the row state whatever it was before. They
     ''' raise no PropertyChanged and do not mark the object dirty.
     ''' </summary>
-    Public Sub SetDelete()
+    Public Sub SetDelete() Implements GPC.Application.Common.IGPCDataObject.SetDelete
         _RowState = ObjectState.Deleted
     End Sub
 
-    Public Sub SetModified()
+    Public Sub SetModified() Implements GPC.Application.Common.IGPCDataObject.SetModified
         _RowState = ObjectState.Modified
     End Sub
 
-    Public Sub SetAdded()
+    Public Sub SetAdded() Implements GPC.Application.Common.IGPCDataObject.SetAdded
         _RowState = ObjectState.Added
     End Sub
 
@@ -214,6 +214,18 @@ Partial Public Class ACIREncounter
             ' The field is assigned before PropertyChanged is raised, so handlers read the new
             ' value. RowUpdated runs after the event, so handlers still see the old RowState
             ' and dirty flag.
+            src = value
+            OnPropertyChanged(propName)
+            RowUpdated()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Twin of [Set] for Nullable fields: stores value and, only when it differs from the field
+    ''' (a value against Nothing, or two different values), raises the same notifications.
+    ''' </summary>
+    Private Sub SetNullable(Of T As Structure)(ByRef src As Nullable(Of T), ByVal value As Nullable(Of T), ByVal propName As String)
+        If Not Nullable.Equals(src, value) Then
             src = value
             OnPropertyChanged(propName)
             RowUpdated()

@@ -27,15 +27,15 @@ Partial Public Class Visit
         ' Only marks the state. The object stays in any list that holds it.
         _RowState = GPC.Application.Common.ObjectState.Deleted
     End Sub
-    Public Sub SetModified()
+    Public Sub SetModified() Implements IHDataObject.SetModified
         _RowState = ObjectState.Modified
     End Sub
-    Public Sub SetAdded()
+    Public Sub SetAdded() Implements IHDataObject.SetAdded
         _RowState = ObjectState.Added
     End Sub
 
     Private _RowState As GPC.Application.Common.ObjectState
-    Public ReadOnly Property RowState() As GPC.Application.Common.ObjectState
+    Public ReadOnly Property RowState() As GPC.Application.Common.ObjectState Implements IHDataObject.RowState
 
         Get
             Return _RowState
@@ -54,7 +54,7 @@ Partial Public Class Visit
         _IsEditableDirty = True
     End Sub
 
-    Public Sub AcceptChanges()
+    Public Sub AcceptChanges() Implements IHDataObject.AcceptChanges
         _RowState = GPC.Application.Common.ObjectState.Clean
     End Sub
 
@@ -82,6 +82,18 @@ Partial Public Class Visit
 
         End If
 
+    End Sub
+
+    ''' <summary>
+    ''' Twin of [Set] for Nullable fields: stores value and, only when it differs from the field
+    ''' (a value against Nothing, or two different values), raises the same notifications.
+    ''' </summary>
+    Private Sub SetNullable(Of T As Structure)(ByRef src As Nullable(Of T), ByVal value As Nullable(Of T), ByVal propName As String)
+        If Not Nullable.Equals(src, value) Then
+            src = value
+            OnPropertyChanged(propName)
+            RowUpdated()
+        End If
     End Sub
     Protected Overridable Sub OnPropertyChanged(ByVal propName As String)
         RaiseEvent PropertyChanged(Me, New PropertyChangedEventArgs(propName))

@@ -16,7 +16,7 @@ Partial Public Class VisitItem
 #Region "Base properties"
     Private _RowState As GPC.Application.Common.ObjectState
 
-    Public Sub SetDelete() Implements GPC.Application.Common.IGPCDataObject.SetDeleted
+    Public Sub SetDelete() Implements GPC.Application.Common.IGPCDataObject.SetDelete
         _RowState = GPC.Application.Common.ObjectState.Deleted
     End Sub
 
@@ -78,6 +78,18 @@ Partial Public Class VisitItem
         End If
     End Sub
 
+    ''' <summary>
+    ''' Twin of [Set] for Nullable fields: stores value and, only when it differs from the field
+    ''' (a value against Nothing, or two different values), raises the same notifications.
+    ''' </summary>
+    Private Sub SetNullable(Of T As Structure)(ByRef src As Nullable(Of T), ByVal value As Nullable(Of T), ByVal propName As String)
+        If Not Nullable.Equals(src, value) Then
+            src = value
+            OnPropertyChanged(propName)
+            RowUpdated()
+        End If
+    End Sub
+
     Public Event PropertyChanged(ByVal sender As Object, ByVal e As System.ComponentModel.PropertyChangedEventArgs) Implements System.ComponentModel.INotifyPropertyChanged.PropertyChanged
     Protected Overridable Sub OnPropertyChanged(ByVal propName As String)
         RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs(propName))
@@ -93,8 +105,8 @@ Partial Public Class VisitItem
         End Set
     End Property
 
-    Public Event RemoveMe As EventHandler    'for a "new" object that is cancelled..tell parent to remove me
-    Public Event EditComplete As EventHandler
+    Public Event RemoveMe As EventHandler Implements GPC.Application.Common.IHDataObject.RemoveMe    'for a "new" object that is cancelled..tell parent to remove me
+    Public Event EditComplete As EventHandler Implements GPC.Application.Common.IHDataObject.EditComplete
     Private _IsEditing As Boolean
     Private _IsEditableNew As Boolean = True
     Private _IsEditableDirty As Boolean
