@@ -685,7 +685,7 @@ Public Class AppointmentFactory
         ' on either path.
         mustFreeHandler = (hdlr Is Nothing)
 
-        oSex.k = mAppointment.PatientSex
+        oSex.Sex = mAppointment.PatientSex
 
         If mAppointment.IsNew Then
             ' The argument order must match appointment_insert exactly. The insert sends no Room,
@@ -723,7 +723,7 @@ Public Class AppointmentFactory
             insertcmd = insertcmd & "," & StringToDB(mAppointment.Importance, False, True, True)
             insertcmd = insertcmd & "," & StringToDB(mAppointment.Prescribed, False, True, True)
             ' An unknown sex is stored as NULL rather than as a code.
-            If oSex.k = Enumerations.ESex.Unknown Then
+            If oSex.Sex = Enumerations.ESex.Unknown Then
                 insertcmd = insertcmd & ",null"
             Else
                 insertcmd = insertcmd & "," & StringToDB(oSex.ToDBString(), False, True, True)
@@ -816,7 +816,7 @@ Public Class AppointmentFactory
                     insertcmd = insertcmd & "," & StringToDB(mAppointment.Subject, False, True, True)
                     insertcmd = insertcmd & "," & StringToDB(mAppointment.Importance, False, True, True)
                     insertcmd = insertcmd & "," & StringToDB(mAppointment.Prescribed, False, True, True)
-                    If oSex.k = Enumerations.ESex.Unknown Then
+                    If oSex.Sex = Enumerations.ESex.Unknown Then
                         insertcmd = insertcmd & ",null"
                     Else
                         insertcmd = insertcmd & "," & StringToDB(oSex.ToDBString(), False, True, True)
@@ -1383,7 +1383,7 @@ Public Class AppointmentFactory
 
         Dim oSex As New Sex
         oSex.SetFromDB(reader.Item("appointment_patient_sex").ToString)
-        app.PatientSex = oSex.k
+        app.PatientSex = oSex.Sex
 
         ' Val reads an empty or NULL count as 0.
         app.NumOfBills = CInt(Val(reader.Item("APPOINTMENT_NO_BILLS").ToString()))

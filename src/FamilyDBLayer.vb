@@ -21,7 +21,7 @@ Public Class FamilyDBLayer
         Dim reader As IDataReader = hdlr.executeQry(cmd)
         Dim id As Integer = -1
         If reader.Read Then
-            id = DBFunction.DBToInt(reader, 0)
+            id = DBFunction.DBToInt(reader(0))
         End If
         reader.Close()
         If id <= 0 Then Throw New Exception("Could not create the family.")
@@ -41,7 +41,7 @@ Public Class FamilyDBLayer
         cmd.Parameters.Add("@PATIENT_ID", FbDbType.Integer).Value = patientId
         Dim reader As IDataReader = hdlr.executeQry(cmd)
         If reader.Read Then
-            oldFamilyId = DBFunction.DBToInt(reader, 0)
+            oldFamilyId = DBFunction.DBToInt(reader(0))
             wasHead = DBFunction.DBToBool(reader(1))
         End If
         reader.Close()
@@ -76,7 +76,7 @@ Public Class FamilyDBLayer
             cmd.CommandText = "select FAMILY_ID from PATIENT where PATIENT_ID = @PATIENT_ID"
             cmd.Parameters.Add("@PATIENT_ID", FbDbType.Integer).Value = pid
             Dim reader As IDataReader = hdlr.executeQry(cmd)
-            If reader.Read Then familyId = DBFunction.DBToInt(reader, 0)
+            If reader.Read Then familyId = DBFunction.DBToInt(reader(0))
             reader.Close()
         Catch ex As Exception
             Trace.WriteLineIf(ErrorHandler.TraceBS.Enabled, "Class: FamilyDBLayer Method: getFamilyByPatId " & ex.Message)

@@ -527,7 +527,7 @@ Public Class Patient
     End Sub
 #End Region 'Methods
 
-    Private Function getSearchableObject(ByVal typ As System.Type) As SearchObject.ISearchableObject Implements SearchObject.ISearchableObjectProvider.getSearchableObject
+    Public Function getSearchableObject(ByVal typ As System.Type) As SearchObject.ISearchableObject Implements SearchObject.ISearchableObjectProvider.getSearchableObject
         ' Me.GetType() is the runtime type, so on a subclass instance a request for the base
         ' Patient type returns Nothing.
         If typ.Equals(Me.GetType()) Or typ.IsSubclassOf(Me.GetType()) Then

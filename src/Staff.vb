@@ -887,7 +887,7 @@ Public Class Staff
     ''' <summary>
     ''' The requested type is ignored. Each call returns a new StaffFactory.
     ''' </summary>
-    Private Function getSearchableObject(ByVal typ As System.Type) As SearchObject.ISearchableObject Implements SearchObject.ISearchableObjectProvider.getSearchableObject
+    Public Function getSearchableObject(ByVal typ As System.Type) As SearchObject.ISearchableObject Implements SearchObject.ISearchableObjectProvider.getSearchableObject
         Return New StaffFactory
     End Function
 

@@ -77,7 +77,7 @@ Public Class StaffFactory
             hdlr = DBPoolHandlerFactory.GetInstance.getNewHandler
             Dim reader As IDataReader = hdlr.executeQry("select STAFF_ID from staff where STAFF_DELETED <> '1' or STAFF_DELETED is null order by STAFF_ID")
             While reader.Read
-                ret.Add(DBFunction.DBToInt(reader, 0))
+                ret.Add(DBFunction.DBToInt(reader(0)))
             End While
             reader.Close()
         Catch ex As Exception
