@@ -18,15 +18,15 @@ Partial Public Class TreatmentPlanTemplate
 
 
 #Region "RowState Behavior"
-    Public Sub SetDelete() Implements GPC.Application.Common.IHDataObject.SetDelete
+    Public Sub SetDelete() Implements IHDataObject.SetDelete
         _RowState = ObjectState.Deleted
     End Sub
     
-    Public Sub SetModified() Implements GPC.Application.Common.IHDataObject.SetModified
+    Public Sub SetModified() Implements IHDataObject.SetModified
         _RowState = ObjectState.Modified
     End Sub
     
-    Public Sub SetAdded() Implements GPC.Application.Common.IHDataObject.SetAdded
+    Public Sub SetAdded() Implements IHDataObject.SetAdded
         _RowState = ObjectState.Added
     End Sub
     
@@ -144,8 +144,8 @@ Partial Public Class TreatmentPlanTemplate
 
 #Region "Exposed Events"
     Public Event PropertyChanged As PropertyChangedEventHandler Implements INotifyPropertyChanged.PropertyChanged
-    Public Event RemoveMe As EventHandler Implements GPC.Application.Common.IHDataObject.RemoveMe
-    Public Event EditComplete As EventHandler Implements GPC.Application.Common.IHDataObject.EditComplete
+    Public Event RemoveMe As EventHandler Implements IHDataObject.RemoveMe
+    Public Event EditComplete As EventHandler Implements IHDataObject.EditComplete
 
 #End Region
 
