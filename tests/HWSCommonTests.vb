@@ -123,6 +123,24 @@ Public Class HWSCommonTests
         Assert.False(DBFunction.DBToBool(DBNull.Value))
     End Sub
 
+    <Fact>
+    Public Sub DocumentStoreKeepsDocumentsUntilDeleted()
+        DocumentStoreManager.StorePath = System.IO.Path.Combine(System.IO.Path.GetTempPath(), "docstore-" & Guid.NewGuid().ToString("N"))
+        Dim content As Byte() = System.Text.Encoding.UTF8.GetBytes("{\rtf1 letter}")
+        Dim ms As New System.IO.MemoryStream()
+        ms.Write(content, 0, content.Length)
+        ' Stored from the start of the stream, whatever its position.
+        Dim name As String = DocumentStoreManager.storeDocument(ms, 1234, "rtf")
+        Assert.StartsWith("1234_", name)
+        Assert.EndsWith(".RTF", name)
+        ' The records keep the name upper-cased (StringToDB); it still finds the document.
+        Assert.Equal(content, System.IO.File.ReadAllBytes(DocumentStoreManager.getDocument(name.ToUpperInvariant())))
+        Assert.Equal(name, DocumentStoreManager.deleteDocument(name))
+        Assert.Equal("-1", DocumentStoreManager.deleteDocument(name))
+        Assert.Throws(Of System.IO.FileNotFoundException)(Function() DocumentStoreManager.getDocument(name))
+        System.IO.Directory.Delete(DocumentStoreManager.StorePath, True)
+    End Sub
+
     Private Function ReadTable(ByVal sql As String) As DataTable
         Dim h As IDBHandler = DBPoolHandlerFactory.GetInstance().getNewHandler()
         Try
