@@ -103,6 +103,10 @@ Namespace Global.HWSCommon
             Return DBToInt(reader(column), nullAsZero)
         End Function
 
+        Public Function DBToInt(ByVal column As String, ByVal reader As IDataReader) As Integer
+            Return DBToInt(reader(column))
+        End Function
+
         ''' <summary>An integer that stands for an enum value: DBNull gives 0.</summary>
         Public Function DBToIntForEnums(ByVal reader As IDataReader, ByVal column As String) As Integer
             Return DBToInt(reader(column), True)
