@@ -1493,30 +1493,30 @@ Public Class AddBook
 
         p.ServiceTypeText = Me.Category
 
-        Dim t As Telecom
+        Dim t As GPC.SMShared.Telecom
         If Not String.IsNullOrEmpty(Me.WorkPhone) Then
-            t = New Telecom
+            t = New GPC.SMShared.Telecom
             t.TelecomType = TelecomType.WorkPhone
             t.Value = Me.WorkPhone
             p.Telecoms.Add(t)
         End If
 
         If Not String.IsNullOrEmpty(Me.Email) Then
-            t = New Telecom
+            t = New GPC.SMShared.Telecom
             t.TelecomType = TelecomType.Email
             t.Value = Me.Email
             p.Telecoms.Add(t)
         End If
 
         If Not String.IsNullOrEmpty(Me.Mobile) Then
-            t = New Telecom
+            t = New GPC.SMShared.Telecom
             t.TelecomType = TelecomType.Mobile
             t.Value = Me.Mobile
             p.Telecoms.Add(t)
         End If
 
         If Not String.IsNullOrEmpty(Me.Fax) Then
-            t = New Telecom
+            t = New GPC.SMShared.Telecom
             t.TelecomType = TelecomType.Fax
             t.Value = Me.Fax
             p.Telecoms.Add(t)
@@ -1555,31 +1555,31 @@ Public Class AddBook
         p.Source = Me.Source
         p.SourceID = Me.SourceID
 
-        Dim t As Telecom
+        Dim t As GPC.SMShared.Telecom
 
         If Not String.IsNullOrEmpty(Me.WorkPhone) Then
-            t = New Telecom
+            t = New GPC.SMShared.Telecom
             t.TelecomType = TelecomType.WorkPhone
             t.Value = Me.WorkPhone
             p.Telecoms.Add(t)
         End If
 
         If Not String.IsNullOrEmpty(Me.Email) Then
-            t = New Telecom
+            t = New GPC.SMShared.Telecom
             t.TelecomType = TelecomType.Email
             t.Value = Me.Email
             p.Telecoms.Add(t)
         End If
 
         If Not String.IsNullOrEmpty(Me.Mobile) Then
-            t = New Telecom
+            t = New GPC.SMShared.Telecom
             t.TelecomType = TelecomType.Mobile
             t.Value = Me.Mobile
             p.Telecoms.Add(t)
         End If
 
         If Not String.IsNullOrEmpty(Me.Fax) Then
-            t = New Telecom
+            t = New GPC.SMShared.Telecom
             t.TelecomType = TelecomType.Fax
             t.Value = Me.Fax
             p.Telecoms.Add(t)
@@ -1630,10 +1630,10 @@ Public Class AddBook
         ' nothing and raises no event.
         a.Title = p.Title
         a.PreferredName = p.PrefferedName
-        a.WorkPhone = Telecom.SelectTelecom(p.Telecoms, TelecomType.WorkPhone)
-        a.Email = Telecom.SelectTelecom(p.Telecoms, TelecomType.Email)
-        a.Mobile = Telecom.SelectTelecom(p.Telecoms, TelecomType.Mobile)
-        a.Fax = Telecom.SelectTelecom(p.Telecoms, TelecomType.Fax)
+        a.WorkPhone = GPC.SMShared.Telecom.SelectTelecom(p.Telecoms, TelecomType.WorkPhone)
+        a.Email = GPC.SMShared.Telecom.SelectTelecom(p.Telecoms, TelecomType.Email)
+        a.Mobile = GPC.SMShared.Telecom.SelectTelecom(p.Telecoms, TelecomType.Mobile)
+        a.Fax = GPC.SMShared.Telecom.SelectTelecom(p.Telecoms, TelecomType.Fax)
         a.HPII = p.HPII
         a.EndpointIdentifierHL7 = p.EndpointIdentifierHL7
         a.IdentifierListHL7 = p.IdentifierListHL7
@@ -1683,10 +1683,10 @@ Public Class AddBook
         a.SourceType = SMSourceType.Practice
         a.Source = p.Source
         a.SourceID = p.SourceID
-        a.WorkPhone = Telecom.SelectTelecom(p.Telecoms, TelecomType.WorkPhone)
-        a.Email = Telecom.SelectTelecom(p.Telecoms, TelecomType.Email)
-        a.Mobile = Telecom.SelectTelecom(p.Telecoms, TelecomType.Mobile)
-        a.Fax = Telecom.SelectTelecom(p.Telecoms, TelecomType.Fax)
+        a.WorkPhone = GPC.SMShared.Telecom.SelectTelecom(p.Telecoms, TelecomType.WorkPhone)
+        a.Email = GPC.SMShared.Telecom.SelectTelecom(p.Telecoms, TelecomType.Email)
+        a.Mobile = GPC.SMShared.Telecom.SelectTelecom(p.Telecoms, TelecomType.Mobile)
+        a.Fax = GPC.SMShared.Telecom.SelectTelecom(p.Telecoms, TelecomType.Fax)
         a.HPIO = p.HPIO
         a.EndpointIdentifierHL7 = p.EndpointIdentifierHL7
         a.IdentifierListHL7 = p.IdentifierListHL7

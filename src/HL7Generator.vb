@@ -119,10 +119,10 @@ Public Class HL7Generator
         sb.Write(bytes, 0, bytes.Length)
     End Sub
 
-    Public Shared Sub AddTelecom(ByVal list As List(Of Telecom), ByVal value As String, ByVal type As TelecomType)
+    Public Shared Sub AddTelecom(ByVal list As List(Of GPC.SMShared.Telecom), ByVal value As String, ByVal type As TelecomType)
         ' A Nothing or empty value adds no entry.
         If Not String.IsNullOrEmpty(value) Then
-            Dim telecom = New Telecom
+            Dim telecom = New GPC.SMShared.Telecom
             telecom.TelecomType = type
             telecom.Value = value
             list.Add(telecom)
