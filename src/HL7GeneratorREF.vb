@@ -62,7 +62,7 @@ Public Class HL7GeneratorREF
 
         'addressee
         prd = New PRD()
-        GeneratePRD(prd, addressee, ProviderRole.ToRole, hl7Data)
+        GeneratePRD(prd, addressee, GPC.SMShared.HL7Model.ProviderRole.ToRole, hl7Data)
         msg = System.Text.Encoding.ASCII.GetBytes(prd.ToHL7String & vbCr)
         outStream.Write(msg, 0, msg.Length)
 
@@ -73,7 +73,7 @@ Public Class HL7GeneratorREF
         For Each otherAddBook In copyTo
             If Not SameAddr(otherAddBook, addressee) Then
                 prd = New PRD()
-                GeneratePRD(prd, otherAddBook, ProviderRole.CopyToRole, hl7Data)
+                GeneratePRD(prd, otherAddBook, GPC.SMShared.HL7Model.ProviderRole.CopyToRole, hl7Data)
                 msg = System.Text.Encoding.ASCII.GetBytes(prd.ToHL7String & vbCr)
                 outStream.Write(msg, 0, msg.Length)
             End If
@@ -258,7 +258,7 @@ Public Class HL7GeneratorREF
     ''' </summary>
     Protected Sub GeneratePRD(ByVal prd As PRD, ByVal staff As StaffDetails, ByVal data As HL7Data)
 
-        prd.ProviderRole = ProviderRole.FamilyGPRole
+        prd.ProviderRole = GPC.SMShared.HL7Model.ProviderRole.FamilyGPRole
 
         prd.ProviderName = New XPN
         prd.ProviderName.FamilyName = staff.lastName
@@ -286,7 +286,7 @@ Public Class HL7GeneratorREF
         prd.StartDate = DateTime.Today
     End Sub
 
-    Protected Sub GeneratePRD(ByVal prd As PRD, ByVal addressee As AddBook, ByVal role As ProviderRole, ByVal data As HL7Data)
+    Protected Sub GeneratePRD(ByVal prd As PRD, ByVal addressee As AddBook, ByVal role As GPC.SMShared.HL7Model.ProviderRole, ByVal data As HL7Data)
 
         prd.ProviderRole = role
         prd.ProviderName = New XPN
