@@ -1,4 +1,5 @@
 Imports HWSCommon
+Imports AllDataObjects.FBDBFunction
 
 ''' <summary>
 ''' Shared data access for prescriptions, their items and the e-prescribing log. The instance

@@ -20,10 +20,14 @@ Namespace Global.HWSCommon
             Return New FBDBHandler()
         End Function
 
-        Public Sub freeDBHandler(ByVal handler As IDBHandler, Optional ByVal failed As Boolean = False)
+        ''' <summary>
+        ''' ignoreError is True when the caller failed (PrescriptionDBLayer names it so): the work is
+        ''' rolled back instead of committed.
+        ''' </summary>
+        Public Sub freeDBHandler(ByVal handler As IDBHandler, Optional ByVal ignoreError As Boolean = False)
             Dim h As FBDBHandler = TryCast(handler, FBDBHandler)
             If h Is Nothing Then Return
-            h.close(failed)
+            h.close(ignoreError)
         End Sub
     End Class
 
