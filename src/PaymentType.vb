@@ -73,3 +73,20 @@ Public Class PaymentTypes
         Return item
     End Function
 End Class
+
+''' <summary>
+''' The ways a payment can be tendered (PaymentType.Type), one per amount field of a Payment;
+''' None marks a tender with no way chosen.
+''' </summary>
+Public Enum TypesOfPayment
+    None = 0
+    Cash
+    Cheque
+    Cheque2
+    Cheque3
+    Creditcard
+    Eftpos
+    Online
+    Other
+    WriteOff
+End Enum
