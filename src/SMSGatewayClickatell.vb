@@ -266,7 +266,7 @@ Public Class SMSGatewayClickatell
                     End If
                     Dim msgConcatLevel As SMSConfigClickatell.SMSMsgConcatLevel = LocalFormmater.GetConcatLevel(Config, obj.Msg)
                     ' concat is sent only when the text needs more than one part.
-                    If msgConcatLevel > SMSConfigClickatell.SMSMsgConcatLevel.One Then
+                    If msgConcatLevel > SMSConfigClickatell.SMSMsgConcatLevel.Low Then
                         'only if configured allow more than 1 concat msg.
                         localRequest.QueryString.Add("concat", CInt(msgConcatLevel).ToString())
                     End If
@@ -311,7 +311,7 @@ Public Class SMSGatewayClickatell
                     End If
                     ' This tests the configured maximum rather than the computed level, then sends
                     ' the level computed for the first entry's text.
-                    If Config.MsgConcatLevel > SMSConfigClickatell.SMSMsgConcatLevel.One Then
+                    If Config.MsgConcatLevel > SMSConfigClickatell.SMSMsgConcatLevel.Low Then
                         'only if configured allow more than 1 concat msg.
                         localRequest.QueryString.Add("concat", LocalFormmater.GetConcatLevel(Config, obj.Msg))
 
