@@ -103,6 +103,10 @@ Namespace Global.HWSCommon
             Return DBToInt(reader(column), nullAsZero)
         End Function
 
+        Public Function DBToInt(ByVal reader As IDataReader, ByVal ordinal As Integer, Optional ByVal nullAsZero As Boolean = False) As Integer
+            Return DBToInt(reader(ordinal), nullAsZero)
+        End Function
+
         Public Function DBToInt(ByVal column As String, ByVal reader As IDataReader) As Integer
             Return DBToInt(reader(column))
         End Function
