@@ -2,8 +2,8 @@
 ' (GPC.HIC.Core.ClaimManager.SendClaim) transmits a bulk-bill or veterans' claim and which answers
 ' with a transaction ID when it accepts the claim, or with an error code and message when it
 ' refuses it. That server can't be had here. This stand-in checks the claim the way the service
-' does on receipt (claim number, service type, provider, voucher count, voucher numbers and
-' amounts) and answers from what it was sent.
+' does on receipt (claim number, location, service type, provider, voucher count, voucher numbers
+' and amounts) and answers from what it was sent.
 
 Namespace ClaimingService
 
@@ -24,6 +24,8 @@ Namespace ClaimingService
     ''' A claim as it is sent to the service. ClaimKind is "BB" (bulk bill) or "DVA".
     ''' </summary>
     Public Class ClaimRequest
+        Public LocationID As String
+        Public Sender As String
         Public PmsClaimId As String
         Public ClaimKind As String
         Public ServiceTypeCde As String
@@ -78,6 +80,21 @@ Namespace ClaimingService
             Return r
         End Function
 
+        ''' <summary>
+        ''' The claim as the service receives it, one line for the claim and one a voucher:
+        ''' location|sender|claim number|kind|service type|servicing|payee, then number|amount.
+        ''' </summary>
+        Public Shared Function Content(ByVal request As ClaimRequest) As String
+            Dim sb As New System.Text.StringBuilder
+            sb.Append(request.LocationID).Append("|").Append(request.Sender).Append("|").Append(request.PmsClaimId).Append("|")
+            sb.Append(request.ClaimKind).Append("|").Append(request.ServiceTypeCde).Append("|")
+            sb.Append(request.ServicingProviderNum).Append("|").Append(request.PayeeProviderNum)
+            For Each v As ClaimRequestVoucher In request.Vouchers
+                sb.Append(vbCrLf).Append(v.VoucherNum).Append("|").Append(v.Amount.ToString("0.00", Globalization.CultureInfo.InvariantCulture))
+            Next
+            Return sb.ToString()
+        End Function
+
         Private Shared Function Total(ByVal request As ClaimRequest) As Decimal
             Dim t As Decimal = 0
             For Each v As ClaimRequestVoucher In request.Vouchers
@@ -91,6 +108,7 @@ Namespace ClaimingService
         ''' </summary>
         Private Shared Function Check(ByVal request As ClaimRequest) As String
             If request Is Nothing OrElse Trim(request.PmsClaimId) = "" Then Return "9001 Claim number missing"
+            If Trim(request.LocationID) = "" Then Return "9009 Location ID missing"
             If request.ClaimKind <> "BB" AndAlso request.ClaimKind <> "DVA" Then Return "9002 Unknown claim kind"
             Select Case UCase(Trim(request.ServiceTypeCde))
                 Case "O", "S", "P"

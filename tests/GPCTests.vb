@@ -189,11 +189,23 @@ Public Class GPCTests
             Throw New NotSupportedException()
         End Sub
         Public Sub StoreContentSave(ByVal bclaim As IClaimBase, ByRef obj As Object) Implements ClaimFactory.StoreContentSave
-            Throw New NotSupportedException()
+            Calls.Add("StoreContentSave")
+            CType(bclaim, IClaim).ClaimStatus = EClaimStatus.DVAVerify
         End Sub
         Public Sub StoreContentACIRSave(ByVal claim As IACIRClaim, ByRef obj As Object) Implements ClaimFactory.StoreContentACIRSave
             Throw New NotSupportedException()
         End Sub
+    End Class
+
+    Private Class TestLocations
+        Implements ILocationProvider
+        Public LocationID As String = "LOC01"
+        Public Function GetLocationByClaim(ByVal clm As IClaimBase) As Location Implements ILocationProvider.GetLocationByClaim
+            Dim l As New Location
+            l.LocationID = LocationID
+            l.Sender = "pki@practice.example"
+            Return l
+        End Function
     End Class
 
 #End Region
@@ -289,27 +301,47 @@ Public Class GPCTests
     <Fact>
     Public Sub SendClaimRecordsAcceptanceAndRejectionThroughTheFactory()
         Dim factory As New TestFactory
+        Dim locations As New TestLocations
         Dim hash As Object = Nothing
         Dim claims = Batch(New ArrayList From {New BBVoucher("O", "2426591X", "", 38.75D), New BBVoucher("O", "2426591X", "", 20D)}, factory, False, 80, hash)
         Dim claim As IClaim = claims(0)
         factory.Calls.Clear()
 
-        Assert.Equal(ESendClaimResult.Acknowledged, ClaimManager.SendClaim(claim, factory))
+        Assert.Equal(ESendClaimResult.Acknowledged, ClaimManager.SendClaim(claim, factory, locations))
         Assert.Equal(New String() {"SetTransmitting", "SetTransmitted", "Log A0001@ Acknowledged"}, factory.Calls.ToArray())
         Assert.Equal(EClaimStatus.Transmitted, claim.ClaimStatus)
         Assert.StartsWith("A0001@-", claim.TransactionId)
         Assert.Equal(ESendClaimResult.Acknowledged, claim.TransmissionResult.ResultType)
         Assert.Contains("58.75", claim.TransmissionResult.ResultMessage)
+        Assert.Null(claim.StoredContent)
 
         ' A voucher without an amount makes the service refuse the claim.
         Dim bad As IClaim = Batch(New ArrayList From {New BBVoucher("O", "2426591X", "", 0D)}, factory, False, 80, hash)(0)
         factory.Calls.Clear()
-        Assert.Equal(ESendClaimResult.Rejected, ClaimManager.SendClaim(bad, factory))
+        Assert.Equal(ESendClaimResult.Rejected, ClaimManager.SendClaim(bad, factory, locations))
         Assert.Equal(New String() {"SetTransmitting", "SetUnacceptableError", "Log A0002@ Rejected"}, factory.Calls.ToArray())
         Assert.Equal(EClaimStatus.UnacceptableError, bad.ClaimStatus)
         Assert.Equal(9008, bad.TransmissionResult.ResultCode)
         Assert.Equal("9008", bad.ClaimErrorCode)
         Assert.Null(bad.TransactionId)
+
+        ' So does a claim from a practice without a location ID.
+        Dim noLocation As IClaim = Batch(New ArrayList From {New BBVoucher("O", "2426591X", "", 10D)}, factory, False, 80, hash)(0)
+        locations.LocationID = ""
+        Assert.Equal(ESendClaimResult.Rejected, ClaimManager.SendClaim(noLocation, factory, locations))
+        Assert.Equal(9009, noLocation.TransmissionResult.ResultCode)
+    End Sub
+
+    <Fact>
+    Public Sub SendClaimStoresTheContentOfAVeteransClaimFirst()
+        Dim factory As New TestFactory
+        Dim hash As Object = Nothing
+        Dim claim As IClaim = Batch(New ArrayList From {New DVAVoucher("S", "2426591X", "", 85.5D)}, factory, False, 80, hash)(0)
+        factory.Calls.Clear()
+
+        Assert.Equal(ESendClaimResult.Acknowledged, ClaimManager.SendClaim(claim, factory, New TestLocations))
+        Assert.Equal(New String() {"StoreContentSave", "SetTransmitting", "SetTransmitted", "Log A0001@ Acknowledged"}, factory.Calls.ToArray())
+        Assert.Equal("LOC01|pki@practice.example|A0001@|DVA|S|2426591X|" & vbCrLf & "01|85.50", claim.StoredContent)
     End Sub
 
     <Fact>

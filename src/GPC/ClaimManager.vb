@@ -99,14 +99,19 @@ Namespace Global.GPC.HIC.Core
         End Function
 
         ''' <summary>
-        ''' Transmits one claim. The factory first marks it Transmitting; the claiming service then
-        ''' answers. An acknowledged claim takes the service's transaction ID and is marked
-        ''' Transmitted; a rejected one is marked UnacceptableError; when the service cannot be
-        ''' reached the claim goes back to CanBeTransmitted. Each outcome is logged through the
-        ''' factory and left in the claim's TransmissionResult.
+        ''' Transmits one claim from the practice location the provider gives for it. A veterans'
+        ''' claim first has the content to be sent stored on it (StoredContent, saved through the
+        ''' factory, which moves it to DVAVerify). The factory then marks the claim Transmitting and
+        ''' the claiming service answers. An acknowledged claim takes the service's transaction ID
+        ''' and is marked Transmitted; a rejected one is marked UnacceptableError; when the service
+        ''' cannot be reached the claim goes back to CanBeTransmitted. Each outcome is logged through
+        ''' the factory and left in the claim's TransmissionResult.
         ''' </summary>
-        Public Shared Function SendClaim(ByVal claim As IClaim, ByVal factory As ClaimFactory) As ESendClaimResult
+        Public Shared Function SendClaim(ByVal claim As IClaim, ByVal factory As ClaimFactory, ByVal locations As ILocationProvider) As ESendClaimResult
             Dim request As New ClaimingService.ClaimRequest
+            Dim loc As Location = locations.GetLocationByClaim(claim)
+            request.LocationID = loc.LocationID
+            request.Sender = loc.Sender
             request.PmsClaimId = claim.PmsClaimId
             request.ClaimKind = If(claim.ClaimType = EClaimTypes.DVAClaim, "DVA", "BB")
             request.ServiceTypeCde = claim.ServiceTypeCde
@@ -116,6 +121,10 @@ Namespace Global.GPC.HIC.Core
                 request.Vouchers.Add(New ClaimingService.ClaimRequestVoucher(v.MedicareVoucherNum, v.BillTotal))
             Next
 
+            If claim.ClaimType = EClaimTypes.DVAClaim Then
+                claim.StoredContent = ClaimingService.ClaimingService.Content(request)
+                factory.StoreContentSave(claim, Nothing)
+            End If
             factory.SetTransmitting(claim, Nothing)
 
             Dim result As ITransmissionResult = claim.TransmissionResult
