@@ -87,4 +87,37 @@ Public Class SearchObjectTests
         End Try
     End Sub
 
+    Private Shared Function FieldNamed(ByVal flds As Fields, ByVal dbName As String) As Field
+        Return flds.First(Function(f) Trim(f.DBFieldName) = dbName)
+    End Function
+
+    ' A report over the agency layer's own fields: the chosen fields become the columns, the
+    ' conditions the WHERE clause that AgencyDBLayer builds through DataSetCreator.
+    <Fact>
+    Public Sub ReportOverAgencyFieldsSelectsTheChosenColumnsAndTheRowsMeetingItsConditions()
+        db.RunScript(
+            "insert into AGENCY (AGENCY_ID, AGENCY_CODE, AGENCY_NAME, AGENCY_STATE) values (1, 'AC1', 'ACME', 'NSW');" & vbLf &
+            "insert into AGENCY (AGENCY_ID, AGENCY_CODE, AGENCY_NAME, AGENCY_STATE) values (2, 'BC2', 'BETA', 'VIC');" & vbLf &
+            "insert into AGENCY (AGENCY_ID, AGENCY_CODE, AGENCY_NAME, AGENCY_STATE) values (3, 'CC3', 'GAMMA', 'NSW');")
+        Try
+            Dim so As ISearchableObject = CType(New AllDataObjects.Agency(), ISearchableObjectProvider).getSearchableObject(GetType(AllDataObjects.Agency))
+            Dim selectable As Fields = so.GetSelectableFields()
+            Dim rpt As New Report(so)
+            rpt.selectObject.projections.Add(FieldNamed(so.GetPkFields(), "AGENCY_ID"))
+            rpt.selectObject.projections.Add(FieldNamed(selectable, "AGENCY_NAME"))
+            rpt.whereObject.conditions.Add(New SearchObject.SearchCondition(FieldNamed(selectable, "AGENCY_STATE"), [operator].Equals, "nsw"))
+            rpt.whereObject.conditions.Add(New SearchObject.SearchCondition(FieldNamed(selectable, "AGENCY_CODE"), [operator].NotEqual, "cc3"))
+
+            Assert.Equal("1=1  AND AGENCY_STATE =('NSW') AND AGENCY_CODE <>('CC3')", Trim(so.GetWhereCond(rpt)))
+
+            Dim ds As DataSet = so.GetDataSet(rpt)
+            Dim t As DataTable = ds.Tables("Agency")
+            Assert.Equal(New String() {"AGENCY_ID", "AGENCY_NAME"}, t.Columns.Cast(Of DataColumn)().Select(Function(c) c.ColumnName).ToArray())
+            Assert.Equal(1, t.Rows.Count)
+            Assert.Equal("ACME", Trim(CStr(t.Rows(0)("AGENCY_NAME"))))
+        Finally
+            db.RunScript("delete from AGENCY;")
+        End Try
+    End Sub
+
 End Class
