@@ -10,7 +10,7 @@ Public Class Referral
     Private mvarID As Integer = -1
     Private mvarPatientID As Integer = -1
     Private mvarDoctorID As Integer = -1
-    Private mvarReferralType As HWSCommon.Enums.ReferralType
+    Private mvarReferralType As GPC.SMShared.Common.Enums.ReferralType
     Private mvarProviderNo As String
     Private mvarProviderTitle As String
     Private mvarProviderFirstName As String
@@ -86,11 +86,11 @@ Public Class Referral
         End Set
     End Property
 
-    Public Property ReferralType() As HWSCommon.Enums.ReferralType
+    Public Property ReferralType() As GPC.SMShared.Common.Enums.ReferralType
         Get
             Return mvarReferralType
         End Get
-        Set(ByVal Value As HWSCommon.Enums.ReferralType)
+        Set(ByVal Value As GPC.SMShared.Common.Enums.ReferralType)
             If mvarReferralType <> Value Then
                 mvarReferralType = Value
                 mvarIsDirty = True
@@ -518,7 +518,7 @@ Public Class Referral
     Private mID As Integer
     Private mPatientID As Integer
     Private mDoctorID As Integer
-    Private mReferralType As HWSCommon.Enums.ReferralType
+    Private mReferralType As GPC.SMShared.Common.Enums.ReferralType
     Private mProviderNo As String
     Private mProviderTitle As String
     Private mProviderFirstName As String

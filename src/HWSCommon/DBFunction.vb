@@ -352,12 +352,12 @@ Namespace Global.HWSCommon
             Return CType(dbToEnum(value), Enums.ICPCCodeType)
         End Function
 
-        Public Function ReferralTypeToDB(ByVal value As Enums.ReferralType) As String
+        Public Function ReferralTypeToDB(ByVal value As GPC.SMShared.Common.Enums.ReferralType) As String
             Return enumToDB(value)
         End Function
 
-        Public Function DBToReferralType(ByVal value As Object) As Enums.ReferralType
-            Return CType(dbToEnum(value), Enums.ReferralType)
+        Public Function DBToReferralType(ByVal value As Object) As GPC.SMShared.Common.Enums.ReferralType
+            Return CType(dbToEnum(value), GPC.SMShared.Common.Enums.ReferralType)
         End Function
 
         Public Function ReferralPeriodTypeToDB(ByVal value As Enums.ReferralPeriodType) As String

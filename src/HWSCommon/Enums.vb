@@ -94,10 +94,6 @@ Namespace Global.HWSCommon
             None = 0
         End Enum
 
-        Public Enum ReferralType
-            GeneralReferral = 0
-        End Enum
-
         ''' <summary>The period a referral is valid for.</summary>
         Public Enum ReferralPeriodType
             Standard = 0
