@@ -527,6 +527,17 @@ Namespace Global.GPC.HIC.Interfaces
         Property VoucherStatus As VoucherStatus
     End Interface
 
+    ''' <summary>
+    ''' The patient as a claim names him: his name, Medicare card and date of birth.
+    ''' </summary>
+    Public Interface IPatient
+        Property PatientFirstName() As String
+        Property PatientLastName() As String
+        Property PatientMedicareCardNum() As String
+        Property PatientReferenceNum() As String
+        Property PatientDateOfBirth() As Date
+    End Interface
+
     Public Interface IVaccine
     End Interface
 
