@@ -28,7 +28,7 @@ Public Class ABill
     ''' <summary>
     ''' New bills start billed to PATIENT until BillTo_InvFamAg is set.
     ''' </summary>
-    Private mvarBillTo As String = PATIENT 'local copy
+    Private mvarBillTo As String = modDeclare.PATIENT 'local copy
     Private bill_to_ID As Integer = -1
     Private bill_to_agcode As String
     Private bill_to_ag_orderno As String
@@ -1053,7 +1053,7 @@ Public Class ABill
         Get
             ' An agency bill shows the agency name. Every other BillTo_InvFamAg value shows the
             ' bill-to person's name.
-            If Me.BillTo_InvFamAg = AGENCY Then
+            If Me.BillTo_InvFamAg = modDeclare.AGENCY Then
                 BillTo = Me.BillAgencyName
             Else
                 BillTo = GetPatientName(Me.BillToTitle, Me.BillToFName, Me.BillToMI, Me.BillToLName, True)
