@@ -529,7 +529,7 @@ Public Class VoucherDBLayer
                     ' The in-memory original is updated as well, so the caller's copy matches what
                     ' was just written.
                     item.OriginalVoucher.VoucherStatus = VoucherStatus.Adjusted
-                    s = "update claim set CLAIM_CLAIM_STATUS = " & ClaimStatus.Adjusted & " where CLAIM_ID = " & item.OriginalVoucher.ClaimID
+                    s = "update claim set CLAIM_CLAIM_STATUS = " & EClaimStatus.Adjusted & " where CLAIM_ID = " & item.OriginalVoucher.ClaimID
                     hdlr.executeCmd(s)
                 End If
 

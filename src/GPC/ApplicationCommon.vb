@@ -109,6 +109,39 @@ Namespace Global.GPC.Application.Common
         Property SpecialtyCodeType() As String
     End Interface
 
+    ''' <summary>
+    ''' One condition of a search over a table: a column, an SQL comparison operator and a value.
+    ''' GetCond gives its SQL text after the given joining word (" and "); a text value is quoted
+    ''' with its quotes doubled, a date is written as 'yyyy/MM/dd', Nothing as null.
+    ''' </summary>
+    Public Class cond
+        Private _Field As String
+        Private _Operator As String
+        Private _Value As Object
+
+        Public Sub New(ByVal field As String, ByVal [operator] As String, ByVal value As Object)
+            _Field = field
+            _Operator = [operator]
+            _Value = value
+        End Sub
+
+        Public Function GetCond(ByVal prefix As String) As String
+            Dim v As String
+            If _Value Is Nothing OrElse IsDBNull(_Value) Then
+                v = "null"
+            ElseIf TypeOf _Value Is String Then
+                v = "'" & CStr(_Value).Replace("'", "''") & "'"
+            ElseIf TypeOf _Value Is Date Then
+                v = "'" & CDate(_Value).ToString("yyyy\/MM\/dd") & "'"
+            ElseIf TypeOf _Value Is Boolean Then
+                v = If(CBool(_Value), "1", "0")
+            Else
+                v = Convert.ToString(_Value, Globalization.CultureInfo.InvariantCulture)
+            End If
+            Return prefix & _Field & " " & _Operator & " " & v
+        End Function
+    End Class
+
     Namespace DALObjects
 
         ''' <summary>

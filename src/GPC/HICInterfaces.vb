@@ -24,6 +24,7 @@ Namespace Global.GPC.HIC.Interfaces
         Settled = 11
         Paid = 12
         CstatusOpen = 13
+        Adjusted = 14
     End Enum
 
     ''' <summary>
