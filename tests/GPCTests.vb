@@ -222,6 +222,7 @@ Public Class GPCTests
         Dim other As New BBVoucher("O", "0123456A", "", 20D)
         Dim dva As New DVAVoucher("O", "2426591X", "", 50D)
         Dim hosp As New BBVoucher("O", "2426591X", "", 40D, True)
+        v2.VoucherStatus = VoucherStatus.AwaitingBatch
         Dim vouchers As New ArrayList From {v1, other, v2, dva, v3, hosp}
         Dim factory As New TestFactory
         Dim hash As Object = Nothing
@@ -256,6 +257,9 @@ Public Class GPCTests
         Assert.Equal("02", v2.MedicareVoucherNum)
         Assert.Equal("01", v3.MedicareVoucherNum)
         Assert.Equal(112.7D, c1.ClaimChargeAmount)
+        ' A voucher awaiting its batch can now go with the claim; a new one is left as it is.
+        Assert.Equal(VoucherStatus.CanBeTransmitted, v2.VoucherStatus)
+        Assert.Equal(VoucherStatus.Created, v1.VoucherStatus)
 
         Dim groups As Hashtable = hash
         Assert.Equal(4, groups.Count)

@@ -40,7 +40,8 @@ Namespace Global.GPC.HIC.Core
         ''' go into one claim until it holds MaxBatch vouchers; the next one of that key starts a
         ''' new claim. A bulk-bill voucher makes a BB claim and a veterans' voucher a DVA claim, each
         ''' created by the factory, CanBeTransmitted, with the service type and provider numbers of
-        ''' its vouchers. Each voucher is numbered in its claim ("01", "02", ...). Unless
+        ''' its vouchers. Each voucher is numbered in its claim ("01", "02", ...), and one that was
+        ''' awaiting a batch can now be transmitted with its claim. Unless
         ''' DoNotGenClaimID is set, each claim draws its number from the factory (the hospital
         ''' sequence for in-hospital claims) and its vouchers take it. hash returns the Hashtable of
         ''' key to the list of claims made for that key. Nothing is saved here.
@@ -64,6 +65,7 @@ Namespace Global.GPC.HIC.Core
                 End If
                 c.Vouchers.Add(v)
                 v.MedicareVoucherNum = c.Vouchers.Count.ToString("00")
+                If v.VoucherStatus = VoucherStatus.AwaitingBatch Then v.VoucherStatus = VoucherStatus.CanBeTransmitted
                 If Not DoNotGenClaimID Then v.PmsClaimID = c.PmsClaimId
             Next
             For Each c As IClaim In claims
