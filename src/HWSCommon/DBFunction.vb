@@ -103,6 +103,10 @@ Namespace Global.HWSCommon
             Return DBToInt(reader(column), nullAsZero)
         End Function
 
+        Public Function DBToInt(ByVal reader As IDataReader, ByVal ordinal As Integer, Optional ByVal nullAsZero As Boolean = False) As Integer
+            Return DBToInt(reader(ordinal), nullAsZero)
+        End Function
+
         Public Function DBToInt(ByVal column As String, ByVal reader As IDataReader) As Integer
             Return DBToInt(reader(column))
         End Function
@@ -348,12 +352,12 @@ Namespace Global.HWSCommon
             Return CType(dbToEnum(value), Enums.ICPCCodeType)
         End Function
 
-        Public Function ReferralTypeToDB(ByVal value As Enums.ReferralType) As String
+        Public Function ReferralTypeToDB(ByVal value As GPC.SMShared.Common.Enums.ReferralType) As String
             Return enumToDB(value)
         End Function
 
-        Public Function DBToReferralType(ByVal value As Object) As Enums.ReferralType
-            Return CType(dbToEnum(value), Enums.ReferralType)
+        Public Function DBToReferralType(ByVal value As Object) As GPC.SMShared.Common.Enums.ReferralType
+            Return CType(dbToEnum(value), GPC.SMShared.Common.Enums.ReferralType)
         End Function
 
         Public Function ReferralPeriodTypeToDB(ByVal value As Enums.ReferralPeriodType) As String
