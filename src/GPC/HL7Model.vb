@@ -52,6 +52,13 @@ Namespace Global.GPC.SMShared
         End Enum
 
         ''' <summary>
+        ''' The type of a referral; RF1-3 (HL7 table 0281) sends a general referral as medical (Med).
+        ''' </summary>
+        Public Enum ReferralType
+            GeneralReferral = 0
+        End Enum
+
+        ''' <summary>
         ''' RF1-5, referral category (HL7 table 0284): Both stands for inpatient or outpatient
         ''' care and is sent as ambulatory (A).
         ''' </summary>
@@ -208,8 +215,7 @@ Namespace Global.GPC.SMShared
         Public Class RF1
             Public Property ReferralStatus As Common.Enums.ReferralStatus
             Public Property ReferralPriority As Common.Enums.ReferralPriority
-            ''' <summary>RF1-3, referral type (HL7 table 0281), the referral's own type: a general referral is medical (Med).</summary>
-            Public Property ReferralType As HWSCommon.Enums.ReferralType
+            Public Property ReferralType As Common.Enums.ReferralType
             Public Property ReferralCategory As Common.Enums.ReferralCategory
             Public Property OriginatingReferralID As String
             Public Property EffectiveDate As Nullable(Of Date)
