@@ -918,7 +918,7 @@ Public Class AppointmentFactory
                         insertcmd = insertcmd & " )"
                         reader = dbhandler.executeQry(insertcmd)
                         Do While reader.Read
-                            mAppointment.InventoryUsedItems.Item(iCount).InvUsedID = DBToInt(reader(0))
+                            mAppointment.InventoryUsedItems.Item(iCount).InvUsedID = DBToInt(reader, 0)
                             invUsedID = mAppointment.InventoryUsedItems.Item(iCount).InvUsedID
                         Loop
                         reader.Close()

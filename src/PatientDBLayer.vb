@@ -536,8 +536,8 @@ Public Class PatientDBLayer
                     ' returned several rows, the last one would win. With no row, the object keeps
                     ' its old ID and Integer.MaxValue as FamilyID.
                     While reader.Read
-                        patDet.ID = HWSCommon.DBFunction.DBToInt(reader(0))
-                        patDet.FamilyID = HWSCommon.DBFunction.DBToInt(reader(1))
+                        patDet.ID = HWSCommon.DBFunction.DBToInt(reader, 0)
+                        patDet.FamilyID = HWSCommon.DBFunction.DBToInt(reader, 1)
                     End While
                     ' Exit Sub inside Try still runs Finally, so the handler goes back to the pool
                     ' on both the success and the failure path.
@@ -666,7 +666,7 @@ Public Class PatientDBLayer
             Dim reader As IDataReader = dbHdlr.executeQry(qry)
             ' Only column 0 is read. FamilyID was supplied by the caller and is left as it is.
             While reader.Read
-                patDet.ID = HWSCommon.DBFunction.DBToInt(reader(0))
+                patDet.ID = HWSCommon.DBFunction.DBToInt(reader, 0)
             End While
             Exit Sub
 
@@ -838,7 +838,7 @@ Public Class PatientDBLayer
                 ' With no matching row, currFamilyId stays 0 and wasHead stays False. No family
                 ' change is then made and the patient is written as not head.
                 If reader.Read Then
-                    currFamilyId = HWSCommon.DBFunction.DBToInt(reader(0))
+                    currFamilyId = HWSCommon.DBFunction.DBToInt(reader, 0)
                     wasHead = HWSCommon.DBFunction.DBToBool(reader(1))
                 End If
                 ' A family head who moves to another family goes through ChangeFamily before the
