@@ -18,7 +18,7 @@ Public Class DoctorProvider
     ''' Each call builds a new DoctorMerger, so a chosen doctor and its fetched row are never shared
     ''' between mergers.
     ''' </summary>
-    Protected Overridable Function getMerger() As IFieldMerger
+    Protected Overrides Function getMerger() As IFieldMerger
         Return New DoctorMerger(Me)
     End Function
     ''' <summary>

@@ -11,7 +11,7 @@ Public Class FamilyHeadProvider
     ''' <summary>
     ''' Each call creates its own FamilyHeadMerger with no record fetched yet.
     ''' </summary>
-    Protected Overridable Function getMerger() As IFieldMerger
+    Protected Overrides Function getMerger() As IFieldMerger
         Return New FamilyHeadMerger(Me)
     End Function
 

@@ -18,6 +18,11 @@ Public MustInherit Class FieldProviderAdapter
     ' can make use of FieldHash protected property
     Protected MustOverride Sub loadFields()
 
+    ' The derived class overrides this to give the merger that fills its fields.
+    Protected Overridable Function getMerger() As IFieldMerger Implements IFieldProvider.getMerger
+        Return Nothing
+    End Function
+
     ' The derived class should implement this method
     Public MustOverride Overloads Function getByTextField(ByVal text As String) As TemplateField Implements IFieldProvider.getByTextField
     ' The derived class should implement this method

@@ -12,5 +12,6 @@ Public Interface IFieldProvider
     Function getByTextField(ByVal tf As TextField) As TemplateField
     Function containAny(ByVal col As Collection) As Boolean
     Function containAny(ByVal doc As Document) As Boolean
+    Function getMerger() As IFieldMerger
 
 End Interface

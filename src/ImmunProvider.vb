@@ -11,7 +11,7 @@ Public Class ImmunProvider
     ''' <summary>
     ''' Each call returns a fresh ImmunMerger for this provider.
     ''' </summary>
-    Protected Overridable Function getMerger() As IFieldMerger
+    Protected Overrides Function getMerger() As IFieldMerger
         Return New ImmunMerger(Me)
     End Function
 

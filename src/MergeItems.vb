@@ -407,7 +407,7 @@ Public Class ClinicalDetailsProvider
     ''' Clears state in the shared list mergers before a new merge. loadFields must already have
     ''' run, or these members are Nothing.
     ''' </summary>
-    Protected Function getMerger() As IFieldMerger
+    Protected Overrides Function getMerger() As IFieldMerger
         currRx.reset()
         pastRx.reset()
         allergy.reset()

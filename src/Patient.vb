@@ -21,7 +21,7 @@ Public Class PatientProvider
     ''' Hands out a fresh PatientMerger for each merge and resets the shared referral merger
     ''' first. loadFields must have run before this, because mReferralDet is only created there.
     ''' </summary>
-    Protected Function getMerger() As IFieldMerger
+    Protected Overrides Function getMerger() As IFieldMerger
         mReferralDet.reset()
         Return New PatientMerger(Me)
     End Function

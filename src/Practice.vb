@@ -12,7 +12,7 @@ Public Class PracticeProvider
         MyBase.New("Practice")
     End Sub
 
-    Protected Function getMerger() As IFieldMerger
+    Protected Overrides Function getMerger() As IFieldMerger
         Return New PracticeMerger(Me)
 
     End Function

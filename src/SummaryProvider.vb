@@ -24,7 +24,7 @@ Public Class SummaryProvider
     ''' <summary>
     ''' loadFields must have run first, since the five mergers are only created there.
     ''' </summary>
-    Protected Function getMerger() As IFieldMerger
+    Protected Overrides Function getMerger() As IFieldMerger
         spnf.reset()
         apnf.reset()
         cpnf.reset()
