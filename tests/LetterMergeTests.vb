@@ -1,0 +1,35 @@
+Imports TXTextControl
+Imports Xunit
+
+''' <summary>
+''' A letter template loaded into the text control (the stand-in in stubs/) and merged through
+''' LetterDocument and the field providers: the fields in the text and in a header are replaced by
+''' their values, and a field no provider knows is removed.
+''' </summary>
+<Collection("Database")>
+Public Class LetterMergeTests
+
+    <Fact>
+    Public Sub MergeReplacesTheTemplatesFieldsInTheTextAndTheHeader()
+        Dim tmp As New TemplateMaster
+        tmp.TStreamTypeStr = "RichTextFormat"
+        tmp.setContent("{\rtf1\ansi{\fonttbl{\f0 Arial;}}" & _
+            "{\header Printed {\field{\*\fldinst MERGEFIELD DateLong}{\fldrslt <Miscellaneous:Date (long)>}}\par}" & _
+            "Seen on {\field{\*\fldinst MERGEFIELD Date}{\fldrslt <Miscellaneous:Date>}}" & _
+            "{\field{\*\fldinst MERGEFIELD Thing}{\fldrslt <Nobody:Thing>}}.\par Regards\par}")
+        Dim tx As New TextControl
+
+        Dim doc As LetterDocument = LetterDocument.LoadLetterFromTemplate(tx, tmp, Nothing, True)
+        doc.Merge()
+
+        Assert.Equal("Seen on " & Today.ToString("dd\/MM\/yyyy") & "." & vbCrLf & "Regards" & vbCrLf, tx.Text)
+        Dim header As String = ""
+        For Each s As Section In tx.Sections
+            For Each h As HeaderFooter In s.HeadersAndFooters
+                header &= h.Text
+            Next
+        Next
+        Assert.Equal("Printed " & Today.ToString("ddd',' MMMM dd yyyy") & vbCrLf, header)
+    End Sub
+
+End Class
