@@ -33,6 +33,14 @@ Namespace MIMS.Abbreviated
     End Class
 
     ''' <summary>
+    ''' A substance class a product is filed under: its reference and name.
+    ''' </summary>
+    Public Class SubstanceClass
+        Public Property Reference As String
+        Public Property Name As String
+    End Class
+
+    ''' <summary>
     ''' A therapeutic class: its code and name.
     ''' </summary>
     Public Class TherapeuticClass
