@@ -120,4 +120,48 @@ Public Class SearchObjectTests
         End Try
     End Sub
 
+    ' Sub-items of the inventory-used layer: the consumable (a one-to-many Child) becomes a table of
+    ' its own linked to the used rows by a DataRelation, and a condition on it restricts the used
+    ' rows to those whose consumable meets it.
+    <Fact>
+    Public Sub ReportWithChildSubItemGivesALinkedTableAndFiltersThroughIt()
+        db.RunScript(
+            "insert into INVENTORY (INVENTORY_ID, INVENTORY_CODE, INVENTORY_NAME) values (1, 'SYR', 'SYRINGE');" & vbLf &
+            "insert into INVENTORY (INVENTORY_ID, INVENTORY_CODE, INVENTORY_NAME) values (2, 'BAND', 'BANDAGE');" & vbLf &
+            "insert into INVENTORY (INVENTORY_ID, INVENTORY_CODE, INVENTORY_NAME) values (3, 'SYR', 'SYRINGE 5ML');" & vbLf &
+            "insert into INVENTORY_USED (INVENTORY_USED_ID, APPOINTMENT_ID, INVENTORY_ID, INVENTORY_USED_QTY) values (10, 100, 1, 2);" & vbLf &
+            "insert into INVENTORY_USED (INVENTORY_USED_ID, APPOINTMENT_ID, INVENTORY_ID, INVENTORY_USED_QTY) values (11, 101, 2, 1);" & vbLf &
+            "insert into INVENTORY_USED (INVENTORY_USED_ID, APPOINTMENT_ID, INVENTORY_ID, INVENTORY_USED_QTY) values (12, 102, 3, 5);")
+        Try
+            Dim so As ISearchableObject = New AllDataObjects.InventoryUsedDBLayer()
+            Dim rpt As New Report(so)
+            rpt.selectObject.projections.Add(FieldNamed(so.GetPkFields(), "INVENTORY_USED_ID"))
+            rpt.selectObject.projections.Add(FieldNamed(so.GetPkFields(), "INVENTORY_ID"))
+            Dim inv As Field = so.GetSelectableFields(True).First(Function(f) f.DisplayName = "Inventory")
+            Dim invFields As Fields = inv.SearchableObject.GetSelectableFields(False)
+            inv.Fields.Add(FieldNamed(inv.SearchableObject.GetPkFields(), "INVENTORY_ID"))
+            inv.Fields.Add(FieldNamed(invFields, "INVENTORY_NAME"))
+            rpt.selectObject.projections.Add(inv)
+
+            Dim cond As Field = so.GetSearchableFields(True).First(Function(f) f.DisplayName = "Inventory")
+            cond.WhereObject.conditions.Add(New SearchObject.SearchCondition(FieldNamed(cond.SearchableObject.GetSearchableFields(False), "INVENTORY_CODE"), [operator].Equals, "syr"))
+            rpt.whereObject.subitems.Add(cond)
+
+            Dim ds As DataSet = so.GetDataSet(rpt)
+            Dim used As DataTable = ds.Tables("INVENTORY_USED")
+            Assert.Equal(New Integer() {10, 12}, used.Rows.Cast(Of DataRow)().Select(Function(r) CInt(r("INVENTORY_USED_ID"))).OrderBy(Function(i) i).ToArray())
+            ' The child table holds the consumables of the selected rows only, each under its row.
+            Dim child As DataTable = ds.Tables("INVUSED_INV")
+            Assert.Equal(2, child.Rows.Count)
+            Dim rel As DataRelation = ds.Relations(0)
+            Assert.Same(child, rel.ChildTable)
+            For Each r As DataRow In used.Rows
+                Dim expected As String = If(CInt(r("INVENTORY_USED_ID")) = 10, "SYRINGE", "SYRINGE 5ML")
+                Assert.Equal(expected, Trim(CStr(r.GetChildRows(rel).Single()("INVUSED_INVINVENTORY_NAME"))))
+            Next
+        Finally
+            db.RunScript("delete from INVENTORY_USED;" & vbLf & "delete from INVENTORY;")
+        End Try
+    End Sub
+
 End Class
