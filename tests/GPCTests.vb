@@ -214,6 +214,41 @@ Public Class GPCTests
         Return ClaimManager.CreateClaim(vouchers, factory, hash, doNotGenClaimID, maxBatch)
     End Function
 
+    Private Shared Function Bill(ByVal servicing As String, ByVal total As Decimal, Optional ByVal hospital As Boolean = False) As AllDataObjects.Voucher
+        Dim v As New AllDataObjects.Voucher
+        v.ServiceTypeCde = "O"
+        v.ServicingProviderNum = servicing
+        v.PayeeProviderNum = ""
+        v.BillTotal = total
+        v.HospitalInd = hospital
+        Return v
+    End Function
+
+    <Fact>
+    Public Sub ClaimCreateClaimBatchesBillsIntoClaimsThroughTheEngine()
+        Dim v1 = Bill("2426591X", 38.75D), other = Bill("0123456A", 20D), v2 = Bill("2426591X", 73.95D)
+        Dim v3 = Bill("2426591X", 38.75D), hosp = Bill("2426591X", 40D, True)
+
+        ' As the program batches: Claim.CreateClaim hands the bills to the engine with a
+        ' ClaimDBLayer as the factory; no claim numbers are drawn here.
+        Dim claims = AllDataObjects.Claim.CreateClaim(New ArrayList From {v1, other, v2, v3, hosp}, True, 2)
+
+        Assert.Equal(4, claims.Count)
+        Assert.Equal(New Object() {v1, v2}, claims(0).Vouchers.Cast(Of Object).ToArray())
+        Assert.Equal(New Object() {other}, claims(1).Vouchers.Cast(Of Object).ToArray())
+        Assert.Equal(New Object() {v3}, claims(2).Vouchers.Cast(Of Object).ToArray())
+        Assert.Equal(New Object() {hosp}, claims(3).Vouchers.Cast(Of Object).ToArray())
+        For Each c As AllDataObjects.Claim In claims
+            Assert.Equal(EClaimTypes.BBCClaim, c.ClaimType)
+            Assert.Equal(EClaimStatus.CanBeTransmitted, c.ClaimStatus)
+            Assert.Null(c.PmsClaimId)
+        Next
+        Assert.Equal("0123456A", claims(1).ServicingProviderNum)
+        Assert.Equal(112.7D, claims(0).ClaimChargeAmount)
+        Assert.Equal("02", v2.MedicareVoucherNum)
+        Assert.Equal("01", v3.MedicareVoucherNum)
+    End Sub
+
     <Fact>
     Public Sub CreateClaimGroupsVouchersByKeyUpToMaxBatchAndNumbersThem()
         Dim v1 As New BBVoucher("O", "2426591X", "", 38.75D)
