@@ -103,6 +103,12 @@ Partial Public Class DvResultSpiroRow
     End Sub
 
     Private mvarsessionDt As Date
+    ''' <summary>
+    ''' Stamps the row with its session's date and time of day (SessionDtTime).
+    ''' </summary>
+    Friend Sub SetSessionDtTime(ByVal dt As Date, ByVal tm As Date)
+        mvarsessionDt = dt.Date.Add(tm.TimeOfDay)
+    End Sub
     Public Property Parameter() As String
         Get
             Parameter = mvarParameter
