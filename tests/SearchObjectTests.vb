@@ -41,8 +41,7 @@ Public Class SearchObjectTests
 
         Dim sc As New SearchObject.SearchCondition(f, [operator].Equals, "Female")
         Assert.Equal("PATIENT_SEX =('F')", DataSetCreator.getDbString(sc))
-        Assert.Equal("Male", f.ToDisplayString("M"))
-        Assert.Equal("", f.ToDisplayString(DBNull.Value))
+        Assert.Equal("Male", f.EnumFormatter.ToString("M"))
 
         ' Operators without an operand and list operators.
         Dim t As New Field()

@@ -61,6 +61,8 @@ Namespace Global.HWSCommon
         Private mTrans As FbTransaction
 
         Friend Sub New()
+            ' The drug-database API reads the drug tables of the same database.
+            MIMS.Abbreviated.FT.FTLayer.ConnectionString = connStr
             mConn = New FbConnection(connStr)
             mConn.Open()
             mTrans = mConn.BeginTransaction()

@@ -171,7 +171,7 @@ Namespace Global.SearchObject
         End Property
 
         ''' <summary>
-        ''' .NET format string for displayed values (e.g. "0.00"), used by ToDisplayString.
+        ''' .NET format string for displayed values (e.g. "0.00").
         ''' </summary>
         Public Property ColFormat() As String
             Get
@@ -213,26 +213,6 @@ Namespace Global.SearchObject
             End Get
         End Property
 
-        ''' <summary>
-        ''' Turns a stored value, as the report's DataSet holds it, into the text shown for it:
-        ''' enumerated and calculated fields go through their formatter, a ColFormat formats
-        ''' numbers and dates, and NULL shows as "".
-        ''' </summary>
-        Public Function ToDisplayString(ByVal dbValue As Object) As String
-            If dbValue Is Nothing OrElse IsDBNull(dbValue) Then
-                Return ""
-            End If
-            If Me.FieldType = SearchObject.FieldType.Enumerated AndAlso Not mvarEnumFormatter Is Nothing Then
-                Return mvarEnumFormatter.ToString(CStr(dbValue))
-            End If
-            If Me.FieldType = SearchObject.FieldType.CalculatedField AndAlso Not mvarCalculatedFieldFormatter Is Nothing Then
-                Return mvarCalculatedFieldFormatter.ToString(CStr(dbValue))
-            End If
-            If mvarColFormat <> "" AndAlso TypeOf dbValue Is IFormattable Then
-                Return DirectCast(dbValue, IFormattable).ToString(mvarColFormat, Nothing)
-            End If
-            Return CStr(dbValue)
-        End Function
     End Class
 
     ''' <summary>
