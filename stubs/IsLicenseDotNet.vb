@@ -9,9 +9,6 @@ Namespace IsLicenseDotNet
         ' rejecting.
         Private Const STATUS_INVALID As Integer = 8
 
-        Private mProductId As Integer
-        Private mProductName As String
-        Private mValidated As Boolean
 
         Public Sub New()
         End Sub
@@ -21,16 +18,12 @@ Namespace IsLicenseDotNet
         ''' </summary>
         Public Sub DefineProduct(ByVal productId As Integer, ByVal productName As String, ByVal majorVersion As Integer, _
                                  ByVal minorVersion As Integer, ByVal password As String, ByVal productGuid As String)
-            mProductId = productId
-            mProductName = productName
-            mValidated = False
         End Sub
 
         ''' <summary>
         ''' Checks a key. No key is accepted: the result is always an empty string (no licence).
         ''' </summary>
         Public Function ValidateLicense(ByVal key As String) As String
-            mValidated = True
             Return ""
         End Function
 
@@ -38,7 +31,6 @@ Namespace IsLicenseDotNet
         ''' Checks a key for a practice. No key is accepted.
         ''' </summary>
         Public Function ValidateLicenseEx(ByVal key As String, ByVal practiceId As String) As String
-            mValidated = True
             Return ""
         End Function
 

@@ -61,9 +61,10 @@ Namespace Global.HWSCommon
         Private mTrans As FbTransaction
 
         Friend Sub New()
+            Dim cs As String = connStr
             ' The drug-database API reads the drug tables of the same database.
-            MIMS.Abbreviated.FT.FTLayer.ConnectionString = connStr
-            mConn = New FbConnection(connStr)
+            MIMS.Abbreviated.FT.FTLayer.ConnectionString = cs
+            mConn = New FbConnection(cs)
             mConn.Open()
             mTrans = mConn.BeginTransaction()
         End Sub
