@@ -14,7 +14,7 @@ Namespace IsLicenseDotNet
         End Sub
 
         ''' <summary>
-        ''' Records the product the next validation is for.
+        ''' Takes the product definition; no key validates against it.
         ''' </summary>
         Public Sub DefineProduct(ByVal productId As Integer, ByVal productName As String, ByVal majorVersion As Integer, _
                                  ByVal minorVersion As Integer, ByVal password As String, ByVal productGuid As String)
