@@ -524,7 +524,7 @@ Public Class PatientFactory
     End Function
 
     Public Shared Function createNewPatient() As Patient
-        Return New Patient
+        Return New PatientDetails
     End Function
 
     ''' <summary>
