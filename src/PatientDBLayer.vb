@@ -1844,6 +1844,37 @@ Public Class PatientDBLayer
         Dim dbh As HWSCommon.IDBHandler
         Try
             dbh = HWSCommon.DBPoolHandlerFactory.GetInstance().getNewHandler
+            ' New memberships are inserted and take the ID the generator gave them; changed ones
+            ' are updated by their ID. Unchanged ones are left alone.
+            For Each phf As PatientHealthFund In pat.HealthFunds
+                If Not phf.IsNew AndAlso Not phf.IsDirty Then Continue For
+                Dim cmd As FbCommand = CType(dbh.getCommand, FbCommand)
+                If phf.IsNew Then
+                    cmd.CommandText = "insert into HPATIENT_PVTFUND (HPATPVT_ID, PATIENT_ID, HPATPVT_FUNDBRAND_ID, HPATPVT_PATIENT_ALIASFAMILYNAME, HPATPVT_PATIENT_ALIASFIRSTNAME, HPATPVT_DATE_UPDATED, HPATPVT_DATE_EXPIRY, HPATPVT_MEMBERSHIPNO, HPATPVT_FUNDSTATUS_DESC, HPATPVT_UPI, HPATPVT_IS_SUCCESSFUL) " &
+                        "values (gen_id(GEN_HPATPVT_ID, 1), @PATIENT_ID, @FUND, @ALIASFAMILYNAME, @ALIASFIRSTNAME, @UPDATED, @EXPIRY, @MEMBERSHIPNO, @STATUS, @UPI, @SUCC) returning HPATPVT_ID"
+                Else
+                    cmd.CommandText = "update HPATIENT_PVTFUND set PATIENT_ID = @PATIENT_ID, HPATPVT_FUNDBRAND_ID = @FUND, HPATPVT_PATIENT_ALIASFAMILYNAME = @ALIASFAMILYNAME, HPATPVT_PATIENT_ALIASFIRSTNAME = @ALIASFIRSTNAME, HPATPVT_DATE_UPDATED = @UPDATED, HPATPVT_DATE_EXPIRY = @EXPIRY, " &
+                        "HPATPVT_MEMBERSHIPNO = @MEMBERSHIPNO, HPATPVT_FUNDSTATUS_DESC = @STATUS, HPATPVT_UPI = @UPI, HPATPVT_IS_SUCCESSFUL = @SUCC where HPATPVT_ID = @ID"
+                    cmd.Parameters.Add("@ID", FbDbType.Integer).Value = phf.ID
+                End If
+                cmd.Parameters.Add("@PATIENT_ID", FbDbType.Integer).Value = pat.ID
+                cmd.Parameters.Add("@FUND", FbDbType.VarChar).Value = If(phf.HealthFund Is Nothing, CObj(DBNull.Value), phf.HealthFund.ParticipantID)
+                cmd.Parameters.Add("@ALIASFAMILYNAME", FbDbType.VarChar).Value = FBDBFunction.StringToDBParam(phf.AliasFamilyName, True)
+                cmd.Parameters.Add("@ALIASFIRSTNAME", FbDbType.VarChar).Value = FBDBFunction.StringToDBParam(phf.AliasFirstName, True)
+                cmd.Parameters.Add("@UPDATED", FbDbType.Date).Value = If(phf.DtUpdatedOn = Date.MinValue, CObj(DBNull.Value), phf.DtUpdatedOn)
+                cmd.Parameters.Add("@EXPIRY", FbDbType.Date).Value = If(phf.DtExpiry = Date.MinValue, CObj(DBNull.Value), phf.DtExpiry)
+                cmd.Parameters.Add("@MEMBERSHIPNO", FbDbType.VarChar).Value = FBDBFunction.StringToDBParam(phf.FundMembershipNum, True)
+                cmd.Parameters.Add("@STATUS", FbDbType.VarChar).Value = FBDBFunction.StringToDBParam(phf.FundStatusDesc, True)
+                cmd.Parameters.Add("@UPI", FbDbType.VarChar).Value = FBDBFunction.StringToDBParam(phf.FundUPI, True)
+                cmd.Parameters.Add("@SUCC", FbDbType.Char).Value = FBDBFunction.BoolToDBParam(phf.IsSuccessful)
+                If phf.IsNew Then
+                    phf.SetID(CInt(cmd.ExecuteScalar()))
+                    phf.ClearNew()
+                Else
+                    dbh.executeCmd(cmd)
+                End If
+                phf.ClearDirty()
+            Next
         Catch ex As Exception
             Trace.WriteLineIf(HWSCommon.ErrorHandler.TraceBS.Enabled, "Class: PatientDbLayer Method: SaveHealthFunds " & ex.Message)
             HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(dbh)
@@ -1879,7 +1910,9 @@ Public Class PatientDBLayer
         If Not String.IsNullOrEmpty(HWSCommon.FBDBHandler.DBPath) Then
             Dim conn As FbConnection
             Try
-                Dim connectionString As String = "User=SYSDBA;Password=YOUR_DB_PASSWORD;Database=" + HWSCommon.FBDBHandler.DBPath + ";DataSource=" + HWSCommon.FBDBHandler.DBIP + ";Port=3050;Dialect=3;Charset=NONE;Role=;Connection lifetime=15;Pooling=true;MinPoolSize=0;MaxPoolSize=50;Packet Size=8192;ServerType=0;"
+                ' The same settings as the pool: DBIP/DBPath with the user and password of
+                ' FBDBHandler.connStr, or the connection string set there.
+                Dim connectionString As String = HWSCommon.FBDBHandler.connStr
                 Dim sql = "select first 1 PATIENT_NAME from SMS where SMS_PHONE = @PHONE order by SMS_SENTDATETIME desc"
                 Dim phone1 As String
                 Dim phone2 As String

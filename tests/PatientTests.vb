@@ -136,4 +136,39 @@ Public Class PatientTests
         Assert.Equal(0, PatientDBLayer.search("", p.name.lastName, "111", "", "").Count)
         Assert.Equal(p.ID, PatientFactory.getPatientById(p.ID).ID)
     End Sub
+    <Fact>
+    Public Sub HealthFundsSaveLoadAndDelete()
+        Dim fundId As String = "F" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        TestSql("insert into PARTICIPANT (PARTICIPANT_ID, PARTICIPANT_NAME) values ('" & fundId & "', 'Test Fund')")
+        Dim p As PatientDetails = Register("Fund")
+        Dim phf As New PatientHealthFund
+        phf.HealthFund = ParticipantDBLayer.GetHealthFundByParticipantID(fundId)
+        phf.FundMembershipNum = "m123"
+        phf.DtExpiry = New Date(2030, 1, 31)
+        p.HealthFunds.add(phf)
+        PatientDBLayer.SaveHealthFunds(p)
+        Assert.True(phf.ID > 0)
+
+        phf.FundUPI = "upi9"
+        PatientDBLayer.SaveHealthFunds(p)
+        Dim back As PatientHealthFundCollection = PatientDBLayer.RetrieveHealthFunds(p)
+        Assert.Equal(1, back.Count)
+        Assert.Equal("Test Fund", back(0).HealthFundName)
+        Assert.Equal("M123", back(0).FundMembershipNum)
+        Assert.Equal("UPI9", back(0).FundUPI)
+        Assert.Equal(New Date(2030, 1, 31), back(0).DtExpiry)
+
+        PatientDBLayer.DeleteHealthFund(back(0))
+        Assert.Equal(0, PatientDBLayer.RetrieveHealthFunds(p).Count)
+    End Sub
+
+    ''' <summary>Runs one statement on a pooled handler (test rows only).</summary>
+    Friend Shared Sub TestSql(ByVal sql As String)
+        Dim h As HWSCommon.IDBHandler = HWSCommon.DBPoolHandlerFactory.GetInstance().getNewHandler()
+        Try
+            h.executeCmd(sql)
+        Finally
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(h)
+        End Try
+    End Sub
 End Class
