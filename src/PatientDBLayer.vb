@@ -1446,7 +1446,7 @@ Public Class PatientDBLayer
         patDet.NextDateReminder = pdt
         ' Reminders count as current when the next reminder date is today or earlier. The time of
         ' day is ignored.
-        patDet.setHasCurrentReminders(pdt.Date <= DateAndTime.Today.Date)
+        patDet.setHasCurrentReminders(pdt <> Nothing AndAlso pdt.Date <= DateAndTime.Today.Date)
 
         pdt = HWSCommon.DBFunction.DBToDate(reader("PATIENT_NEXT_INCOMP_RECALL_DATE"))
         patDet.NextDateRecall = pdt

@@ -562,7 +562,7 @@ Public Class PatientFactory
         ' The patient has current reminders when the next reminder date is today or earlier. Only
         ' the date parts are compared, so a time of day on either side has no effect.
         Dim temp As DateTime = DBFunction.DBToDate(reader("PATIENT_NEXT_INCOMP_REMIND_DATE"))
-        p.setHasCurrentReminders(temp.Date <= Today.Date)
+        p.setHasCurrentReminders(temp <> Nothing AndAlso temp.Date <= Today.Date)
         p.NextOfKin = DBFunction.DBtoString(reader("PATIENT_NEXTOFKIN"))
         p.NextOfKinPhone = DBFunction.DBtoString(reader("PATIENT_NEXTOFKIN_PHONE"))
     End Sub

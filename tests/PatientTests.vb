@@ -171,4 +171,45 @@ Public Class PatientTests
             HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(h)
         End Try
     End Sub
+    <Fact>
+    Public Sub WarningPickListMergeRenamesPatientWarnings()
+        Dim p As PatientDetails = Register("Warn")
+        Dim tag As String = Guid.NewGuid().ToString("N").Substring(0, 6).ToUpper()
+        Dim primary As New PickListItem With {.Number = PickListType.Warninig, .Text = "Asthma " & tag}
+        Dim typo As New PickListItem With {.Number = PickListType.Warninig, .Text = "Astma " & tag}
+        Dim wl As PickList = PickListFactory.getInstance().getPickList(PickListType.Warninig)
+        wl.Add(primary)
+        wl.Add(typo)
+        PickListFactory.getInstance().savePickLists(PickListType.Warninig)
+        Assert.True(primary.ID > 0 AndAlso typo.ID > 0)
+        TestSql("insert into PATIENT_WARNING (PATIENT_ID, PATIENT_WARNING_NAME) values (" & p.ID & ", 'ASTMA " & tag & "')")
+
+        PickListFactory.Merge(PickListType.Warninig, primary, New ArrayList From {primary, typo})
+        Assert.Equal("ASTHMA " & tag, TestScalar("select PATIENT_WARNING_NAME from PATIENT_WARNING where PATIENT_ID = " & p.ID))
+        Assert.Equal(0, CInt(TestScalar("select count(*) from PICKLIST where PICKLIST_ID = " & typo.ID)))
+        Assert.Equal(1, CInt(TestScalar("select count(*) from PICKLIST where PICKLIST_ID = " & primary.ID)))
+    End Sub
+
+    <Fact>
+    Public Sub DueReminderMakesCurrentReminders()
+        Dim due As PatientDetails = Register("Due")
+        Dim none As PatientDetails = Register("None")
+        TestSql("insert into PATIENT_REMINDER (PATIENT_ID, PATIENT_REMINDER_NAME, PATIENT_REMINDER_DUE_DATE) values (" & due.ID & ", 'FLU', '2020-03-01')")
+        Dim d As Patient = PatientFactory.getPatientById(due.ID)
+        Assert.True(d.HasCurrentReminders)
+        Assert.Equal(New Date(2020, 3, 1), PatientDBLayer.getPatientDetailsByID(due.ID).NextDateReminder)
+        Assert.False(PatientFactory.getPatientById(none.ID).HasCurrentReminders)
+        Assert.False(PatientDBLayer.getPatientDetailsByID(none.ID).HasCurrentReminders)
+    End Sub
+
+    Friend Shared Function TestScalar(ByVal sql As String) As Object
+        Dim h As HWSCommon.IDBHandler = HWSCommon.DBPoolHandlerFactory.GetInstance().getNewHandler()
+        Try
+            Dim r As IDataReader = h.executeQry(sql)
+            r.Read()
+            Return r(0)
+        Finally
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(h)
+        End Try
+    End Function
 End Class
