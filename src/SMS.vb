@@ -913,7 +913,7 @@ Public Class SpecialtyDB
     End Function
 
     Public Shared Function GetByID(ByVal ID As Integer) As Specialty
-        Dim sql As String = "select * from SPECIALTY where ID = " & ID
+        Dim sql As String = "select * from SPECIALTY where SP_ID = " & ID
         Return GetSingle(sql)
     End Function
 
