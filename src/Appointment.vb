@@ -475,7 +475,7 @@ Public Class Appointment
             ForTime = mvarForTime
         End Get
         Set(ByVal Value As Date)
-            If Not CmpDateSame(mvarForTime, Value) Then
+            If mvarForTime <> Value Then
                 mvarForTime = Value
                 mvarIsDirty = True
                 mIsEditableDirty = True
@@ -488,7 +488,7 @@ Public Class Appointment
             ToTime = mvarToTime
         End Get
         Set(ByVal Value As Date)
-            If Not CmpDateSame(mvarToTime, Value) Then
+            If mvarToTime <> Value Then
                 mvarToTime = Value
                 mvarIsDirty = True
                 mIsEditableDirty = True
@@ -514,7 +514,7 @@ Public Class Appointment
             MadeTime = mvarMadeTime
         End Get
         Set(ByVal Value As Date)
-            If Not CmpDateSame(mvarMadeTime, Value) Then
+            If mvarMadeTime <> Value Then
                 mvarMadeTime = Value
                 mvarIsDirty = True
                 mIsEditableDirty = True
@@ -527,7 +527,7 @@ Public Class Appointment
             ArrivalTime = mvarArrivalTime
         End Get
         Set(ByVal Value As Date)
-            If Not CmpDateSame(mvarArrivalTime, Value) Then
+            If mvarArrivalTime <> Value Then
                 mvarArrivalTime = Value
                 mvarIsDirty = True
                 mIsEditableDirty = True

@@ -1,0 +1,31 @@
+-- Procedures of the appointments area that read or write tables of later files: the
+-- consumables used at an appointment (INVENTORY_USED, 520_inventory.sql).
+
+CREATE GENERATOR GEN_INVENTORY_USED_ID;
+
+SET TERM ^ ;
+
+-- Clears the consumables recorded for an appointment (saveAppointment re-inserts them).
+CREATE PROCEDURE DELETE_INVENTORY_USED (V_APPOINTMENT_ID integer)
+AS
+BEGIN
+    DELETE FROM INVENTORY_USED WHERE APPOINTMENT_ID = :V_APPOINTMENT_ID;
+    UPDATE APPOINTMENT SET APPOINTMENT_HAS_INVENTORY = '0' WHERE APPOINTMENT_ID = :V_APPOINTMENT_ID;
+END^
+
+-- Records one consumable used at an appointment; V_PREV_ID is the ID of the item inserted
+-- before it (-1 for the first). Returns the new ID.
+CREATE PROCEDURE INVENTORY_USED_INSERT (V_PREV_ID integer, V_INVENTORY_ID integer,
+    V_APPOINTMENT_ID integer, V_QTY integer, V_USED_BY_CODE varchar(10), V_COMMENTS varchar(200))
+RETURNS (INVENTORY_USED_ID integer)
+AS
+BEGIN
+    INVENTORY_USED_ID = GEN_ID(GEN_INVENTORY_USED_ID, 1);
+    INSERT INTO INVENTORY_USED (INVENTORY_USED_ID, APPOINTMENT_ID, INVENTORY_ID, INVENTORY_USED_QTY,
+        INVENTORY_USED_BY_CODE, INVENTORY_USED_COMMENTS)
+    VALUES (:INVENTORY_USED_ID, :V_APPOINTMENT_ID, :V_INVENTORY_ID, :V_QTY, :V_USED_BY_CODE, :V_COMMENTS);
+    UPDATE APPOINTMENT SET APPOINTMENT_HAS_INVENTORY = '1' WHERE APPOINTMENT_ID = :V_APPOINTMENT_ID;
+    SUSPEND;
+END^
+
+SET TERM ; ^
