@@ -164,7 +164,7 @@ Public Class StaffRoster
             TimeFrom = mvarTimeFrom
         End Get
         Set(ByVal Value As Date)
-            If Not CmpDateSame(mvarTimeFrom, Value) Then
+            If mvarTimeFrom <> Value Then
                 mvarTimeFrom = Value
                 mvarIsDirty = True
                 mIsEditableDirty = True
@@ -177,7 +177,7 @@ Public Class StaffRoster
             TimeTo = mvarTimeTo
         End Get
         Set(ByVal Value As Date)
-            If Not CmpDateSame(mvarTimeTo, Value) Then
+            If mvarTimeTo <> Value Then
                 mvarTimeTo = Value
                 mvarIsDirty = True
                 mIsEditableDirty = True
