@@ -1865,9 +1865,11 @@ Partial Public Class Voucher
 
     ''' <summary>
     ''' Works the totals out of the lines: GST and total are the sums of the lines' ItemGST and
-    ''' ItemTotal, the subtotal is the total less GST.
+    ''' ItemTotal, the subtotal is the total less GST. A bill whose lines are not loaded (SetData
+    ''' runs before them) keeps its stored totals.
     ''' </summary>
     Public Sub UpdateTotals()
+        If _Services.Count = 0 Then Exit Sub
         Dim gst As Decimal = 0
         Dim total As Decimal = 0
         Dim s As VoucherService
