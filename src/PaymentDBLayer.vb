@@ -477,7 +477,7 @@ Public Class PaymentDBLayer
         strCmd += BillItemPay.PaymentID & ","
         strCmd += BillItemPay.PaymentSequence & ","
         strCmd += BillItemPay.Amount & ","
-        strCmd += BillItemPay.GST
+        strCmd &= BillItemPay.GST
 
         strCmd += ")"
         newHdlr.executeCmd(strCmd)

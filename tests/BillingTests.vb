@@ -1,3 +1,4 @@
+Imports System.Collections.Generic
 Imports System.Linq
 Imports GPC.Application.Common
 Imports Xunit
@@ -76,5 +77,66 @@ Public Class BillingTests
         Assert.Contains("Another bill", ex.Message)
         VoucherDBLayer.Save(dup, True)
         Assert.Equal(2, VoucherDBLayer.GetByAppointmentID(v.AppointmentID.Value).Count)
+    End Sub
+    ''' <summary>Pays amount in cash over the bill's lines as the payment screen does: the
+    ''' patient's bills spread it (PaymentManager), each line's share becomes an allocation.</summary>
+    Friend Shared Function PayCash(ByVal v As Voucher, ByVal amount As Decimal) As Payment
+        Dim pb As New PatientBills
+        Dim bills As New HList(Of Voucher)
+        bills.Add(v)
+        pb.Bills = bills
+        pb.PayAmount = amount
+        Dim pmt As New Payment
+        pmt.BillID = v.ID.Value
+        pmt.InvoiceNo = v.InvoiceNo.ToString
+        pmt.CashAmount = amount
+        For Each s As VoucherService In v.ServicesList
+            If s.AgencyPayAmount > 0 Then
+                Dim ip As New BillItemPay
+                ip.BillID = v.ID.Value
+                ip.BillLineID = s.ID.Value
+                ip.ServiceID = s.ServiceID.Value
+                ip.Amount = s.AgencyPayAmount
+                pmt.ItemPays.Add(ip)
+            End If
+        Next
+        PaymentDBLayer.Save(pmt)
+        PaymentDBLayer.DummyUpdateToTriggerBanking(pmt.PaymentID)
+        Return pmt
+    End Function
+
+    Private Shared Function BankingLines(ByVal pmt As Payment) As List(Of BankingDetail)
+        Dim ret As New List(Of BankingDetail)
+        For Each bk As Banking In BankingDBLayer.GetOpenBanking()
+            For Each d As BankingDetail In bk.BankingDetails
+                If d.PaymentID = pmt.PaymentID Then ret.Add(d)
+            Next
+        Next
+        Return ret
+    End Function
+
+    <Fact>
+    Public Sub APaymentIsSpreadOverTheLinesMarksThemPaidAndIsBanked()
+        Dim v = NewBill(50D, 30D)
+        VoucherDBLayer.Save(v, False)
+        Dim pmt = PayCash(VoucherDBLayer.GetByID(v.ID.Value), 60D)
+
+        Dim back = PaymentDBLayer.getPaymentById(pmt.PaymentID)
+        Assert.Equal(60D, back.PaymentAmount)
+        Assert.Equal(60D, back.CashAmount)
+        Assert.Equal(2, back.ItemPays.Count)
+        Assert.False(String.IsNullOrEmpty(back.ReceiptNo))
+        Assert.Equal(pmt.PaymentID, PaymentDBLayer.getPaymentsByBillID(v.ID.Value)(0).PaymentID)
+
+        Dim bill = VoucherDBLayer.GetByID(v.ID.Value)
+        Assert.Equal(60D, bill.PaidAmount)
+        Assert.Equal("P", bill.Paid)
+        Assert.True(bill.ServicesList(0).ItemPaid)
+        Assert.Equal(10D, bill.ServicesList(1).ItemPaidAmount)
+
+        Dim lines = BankingLines(pmt)
+        Assert.Equal(1, lines.Count)
+        Assert.Equal(60D, lines(0).Amt)
+        Assert.Equal("CASH", lines(0).AmtTypeDisplay)
     End Sub
 End Class
