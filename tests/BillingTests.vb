@@ -139,4 +139,101 @@ Public Class BillingTests
         Assert.Equal(60D, lines(0).Amt)
         Assert.Equal("CASH", lines(0).AmtTypeDisplay)
     End Sub
+    Private Shared Function Scalar(ByVal sql As String) As Object
+        Dim h As HWSCommon.IDBHandler = HWSCommon.DBPoolHandlerFactory.GetInstance().getNewHandler()
+        Try
+            Dim r As System.Data.IDataReader = h.executeQry(sql)
+            r.Read()
+            Return r(0)
+        Finally
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(h)
+        End Try
+    End Function
+
+    <Fact>
+    Public Sub ABankingRunClosesReconcilesAndReopensAndAReconciledPaymentCannotChange()
+        ' A doctor of our own banks to a bank code of our own, so the run holds only this payment.
+        nextAppt += 1
+        Dim code As String = "BK" & nextAppt
+        Dim staffId As Integer = CInt(Scalar("insert into STAFF (STAFF_CODE, STAFF_BANK_CODE) values ('S" & nextAppt & "', '" & code & "') returning STAFF_ID"))
+        Dim v = NewBill(40D)
+        v.DoctorID = staffId
+        VoucherDBLayer.Save(v, False)
+        Dim pmt = PayCash(VoucherDBLayer.GetByID(v.ID.Value), 40D)
+
+        Dim run As Banking = BankingDBLayer.GetOpenBanking().Cast(Of Banking).Single(Function(b) b.BankCode = code)
+        Dim bks As New Bankings
+        bks.Add(run)
+        BankingDBLayer.ProcessBanking(bks, "ST1")
+        Dim closed As Banking = BankingDBLayer.GetBankingByID(CStr(run.ID))(0)
+        Assert.False(closed.IsOpen)
+        Assert.True(run.BkgCloseNo > 0)
+        Assert.Equal(run.BkgCloseNo, closed.BkgCloseNo)
+        Assert.Equal(40D, closed.DBCash)
+        Assert.Equal("ST1", closed.CloseByStaffCode)
+
+        BankingDetailDBLayer.ReconcileBankingAll(bks)
+        Assert.True(BankingDetailDBLayer.GetBankingDetail(closed)(0).IsReconciled)
+        Assert.False(PaymentDBLayer.canUpdate(pmt))
+        Dim loaded = PaymentDBLayer.getPaymentById(pmt.PaymentID)
+        Dim ex = Assert.Throws(Of Exception)(Sub() PaymentDBLayer.Save(loaded))
+        Assert.Contains("reconciled in banking", ex.Message)
+
+        BankingDetailDBLayer.DeReconcileBankingAll(bks)
+        Assert.True(PaymentDBLayer.canUpdate(pmt))
+        BankingDBLayer.ReverseBanking(bks)
+        Assert.True(BankingDBLayer.GetBankingByID(CStr(run.ID))(0).IsOpen)
+    End Sub
+
+    <Fact>
+    Public Sub AnAmendedPaymentRestatesTheBillAndItsBankingAndADeletedOneUndoesThem()
+        Dim v = NewBill(50D)
+        VoucherDBLayer.Save(v, False)
+        Dim pmt = PayCash(VoucherDBLayer.GetByID(v.ID.Value), 50D)
+        Assert.Equal("F", VoucherDBLayer.GetByID(v.ID.Value).Paid)
+
+        Dim loaded = PaymentDBLayer.getPaymentById(pmt.PaymentID)
+        loaded.CashAmount = 20D
+        loaded.ItemPays(0).Amount = 20D
+        loaded.setAmount(20D)
+        PaymentDBLayer.Save(loaded)
+        PaymentDBLayer.DummyUpdateToTriggerBanking(loaded.PaymentID)
+        Dim bill = VoucherDBLayer.GetByID(v.ID.Value)
+        Assert.Equal(20D, bill.PaidAmount)
+        Assert.Equal("P", bill.Paid)
+        Assert.Equal(20D, BankingLines(pmt).Single().Amt)
+
+        PaymentDBLayer.delete(loaded)
+        Assert.Null(PaymentDBLayer.getPaymentById(pmt.PaymentID))
+        Assert.Equal("N", VoucherDBLayer.GetByID(v.ID.Value).Paid)
+        Assert.Empty(BankingLines(pmt))
+    End Sub
+
+    <Fact>
+    Public Sub ABillIsMarkedPrintedCancelledByANegatingCopyOrWrittenOff()
+        Dim v = NewBill(30D)
+        VoucherDBLayer.Save(v, False)
+        VoucherDBLayer.MarkPrinted(v.ID.Value)
+        Assert.True(VoucherDBLayer.GetByID(v.ID.Value).Printed)
+        Assert.Equal(v.ID, VoucherDBLayer.getByBillInvoiceNo(CStr(v.InvoiceNo)).ID)
+
+        v.EditReason = "wrong patient"
+        Assert.True(VoucherDBLayer.CancelBill(v))
+        Dim orig = VoucherDBLayer.GetByID(v.ID.Value)
+        Dim neg = VoucherDBLayer.GetByID(orig.Cancelbillid.Value)
+        Assert.Equal(-30D, neg.BillTotal)
+        Assert.Equal(-30D, neg.ServicesList(0).ChargeAmount)
+        Assert.Equal(v.ID, neg.Originalbillid)
+        ' Once cancelled, the visit can be billed again.
+        Dim again = NewBill(30D)
+        again.AppointmentID = v.AppointmentID
+        VoucherDBLayer.Save(again, False)
+
+        Dim w = NewBill(25D)
+        VoucherDBLayer.Save(w, False)
+        PayCash(VoucherDBLayer.GetByID(w.ID.Value), 5D)
+        VoucherDBLayer.setAsWriteOff(w)
+        Assert.Equal("W", VoucherDBLayer.GetByID(w.ID.Value).Paid)
+        Assert.Equal(20D, PaymentDBLayer.getWriteoffAmount(w.ID.Value))
+    End Sub
 End Class
