@@ -88,4 +88,119 @@ Public Class AppointmentTests
         Assert.Equal("BILLED", billed.Status)
     End Sub
 
+    <Fact>
+    Public Sub TheBookListsTheDaysAppointmentsWithWhatThePatientOwes()
+        Dim staff As Integer = NewStaff(db, "APB3")
+        Dim pat As Integer = NewPatient(db, "BOOKLIST")
+        Scalar(db, "update PATIENT set PATIENT_AMOUNT_DUE = 12.5 where PATIENT_ID = " & pat)
+        Dim d As Date = Today.AddDays(4)
+        Dim late As Appointment = Book(staff, d, pat, 10)
+        Dim early As Appointment = Book(staff, d, pat, 9)
+
+        Dim day As Collection = AppointmentFactory.getAppointmnetsByDateTime(New Janus.Windows.Schedule.DateRange(d, d), Nothing, Nothing, staff)
+        Assert.Equal(2, day.Count)
+        Dim first As Appointment = CType(day(1), Appointment)
+        Assert.Equal(12.5!, first.PatientAmtDue)
+        Assert.Equal("BOOKED", first.Text.Split(";"c)(1))
+
+        Dim search As New AppointmentSearch()
+        For Each a As Appointment In day
+            search.add(a)
+        Next
+        Assert.Equal(early.ID, search.getNext().ID)
+        Assert.Equal(late.ID, search.getNext().ID)
+
+        Dim others As Appointments = AppointmentFactory.getFutureAppointmentsbyPatientID(pat, Today, 10, 30, early.ID)
+        Assert.Equal(1, others.Count)
+        Assert.Equal(late.ID, others(0).ID)
+    End Sub
+
+    <Fact>
+    Public Sub OpeningAnAppointmentMarksItInUseAndCountsTheOthersWhoHaveItOpen()
+        Dim staff As Integer = NewStaff(db, "APB4")
+        Dim a As Appointment = Book(staff, Today.AddDays(1))
+        mv_staff = New StaffDetails(staff)
+        mv_staff.Key = "APB4"
+        Assert.Equal(0, AppointmentFactory.OpenAppointment(a.ID))
+        Assert.True(AppointmentFactory.getAppointmentById(a.ID).InUse)
+        mv_staff = New StaffDetails(staff + 1000)
+        Assert.Equal(1, AppointmentFactory.OpenAppointment(a.ID))
+        Assert.Equal(2, AppointmentFactory.GetAppointmentHist(a.ID).Rows.Count)
+
+        AppointmentFactory.CloseAppointment(a.ID)
+        Assert.False(AppointmentFactory.getAppointmentById(a.ID).InUse)
+        Assert.Equal(0, AppointmentFactory.OpenAppointment(a.ID))
+        AppointmentFactory.setNouse(a.ID)
+        Assert.False(AppointmentFactory.getAppointmentById(a.ID).InUse)
+        mv_staff = Nothing
+    End Sub
+
+    <Fact>
+    Public Sub DaySheetTotalsSumTheDoctorsBillsAndReceipts()
+        Dim doc As Integer = NewStaff(db, "APB5")
+        Dim a As Appointment = Book(doc, Today)
+        Dim bill1 As Integer = CInt(Scalar(db, "insert into BILL (BILL_ID, BILL_DOCTOR_ID, BILL_DATE, BILL_TOTAL, APPOINTMENT_ID, BILL_IND_FAMILY_AGENCY) values (gen_id(GEN_BILL_ID, 1), " & doc & ", current_date, 30, " & a.ID & ", 'F') returning BILL_ID"))
+        Scalar(db, "insert into BILL (BILL_ID, BILL_DOCTOR_ID, BILL_DATE, BILL_TOTAL) values (gen_id(GEN_BILL_ID, 1), " & doc & ", current_date, 45.5)")
+        Scalar(db, "insert into BILL (BILL_ID, BILL_DOCTOR_ID, BILL_DATE, BILL_TOTAL) values (gen_id(GEN_BILL_ID, 1), " & doc & ", current_date - 1, 20)")
+        Dim pay As Integer = CInt(Scalar(db, "insert into PAYMENT (PAYMENT_ID, PAYMENT_SEQUENCE, BILL_ID, PAYMENT_DATE, PAYMENT_AMOUNT, PAYMENT_WRITTEN_OFF_AMOUNT) values (gen_id(GEN_PAYMENT_ID, 1), 1, " & bill1 & ", current_date, 25, 0) returning PAYMENT_ID"))
+        Scalar(db, "insert into BILL_PAY (PAYMENT_ID, PAYMENT_SEQUENCE, BILL_ID, BILL_PAY_AMOUNT, BILL_PAY_DOCTOR_ID) values (" & pay & ", 1, " & bill1 & ", 25, " & doc & ")")
+
+        Assert.Equal(75.5D, CDec(AppointmentFactory.getBills(doc, Today)(1)))
+        Assert.Equal(25D, CDec(AppointmentFactory.getReceipts(doc, Today)(1)))
+        Dim fin As Collection = AppointmentFactory.getFinanceDetails(doc)
+        Assert.Equal(New Double() {75.5, 25, 20, 0}, New Double() {CDbl(fin(1)), CDbl(fin(2)), CDbl(fin(3)), CDbl(fin(4))})
+        Assert.True(AppointmentFactory.HasAnyPrivateBill(a.ID))
+        Assert.False(AppointmentFactory.HasAnyBulkBill(a.ID))
+    End Sub
+
+    <Fact>
+    Public Sub ConsumablesUsedAtAVisitAreReplacedAndReadBack()
+        Dim staff As Integer = NewStaff(db, "APB6")
+        Dim a As Appointment = Book(staff, Today.AddDays(1))
+        Dim inv As Integer = CInt(Scalar(db, "insert into INVENTORY (INVENTORY_ID, INVENTORY_CODE, INVENTORY_RETAIL_PRICE) values ((select coalesce(max(INVENTORY_ID), 0) + 1 from INVENTORY), 'GAUZE', 4.5) returning INVENTORY_ID"))
+        For Each qty As Integer In New Integer() {2, 3}
+            Dim used As New InventoryUsedItem()
+            used.AppID = a.ID
+            used.InvID = inv
+            used.QTY = qty
+            used.UsedByCode = "APB6"
+            a.InventoryUsedItems.Add(used)
+        Next
+        AppointmentFactory.updateInvUsed(a)
+        a.InventoryUsedItems.Remove(a.InventoryUsedItems(0))
+        AppointmentFactory.updateInvUsed(a)
+
+        Dim back As Appointment = AppointmentFactory.getAppointmentById(a.ID)
+        AppointmentFactory.addInvUsedItems(back)
+        Assert.Equal(1, back.InventoryUsedItems.Count)
+        Assert.Equal(3, back.InventoryUsedItems(0).QTY)
+        Assert.Equal("GAUZE", back.InventoryUsedItems(0).Code)
+        Assert.Equal("1", back.hasInventory)
+    End Sub
+
+    <Fact>
+    Public Sub StatusesKeepTheReservedOnesAndTypesAreSavedAndListed()
+        Assert.Equal("CANCELLED", AppointmentStatuss.getInstance.CancelledStatus.Name)
+        Assert.Equal("DNA", AppointmentStatuss.getInstance.DNAPatientStatus.Name)
+        Dim st As New AppointmentStatus()
+        st.Name = "ON PHONE"
+        st.myColor = System.Drawing.Color.Blue
+        AppointmentStatusDBLayer.save(st)
+        Assert.True(st.ID > 15)
+        AppointmentStatuss.refresh()
+        Assert.Contains(AppointmentStatuss.getInstance.Cast(Of AppointmentStatus)(), Function(s) s.ID = st.ID AndAlso s.Name = "ON PHONE" AndAlso s.myColor.ToArgb() = System.Drawing.Color.Blue.ToArgb())
+
+        Dim t As New AppointmentType()
+        t.Name = "LONG CONSULT"
+        t.AppDuration = 30
+        Dim types As AppointmentTypes = AppointmentTypes.getInstance()
+        types.Add(t)
+        AppointmentTypeDBLayer.Save(types)
+        Assert.True(t.ID > 0)
+        t.AppDuration = 45
+        AppointmentTypeDBLayer.Save(types)
+        AppointmentTypes.refresh()
+        Assert.Equal(45, AppointmentTypes.getInstance.Find(t.ID).AppDuration)
+    End Sub
+
 End Class
