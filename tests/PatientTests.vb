@@ -212,4 +212,33 @@ Public Class PatientTests
             HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(h)
         End Try
     End Function
+    <Fact>
+    Public Sub MoneyOwedByPatientFamilyAndAgency()
+        Dim head As PatientDetails = Register("Owe")
+        Dim kid As PatientDetails = Register("Kid", head.FamilyID)
+        Dim agency As String = "G" & Guid.NewGuid().ToString("N").Substring(0, 8).ToUpper()
+        Dim appt As Integer = CInt(TestScalar("select gen_id(GEN_APPOINTMENT_ID, 1) from rdb$database"))
+        TestSql("insert into APPOINTMENT (APPOINTMENT_ID, PATIENT_ID, APPOINTMENT_FOR_DATE, APPOINTMENT_PROCEDURE, APPOINTMENT_DOCTOR_CODE) values (" & appt & ", " & head.ID & ", '2026-01-10', 'CONSULT', 'DR1')")
+        Dim bill As String = "insert into BILL (BILL_ID, APPOINTMENT_ID, BILL_PATIENT_ID, BILL_DATE, BILL_TOTAL, BILL_PAID_AMOUNT, BILL_PAID, BILL_IND_FAMILY_AGENCY, BILL_TO_AGENCY_CODE, BILL_FOR_LNAME, BILL_FOR_FNAME) values (gen_id(GEN_BILL_ID, 1), "
+        TestSql(bill & appt & ", " & head.ID & ", '2026-01-10', 80, 30, 'P', 'I', null, 'OWE', 'ANN')")
+        TestSql(bill & "null, " & head.ID & ", '2026-01-11', 50, 50, 'F', 'I', null, 'OWE', 'ANN')")
+        TestSql(bill & "null, " & kid.ID & ", '2026-01-12', 40, 0, 'N', 'F', null, 'KID', 'BO')")
+        TestSql(bill & "null, " & kid.ID & ", '2026-01-13', 100, 0, 'N', 'A', '" & agency & "', 'KID', 'BO')")
+
+        Assert.Equal(50D, PatientDBLayer.GetAmtDue(head.ID))
+        Dim own As DataTable = PatientDBLayer.showOutstandings(head.ID)
+        Assert.Equal(1, own.Rows.Count)
+        Assert.Equal("OWE, ANN", own.Rows(0)("Bill For"))
+        Assert.Equal(2, PatientDBLayer.showOutstandings(head.ID, True).Rows.Count)
+        Assert.Equal(100D, AgencyDBLayer.getTotaltoDate("", agency))
+
+        Dim fin As Collection = PatientDBLayer.getFinDetails(head.ID, head.FamilyID)
+        Assert.Equal(130D, CDec(fin(1)))
+        Assert.Equal(50D, CDec(fin(3)))
+        Assert.Equal(90D, CDec(fin(7)))
+
+        Dim stats As ApptFinColls = PatientDBLayer.getApptStats(head.ID)
+        Assert.Equal(1, stats.Count)
+        Assert.Equal(80D, stats(0).Amt)
+    End Sub
 End Class
