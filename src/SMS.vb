@@ -295,16 +295,19 @@ Public Class SMSConfigClickatell
 End Class
 
 Public Class SMSConfigBondW
-    Inherits SMSConfig
+    Inherits SMSConfigClickatell
 
     Private _CampaignID As String
 
+    ''' <summary>
+    ''' Stored in the config row's API id, the account identifier of the other gateway.
+    ''' </summary>
     Public Property CampaignID() As String
         Get
-            Return _CampaignID
+            Return API
         End Get
         Set(ByVal Value As String)
-            _CampaignID = Value
+            API = Value
             SetDirty = True
         End Set
     End Property

@@ -59,10 +59,10 @@ Public Class SMSDBLayer
         End Try
     End Sub
 
-    Public Shared Function GetConfig() As SMSConfig
+    Public Shared Function GetConfig(Optional ByVal objTX As SMSConfigClickatell = Nothing) As SMSConfig
         Dim hdl As IDBHandler
         Dim sql As String
-        Dim objTX As New SMSConfigClickatell
+        If objTX Is Nothing Then objTX = New SMSConfigClickatell
         Try
             ' Only the first sms_config row is used. When there is none, the returned object keeps
             ' its default values instead of being Nothing.

@@ -6,7 +6,18 @@ Imports System.Threading
 ''' </summary>
 Public Class SMSGatewayBondW : Inherits SMSGateway
     Private obj As SMSConfig
-    Dim handle As New com.belleren.soap.SmsGatewayService
+    Dim _handle As New com.belleren.soap.SmsGatewayService
+    ''' <summary>
+    ''' The SOAP service's address (a setting: runs point it at a gateway on this machine).
+    ''' </summary>
+    Public Shared Property ServiceUrl As String = "http://soap.belleren.com/soap/services/SmsGateway"
+
+    Private ReadOnly Property handle() As com.belleren.soap.SmsGatewayService
+        Get
+            _handle.Url = ServiceUrl
+            Return _handle
+        End Get
+    End Property
 
     Protected Overrides Property ErrCode() As String
         Get
@@ -55,12 +66,21 @@ Public Class SMSGatewayBondW : Inherits SMSGateway
 
     Public Property Config() As SMSConfigBondW
         Get
-            Return Nothing
+            Return obj
         End Get
         Set(ByVal value As SMSConfigBondW)
-
+            obj = value
         End Set
     End Property
+
+    ''' <summary>
+    ''' Loads the stored settings as this gateway's config, as the Clickatell sibling does; always
+    ''' returns True.
+    ''' </summary>
+    Public Overrides Function RefreshConfig(ByRef errmsg As String) As Boolean
+        Config = SMSDBLayer.GetConfig(New SMSConfigBondW)
+        Return True
+    End Function
 
 
 #Region "Singleton"
@@ -74,6 +94,7 @@ Public Class SMSGatewayBondW : Inherits SMSGateway
     End Function
     Private Sub New()
         MyBase.New()
+        RefreshConfig(Nothing)
     End Sub
 #End Region
 

@@ -31,6 +31,10 @@ Public Class SMSGatewayClickatell
     Private _errmsg As String
     Private _errdet As String
     Dim _obj As SMSConfigClickatell
+    ''' <summary>
+    ''' The gateway's HTTP API address (a setting: runs point it at a gateway on this machine).
+    ''' </summary>
+    Public Shared Property ApiUrl As String = "https://api.clickatell.com/http/"
 
     Protected Overrides Property ErrCode() As String
         Get
@@ -170,7 +174,7 @@ Public Class SMSGatewayClickatell
             End If
             Dim _err As Boolean = True
             _err = HandleCommunication(SMSoperation.SendMsg, obj)
-            errMsg = ErrMsg
+            errMsg = Me.ErrMsg
 
             Try
                 If isupdate Then _err = SMSDBLayer.SaveSMS(obj, Nothing)
@@ -237,24 +241,24 @@ Public Class SMSGatewayClickatell
 
             Select Case e
                 Case SMSoperation.StartSession
-                    localHttpsUrl = "https://api.clickatell.com/http/auth"
+                    localHttpsUrl = ApiUrl & "auth"
                     localRequest.QueryString.Add("api_id", Config.API)
                     localRequest.QueryString.Add("user", Config.Username)
                     localRequest.QueryString.Add("password", Config.Pwd)
 
                 Case SMSoperation.KeepAliveSession
-                    localHttpsUrl = "https://api.clickatell.com/http/ping"
+                    localHttpsUrl = ApiUrl & "ping"
                     localRequest.QueryString.Add("session_id", SessionID)
 
                 Case SMSoperation.CreditBalance
-                        localHttpsUrl = "https://api.clickatell.com/http/getbalance"
+                        localHttpsUrl = ApiUrl & "getbalance"
                         localRequest.QueryString.Add("session_id", SessionID)
                         ' The changing tick value makes each balance URL distinct.
                         localRequest.QueryString.Add("nocache", Now.Ticks)
                         'caching problem
                 Case SMSoperation.SendMsg
                     Dim obj As SMS = CType(args1, SMS)
-                    localHttpsUrl = "https://api.clickatell.com/http/sendmsg"
+                    localHttpsUrl = ApiUrl & "sendmsg"
                     localRequest.QueryString.Add("session_id", SessionID)
                     If MyConfig.Is2Way Then
                         localRequest.QueryString.Add("from", MyConfig.CLI)
@@ -300,7 +304,7 @@ Public Class SMSGatewayClickatell
                     ' outer Catch reports that as False.
                     mobiles = mobiles.TrimEnd(","c)
 
-                    localHttpsUrl = "https://api.clickatell.com/http/sendmsg"
+                    localHttpsUrl = ApiUrl & "sendmsg"
                     localRequest.QueryString.Add("session_id", SessionID)
                     ' Unlike a single send, "from" is added whether or not the config is 2-way.
                     localRequest.QueryString.Add("from", MyConfig.CLI)
@@ -319,19 +323,19 @@ Public Class SMSGatewayClickatell
 
                 Case SMSoperation.MessageCharge
                     Dim obj As SMS = CType(args1, SMS)
-                    localHttpsUrl = "https://api.clickatell.com/http/getmsgcharge"
+                    localHttpsUrl = ApiUrl & "getmsgcharge"
                     localRequest.QueryString.Add("session_id", SessionID)
                     localRequest.QueryString.Add("apimsgid", obj.GatewayMsgID)
 
                 Case SMSoperation.VoucherApply
                     Dim obj As SMSPayment = CType(args1, SMSPayment)
-                    localHttpsUrl = "https://api.clickatell.com/http/token_pay"
+                    localHttpsUrl = ApiUrl & "token_pay"
                     localRequest.QueryString.Add("session_id", SessionID)
                     localRequest.QueryString.Add("token", obj.Smpvoucherno)
 
                 Case SMSoperation.MessageStatus
                     Dim obj As SMS = CType(args1, SMS)
-                    localHttpsUrl = "https://api.clickatell.com/http/querymsg"
+                    localHttpsUrl = ApiUrl & "querymsg"
                     localRequest.QueryString.Add("session_id", SessionID)
                     localRequest.QueryString.Add("apimsgid", obj.GatewayMsgID)
             End Select
@@ -477,7 +481,7 @@ Public Class SMSGatewayClickatell
                     ' After normalisation, an entry such as "ID: abc TO: 123" splits on ':' into
                     ' "ID", " abc TO" and " 123". The id is the middle part without "TO", and the
                     ' trimmed number must equal a CorrectPhone key in ht.
-                    Dim ress As String() = result.Split(CChar("\"))
+                    Dim ress As String() = result.Split(ControlChars.Lf)
                     Dim ress2 As String()
                     Dim rescd, mno As String
                     Dim errflg
@@ -485,7 +489,10 @@ Public Class SMSGatewayClickatell
                         ress2 = ress(i).Split(":"c)
                         rescd = ress2(1)
                         mno = Trim(ress2(2))
-                        obj = CType(ht(mno), SMS)
+                        ' The reply gives the number as sent; ht is keyed by CorrectPhone.
+                        For Each si As SMS In ht.Values
+                            If SMSFormatter.GetMobile(si) = mno Then obj = si
+                        Next
                         If ress(i).StartsWith(K_ID) Then
                             obj.SetMsgSent(Trim(ress2(1).Replace(K_TO, "")))
                         Else
@@ -656,18 +663,18 @@ Public Class SMSGatewayClickatell
         If Not Convert.ToInt64(py.Hassmpcrpurchased) Then
 
             ret = HandleCommunication(SMSoperation.CreditBalance)
-            errmsg = ErrMsg
+            errmsg = Me.ErrMsg
             If ret Then
                 py.Smpoldcredit = Config.Credit
                 ret = HandleCommunication(SMSoperation.VoucherApply, py)
-                errmsg = ErrMsg
+                errmsg = Me.ErrMsg
             Else
                 Return ret
             End If
 
             If ret Then
                 ret = HandleCommunication(SMSoperation.CreditBalance)
-                errmsg = ErrMsg
+                errmsg = Me.ErrMsg
             Else
                 Return ret
             End If
