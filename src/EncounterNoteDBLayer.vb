@@ -153,6 +153,66 @@ Public Class EncounterNoteDBLayer
         params("@PATIENT_ID") = id
         Return runQuery(sql, params, notes, 0, nhdlr)
     End Function
+
+    ''' <summary>
+    ''' Stores a note: a new one is inserted (the server stamps a blank date and create time) and
+    ''' gets its ID, dates and times read back; a changed one is updated. The measurements, once
+    ''' loaded, are saved with it through PatientMeasureDBLayer.
+    ''' </summary>
+    Public Shared Sub Save(ByVal item As EncounterNote, Optional ByVal nhdlr As IDBHandler = Nothing)
+        Dim lhdlr As IDBHandler = nhdlr
+        If lhdlr Is Nothing Then lhdlr = DBPoolHandlerFactory.GetInstance.getNewHandler
+        Try
+            Dim cmd As FbCommand = lhdlr.getCommand
+            If item.IsNew Then
+                cmd.CommandText = "insert into PATIENT_ENCOUNTER (PATIENT_ID, PATIENT_E_DATE, PATIENT_E_CREATE_TIME," & _
+                    " PATIENT_E_STAFF_CODE, PATIENT_E_SUBJECT, PATIENT_E_NOTES, PATIENT_E_RTF_NOTES, PATIENT_E_XML," & _
+                    " PATIENT_E_IS_SOAP, PATIENT_E_SUBJECTIVE, PATIENT_E_OBJECTIVE, PATIENT_E_PLAN) values (@PATIENT_ID," & _
+                    " @E_DATE, @E_TIME, @STAFF, @SUBJECT, @NOTES, @RTF, @XML, @SOAP, @SUBJECTIVE, @OBJECTIVE, @PLAN)" & _
+                    " returning PATIENT_E_ID, PATIENT_E_DATE, PATIENT_E_CREATE_TIME"
+            ElseIf item.IsDirty Then
+                cmd.CommandText = "update PATIENT_ENCOUNTER set PATIENT_ID = @PATIENT_ID, PATIENT_E_DATE = @E_DATE," & _
+                    " PATIENT_E_CREATE_TIME = @E_TIME, PATIENT_E_STAFF_CODE = @STAFF, PATIENT_E_SUBJECT = @SUBJECT," & _
+                    " PATIENT_E_NOTES = @NOTES, PATIENT_E_RTF_NOTES = @RTF, PATIENT_E_XML = @XML, PATIENT_E_IS_SOAP = @SOAP," & _
+                    " PATIENT_E_SUBJECTIVE = @SUBJECTIVE, PATIENT_E_OBJECTIVE = @OBJECTIVE, PATIENT_E_PLAN = @PLAN" & _
+                    " where PATIENT_E_ID = @ID"
+                cmd.Parameters.Add("@ID", item.ID)
+            End If
+            If cmd.CommandText <> "" Then
+                cmd.Parameters.Add("@PATIENT_ID", item.PatientID)
+                cmd.Parameters.Add("@E_DATE", FbDbType.Date).Value = IIf(item.NotesDate = Nothing, DBNull.Value, item.NotesDate)
+                cmd.Parameters.Add("@E_TIME", FbDbType.Time).Value = IIf(item.CreateTime = Nothing, DBNull.Value, item.CreateTime.TimeOfDay)
+                cmd.Parameters.Add("@STAFF", FbDbType.VarChar).Value = item.StaffCode
+                cmd.Parameters.Add("@SUBJECT", FbDbType.VarChar).Value = item.Subject
+                cmd.Parameters.Add("@NOTES", FbDbType.Text).Value = item.Notes
+                cmd.Parameters.Add("@RTF", FbDbType.Text).Value = item.RtfNote
+                cmd.Parameters.Add("@XML", FbDbType.Text).Value = item.XML
+                cmd.Parameters.Add("@SOAP", FbDbType.Char).Value = IIf(item.IsSoap, "1", "0")
+                cmd.Parameters.Add("@SUBJECTIVE", FbDbType.Text).Value = item.Subjective
+                cmd.Parameters.Add("@OBJECTIVE", FbDbType.Text).Value = item.Objective
+                cmd.Parameters.Add("@PLAN", FbDbType.Text).Value = item.Plan
+                If item.IsNew Then
+                    Dim reader As IDataReader = cmd.ExecuteReader()
+                    If reader.Read Then
+                        item.ID = DBToInt(reader, ID_FIELD, False)
+                        item.NotesDate = DBToDate(reader.Item("PATIENT_E_DATE"))
+                        item.CreateTime = DBToTime(reader.Item("PATIENT_E_CREATE_TIME"))
+                    End If
+                    reader.Close()
+                Else
+                    cmd.ExecuteNonQuery()
+                End If
+            End If
+            If item.MeasurementLoaded Then PatientMeasureDBLayer.Save(item.Measurements, item, lhdlr)
+            item.clearDirty()
+            item.clearNew()
+            If nhdlr Is Nothing Then DBPoolHandlerFactory.GetInstance.freeDBHandler(lhdlr, False)
+        Catch ex As Exception
+            If nhdlr Is Nothing Then DBPoolHandlerFactory.GetInstance.freeDBHandler(lhdlr, True)
+            Trace.WriteLineIf(TraceBS.Enabled, "Error saving EncounterNote method Save:" & ex.Message)
+            Throw ex
+        End Try
+    End Sub
 #End Region
 
 End Class
