@@ -49,4 +49,96 @@ Public Class ClinicalTests
         Assert.Equal("Review. bp 130/85, weight 80 height 160" & "BP 130/85 Weight 80 Height 160 BMI 31.25" & vbCrLf, _
                      New EncounterTextManager().getPlainText(loaded))
     End Sub
+
+    Private Sub Exec(ByVal sql As String)
+        Using conn As New FbConnection(db.ConnectionString)
+            conn.Open()
+            Using cmd As New FbCommand(sql, conn)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AllergiesAreSavedUpdatedReadAndDeleted()
+        Dim pid As Integer = NewPatientID()
+        Dim list As New Allergies
+        Dim a As Allergy = CType(list.AddNew(), Allergy)
+        a.setPatientId(pid)
+        a.AllergyName = "penicillin"
+        a.Type = AllergyType.SubstanceClass
+        a.Reaction = "rash"
+        a.Active = True
+        AllergyDBLayer.save(list)
+        a.Reaction = "anaphylaxis"
+        AllergyDBLayer.save(a)
+
+        Dim back As Allergies = AllergyDBLayer.getByPatientID(pid)
+        Assert.Equal(1, back.Count)
+        Assert.Equal(a.ID, back(0).ID)
+        Assert.Equal("PENICILLIN", back(0).AllergyName)
+        Assert.Equal(AllergyType.SubstanceClass, back(0).Type)
+        Assert.Equal("ANAPHYLAXIS", back(0).Reaction)
+        Assert.Equal(Today, back(0).DateAdded.Value)
+        AllergyDBLayer.Delete(a)
+        Assert.Null(AllergyDBLayer.getByID(a.ID))
+    End Sub
+
+    <Fact>
+    Public Sub HabitsAreAddedOnceAndThenUpdated()
+        Dim pid As Integer = NewPatientID()
+        Dim h As New PatientHabit
+        h.PatientID = pid
+        h.SmokingHabit = "smoker"
+        h.SmokingNoInDay = 10
+        PatientHabitDBLayer.savePatientHabit(h)
+        h.SmokingHabit = "ex-smoker"
+        h.AlcoholStdDrinks = 2
+        PatientHabitDBLayer.savePatientHabit(h)
+
+        Dim back As PatientHabit = PatientHabitDBLayer.getPatientHabitById(h.HabitID)
+        Assert.Equal(pid, back.PatientID)
+        Assert.Equal("EX-SMOKER", back.SmokingHabit)
+        Assert.Equal(10, back.SmokingNoInDay)
+        Assert.Equal(2, back.AlcoholStdDrinks)
+        Assert.Equal(1, CInt(Scalar("select count(*) from PATIENT_S_A_HABIT where PATIENT_ID = " & pid)))
+    End Sub
+
+    <Fact>
+    Public Sub MedicalHistoryIsSavedCodedFromFreeTextAndDeleted()
+        Dim pid As Integer = NewPatientID()
+        Dim condition As String = "ASTHMA " & pid
+        Dim list As New MedicalHistories
+        Dim mh As MedicalHistory = CType(list.AddNew(), MedicalHistory)
+        mh.setPatientId(pid)
+        mh.Condition = condition
+        mh.HistoryDate = New Date(2001, 5, 1)
+        Dim other As MedicalHistory = CType(list.AddNew(), MedicalHistory)
+        other.setPatientId(pid)
+        other.Condition = "NOTES " & pid
+        other.HistoryType = MedicalHistoryType.NonMedical
+        MedicalHistoryDBLayer.save(list)
+
+        MedicalHistoryDBLayer.UpdateMedHistLinkFreeToCode(condition, "Asth01")
+        Dim back As MedicalHistories = MedicalHistoryDBLayer.getMedHistByPatient(pid, Nothing, True)
+        Assert.Equal(1, back.Count)
+        Dim stored As MedicalHistory = CType(back(0), MedicalHistory)
+        Assert.Equal(mh.HistoryID, stored.HistoryID)
+        Assert.Equal("Asth01", stored.MedCode)
+        Assert.Equal(New Date(2001, 5, 1), stored.HistoryDate)
+        Assert.Equal(2, MedicalHistoryDBLayer.getMedHistByPatient(pid).Count)
+        MedicalHistoryDBLayer.Delete(stored)
+        Assert.Null(MedicalHistoryDBLayer.getMedHistByID(stored.HistoryID))
+    End Sub
+
+    <Fact>
+    Public Sub FamilyHistoryIsReadInProblemDateOrder()
+        Dim pid As Integer = NewPatientID()
+        Exec("insert into FAMILY_HISTORY (PATIENT_ID, FAMILY_HISTORY_PROBLEMS, FAMILY_HISTORY_DATE_OF_PROBLEM) values (" & pid & ", 'DIABETES', '2010-01-01')")
+        Exec("insert into FAMILY_HISTORY (PATIENT_ID, FAMILY_HISTORY_PROBLEMS, FAMILY_HISTORY_DATE_OF_PROBLEM) values (" & pid & ", 'STROKE', '1990-01-01')")
+        Dim back As FamilyHistories = FamilyHistoryDBLayer.getMedHistByPatient(pid)
+        Assert.Equal(2, back.Count)
+        Assert.Equal("STROKE", CType(back(0), FamilyHistory).Condition)
+        Assert.Equal("DIABETES", CType(back(1), FamilyHistory).Condition)
+    End Sub
 End Class
