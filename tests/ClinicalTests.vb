@@ -141,4 +141,86 @@ Public Class ClinicalTests
         Assert.Equal("STROKE", CType(back(0), FamilyHistory).Condition)
         Assert.Equal("DIABETES", CType(back(1), FamilyHistory).Condition)
     End Sub
+
+    <Fact>
+    Public Sub NoteTermsAreFoundByKeywordAndSavedIntoTheHistory()
+        Dim pid As Integer = NewPatientID()
+        Exec("insert into ICPC2KEY values (" & pid & ", 'WHEEZY" & pid & "')")
+        Exec("insert into ICPC2TRM values (" & pid & ", 'Wheeze', 'Wheezing', 'R03', '001', 30, 'A')")
+        Exec("insert into ICPC2TRM values (" & pid + 1 & ", 'Wheeze test', 'Wheeze test', 'R33', '002', 70, 'A')")
+        Exec("insert into ICPC2LNK values (" & pid & ", " & pid & ")")
+        Exec("insert into ICPC2LNK values (" & pid & ", " & pid + 1 & ")")
+        Exec("insert into MED_CODE_LOOKUP values ('W" & pid & "', 'WHEEZY" & pid & " CHEST', 'D', null)")
+
+        Assert.Equal(2, EncICPCTermDBLayer.KeywordSearch("wheezy" & pid, HWSCommon.Enums.ICPCCodeType.CODETYPE_UNDEFINED).Rows.Count)
+        Dim found As DataTable = EncICPCTermDBLayer.KeywordSearch("wheezy" & pid, HWSCommon.Enums.ICPCCodeType.DIAGNOSIS)
+        Assert.Equal("R03", Trim(CStr(found.Rows.Cast(Of DataRow).Single()("ICPCCODE"))))
+        Assert.Equal("W" & pid, CStr(EncICPCTermDBLayer.DocleKeywordSearch("wheezy" & pid, HWSCommon.Enums.ICPCCodeType.DIAGNOSIS).Rows(0)("MED_LOOKUP_CODE")))
+
+        Dim note As EncounterNote = NewNote(pid, "wheezy")
+        EncounterNoteDBLayer.Save(note)
+        Dim term As New EncICPCTerm
+        term.EncounterID = note.ID
+        term.PatientID = pid
+        term.ICPCCODE = "R03"
+        term.Name = "Wheezing"
+        term.CodeType = HWSCommon.Enums.ICPCCodeType.DIAGNOSIS
+        term.AddToHistory = True
+        EncICPCTermDBLayer.Save(term)
+        Dim terms As EncICPCTerms = EncICPCTermDBLayer.GetByEncID(note.ID, Nothing)
+        Assert.Equal(term.ID, CType(terms(0), EncICPCTerm).ID)
+        Assert.Equal(HWSCommon.Enums.ICPCCodeType.DIAGNOSIS, CType(terms(0), EncICPCTerm).CodeType)
+        Assert.Equal("WHEEZING", MedicalHistoryDBLayer.getMedHistByID(term.HistInsertedID).Condition)
+    End Sub
+
+    <Fact>
+    Public Sub VaccineCatalogueAndThePlansForThePatientsAge()
+        Dim id As Integer = NewPatientID()
+        Exec("insert into HVAC_CATEGORY values (" & id & ", 'Childhood')")
+        Exec("insert into HVACCINE_MASTER values (" & id & ", " & id & ", 'Vaccine " & id & "', 'V', '0', '0')")
+        Exec("insert into HVACCINE_MASTER values (" & id + 1 & ", " & id & ", 'Old " & id & "', 'V', '1', '0')")
+        Exec("insert into VACCINATION_PLAN values (" & id & ", 'Plan A " & id & "', '1', 0, 1000, null, '0')")
+        Exec("insert into VACCINATION_PLAN values (" & id + 1 & ", 'Plan F " & id & "', '1', 0, 1000, 'F', '0')")
+        Exec("insert into VACCINATION_PLAN values (" & id + 2 & ", 'Plan ATSI " & id & "', '1', 0, 1000, null, '1')")
+        Exec("insert into VACCINATION_PLAN values (" & id + 3 & ", 'Plan old " & id & "', '1', 1000, 2000, null, '0')")
+
+        Dim names As New List(Of String)
+        For Each v As Vaccine In VaccineDBLayer.GetVaccineList()
+            names.Add(v.Name)
+        Next
+        Assert.Contains("Vaccine " & id, names)
+        Assert.DoesNotContain("Old " & id, names)
+        Assert.Equal("Childhood", CStr(VaccineMasterDBLayer.GetVaccineList().Select("HVACM_ID = " & id)(0)("HVACC_CAT_NAME")))
+
+        Dim pat As New PatientDetails
+        pat.ID = id
+        pat.DOB = Today.AddYears(-30)
+        pat.sex = "M"
+        Dim plans As New List(Of String)
+        For Each p As VaccinationPlan In VaccinationPlanDBLayer.getPlansbyAge(pat)
+            If p.Name.EndsWith(" " & id) Then plans.Add(p.Name)
+        Next
+        Assert.Equal(New String() {"Plan A " & id}, plans.ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub ImmunisationsOfAPatientAndTheDueListAndTheNoteText()
+        Dim pid As Integer = NewPatientID()
+        Exec("insert into PATIENT_VACC_CARE_PLAN (PATIENT_ID, PVCP_VM_NAME, PVCP_DATE_DUE, PVCP_DATE_COMPLETED) values (" & pid & ", 'MMR', '2020-02-01', '2020-02-01')")
+        Exec("insert into PATIENT_VACC_CARE_PLAN (PATIENT_ID, PVCP_VM_NAME, PVCP_DATE_DUE) values (" & pid & ", 'DTPA', '2020-01-01')")
+        Exec("insert into PATIENT_VACC_CARE_PLAN (PATIENT_ID, PVCP_VM_NAME, PVCP_DATE_DUE) values (" & pid & ", 'FLU', '2999-01-01')")
+
+        Dim all As DataTable = PatientVaccineDBLayer.getPatientVaccinesbyPatientIDDT(pid)
+        Assert.Equal(New String() {"DTPA", "MMR", "FLU"}, all.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("PVCP_VM_NAME"))).ToArray())
+        Dim due As DataRow() = PatientVaccineDBLayer.getPatientVaccinesbyDueDateDT().Select("PATIENT_ID = " & pid)
+        Assert.Equal("DTPA", CStr(due.Single()("PVCP_VM_NAME")))
+        Assert.Equal("DTPA", CStr(PatientVaccineDBLayer.getPatientVaccinesbyIDDT(CInt(due(0)("PVCP_ID"))).Rows(0)("PVCP_VM_NAME")))
+
+        Dim note As EncounterNote = NewNote(pid, "")
+        Dim immu As New EncImmu
+        immu.Type = VaccinationEventType.VaccineCompleted
+        immu.Name = "DTPA"
+        note.Immus.Add(immu)
+        Assert.Equal(" \pard \i Vaccine: \i0  \par Completed:DTPA \par ", New EncounterTextManager().getSystemText(note))
+    End Sub
 End Class
