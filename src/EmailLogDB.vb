@@ -63,7 +63,7 @@ Public Class EmailLogDB
     End Function
 
     Public Shared Function GetByID(ByVal ID As Integer) As EmailLogItem
-        Dim strSql As String = "select * from EMAILLOG where ID = " & ID
+        Dim strSql As String = "select * from EMAIL_LOG where EMAIL_LOG_ID = " & ID
         Return GetSingle(strSql)
     End Function
 

@@ -252,6 +252,8 @@ Public Class FBDBFunction
         Dim hours As Integer = 0
         Dim min As Integer = 0
         Dim second As Integer = 0
+        ' The Firebird client reads a TIME column as a TimeSpan.
+        If TypeOf time Is TimeSpan Then time = Date.MinValue.Add(CType(time, TimeSpan))
 
         If Not IsDBNull(dt) Then
             If Not IsDBNull(time) Then
@@ -291,6 +293,8 @@ Public Class FBDBFunction
         Dim hours As Integer = 0
         Dim min As Integer = 0
         Dim second As Integer = 0
+        ' The Firebird client reads a TIME column as a TimeSpan.
+        If TypeOf time Is TimeSpan Then time = Date.MinValue.Add(CType(time, TimeSpan))
 
         If Not IsDBNull(dt) Then
             If Not IsDBNull(time) Then

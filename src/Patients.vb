@@ -245,11 +245,12 @@ Public Class PatientMeasurementSearch
         Dim measure As MeasureItem = CType(selectedItem, MeasureItem)
         Select Case selectedOperator
             Case SearchObject.operator.PatientHasMeasurement, SearchObject.operator.PatientHasNotMeasurement
-                strWhere = "(exists select * from PATIENT_MEASUREMENTS pm_123 where <PARENTTABLE>.PATIENT_ID = pm_123.PATIENT_ID and PAT_MEA_GPCODE = '{0}' "
+                strWhere = "exists (select * from PATIENT_MEASUREMENTS pm_123 where <PARENTTABLE>.PATIENT_ID = pm_123.PATIENT_ID and PAT_MEA_GPCODE = '{0}' "
                 strWhere = String.Format(strWhere, measure.TypeGPCode)
                 strWhere &= GetRangeStr("PAT_MEA_RECDATE", range)
                 strWhere &= ")"
         End Select
+        Return strWhere
     End Function
 
     ''' <summary>
