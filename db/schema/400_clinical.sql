@@ -235,6 +235,7 @@ CREATE TABLE PATIENT_VACC_CARE_PLAN (
     PVCP_ID integer NOT NULL PRIMARY KEY,
     PATIENT_ID integer,
     HVACM_ID integer,
+    VM_ID integer,
     PVCP_VM_NAME varchar(100),
     PVCP_VM_AGE_IN_MONTHS varchar(10),
     PVCP_SEQUENCE integer,
