@@ -241,4 +241,15 @@ Public Class PatientTests
         Assert.Equal(1, stats.Count)
         Assert.Equal(80D, stats(0).Amt)
     End Sub
+    <Fact>
+    Public Sub CallerIdNameFromNewestSmsInEitherNumberForm()
+        Dim n As String = CStr(New Random().Next(10000000, 99999999))
+        Dim sms As String = "insert into SMS (SMS_ID, SMS_PHONE, PATIENT_NAME, SMS_SENTDATETIME) values (gen_id(GEN_SMS_ID, 1), "
+        TestSql(sms & "'614" & n & "', 'OLD NAME', '2026-01-01 10:00:00')")
+        TestSql(sms & "'614" & n & "', 'NEW NAME', '2026-02-01 10:00:00')")
+        TestSql(sms & "'05" & n & "', 'LANDLINE NAME', '2026-02-01 10:00:00')")
+        Assert.Equal("NEW NAME", PatientDBLayer.GetPateintName("04" & n))
+        Assert.Equal("LANDLINE NAME", PatientDBLayer.GetPateintName("615" & n))
+        Assert.Null(PatientDBLayer.GetPateintName("616" & n))
+    End Sub
 End Class
