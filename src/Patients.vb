@@ -719,11 +719,11 @@ Public Class PatientTemp
     End Function
 
     Public Function concatName() As String
-
+        Return GetPatientName(Title, FirstName, MiddleInitial, LastName, True)
     End Function
 
     Public Function concatNameLessTitle() As String
-
+        Return GetPatientName(Title, FirstName, MiddleInitial, LastName, False)
     End Function
 
     Public ReadOnly Property PatientFullName() As String

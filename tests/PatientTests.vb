@@ -90,6 +90,10 @@ Public Class PatientTests
         PatientDBLayer.UpdateAPPCount(p.ID)
         PatientDBLayer.UpdateAPPCount(p.ID)
         PatientDBLayer.UpdateAPPCount(p.ID, False)
+        PatientDBLayer.UpdatePatientDVA(p.ID, "qx123456")
+        PatientDBLayer.SetLastCheck(p.ID, New Date(2026, 1, 2))
+        PatientDBLayer.UpdatePCEHRStatus(p.ID, "1")
+        PatientDBLayer.UpdatePCEHRConsent(p.ID, True)
 
         Dim back As PatientDetails = PatientDBLayer.getPatientDetailsByID(p.ID)
         Assert.Equal("0499000111", back.ctcDet.mobile)
@@ -101,6 +105,10 @@ Public Class PatientTests
         Assert.Equal("FLAT", back.Dwelling)
         Assert.Equal(1, back.DNACount)
         Assert.Equal(1, back.APPCount)
+        Assert.Equal("QX123456", back.DVANo)
+        Assert.Equal(New Date(2026, 1, 2), back.IHILastCheck.Value)
+        Assert.Equal(PatientPCEHRStatus.Registered, back.PCEHRStatus)
+        Assert.True(PatientDBLayer.GetPCEHRConsent(p.ID))
     End Sub
 
     <Fact>
@@ -251,5 +259,37 @@ Public Class PatientTests
         Assert.Equal("NEW NAME", PatientDBLayer.GetPateintName("04" & n))
         Assert.Equal("LANDLINE NAME", PatientDBLayer.GetPateintName("615" & n))
         Assert.Null(PatientDBLayer.GetPateintName("616" & n))
+    End Sub
+    <Fact>
+    Public Sub FormSearchParsesLastCommaFirstAndWildcards()
+        Dim p As PatientDetails = Register("Fiona")
+        Dim other As PatientDetails = Register("Fiona")
+        PatientDBLayer.UpdatePatientMedicare(p.ID, "4123456789", "1")
+
+        Dim c As New CustomControls.CustomControlCollection()
+        c.Add(New CustomControls.CTextBox With {.Name = "txtSPName", .Text = p.name.lastName & ", fi*"})
+        Dim found As PatientCollection = PatientDBLayer.search(c)
+        Assert.Equal(1, found.Count)
+        Assert.Equal(p.ID, found.Item(0).ID)
+
+        ' PatientDBLayer matches a surname exactly unless it holds "*"; PatientFactory always
+        ' matches it as a prefix.
+        c = New CustomControls.CustomControlCollection()
+        c.Add(New CustomControls.CTextBox With {.Name = "txtSPName", .Text = p.name.lastName.Substring(0, 9)})
+        Assert.Equal(0, PatientDBLayer.search(c).Count)
+        Assert.Equal(1, PatientFactory.search(c).Count)
+        c = New CustomControls.CustomControlCollection()
+        c.Add(New CustomControls.CTextBox With {.Name = "txtSPName", .Text = p.name.lastName.Substring(0, 9) & "*"})
+        Assert.Equal(1, PatientDBLayer.search(c).Count)
+
+        c = New CustomControls.CustomControlCollection()
+        c.Add(New CustomControls.CTextBox With {.Name = "txtSPName", .Text = p.name.lastName & ", f*"})
+        c.Add(New CustomControls.CTextBox With {.Name = "txtSPMedicare", .Text = "412345*"})
+        Dim byBoth As Patients = PatientFactory.search(c)
+        Assert.Equal(1, byBoth.Count)
+        Assert.Equal(p.ID, byBoth(0).ID)
+
+        Dim num As Integer = PatientDBLayer.getPatientNumber(other.ID)
+        Assert.Contains(PatientFactory.search(CStr(num)).Cast(Of Patient)(), Function(x) x.ID = other.ID)
     End Sub
 End Class
