@@ -292,4 +292,14 @@ Public Class PatientTests
         Dim num As Integer = PatientDBLayer.getPatientNumber(other.ID)
         Assert.Contains(PatientFactory.search(CStr(num)).Cast(Of Patient)(), Function(x) x.ID = other.ID)
     End Sub
+    <Fact>
+    Public Sub Above65IsStrictlyOlderThan65Years()
+        Dim old As PatientDetails = Register("Old")
+        Dim young As PatientDetails = Register("Young")
+        TestSql("update PATIENT set PATIENT_DOB = dateadd(-66 year to current_date) where PATIENT_ID = " & old.ID)
+        TestSql("update PATIENT set PATIENT_DOB = dateadd(-65 year to current_date) where PATIENT_ID = " & young.ID)
+        Dim found As Patients = PatientFactory.GetPatientsAbove65()
+        Assert.Contains(found.Cast(Of Patient)(), Function(x) x.ID = old.ID)
+        Assert.DoesNotContain(found.Cast(Of Patient)(), Function(x) x.ID = young.ID)
+    End Sub
 End Class

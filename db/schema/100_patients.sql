@@ -1358,4 +1358,10 @@ BEGIN
         SP_SPECIALTY_CODE_TYPE = :P_CODE_TYPE WHERE SP_ID = :P_ID;
 END^
 
+-- ADDYEAR(date, years): the date moved by a number of years (PatientFactory.GetPatientsAbove65).
+CREATE FUNCTION ADDYEAR (D timestamp, N integer) RETURNS timestamp AS
+BEGIN
+    RETURN DATEADD(:N YEAR TO :D);
+END^
+
 SET TERM ; ^
