@@ -65,6 +65,7 @@ Public Class AddressBookTests
         Dim found As List(Of SMObject) = db.GetLocalSMObjectsBySourceID("src-" & t)
         Assert.Equal(1, found.Count)
         Assert.Equal(CStr(local.ID), found(0).LocalID)
+        Assert.Contains(db.GetAllLocalSMObjects(), Function(o) o.LocalID = CStr(local.ID))
 
         dir.AddressLine1 = "2 New St"
         dir.Telecoms.Add(New GPC.SMShared.Telecom With {.TelecomType = TelecomType.Mobile, .Value = "0400111222"})
