@@ -485,7 +485,7 @@ Public Class HL7MessageProcessDBLayer
                 Else
                     cmd.Parameters.Add("@PittBlob", FbDbType.Binary).Value = c.GetBytes(resColl(i).RequestPittData)
                 End If
-                Dim reader As IDataReader = hdlr.executeQry(sql)
+                Dim reader As IDataReader = hdlr.executeQry(cmd)
                 Dim pid As Integer
 
                 pid = -1
@@ -526,7 +526,7 @@ Public Class HL7MessageProcessDBLayer
                         End If
 
 
-                        hdlr.executeCmd(sql)
+                        hdlr.executeCmd(cmd)
                     Next
                 End If
             Next

@@ -1,0 +1,140 @@
+Imports Xunit
+Imports AllDataObjects
+Imports HWSCommon
+
+' Pathology and radiology requests, HL7 results and the results inbox, against the test database.
+<Collection("Database")>
+Public Class InvestigationTests
+
+    Private ReadOnly db As TestDatabase
+
+    Public Sub New(ByVal fixture As TestDatabase)
+        db = fixture
+    End Sub
+
+    Private Shared Function Tag() As String
+        Return Guid.NewGuid().ToString("N").Substring(0, 10).ToUpperInvariant()
+    End Function
+
+    Private Shared Function Scalar(ByVal sql As String) As Object
+        Dim h As IDBHandler = DBPoolHandlerFactory.GetInstance().getNewHandler()
+        Try
+            Dim r As IDataReader = h.executeQry(sql)
+            If Not r.Read() Then Return Nothing
+            Return r(0)
+        Finally
+            DBPoolHandlerFactory.GetInstance().freeDBHandler(h)
+        End Try
+    End Function
+
+    ' A received result as the caller's parser fills it: one OBR with its PIT text and OBX lines.
+    Private Shared Function ReceivedResult(ByVal t As String, ByVal requestId As Integer, ByVal pat As PatientDetails) As HL7RequestDBObjectCollection
+        Dim coll As New HL7RequestDBObjectCollection
+        coll.FileName = "RES" & t & ".oru"
+        coll.FileControl = "FC" & t
+        Dim rq As New HL7RequestDBObject(requestId)
+        rq.ObsDate = New Date(2026, 12, 1)
+        rq.MessageDate = New Date(2026, 12, 2)
+        rq.MessageControlID = "MC" & t
+        rq.FillerOrderNo = "FO" & t
+        rq.RefDoctorProviderNo = "2345678A"
+        rq.RefDoctorLName = "Jones"
+        rq.RefPatient.name.lastName = "Citizen"
+        rq.RefPatient.name.firstName = "Jane"
+        rq.RefPatient.rAddr.suburb = "Carlton"
+        rq.UniversalSrvIDIdentifier = "FBC"
+        rq.UniversalSrvIDText = "Full blood count"
+        rq.RequestPittData = "Haemoglobin normal." & vbCrLf & "Comment: " & t
+        rq.SetSystemPatient(pat)
+        rq.PatientFound = 1
+        Dim hb As New HL7ResultDBObject
+        hb.ResOBXID = "1"
+        hb.ResOBXValueType = "NM"
+        hb.ResOBXObsIdentifier = "718-7"
+        hb.ResOBXObsIdentifierText = "Haemoglobin"
+        hb.ResOBXObsValue = "135"
+        hb.ResOBXUnitsText = "g/L"
+        hb.ResOBXReferencesRange = "115-165"
+        rq.Results.Add(hb)
+        Dim bg As New HL7ResultDBObject
+        bg.ResOBXID = "2"
+        bg.ResOBXValueType = "FT"
+        bg.ResOBXObsIdentifier = "TXT"
+        bg.ResOBXObsValue = "Blood Group  O Rh(D) Positive"
+        bg.ResOBXAbnormalFlag = "H"
+        rq.Results.Add(bg)
+        coll.Add(rq)
+        Return coll
+    End Function
+
+    Private Shared Function ImportedID(ByVal t As String) As Integer
+        Return CInt(Scalar("select PD_PORQ_ID from PD_PATIENT_OBSERVATION_REQUEST where PATIENT_OBS_FILLER_ORDER_NO = 'FO" & t & "'"))
+    End Function
+
+    Private Shared Function ForPatient(ByVal pat As PatientDetails, ByVal id As Integer) As HL7RequestDBObject
+        For Each r As HL7RequestDBObject In HL7MessageProcessDBLayer.getRequestListByPatID(pat.ID, True)
+            If r.ID = id Then Return r
+        Next
+        Return Nothing
+    End Function
+
+    <Fact>
+    Public Sub ImportedResultKeepsItsTextAndLinesAndIsNotTakenTwice()
+        Dim t As String = Tag()
+        Dim pat As PatientDetails = PatientTests.Register("Result")
+        Dim coll As HL7RequestDBObjectCollection = ReceivedResult(t, -1, pat)
+        HL7MessageProcessDBLayer.saveMessageDetails(coll.FileName, coll.FileControl, 1)
+        Assert.Equal(1, HL7MessageProcessDBLayer.saveResults(coll))
+        Dim id As Integer = ImportedID(t)
+        coll(0).setId(id)
+        HL7MessageProcessDBLayer.saveProcessedMessage(coll)
+        HL7MessageProcessDBLayer.updateMessageDetails(coll.FileName, "ACK" & t & ".hl7")
+
+        Dim rq As HL7RequestDBObject = ForPatient(pat, id)
+        Assert.Equal("FULL BLOOD COUNT", rq.UniversalSrvIDText)
+        Assert.Equal("Haemoglobin normal." & vbCrLf & "Comment: " & t, rq.RequestPittData)
+        Assert.True(rq.IsAbnormal)
+        Assert.Equal("0", rq.isSeen)
+        HL7MessageProcessDBLayer.loadResults(rq)
+        Assert.Equal(2, rq.Results.Count)
+        Assert.Equal("135", rq.Results(0).ResOBXObsValue)
+        Assert.True(rq.hasBloodGroup)
+        Assert.Equal("O Rh(D) Positive", rq.BloodGroupValue)
+        Assert.Equal("ACK" & t & ".HL7", Scalar("select PD_MSG_ACK_FILE_NAME from PD_MSG_DETAILS where PD_MSG_ACK_SENT = '1' and PD_MSG_FILE_NAME_ID = 'RES" & t & ".ORU'"))
+        Assert.Equal(id, CInt(Scalar("select PD_PORQ_ID from PD_MSG_PROCESSED where PD_MSG_CONTROL_ID = 'MC" & t & "'")))
+
+        ' The same file read again adds no request.
+        Assert.Equal(0, HL7MessageProcessDBLayer.saveResults(ReceivedResult(t, -1, pat)))
+    End Sub
+
+    <Fact>
+    Public Sub InboxMarksAResultReadSeenAndInactive()
+        Dim t As String = Tag()
+        Dim pat As PatientDetails = PatientTests.Register("Result")
+        HL7MessageProcessDBLayer.saveResults(ReceivedResult(t, -1, pat))
+        Dim rq As HL7RequestDBObject = ForPatient(pat, ImportedID(t))
+        Assert.True(rq.Active)
+
+        HL7MessageProcessDBLayer.markRead(rq)
+        HL7MessageProcessDBLayer.updateStatus(rq, "NORMAL", "DOC1", True, "DOC2")
+        HL7MessageProcessDBLayer.updatePriority(rq, "URGENT", "DOC1")
+        HL7MessageProcessDBLayer.makeInActive(rq.ID)
+        rq = ForPatient(pat, rq.ID)
+        Assert.True(rq.Read)
+        Assert.Equal("1", rq.isSeen)
+        Assert.Equal("NORMAL", rq.Status)
+        Assert.Equal("URGENT", rq.Priority)
+        Assert.Equal("DOC1", rq.AuthorisedBy)
+        Assert.True(rq.InTask)
+        Assert.False(rq.Active)
+
+        ' The reviewer's notes and a cleared follow-up go back through PORQ_UPDATE.
+        rq.Notes = "Call patient"
+        HL7MessageProcessDBLayer.updatePORQRequests(rq, "DOC3", False)
+        rq = ForPatient(pat, rq.ID)
+        Assert.Equal("CALL PATIENT", rq.Notes)
+        Assert.Equal("DOC3", rq.AuthorisedBy)
+        Assert.False(rq.InTask)
+    End Sub
+
+End Class
