@@ -395,6 +395,7 @@ Public Class PathologyRequestFactory
 
         p.isUrgent = DBFunction.DBToBool(reader("PD_REQUEST_IS_URGENT"))
         p.IsRule3Exempt = DBFunction.DBToBool(reader("PD_REQUEST_RULE3_EXEMPT"))
+        p.IsDB = DBFunction.DBToBool(reader("PD_REQUEST_IS_DB"))
         p.TextRequest = DBFunction.DBtoString(reader("PD_REQUEST_TEXT_REQUEST"))
         ' The upload and result fields are read with FBDBFunction, while the fields above use
         ' DBFunction.

@@ -3,9 +3,9 @@ Public Class StaffDetails
     Implements ICloneable
     Private mvarSpecialty As String
     Private mvarQualifications As String
-    Private mvarAddress1 As Address
-    Private mvarAddress2 As Address
-    Private mvarCtcDetails As ContactDetails
+    Private mvarAddress1 As New Address
+    Private mvarAddress2 As New Address
+    Private mvarCtcDetails As New ContactDetails
     Private mvarJDate As Date
     Private mvarABN As String ' new addition for MN 1.4
     Private mvarBillPref As String

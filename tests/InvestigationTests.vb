@@ -27,6 +27,77 @@ Public Class InvestigationTests
         End Try
     End Function
 
+    Private Sub Exec(ByVal sql As String)
+        db.RunScript(sql & ";")
+    End Sub
+
+    ' A requesting doctor (staff are set up outside this library).
+    Private Function NewDoctor(ByVal t As String) As StaffDetails
+        Dim code As String = "D" & t.Substring(0, 8)
+        Exec("insert into STAFF (STAFF_CODE, STAFF_TITLE, STAFF_FNAME, STAFF_LNAME, STAFF_PROVIDER_NO, STAFF_DELETED) values ('" & code & "', 'Dr', 'Ann', 'Smith', '2345678A', '0')")
+        Return StaffFactory.getStaffByCode(code)
+    End Function
+
+    ' A lab saved through PathologyFactory, found again by its code.
+    Private Shared Function NewLab(ByVal t As String, Optional ByVal eorderType As Integer = 0) As Pathology
+        Dim lab As New Pathology
+        lab.Code = "L" & t.Substring(0, 8)
+        lab.Name = "Lab " & t
+        lab.address.suburb = "Carlton"
+        lab.Phone1 = "0399990000"
+        If eorderType > 0 Then lab.EorderPathType = eorderType
+        PathologyFactory.savePathology(lab)
+        Return PathologyFactory.getPathologyByCode(lab.Code)(0)
+    End Function
+
+    ' A new request for two tests and one observation, as the request screen fills it.
+    Private Function NewRequest(ByVal t As String, ByVal pat As PatientDetails, ByVal doc As StaffDetails, ByVal lab As Pathology) As PathologyRequest
+        Exec("insert into PD_REQUEST_MASTER (PD_REQUEST_MASTER_NAME, PD_REQUEST_MASTER_CODE, PD_REQUEST_MASTER_CODE_TYPE) values ('FBC " & t & "', '26604007', 'SCT')")
+        Exec("insert into PD_REQUEST_MASTER (PD_REQUEST_MASTER_NAME, PD_REQUEST_MASTER_CODE, PD_REQUEST_MASTER_CODE_TYPE) values ('LFT " & t & "', '26958001', 'SCT')")
+        Exec("insert into PD_OBSERVATION_MASTER (PD_OBSERVATION_MASTER_NAME) values ('Fatigue " & t & "')")
+        Dim pr As New PathologyRequest
+        pr.RequestedPatient = pat
+        pr.RequestingDoctor = doc
+        pr.RequestPathology = lab
+        pr.Notes = "Fasting"
+        pr.isUrgent = True
+        pr.IsDB = True
+        pr.SelectedRequests = New RequestsCollection
+        For Each r As Requests In RequestMasterDBLayer.getAllRequests(Nothing)
+            If r.Name.EndsWith(t) Then pr.SelectedRequests.Add(r)
+        Next
+        pr.SelectedObservations = New ObservationsCollection
+        For Each o As Observations In ObservationMasterDBLayer.getAllObservations()
+            If o.Name.EndsWith(t) Then pr.SelectedObservations.Add(o)
+        Next
+        Return pr
+    End Function
+
+    <Fact>
+    Public Sub PathologyRequestIsSavedWithItsTestsObservationsAndCopies()
+        Dim t As String = Tag()
+        Dim pat As PatientDetails = PatientTests.Register("Path")
+        Dim pr As PathologyRequest = NewRequest(t, pat, NewDoctor(t), NewLab(t))
+        Dim copies As New AddBooks
+        copies.Add(New AddBook(77))
+        PathologyRequestFactory.saveRequest(pr, copies)
+        Assert.True(pr.ID > 0)
+
+        Dim back As PathologyRequest = PathologyRequestFactory.GetRequestByID(pr.ID)
+        Assert.Equal(pat.ID, back.PatientID)
+        Assert.Equal("FASTING", back.Notes)
+        Assert.True(back.isUrgent)
+        Assert.True(back.IsDB)
+        Assert.Equal(Today, back.RequestDate)
+        Assert.Equal("LAB " & t, back.RequestPathology.Name)
+        Assert.Equal("SMITH", back.RequestingDoctor.Name.lastName.ToUpper())
+        Assert.Equal(77, back.Copies(0).AddBookID)
+        Assert.Equal("FBC " & t & "; LFT " & t & "; ", PathologyRequestFactory.getRequestString(pr.ID))
+        Assert.Equal("FATIGUE " & t & "; ", PathologyRequestFactory.getObservationString(pr.ID))
+        Assert.Equal(pr.ID, PathologyRequestFactory.getPastRequests(pat.ID, False)(0).ID)
+        Assert.Equal(pr.ID, PathologyRequestFactory.getUnmatchedPastRequests(pat.ID)(0).ID)
+    End Sub
+
     ' A received result as the caller's parser fills it: one OBR with its PIT text and OBX lines.
     Private Shared Function ReceivedResult(ByVal t As String, ByVal requestId As Integer, ByVal pat As PatientDetails) As HL7RequestDBObjectCollection
         Dim coll As New HL7RequestDBObjectCollection
