@@ -98,6 +98,62 @@ Public Class InvestigationTests
         Assert.Equal(pr.ID, PathologyRequestFactory.getUnmatchedPastRequests(pat.ID)(0).ID)
     End Sub
 
+    <Fact>
+    Public Sub RadiologyRequestIsSavedWithItsExaminationsSidesAndCopies()
+        Dim t As String = Tag()
+        Dim pat As PatientDetails = PatientTests.Register("Rad")
+        Dim rad As New Radiology
+        rad.Code = "R" & t.Substring(0, 8)
+        rad.Name = "Imaging " & t
+        rad.Suburb = "Parkville"
+        RadiologyDBLayer.Save(rad)
+        Assert.Equal("IMAGING " & t, RadiologyDBLayer.GetByID(rad.ID).Name)
+
+        ' The provider's print layout is kept per provider.
+        Dim layout As New RadiologySetting
+        layout.RadiologyID = rad.ID
+        layout.PatientName = 4
+        layout.PatientNameLeft = 12
+        RadiologySettingDBLayer.Save(layout)
+        Assert.Equal(12, RadiologySettingDBLayer.GetByID(rad.ID).PatientNameLeft)
+
+        Exec("insert into RD_REQUEST_MASTER (RD_REQUEST_MASTER_NAME) values ('XRAY KNEE " & t & "')")
+        Exec("insert into RD_OBSERVATION_MASTER (RD_OBSERVATION_MASTER_NAME) values ('PAIN " & t & "')")
+        Dim exams As New RDItems
+        For Each it As RDItem In RDItemDBLayer.GetAllNonDeleted()
+            If it.Name.EndsWith(t) Then
+                it.Side = Enums.Side.Left Or Enums.Side.Right
+                exams.Add(it)
+            End If
+        Next
+        Dim obs As New RDObsItems
+        For Each it As RDObsItem In RDObsItemDBLayer.GetAll()
+            If it.Name.EndsWith(t) Then obs.Add(it)
+        Next
+
+        Dim req As New RadiologyRequest
+        req.RequestedPatient = pat
+        req.RequestingDoctor = NewDoctor(t)
+        req.RequestRadiology = rad
+        req.Notes = "Fall"
+        req.SelectedRequests = exams
+        req.SelectedObservations = obs
+        Dim copies As New AddBooks
+        copies.Add(New AddBook(55))
+        RadiologyRequestDBLayer.Save(req, copies)
+        Assert.True(req.ID > 0)
+
+        Dim back As RadiologyRequest = RadiologyRequestDBLayer.GetByID(req.ID)
+        Assert.Equal(pat.ID, back.PatientID)
+        Assert.Equal("FALL", back.Notes)
+        Assert.Equal(rad.ID, back.RadiologyID)
+        Assert.Equal("IMAGING " & t, back.RadiologyName)
+        Assert.Equal(55, back.Copies(0).AddBookID)
+        Assert.Equal("XRAY KNEE " & t & "(Left,Right); ", RadiologyRequestDBLayer.getRequestString(req.ID))
+        Assert.Equal("PAIN " & t & "; ", RadiologyRequestDBLayer.getObservationString(req.ID))
+        Assert.Equal(req.ID, RadiologyRequestDBLayer.GetByPatientID(pat.ID)(0).ID)
+    End Sub
+
     ' A received result as the caller's parser fills it: one OBR with its PIT text and OBX lines.
     Private Shared Function ReceivedResult(ByVal t As String, ByVal requestId As Integer, ByVal pat As PatientDetails) As HL7RequestDBObjectCollection
         Dim coll As New HL7RequestDBObjectCollection
