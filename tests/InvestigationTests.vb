@@ -154,6 +154,52 @@ Public Class InvestigationTests
         Assert.Equal(req.ID, RadiologyRequestDBLayer.GetByPatientID(pat.ID)(0).ID)
     End Sub
 
+    <Fact>
+    Public Sub DownloadedResultFilesAreStoredInTheDocumentStore()
+        Dim t As String = Tag()
+        Dim root As String = IO.Path.Combine(IO.Path.GetTempPath(), "labdl-" & t)
+        Dim outbox As String = IO.Directory.CreateDirectory(IO.Path.Combine(root, "lab")).FullName
+        Dim inbox As String = IO.Directory.CreateDirectory(IO.Path.Combine(root, "download")).FullName
+        IO.File.WriteAllText(IO.Path.Combine(outbox, "R" & t & ".oru"), "MSH|^~\&|LAB|" & t)
+        Dim oldStore As String = DocumentStoreManager.StorePath
+        DocumentStoreManager.StorePath = IO.Path.Combine(root, "store")
+        Try
+            ' The user's download program, kept in the user's settings file.
+            Downloaders.StaffID = 900000 + New Random().Next(99999)
+            Dim dls As Downloaders = Downloaders.getInstance()
+            Dim dl As Downloader = CType(dls.AddNew(), Downloader)
+            dl.Name = "Lab " & t
+            dl.ExecPath = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "LabDownload.exe")
+            dl.Parameters = """" & outbox & """ """ & inbox & """"
+            dl.DownloadFolder = inbox
+            dls.Save()
+            Dim staff As Integer = Downloaders.StaffID
+            Downloaders.StaffID = staff + 1
+            Downloaders.StaffID = staff
+            dls = Downloaders.getInstance()
+            Assert.Equal("LAB " & t, dls(0).Name)
+
+            Dim done As New Threading.ManualResetEvent(False)
+            Dim files As IList = Nothing
+            Dim errs As String = Nothing
+            AddHandler dls.ProcessingComplete, Sub(sender As Object, fl As IList, err As String)
+                                                   files = fl
+                                                   errs = err
+                                                   done.Set()
+                                               End Sub
+            dls(0).IsSelected = True
+            dls.Process()
+            Assert.True(done.WaitOne(60000))
+            Assert.Equal("", errs)
+            Assert.Equal(IO.Path.Combine(inbox, "R" & t & ".oru"), CStr(files(0)))
+            Dim stored As String() = IO.Directory.GetFiles(DocumentStoreManager.StorePath)
+            Assert.Single(stored)
+            Assert.Equal("MSH|^~\&|LAB|" & t, IO.File.ReadAllText(stored(0)))
+        Finally
+            DocumentStoreManager.StorePath = oldStore
+        End Try
+    End Sub
+
     ' A received result as the caller's parser fills it: one OBR with its PIT text and OBX lines.
     Private Shared Function ReceivedResult(ByVal t As String, ByVal requestId As Integer, ByVal pat As PatientDetails) As HL7RequestDBObjectCollection
         Dim coll As New HL7RequestDBObjectCollection
