@@ -200,6 +200,41 @@ Public Class InvestigationTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub ReceivedResultRendersAsRtfAndItsPdfAttachmentDecodes()
+        Dim t As String = Tag()
+        Dim pat As PatientDetails = PatientTests.Register("Render")
+        Dim coll As HL7RequestDBObjectCollection = ReceivedResult(t, -1, pat)
+        Dim pdf As New HL7ResultDBObject
+        pdf.ResOBXID = "3"
+        pdf.ResOBXValueType = "ED"
+        pdf.ResOBXObsIdentifier = "PDF"
+        pdf.ResOBXObsValue = "^application^PDF^Base64^" & Convert.ToBase64String(Text.Encoding.ASCII.GetBytes("%PDF-1.4 " & t))
+        coll(0).Results.Add(pdf)
+        HL7MessageProcessDBLayer.saveResults(coll)
+        Dim rq As HL7RequestDBObject = ForPatient(pat, ImportedID(t))
+        HL7MessageProcessDBLayer.loadResults(rq)
+
+        Dim isED As Boolean
+        Dim rtf As String = PathologyTextManager.getRTFFormat(rq, False, True, True, False, isED)
+        Assert.StartsWith("{\rtf1", rtf)
+        Assert.Contains("135", rtf)
+        Assert.Contains("(115-165)", rtf)
+        Assert.Contains("\cf3\b H ", rtf)
+        Assert.Contains("PDF Document", rtf)
+        Assert.True(isED)
+        Assert.Equal("%PDF-1.4 " & t, Text.Encoding.ASCII.GetString(PathologyTextManager.getPDF(rq).ToArray()))
+        ' The lab's own report text is shown instead of the lines when preferred.
+        Assert.Contains("Comment: " & t, PathologyTextManager.getRTFFormat(rq, True, False, True, False, isED))
+
+        Dim pref As New UserPref
+        pref.Value = UserPref.PreferenceValue.Show
+        UserPreferences.getInstance().Item(Preferences.Path_Print_Demographic) = pref
+        Dim printed As String = PathologyTextManager.getPrintRtf(pat, ForPatientAll(pat))
+        Assert.Contains(pat.name.lastName.ToUpper(), printed.ToUpper())
+        Assert.Contains("Comment: " & t, printed)
+    End Sub
+
     ' A received result as the caller's parser fills it: one OBR with its PIT text and OBX lines.
     Private Shared Function ReceivedResult(ByVal t As String, ByVal requestId As Integer, ByVal pat As PatientDetails) As HL7RequestDBObjectCollection
         Dim coll As New HL7RequestDBObjectCollection
@@ -242,6 +277,10 @@ Public Class InvestigationTests
 
     Private Shared Function ImportedID(ByVal t As String) As Integer
         Return CInt(Scalar("select PD_PORQ_ID from PD_PATIENT_OBSERVATION_REQUEST where PATIENT_OBS_FILLER_ORDER_NO = 'FO" & t & "'"))
+    End Function
+
+    Private Shared Function ForPatientAll(ByVal pat As PatientDetails) As HL7RequestDBObjectCollection
+        Return HL7MessageProcessDBLayer.getRequestListByPatID(pat.ID, True)
     End Function
 
     Private Shared Function ForPatient(ByVal pat As PatientDetails, ByVal id As Integer) As HL7RequestDBObject
