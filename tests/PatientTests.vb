@@ -39,4 +39,177 @@ Public Class PatientTests
         Assert.False(back.isInactive)
         Assert.True(back.PatientNumber > 0)
     End Sub
+
+    <Fact>
+    Public Sub UpdateAndMoveBetweenFamilies()
+        Dim head As PatientDetails = Register("Hanna")
+        Dim member As PatientDetails = Register("Mia", head.FamilyID)
+        Assert.Equal(2, PatientFactory.GetPatientsByFamily(head.FamilyID).Count)
+
+        ' An edit keeps family and head flag.
+        Dim h As PatientDetails = PatientDBLayer.getPatientDetailsByID(head.ID)
+        h.name.firstName = "Johanna"
+        PatientDBLayer.save(h)
+        h = PatientDBLayer.getPatientDetailsByID(head.ID)
+        Assert.Equal("JOHANNA", h.name.firstName)
+        Assert.True(h.IsHead)
+        Assert.Equal(head.FamilyID, h.FamilyID)
+
+        ' The head moves into a family of its own: the member left behind heads the old one.
+        h.FamilyID = Integer.MaxValue
+        PatientDBLayer.save(h)
+        Dim moved As PatientDetails = PatientDBLayer.getPatientDetailsByID(head.ID)
+        Assert.NotEqual(head.FamilyID, moved.FamilyID)
+        Assert.True(moved.IsHead)
+        Dim heads As PatientCollection = PatientDBLayer.getHeadByFamilyID(head.FamilyID)
+        Assert.Equal(1, heads.Count)
+        Assert.Equal(member.ID, heads.Item(0).ID)
+
+        ' The member joins the head's new family and is not its head.
+        Dim m As PatientDetails = PatientDBLayer.getPatientDetailsByID(member.ID)
+        m.FamilyID = moved.FamilyID
+        PatientDBLayer.save(m)
+        Dim fam As Family = PatientDBLayer.getFamilyByPatID(member.ID)
+        Assert.Equal(moved.FamilyID, fam.FamilyID)
+        Assert.Equal(head.ID, fam.HeadID)
+        Assert.Equal(2, fam.Patients.Count)
+    End Sub
+
+    <Fact>
+    Public Sub SmallEditsReachTheRow()
+        Dim p As PatientDetails = Register("Edit")
+        PatientDBLayer.UpdateMobile(p.ID, "0499000111")
+        PatientDBLayer.updateBloodGroup(p.ID, "AB+")
+        PatientDBLayer.UpdatePatientMedicare(p.ID, "2123456701", "2")
+        p.isInactive = True
+        PatientDBLayer.updateInactive(p)
+        p.OccupationNotes = "night shifts"
+        p.Dwelling = "flat"
+        PatientDBLayer.savePatientOccDetails(p)
+        PatientDBLayer.UpdateDNACount(p.ID)
+        PatientDBLayer.UpdateAPPCount(p.ID)
+        PatientDBLayer.UpdateAPPCount(p.ID)
+        PatientDBLayer.UpdateAPPCount(p.ID, False)
+
+        Dim back As PatientDetails = PatientDBLayer.getPatientDetailsByID(p.ID)
+        Assert.Equal("0499000111", back.ctcDet.mobile)
+        Assert.Equal("AB+", back.bldGrp)
+        Assert.Equal("2123456701", back.medicare)
+        Assert.Equal("2", back.medicareExt)
+        Assert.True(back.isInactive)
+        Assert.Equal("NIGHT SHIFTS", back.OccupationNotes)
+        Assert.Equal("FLAT", back.Dwelling)
+        Assert.Equal(1, back.DNACount)
+        Assert.Equal(1, back.APPCount)
+    End Sub
+
+    <Fact>
+    Public Sub HeadAddressGoesToTheWholeFamily()
+        Dim head As PatientDetails = Register("Addr")
+        Dim member As PatientDetails = Register("Kid", head.FamilyID)
+        Dim h As PatientDetails = PatientDBLayer.getPatientDetailsByID(head.ID)
+        h.rAddr.addr1 = "9 New Rd"
+        PatientDBLayer.UpdateFamilyAddress(h)
+        Assert.Equal("9 NEW RD", PatientDBLayer.getPatientDetailsByID(member.ID).rAddr.addr1)
+
+        ' A member who is not head changes nothing.
+        Dim m As PatientDetails = PatientDBLayer.getPatientDetailsByID(member.ID)
+        m.rAddr.addr1 = "1 Other Rd"
+        PatientDBLayer.UpdateFamilyAddress(m)
+        Assert.Equal("9 NEW RD", PatientDBLayer.getPatientDetailsByID(head.ID).rAddr.addr1)
+    End Sub
+
+    <Fact>
+    Public Sub FindByNameNumberAndMedicarePrefix()
+        Dim p As PatientDetails = Register("Finn")
+        PatientDBLayer.UpdatePatientMedicare(p.ID, "3987654321", "1")
+        Dim byName As Collection = PatientFactory.getPatientsByLastFirstName(p.name.lastName, "Finn")
+        Assert.Equal(1, byName.Count)
+        Assert.Equal(p.ID, CType(byName(1), Patient).ID)
+        Assert.Equal(1, PatientFactory.getPatientsByLastName(p.name.lastName.Substring(0, 8), True).Count)
+
+        Dim found As PatientCollection = PatientDBLayer.search("", p.name.lastName, "398765", "", "")
+        Assert.Equal(1, found.Count)
+        Assert.Equal(p.ID, found.Item(0).ID)
+        Dim num As Integer = PatientDBLayer.getPatientNumber(p.ID)
+        Assert.Equal(p.ID, PatientDBLayer.search("", "", "", CStr(num), "").Item(0).ID)
+        Assert.Equal(0, PatientDBLayer.search("", p.name.lastName, "111", "", "").Count)
+        Assert.Equal(p.ID, PatientFactory.getPatientById(p.ID).ID)
+    End Sub
+    <Fact>
+    Public Sub HealthFundsSaveLoadAndDelete()
+        Dim fundId As String = "F" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        TestSql("insert into PARTICIPANT (PARTICIPANT_ID, PARTICIPANT_NAME) values ('" & fundId & "', 'Test Fund')")
+        Dim p As PatientDetails = Register("Fund")
+        Dim phf As New PatientHealthFund
+        phf.HealthFund = ParticipantDBLayer.GetHealthFundByParticipantID(fundId)
+        phf.FundMembershipNum = "m123"
+        phf.DtExpiry = New Date(2030, 1, 31)
+        p.HealthFunds.add(phf)
+        PatientDBLayer.SaveHealthFunds(p)
+        Assert.True(phf.ID > 0)
+
+        phf.FundUPI = "upi9"
+        PatientDBLayer.SaveHealthFunds(p)
+        Dim back As PatientHealthFundCollection = PatientDBLayer.RetrieveHealthFunds(p)
+        Assert.Equal(1, back.Count)
+        Assert.Equal("Test Fund", back(0).HealthFundName)
+        Assert.Equal("M123", back(0).FundMembershipNum)
+        Assert.Equal("UPI9", back(0).FundUPI)
+        Assert.Equal(New Date(2030, 1, 31), back(0).DtExpiry)
+
+        PatientDBLayer.DeleteHealthFund(back(0))
+        Assert.Equal(0, PatientDBLayer.RetrieveHealthFunds(p).Count)
+    End Sub
+
+    ''' <summary>Runs one statement on a pooled handler (test rows only).</summary>
+    Friend Shared Sub TestSql(ByVal sql As String)
+        Dim h As HWSCommon.IDBHandler = HWSCommon.DBPoolHandlerFactory.GetInstance().getNewHandler()
+        Try
+            h.executeCmd(sql)
+        Finally
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(h)
+        End Try
+    End Sub
+    <Fact>
+    Public Sub WarningPickListMergeRenamesPatientWarnings()
+        Dim p As PatientDetails = Register("Warn")
+        Dim tag As String = Guid.NewGuid().ToString("N").Substring(0, 6).ToUpper()
+        Dim primary As New PickListItem With {.Number = PickListType.Warninig, .Text = "Asthma " & tag}
+        Dim typo As New PickListItem With {.Number = PickListType.Warninig, .Text = "Astma " & tag}
+        Dim wl As PickList = PickListFactory.getInstance().getPickList(PickListType.Warninig)
+        wl.Add(primary)
+        wl.Add(typo)
+        PickListFactory.getInstance().savePickLists(PickListType.Warninig)
+        Assert.True(primary.ID > 0 AndAlso typo.ID > 0)
+        TestSql("insert into PATIENT_WARNING (PATIENT_ID, PATIENT_WARNING_NAME) values (" & p.ID & ", 'ASTMA " & tag & "')")
+
+        PickListFactory.Merge(PickListType.Warninig, primary, New ArrayList From {primary, typo})
+        Assert.Equal("ASTHMA " & tag, TestScalar("select PATIENT_WARNING_NAME from PATIENT_WARNING where PATIENT_ID = " & p.ID))
+        Assert.Equal(0, CInt(TestScalar("select count(*) from PICKLIST where PICKLIST_ID = " & typo.ID)))
+        Assert.Equal(1, CInt(TestScalar("select count(*) from PICKLIST where PICKLIST_ID = " & primary.ID)))
+    End Sub
+
+    <Fact>
+    Public Sub DueReminderMakesCurrentReminders()
+        Dim due As PatientDetails = Register("Due")
+        Dim none As PatientDetails = Register("None")
+        TestSql("insert into PATIENT_REMINDER (PATIENT_ID, PATIENT_REMINDER_NAME, PATIENT_REMINDER_DUE_DATE) values (" & due.ID & ", 'FLU', '2020-03-01')")
+        Dim d As Patient = PatientFactory.getPatientById(due.ID)
+        Assert.True(d.HasCurrentReminders)
+        Assert.Equal(New Date(2020, 3, 1), PatientDBLayer.getPatientDetailsByID(due.ID).NextDateReminder)
+        Assert.False(PatientFactory.getPatientById(none.ID).HasCurrentReminders)
+        Assert.False(PatientDBLayer.getPatientDetailsByID(none.ID).HasCurrentReminders)
+    End Sub
+
+    Friend Shared Function TestScalar(ByVal sql As String) As Object
+        Dim h As HWSCommon.IDBHandler = HWSCommon.DBPoolHandlerFactory.GetInstance().getNewHandler()
+        Try
+            Dim r As IDataReader = h.executeQry(sql)
+            r.Read()
+            Return r(0)
+        Finally
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(h)
+        End Try
+    End Function
 End Class
