@@ -235,6 +235,43 @@ Public Class InvestigationTests
         Assert.Contains("Comment: " & t, printed)
     End Sub
 
+    <Fact>
+    Public Sub FollowUpTaskOfAReviewedResultReachesTheAssignedDoctorsInbox()
+        Dim t As String = Tag()
+        Dim pat As PatientDetails = PatientTests.Register("Task")
+        Dim owner As StaffDetails = NewDoctor(t)
+        Dim doc As StaffDetails = NewDoctor(Tag())
+        HL7MessageProcessDBLayer.saveResults(ReceivedResult(t, -1, pat))
+        Dim rq As HL7RequestDBObject = ForPatient(pat, ImportedID(t))
+        Dim before As Integer = owner.ID
+        modDeclare.CurrStaff = owner
+        Try
+            ' The reviewer files the result for follow-up and hands the task to a colleague.
+            HL7MessageProcessDBLayer.updateStatus(rq, "ACTION", owner.Key, True, owner.Key)
+            Dim tsk As Task = Task.GetTask(Task.Type.Pathology, rq.ID, pat.ID)
+            tsk.Subject = "Follow up " & t
+            tsk.Detail.AssignedToUsers.Add(doc.ID)
+            TaskDBlayer.Save(tsk)
+
+            Dim owned As HL7RequestDBObject = Nothing
+            For Each r As HL7RequestDBObject In HL7MessageProcessDBLayer.getQuickOwnerRequests()
+                If r.ID = rq.ID Then owned = r
+            Next
+            Assert.Equal(tsk.ID, owned.Tsk.ID)
+
+            modDeclare.CurrStaff = doc
+            Dim mine As HL7RequestDBObject = Nothing
+            For Each r As HL7RequestDBObject In HL7MessageProcessDBLayer.getRequestsForMe()
+                If r.ID = rq.ID Then mine = r
+            Next
+            Assert.Equal(tsk.ID, mine.Tsk.ID)
+            Assert.Equal("ACTION", mine.Status)
+            Assert.Equal(2, mine.Results.Count)
+        Finally
+            modDeclare.CurrStaff = Nothing
+        End Try
+    End Sub
+
     ' A received result as the caller's parser fills it: one OBR with its PIT text and OBX lines.
     Private Shared Function ReceivedResult(ByVal t As String, ByVal requestId As Integer, ByVal pat As PatientDetails) As HL7RequestDBObjectCollection
         Dim coll As New HL7RequestDBObjectCollection

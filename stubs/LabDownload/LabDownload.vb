@@ -5,7 +5,8 @@
 '
 ' LabDownload <lab outbox folder> <download folder>
 ' Moves every waiting file of the outbox into the download folder (a file collected once is gone
-' from the outbox) and prints how many it collected. Exit code 0, or 1 when a folder is missing.
+' from the outbox), prints how many it collected and ends its session. Exit code 0, or 1 when a
+' folder is missing.
 Module LabDownload
 
     Function Main(ByVal args As String()) As Integer
@@ -22,6 +23,9 @@ Module LabDownload
             n += 1
         Next
         Console.WriteLine(n & " result file(s) collected")
+        ' Like the labs' programs, it closes its session before it exits; the library stops
+        ' watching the download folder as soon as the program has ended.
+        Threading.Thread.Sleep(1000)
         Return 0
     End Function
 
