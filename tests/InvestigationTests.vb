@@ -272,6 +272,49 @@ Public Class InvestigationTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub EOrderMessageIsWrittenFromTheRequestAndMarksItUploaded()
+        Dim t As String = Tag()
+        Dim typeId As Integer = 1000 + New Random().Next(900000)
+        Exec("insert into EORDER_PATH_TYPE (EORDER_PATH_TYPE_ID, FILEPREFIX, SEQ_NO, DEFAULT_RECEIVE_APP, DEFAULT_RECEIVE_FAC) values (" & typeId & ", 'EO" & t.Substring(0, 6) & "', 0, 'LABAPP', 'LABFAC')")
+        Exec("insert into PRACTICE (PRACTICE_NAME, PRACTICE_MINOR_ID, PRACTICE_PHONE1) values ('Practice " & t & "', 'MIN" & t.Substring(0, 4) & "', '0390001111')")
+        Dim pracId As Integer = CInt(Scalar("select PRACTICE_ID from PRACTICE where PRACTICE_NAME = 'Practice " & t & "'"))
+        Dim pat As PatientDetails = PatientTests.Register("Order")
+        Dim pr As PathologyRequest = NewRequest(t, pat, NewDoctor(t), NewLab(t, typeId))
+        pr.TextRequest = "Vitamin D"
+        PathologyRequestFactory.saveRequest(pr)
+        Assert.Equal("EO" & t.Substring(0, 6), EorderPath.GetFilePrefix(typeId))
+
+        Dim order As New EorderPath
+        Dim msgId As String = order.GetMessageID(PracticeFactory.getPracticeById(pracId))
+        Dim ms As New IO.MemoryStream
+        Dim d As HL7Data = order.GenerateHL7(msgId, pr.ID, typeId, pracId, ms)
+        Dim segs As String() = Text.Encoding.ASCII.GetString(ms.ToArray()).Split(ControlChars.Cr)
+        Dim msh As String() = segs(0).Split("|"c)
+        Assert.Equal("MIN" & t.Substring(0, 4), msh(3))
+        Assert.Equal("LABAPP", msh(4))
+        Assert.Equal("ORM^O01", msh(8))
+        Assert.Equal(msgId, msh(9))
+        Assert.Equal("1", msh(12))
+        Assert.StartsWith("PID|1||", segs(1))
+        Assert.Contains("|" & pat.name.lastName.ToUpper() & "^ORDER^", segs(1))
+        Assert.EndsWith("|BULKBILL", segs(2))
+        Assert.StartsWith("ORC|NW|" & pr.ID & "-1^MIN" & t.Substring(0, 4) & "||" & pr.ID & "|IP", segs(3))
+        Assert.StartsWith("OBR|1|" & pr.ID & "-1||26604007^FBC " & t & "^SCT", segs(4))
+        Assert.Contains("|FATIGUE " & t & ";  FASTING|", segs(4))
+        Assert.StartsWith("OBR|2|" & pr.ID & "-2||26958001^LFT " & t & "^SCT", segs(6))
+        Assert.StartsWith("OBR|3|" & pr.ID & "-3||ZZZZ^VITAMIN D^SCT-RCPA", segs(8))
+        Assert.Equal("BLG|R|BULKBILL", segs(9))
+
+        Dim back As PathologyRequest = PathologyRequestFactory.GetRequestByID(pr.ID)
+        Assert.Equal("U", back.UploadStatus)
+        Assert.Equal(msgId, back.UploadMessageID)
+        Assert.Equal("1", back.UploadSeqNo)
+        Assert.Equal(pr.ID & "-2", Scalar("select PD_REQUEST_UP_PLACER_NO from PD_REQUEST_ISSUED where PD_REQUEST_ID = " & pr.ID & " and PD_REQUEST_MASTER_NAME = 'LFT " & t & "'"))
+        ' Each message to the lab takes its next sequence number.
+        Assert.Equal(2, order.GenerateHL7(order.GetMessageID(PracticeFactory.getPracticeById(pracId)), pr.ID, typeId, pracId, New IO.MemoryStream).SequenceNo)
+    End Sub
+
     ' A received result as the caller's parser fills it: one OBR with its PIT text and OBX lines.
     Private Shared Function ReceivedResult(ByVal t As String, ByVal requestId As Integer, ByVal pat As PatientDetails) As HL7RequestDBObjectCollection
         Dim coll As New HL7RequestDBObjectCollection
