@@ -177,7 +177,7 @@ Public Class CurrentLoginFactory
             mThisHandler = DBPoolHandlerFactory.GetInstance().getNewHandler()
             Dim reader As System.Data.IDataReader = mThisHandler.executeQry(mSQL)
             While reader.Read
-                dt = DBToTime(reader.Item(0))
+                dt = DBToDate(reader.Item(0))
             End While
         Catch e As Exception
             DBPoolHandlerFactory.GetInstance().freeDBHandler(mThisHandler, False)

@@ -113,7 +113,8 @@ Public Class GroupsDBLayer
                         sqlSelect += DBFunction.IntToDB(g.Id)
                         sqlSelect += ")"
                         Try
-                            odbc.executeCmd(sqlSelect)
+                            r = odbc.executeQry(sqlSelect)
+                            r.Read()
                             g.IsDirty = False
                             If r IsNot Nothing Then r.Close()
                         Catch ex As Exception

@@ -180,6 +180,9 @@ Public Class StaffFactory
         s.ABN = DBFunction.DBtoString(reader("STAFF_ABN"))
         s.BillPref = DBFunction.DBtoString(reader("STAFF_BILLING_PREF"))
         s.StaffAddSame = DBFunction.DBtoString(reader("STAFF_ADDRESS_SAME"))
+        s.resAddress = New Address
+        s.postAddress = New Address
+        s.ctcDet = New ContactDetails
         s.resAddress.addr1 = DBFunction.DBtoString(reader("STAFF_R_ADDRESS1"))
         s.resAddress.addr2 = DBFunction.DBtoString(reader("STAFF_R_ADDRESS2"))
         s.resAddress.suburb = DBFunction.DBtoString(reader("STAFF_R_SUBURB"))
@@ -199,6 +202,7 @@ Public Class StaffFactory
         s.ctcDet.email = DBFunction.DBtoString(reader("STAFF_EMAIL"))
         s.ctcDet.emgCtc = DBFunction.DBtoString(reader("STAFF_EMERGENCY_CONTACT"))
         s.BankCode = DBFunction.DBtoString(reader("STAFF_BANK_CODE"))
+        s.PracticeID = FBDBFunction.DBToNullInt(reader, "STAFF_PRACTICE_ID")
     End Sub
 
 #Region "ISearchableObject"

@@ -39,7 +39,7 @@ Public Class UserGroupDBLayer
                 If lobjUserGroup.IsNew Then
                     qry = "select * from UserGroup_INS("
                     qry = qry & DBFunction.IntToDB(lobjUserGroup.Staffid) & ","
-                    qry = qry & DBFunction.IntToDB(lobjUserGroup.Groupid) & ","
+                    qry = qry & DBFunction.IntToDB(lobjUserGroup.Groupid)
                     qry = qry + ")"
                     Try
                         myDR = objDBHandler.executeQry(qry)
@@ -63,7 +63,8 @@ Public Class UserGroupDBLayer
                     qry = qry + ")"
 
                     Try
-                        objDBHandler.executeCmd(qry)
+                        myDR = objDBHandler.executeQry(qry)
+                        myDR.Read()
                         lobjUserGroup.IsDirty = False
                         If myDR IsNot Nothing Then myDR.Close()
                     Catch ex As Exception
