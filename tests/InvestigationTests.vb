@@ -277,8 +277,13 @@ Public Class InvestigationTests
         Dim t As String = Tag()
         Dim typeId As Integer = 1000 + New Random().Next(900000)
         Exec("insert into EORDER_PATH_TYPE (EORDER_PATH_TYPE_ID, FILEPREFIX, SEQ_NO, DEFAULT_RECEIVE_APP, DEFAULT_RECEIVE_FAC) values (" & typeId & ", 'EO" & t.Substring(0, 6) & "', 0, 'LABAPP', 'LABFAC')")
-        Exec("insert into PRACTICE (PRACTICE_NAME, PRACTICE_MINOR_ID, PRACTICE_PHONE1) values ('Practice " & t & "', 'MIN" & t.Substring(0, 4) & "', '0390001111')")
-        Dim pracId As Integer = CInt(Scalar("select PRACTICE_ID from PRACTICE where PRACTICE_NAME = 'Practice " & t & "'"))
+        Dim prac As New Practice
+        prac.Name = "Practice " & t
+        prac.address = New Address
+        prac.MinorID = "MIN" & t.Substring(0, 4)
+        prac.Phone1 = "0390001111"
+        PracticeFactory.savePractice(prac)
+        Dim pracId As Integer = prac.ID
         Dim pat As PatientDetails = PatientTests.Register("Order")
         Dim pr As PathologyRequest = NewRequest(t, pat, NewDoctor(t), NewLab(t, typeId))
         pr.TextRequest = "Vitamin D"
