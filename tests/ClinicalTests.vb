@@ -223,4 +223,48 @@ Public Class ClinicalTests
         note.Immus.Add(immu)
         Assert.Equal(" \pard \i Vaccine: \i0  \par Completed:DTPA \par ", New EncounterTextManager().getSystemText(note))
     End Sub
+
+    <Fact>
+    Public Sub AbdominalExaminationIsSavedReadByNoteAndUpdated()
+        Dim pid As Integer = NewPatientID()
+        Dim exam As New ExamGIT
+        exam.EncounterID = pid
+        exam.PatientID = pid
+        exam.Tenderness = HWSCommon.Enums.YesNo.Yes
+        exam.TendernessNotes = "RIGHT ILIAC FOSSA"
+        exam.RectalExam = HWSCommon.Enums.NormalAbnormal.Abnormal
+        exam.Annotation = System.Text.Encoding.ASCII.GetBytes("drawing")
+        exam.DBImg = "GIT_M1.JPEG"
+        ExamGITDbLayer.Save(exam)
+
+        Dim back As New ExamGIT
+        ExamGITDbLayer.GetByEncID(pid, back)
+        Assert.Equal(exam.ID, back.ID)
+        Assert.Equal(HWSCommon.Enums.YesNo.Yes, back.Tenderness)
+        Assert.Equal(HWSCommon.Enums.NormalAbnormal.Abnormal, back.RectalExam)
+        Assert.Equal("drawing", System.Text.Encoding.ASCII.GetString(back.Annotation))
+        Assert.Equal(exam.GetXML(), back.GetXML())
+        back.Tenderness = HWSCommon.Enums.YesNo.No
+        ExamGITDbLayer.Save(back)
+        Assert.Equal(HWSCommon.Enums.YesNo.No, ExamGITDbLayer.GetByID(exam.ID).Tenderness)
+    End Sub
+
+    <Fact>
+    Public Sub EachBodySystemExaminationKeepsItsFindings()
+        Dim pid As Integer = NewPatientID()
+        Dim gus As New ExamGUS : gus.EncounterID = pid : gus.KidneyExamNotes = "loin pain" : ExamGUSDbLayer.Save(gus)
+        Assert.Equal("LOIN PAIN", ExamGUSDbLayer.GetByID(gus.ID).KidneyExamNotes)
+        Dim hps As New ExamHPS : hps.EncounterID = pid : hps.LymphNotes = "axillary" : ExamHPSDbLayer.Save(hps)
+        Assert.Equal("AXILLARY", ExamHPSDbLayer.GetByID(hps.ID).LymphNotes)
+        Dim lcm As New ExamLocomotor : lcm.EncounterID = pid : lcm.CervicalNotes = "stiff" : ExamLocomoterDbLayer.Save(lcm)
+        Assert.Equal("STIFF", ExamLocomoterDbLayer.GetByID(lcm.ID).CervicalNotes)
+        Dim ende As New ExamEndocrine : ende.EncounterID = pid : ende.ThyroidNotes = "goitre" : ExamEndocrineDbLayer.Save(ende)
+        Assert.Equal("GOITRE", ExamEndocrineDbLayer.GetByID(ende.ID).ThyroidNotes)
+        Dim ent As New ExamEnt : ent.EncounterID = pid : ent.HearingLNotes = "wax" : ExamEntDbLayer.Save(ent)
+        Assert.Equal("WAX", ExamEntDbLayer.GetByID(ent.ID).HearingLNotes)
+        Dim eye As New ExamEye : eye.EncounterID = pid : eye.WithGlassR = "6/6" : ExamEyeDbLayer.Save(eye)
+        Assert.Equal("6/6", ExamEyeDbLayer.GetByEncID(pid, Nothing).WithGlassR)
+        Dim skin As New ExamDS : skin.EncounterID = pid : skin.Notes = "mole on back" : ExamDSDbLayer.Save(skin)
+        Assert.Equal("mole on back", ExamDSDbLayer.GetByEncID(pid, Nothing).Notes)
+    End Sub
 End Class
