@@ -267,4 +267,72 @@ Public Class ClinicalTests
         Dim skin As New ExamDS : skin.EncounterID = pid : skin.Notes = "mole on back" : ExamDSDbLayer.Save(skin)
         Assert.Equal("mole on back", ExamDSDbLayer.GetByEncID(pid, Nothing).Notes)
     End Sub
+
+    <Fact>
+    Public Sub MeasurementsOfANoteAreReplacedReadAndDeleted()
+        Dim pid As Integer = NewPatientID()
+        Dim note As EncounterNote = NewNote(pid, "bp 150/95 weight 90")
+        ExtractMeasurements.Extract(note, note.Notes, Nothing)
+        EncounterNoteDBLayer.Save(note)
+
+        Dim loaded As EncounterNote = EncounterNoteDBLayer.GetByPatientID(pid, Nothing, Nothing, Nothing, True, True)(0)
+        Assert.Equal(2, loaded.Measurements.Count)
+        Dim m As New Measurement
+        m.PatientID = pid
+        m.EncounterID = loaded.ID
+        m.BPSysSitting = 120
+        m.BPDiaSitting = 80
+        m.Weight = 88
+        MeasurementDBLayer.Save(m, loaded)
+
+        Dim back As New Measurement
+        MeasurementDBLayer.GetByEncID(loaded.ID, back)
+        Assert.Equal(120, back.BPSysSitting)
+        Assert.Equal(80, back.BPDiaSitting)
+        Assert.Equal(88D, back.Weight)
+        Assert.Equal(2, PatientMeasureDBLayer.GetByEncID(loaded.ID).Count)
+        PatientMeasureDBLayer.Delete("WEIGHT", pid, Today)
+        Assert.Equal("BP", PatientMeasureDBLayer.GetByEncID(loaded.ID)(0).GPCode)
+        Assert.Equal(1, PatientMeasureDBLayer.GetByEncID(loaded.ID).Count)
+    End Sub
+
+    <Fact>
+    Public Sub GrowthChartTableAndLastHeightAndWeight()
+        Dim pid As Integer = NewPatientID()
+        Dim dob As New Date(2020, 1, 15)
+        For Each reading As String() In New String()() {New String() {"2020-07-15", "7.5", "66"}, New String() {"2021-01-15", "9.5", "75"}, New String() {"2021-01-15", "9.8", ""}}
+            Dim pm As New PatientMeasure
+            pm.PatientID = pid
+            pm.MeaDate = Date.Parse(reading(0))
+            pm.GPCode = "WEIGHT"
+            pm.ValStr1 = reading(1)
+            PatientMeasureDBLayer.Save(pm)
+            If reading(2) <> "" Then
+                pm = New PatientMeasure
+                pm.PatientID = pid
+                pm.MeaDate = Date.Parse(reading(0))
+                pm.GPCode = "HEIGHT"
+                pm.ValStr1 = reading(2)
+                PatientMeasureDBLayer.Save(pm)
+            End If
+        Next
+
+        Dim pat As New Patient
+        pat.ID = pid
+        pat.DOB = dob
+        Dim chart As DataTable = PatientMeasurementTable.GetGrowthChart(pat, "WEIGHT")
+        Assert.Equal(2, chart.Rows.Count)
+        Assert.Equal(6D, CDec(chart.Rows(0)("month")))
+        Assert.Equal(12D, CDec(chart.Rows(1)("month")))
+        Assert.Equal(9.8D, CDec(chart.Rows(1)("val")))
+
+        Dim table As DataTable = PatientMeasurementTable.GetMeasurementTable(pid, New HWSCommon.MeasurementEnum() {HWSCommon.MeasurementEnum.Height, HWSCommon.MeasurementEnum.Weight})
+        Assert.Equal("75", CStr(table.Select("Date = '2021/01/15'")(0)("HEIGHT")))
+
+        Dim det As New PatientDetails
+        det.ID = pid
+        PatientMeasureDBLayer.GetDevicesInfo(det)
+        Assert.Equal(75, det.LastHt)
+        Assert.Equal(10, det.LastWt)
+    End Sub
 End Class

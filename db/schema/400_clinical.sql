@@ -62,6 +62,19 @@ CREATE TABLE MEASURE_TYPE (
     MEASURE_TYPE_DELETED char(1)
 );
 
+-- The measure types the program offers; numeric ones (N), the default table columns marked.
+INSERT INTO MEASURE_TYPE VALUES ('BP', 'Blood pressure', 'S', '1', '0');
+INSERT INTO MEASURE_TYPE VALUES ('PULSE', 'Pulse', 'N', '1', '0');
+INSERT INTO MEASURE_TYPE VALUES ('TEMPERATURE', 'Temperature', 'N', '0', '0');
+INSERT INTO MEASURE_TYPE VALUES ('RESPIRATORY_RATE', 'Respiratory rate', 'N', '0', '0');
+INSERT INTO MEASURE_TYPE VALUES ('HEIGHT', 'Height', 'N', '1', '0');
+INSERT INTO MEASURE_TYPE VALUES ('WEIGHT', 'Weight', 'N', '1', '0');
+INSERT INTO MEASURE_TYPE VALUES ('BMI', 'Body mass index', 'N', '1', '0');
+INSERT INTO MEASURE_TYPE VALUES ('WAIST', 'Waist', 'N', '0', '0');
+INSERT INTO MEASURE_TYPE VALUES ('HEADCIRCUMFERENCE', 'Head circumference', 'N', '0', '0');
+INSERT INTO MEASURE_TYPE VALUES ('TOTAL_CHOLESTROL', 'Total cholesterol', 'N', '0', '0');
+INSERT INTO MEASURE_TYPE VALUES ('HBA1C', 'HbA1c', 'N', '0', '0');
+
 CREATE TABLE PATIENT_MEASURE_LIST (
     PATIENT_ID integer,
     STAFF_ID integer,
