@@ -320,6 +320,22 @@ Public Class InvestigationTests
         Assert.Equal(2, order.GenerateHL7(order.GetMessageID(PracticeFactory.getPracticeById(pracId)), pr.ID, typeId, pracId, New IO.MemoryStream).SequenceNo)
     End Sub
 
+    <Fact>
+    Public Sub MissingResultsTickedAreIgnoredAndTheOthersStay()
+        Dim lab As String = "LAB" & Tag()
+        Exec("insert into MISSING_PATH (SENDING_FACILITY, MESSAGE_SEQUENCE_NO, IGNORE) values ('" & lab & "', '17', '0')")
+        Exec("insert into MISSING_PATH (SENDING_FACILITY, MESSAGE_SEQUENCE_NO, IGNORE) values ('" & lab & "', '18', '0')")
+        Assert.True(HL7MessageProcessDBLayer.HasMissingResult())
+        Dim dt As DataTable = HL7MessageProcessDBLayer.GetMissingResult()
+        For Each dr As DataRow In dt.Select("SENDING_FACILITY = '" & lab & "' and MESSAGE_SEQUENCE_NO = '17'")
+            dr("Remove") = True
+        Next
+        HL7MessageProcessDBLayer.UpdateMissingResult(dt)
+        Dim left As DataRow() = HL7MessageProcessDBLayer.GetMissingResult().Select("SENDING_FACILITY = '" & lab & "'")
+        Assert.Single(left)
+        Assert.Equal("18", left(0)("MESSAGE_SEQUENCE_NO"))
+    End Sub
+
     ' A received result as the caller's parser fills it: one OBR with its PIT text and OBX lines.
     Private Shared Function ReceivedResult(ByVal t As String, ByVal requestId As Integer, ByVal pat As PatientDetails) As HL7RequestDBObjectCollection
         Dim coll As New HL7RequestDBObjectCollection
@@ -432,6 +448,10 @@ Public Class InvestigationTests
         Assert.Equal("CALL PATIENT", rq.Notes)
         Assert.Equal("DOC3", rq.AuthorisedBy)
         Assert.False(rq.InTask)
+
+        HL7MessageProcessDBLayer.delete(rq)
+        Assert.Null(ForPatient(pat, rq.ID))
+        Assert.Equal(0, CInt(Scalar("select count(*) from PD_PATIENT_OBSERVATION_RESULT where PD_PORQ_ID = " & rq.ID)))
     End Sub
 
 End Class
