@@ -336,6 +336,49 @@ Public Class InvestigationTests
         Assert.Equal("18", left(0)("MESSAGE_SEQUENCE_NO"))
     End Sub
 
+    <Fact>
+    Public Sub FavouriteTestAndExaminationSetsComeBackWithTheirItems()
+        Dim t As String = Tag()
+        Dim doc As StaffDetails = NewDoctor(t)
+        Dim pr As PathologyRequest = NewRequest(t, PatientTests.Register("Fav"), doc, NewLab(t))
+        Dim pf As New Favorite
+        pf.Name = "Screen " & t
+        pf.Type = FavoriteDBlayer.PATHOLOGY_TYPE
+        pf.isShared = True
+        pf.myRequests = pr.SelectedRequests
+        FavoriteDBlayer.save(pf)
+
+        Exec("insert into RD_REQUEST_MASTER (RD_REQUEST_MASTER_NAME) values ('CT HEAD " & t & "')")
+        Dim rf As New Favorite
+        rf.Name = "Head " & t
+        rf.Type = FavoriteDBlayer.RADIOLOGY_TYPE
+        rf.SavedByCode = doc.Key
+        rf.RDRequests = New RDItems
+        For Each it As RDItem In RDItemDBLayer.GetAllNonDeleted()
+            If it.Name.EndsWith(t) Then
+                it.Side = Enums.Side.Right
+                rf.RDRequests.Add(it)
+            End If
+        Next
+        FavoriteDBlayer.save(rf)
+
+        Dim inSet As Favorite = Nothing
+        For Each f As Favorite In PathologyFavorites.getInstance().Fav
+            If f.ID = pf.ID Then inSet = f
+        Next
+        Assert.Equal(2, inSet.myRequests.Count)
+        Assert.Equal("LFT " & t, inSet.myRequests(1).Name)
+
+        modDeclare.CurrStaff = doc
+        Try
+            Dim mine As Favorites = FavoriteDBlayer.getRadiologyFavoritebyStaffCode()
+            Assert.Equal(rf.ID, mine(0).ID)
+            Assert.Equal(Enums.Side.Right, mine(0).RDRequests(0).Side)
+        Finally
+            modDeclare.CurrStaff = Nothing
+        End Try
+    End Sub
+
     ' A received result as the caller's parser fills it: one OBR with its PIT text and OBX lines.
     Private Shared Function ReceivedResult(ByVal t As String, ByVal requestId As Integer, ByVal pat As PatientDetails) As HL7RequestDBObjectCollection
         Dim coll As New HL7RequestDBObjectCollection
