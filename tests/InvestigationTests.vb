@@ -379,6 +379,18 @@ Public Class InvestigationTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub LabIsUpdatedAndADeletedLabLeavesTheList()
+        Dim lab As Pathology = NewLab(Tag())
+        lab.Name = "Renamed " & lab.Code
+        PathologyFactory.savePathology(lab)
+        Assert.Equal("RENAMED " & lab.Code, PathologyFactory.getPathologyById(lab.ID).Name)
+        Assert.Contains(PathologyFactory.getAllPathology().Cast(Of Pathology)(), Function(p) p.ID = lab.ID)
+        lab.isDeleted = "1"
+        PathologyFactory.savePathology(lab)
+        Assert.DoesNotContain(PathologyFactory.getAllPathology().Cast(Of Pathology)(), Function(p) p.ID = lab.ID)
+    End Sub
+
     ' A received result as the caller's parser fills it: one OBR with its PIT text and OBX lines.
     Private Shared Function ReceivedResult(ByVal t As String, ByVal requestId As Integer, ByVal pat As PatientDetails) As HL7RequestDBObjectCollection
         Dim coll As New HL7RequestDBObjectCollection
@@ -421,6 +433,13 @@ Public Class InvestigationTests
 
     Private Shared Function ImportedID(ByVal t As String) As Integer
         Return CInt(Scalar("select PD_PORQ_ID from PD_PATIENT_OBSERVATION_REQUEST where PATIENT_OBS_FILLER_ORDER_NO = 'FO" & t & "'"))
+    End Function
+
+    Private Shared Function InList(ByVal coll As HL7RequestDBObjectCollection, ByVal id As Integer) As Boolean
+        For Each r As HL7RequestDBObject In coll
+            If r.ID = id Then Return True
+        Next
+        Return False
     End Function
 
     Private Shared Function ForPatientAll(ByVal pat As PatientDetails) As HL7RequestDBObjectCollection
@@ -470,6 +489,9 @@ Public Class InvestigationTests
         HL7MessageProcessDBLayer.saveResults(ReceivedResult(t, -1, pat))
         Dim rq As HL7RequestDBObject = ForPatient(pat, ImportedID(t))
         Assert.True(rq.Active)
+        Assert.True(InList(HL7MessageProcessDBLayer.getQuickUnSeenRequests(), rq.ID))
+        Assert.True(InList(HL7MessageProcessDBLayer.getQuickDoctorsUnSeenRequests("2345678A"), rq.ID))
+        Assert.True(HL7MessageProcessDBLayer.hasPendingResults(pat.ID))
 
         HL7MessageProcessDBLayer.markRead(rq)
         HL7MessageProcessDBLayer.updateStatus(rq, "NORMAL", "DOC1", True, "DOC2")
@@ -483,6 +505,9 @@ Public Class InvestigationTests
         Assert.Equal("DOC1", rq.AuthorisedBy)
         Assert.True(rq.InTask)
         Assert.False(rq.Active)
+        Assert.False(InList(HL7MessageProcessDBLayer.getQuickUnSeenRequests(), rq.ID))
+        Assert.True(InList(HL7MessageProcessDBLayer.getQuickDoctorsFollowupRequests("2345678A"), rq.ID))
+        Assert.False(HL7MessageProcessDBLayer.hasPendingResults(pat.ID))
 
         ' The reviewer's notes and a cleared follow-up go back through PORQ_UPDATE.
         rq.Notes = "Call patient"
