@@ -258,6 +258,9 @@ Public Class InvestigationTests
                 If r.ID = rq.ID Then owned = r
             Next
             Assert.Equal(tsk.ID, owned.Tsk.ID)
+            Dim saved As HL7RequestDBObject = HL7MessageProcessDBLayer.getSavedRequestsbyPatID(pat.ID, True, False)(0)
+            Assert.Equal(tsk.ID, saved.Tsk.ID)
+            Assert.Equal(2, saved.Results.Count)
 
             modDeclare.CurrStaff = doc
             Dim mine As HL7RequestDBObject = Nothing
