@@ -229,8 +229,10 @@ Public Class InvestigationTests
 
         Dim pref As New UserPref
         pref.Value = UserPref.PreferenceValue.Show
+        Dim before As Object = UserPreferences.getInstance().Item(Preferences.Path_Print_Demographic)
         UserPreferences.getInstance().Item(Preferences.Path_Print_Demographic) = pref
         Dim printed As String = PathologyTextManager.getPrintRtf(pat, ForPatientAll(pat))
+        UserPreferences.getInstance().Item(Preferences.Path_Print_Demographic) = before
         Assert.Contains(pat.name.lastName.ToUpper(), printed.ToUpper())
         Assert.Contains("Comment: " & t, printed)
     End Sub
@@ -243,7 +245,6 @@ Public Class InvestigationTests
         Dim doc As StaffDetails = NewDoctor(Tag())
         HL7MessageProcessDBLayer.saveResults(ReceivedResult(t, -1, pat))
         Dim rq As HL7RequestDBObject = ForPatient(pat, ImportedID(t))
-        Dim before As Integer = owner.ID
         modDeclare.CurrStaff = owner
         Try
             ' The reviewer files the result for follow-up and hands the task to a colleague.
