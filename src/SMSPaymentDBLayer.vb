@@ -87,7 +87,9 @@ Public Class SMSPaymentDBLayer
                            sql = sql & DBFunction.TimeStampToDB(payment.Smppaiddt, DBFunction.TimeRange.None)
                            sql = sql & ")"
                            Try
-                               dbh.executeCmd(sql)
+                               ' Selected and read: a selectable procedure runs only as its row is fetched.
+                               r = dbh.executeQry(sql)
+                               r.Read()
                                payment.IsDirty = False
                                If r IsNot Nothing Then r.Close()
                            Catch ex As Exception

@@ -105,4 +105,42 @@ Public Class ReportTests
         Assert.Equal({highSugar, highPressure}, found)
     End Sub
 
+    Private Function NewLogin(ByVal code As String) As QueryShares
+        Dim id = CInt(Scalar("insert into LOGIN_DETAIL (LOGIN_ID, LOGIN_NAME, LOGIN_STAFF_CODE, LOGIN_STATUS) values (gen_id(GEN_LOGIN_DETAIL_ID, 1), '" & code & "', '" & code & "', 'A') returning LOGIN_ID"))
+        Return New QueryShares(id, code)
+    End Function
+
+    <Fact>
+    Public Sub ASavedQueryIsSharedUnsharedUpdatedAndDeleted()
+        Dim t = Tag()
+        Dim owner = NewLogin("O" & t), first = NewLogin("F" & t), second = NewLogin("S" & t)
+        Dim q As New Query With {.QryName = "Diabetics " & t, .QryDescription = "Diabetic patients", .QryText = "<report root=""PATIENT""/>", .CreatedById = owner.LoginId, .CreatedByName = owner.StaffCode}
+        q.UpdShares.Add(first)
+        q.UpdShares.Add(second)
+        QueryDBLayer.save(q)
+
+        Dim own = QueryDBLayer.getOwnQueries(owner.LoginId).Cast(Of Query)().Single()
+        Assert.Equal(q.QryID, own.QryID)
+        Assert.Equal(owner.StaffCode, own.CreatedByName)
+        Assert.Equal("<report root=""PATIENT""/>", own.QryText)
+        Assert.True(own.QryShared)
+        Assert.Equal(q.QryID, QueryDBLayer.getSharedQueries(second.LoginId).Cast(Of Query)().Single().QryID)
+
+        ' The owner keeps only the first share and renames the query.
+        QueryDBLayer.setQueryDetails(own)
+        QueryDBLayer.setQuerySharings(own)
+        Assert.Equal(2, own.DbShares.Count)
+        own.UpdShares.Add(first)
+        own.QryDescription = "Diabetic patients over 50"
+        QueryDBLayer.save(own)
+        Assert.Empty(QueryDBLayer.getSharedQueries(second.LoginId))
+        Assert.Equal("DIABETICS " & t, QueryDBLayer.getSharedQueries(first.LoginId).Cast(Of Query)().Single().QryName)
+        Dim reread = QueryDBLayer.getOwnQueries(owner.LoginId).Cast(Of Query)().Single()
+        Assert.Equal("DIABETIC PATIENTS OVER 50", reread.QryDescription)
+
+        QueryDBLayer.delete(own)
+        Assert.DoesNotContain(QueryDBLayer.getAllQueries().Cast(Of Query)(), Function(x) x.QryID = q.QryID)
+        Assert.Empty(QueryDBLayer.getSharedQueries(first.LoginId))
+    End Sub
+
 End Class

@@ -87,6 +87,11 @@ Public Class SmsTests
             Assert.Equal(4.2D, stored.Smpoldcredit)
             Assert.Equal(54.2D, stored.Smpnewcredit)
             Assert.Equal(54.2D, SMSDBLayer.GetConfig().Credit)
+            stored.Smpamt = 45D
+            Dim edited As New SMSPayments
+            edited.Add(stored)
+            SMSPaymentDBLayer.Save(edited)
+            Assert.Equal(45D, SMSPaymentDBLayer.GetAll().Cast(Of SMSPayment)().Single(Function(p) p.Smpid = py.Smpid).Smpamt)
 
             ' A voucher is good once only.
             Dim again As New SMSPayment With {.Smpvoucherno = "VOUCHER-50", .Smppaiddt = Today}

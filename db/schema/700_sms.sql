@@ -2,7 +2,8 @@
 -- and sent messages), SMS_CONFIG (the gateway account, one row), SMSPAYMENT (voucher top-ups),
 -- EMAIL_LOG, SAVED_QUERY / SHARED_QUERY and SAVED_CLINICAL_SEARCH, with the columns SMSDBLayer,
 -- SMSPaymentDBLayer, EmailLogDB, QueryDBLayer and SavedClinicalSearchDBLayer read and write and the
--- procedures they call (arguments in the order the callers pass them). Flags are char(1) '1'/'0'.
+-- procedures they call (arguments in the order the callers pass them; SMSPAYMENT_UPD, which its
+-- caller selects from, returns the rows it updated). Flags are char(1) '1'/'0'.
 
 CREATE GENERATOR GEN_SMS_ID;
 CREATE GENERATOR GEN_SMS_CONFIG_ID;
@@ -214,11 +215,14 @@ END^
 
 CREATE PROCEDURE SMSPAYMENT_UPD (
     ID integer, AMT numeric(12,2), OLDCREDIT numeric(12,2), NEWCREDIT numeric(12,2),
-    VOUCHERNO varchar(50), PAIDDT timestamp) AS
+    VOUCHERNO varchar(50), PAIDDT timestamp)
+RETURNS (UPDATED integer) AS
 BEGIN
     UPDATE SMSPAYMENT SET SMP_AMT = :AMT, SMP_OLDCREDIT = :OLDCREDIT, SMP_NEWCREDIT = :NEWCREDIT,
         SMP_VOUCHERNO = :VOUCHERNO, SMP_PAIDDT = :PAIDDT
     WHERE SMP_ID = :ID;
+    UPDATED = ROW_COUNT;
+    SUSPEND;
 END^
 
 CREATE PROCEDURE EMAIL_LOG_INS (
