@@ -105,15 +105,15 @@ Public Class ReportTests
         Assert.Equal({highSugar, highPressure}, found)
     End Sub
 
-    Private Function NewLogin(ByVal code As String) As QueryShares
-        Dim id = CInt(Scalar("insert into LOGIN_DETAIL (LOGIN_ID, LOGIN_NAME, LOGIN_STAFF_CODE, LOGIN_STATUS) values (gen_id(GEN_LOGIN_DETAIL_ID, 1), '" & code & "', '" & code & "', 'A') returning LOGIN_ID"))
-        Return New QueryShares(id, code)
+    Private Shared Function NewLogin() As QueryShares
+        Dim l As Login = LoginTests.NewLogin("Pw1")
+        Return New QueryShares(l.ID, l.StaffCode)
     End Function
 
     <Fact>
     Public Sub ASavedQueryIsSharedUnsharedUpdatedAndDeleted()
         Dim t = Tag()
-        Dim owner = NewLogin("O" & t), first = NewLogin("F" & t), second = NewLogin("S" & t)
+        Dim owner = NewLogin(), first = NewLogin(), second = NewLogin()
         Dim q As New Query With {.QryName = "Diabetics " & t, .QryDescription = "Diabetic patients", .QryText = "<report root=""PATIENT""/>", .CreatedById = owner.LoginId, .CreatedByName = owner.StaffCode}
         q.UpdShares.Add(first)
         q.UpdShares.Add(second)
