@@ -143,4 +143,40 @@ Public Class ReportTests
         Assert.Empty(QueryDBLayer.getSharedQueries(first.LoginId))
     End Sub
 
+    Private Shared Function Named(ByVal flds As SearchObject.Fields, ByVal dbName As String) As SearchObject.Field
+        Return flds.First(Function(f) Trim(f.DBFieldName) = dbName)
+    End Function
+
+    <Fact>
+    Public Sub AnAdHocPatientReportGivesThePatientsAndTheirMeasurementsLinked()
+        Dim t = Tag()
+        Dim withTwo = NewPatient("REP" & t, "F")
+        Dim withNone = NewPatient("REP" & t, "M")
+        NewPatient("OTHER" & t, "F")
+        Dim measIds = {"HBA1C", "SBP"}.Select(Function(code) CInt(Scalar("insert into PATIENT_MEASUREMENTS (PAT_MEA_ID, PATIENT_ID, PAT_MEA_GPCODE) values (gen_id(GEN_PAT_MEA_ID, 1), " & withTwo & ", '" & code & "') returning PAT_MEA_ID"))).ToArray()
+        ' The clinical sub-items are offered to a logged-in provider only.
+        Dim before As StaffDetails = modDeclare.CurrStaff
+        modDeclare.CurrStaff = New StaffDetails With {.ProvNo = "2426621B"}
+        Dim so As SearchObject.ISearchableObject = CType(New Patient(), SearchObject.ISearchableObjectProvider).getSearchableObject(GetType(Patient))
+        Dim rpt As New SearchObject.Report(so)
+        rpt.selectObject.projections.Add(Named(so.GetPkFields(), "PATIENT_ID"))
+        rpt.selectObject.projections.Add(Named(so.GetSelectableFields(), "PATIENT_SEX"))
+        Dim meas As SearchObject.Field = so.GetSelectableFields().First(Function(f) f.DisplayName = "Measurement")
+        For Each f In meas.SearchableObject.GetMandatoryFields()
+            meas.Fields.Add(f)
+        Next
+        rpt.selectObject.projections.Add(meas)
+        rpt.whereObject.conditions.Add(New SearchObject.SearchCondition(Named(so.GetSearchableFields(False), "PATIENT_LNAME"), SearchObject.operator.Equals, "rep" & t))
+
+        Dim ds As DataSet = New DataSetCreator().GetDataSet(rpt)
+        modDeclare.CurrStaff = before
+        Dim patients As DataTable = ds.Tables(rpt.RootTableName)
+        Assert.Equal({withTwo, withNone}, patients.Rows.Cast(Of DataRow)().Select(Function(r) CInt(r("PATIENT_ID"))).OrderBy(Function(i) i).ToArray())
+        Dim rel As DataRelation = ds.Relations(0)
+        For Each r As DataRow In patients.Rows
+            Dim children = r.GetChildRows(rel).Select(Function(c) CInt(c(meas.RelationName & "PAT_MEA_ID"))).OrderBy(Function(i) i).ToArray()
+            Assert.Equal(If(CInt(r("PATIENT_ID")) = withTwo, measIds, New Integer() {}), children)
+        Next
+    End Sub
+
 End Class
