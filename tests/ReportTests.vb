@@ -179,4 +179,60 @@ Public Class ReportTests
         Next
     End Sub
 
+    <Fact>
+    Public Sub TheClinicalSummaryDatasetIsFilledFromThePatientsRowsAndReadTyped()
+        Dim t = Tag()
+        Dim pid = NewPatient("SUM" & t, "F")
+        Exec("insert into MEDICAL_HISTORY (MEDICAL_HISTORY_ID, PATIENT_ID, MEDICAL_HISTORY_PROBLEMS, MEDICAL_HISTORY_DATE_RECORDED, MEDICAL_HISTORY_IS_ACTIVE) values (gen_id(GEN_MEDICAL_HISTORY_ID, 1), @p0, 'ASTHMA', current_date, '1')", pid)
+        Exec("insert into ALLERGY (ALLERGY_ID, PATIENT_ID, ALLERGY_NAME, ALLERGY_REACTION) values (gen_id(GEN_ALLERGY_ID, 1), @p0, 'PENICILLIN', 'RASH')", pid)
+        Dim ds As New DSSuper
+        Dim hdlr As IDBHandler = DBPoolHandlerFactory.GetInstance.getNewHandler
+        Try
+            hdlr.fillDataTable(ds.Patient, "select * from PATIENT where PATIENT_ID = " & pid)
+            hdlr.fillDataTable(ds.MedicalHistory, "select * from MEDICAL_HISTORY where PATIENT_ID = " & pid)
+            hdlr.fillDataTable(ds.Allergy, "select * from ALLERGY where PATIENT_ID = " & pid)
+        Finally
+            DBPoolHandlerFactory.GetInstance.freeDBHandler(hdlr)
+        End Try
+        Dim patient As DSSuper.PatientRow = ds.Patient(0)
+        Assert.Equal("SUM" & t, patient.PATIENT_LNAME)
+        Assert.Equal("ASTHMA", ds.MedicalHistory(0).MEDICAL_HISTORY_PROBLEMS)
+        Assert.Equal("PENICILLIN", ds.Allergy(0).ALLERGY_NAME)
+        Assert.True(patient.IsPATIENT_DOBNull())
+    End Sub
+
+    <Fact>
+    Public Sub ThePrintedRequestDatasetsTakeThePracticeHeaderAndThePatient()
+        Dim t = Tag()
+        Dim prac As New Practice With {.Name = "REPORT CLINIC " & t, .ABN = "51824753556", .Phone1 = "0362001234", .isDefault = "0", .address = New Address With {.suburb = "Sandy Bay"}}
+        PracticeFactory.savePractice(prac)
+        Dim pid = NewPatient("PRINT" & t, "F")
+        Dim before As Practice = modDeclare.pracProf
+        modDeclare.pracProf = PracticeFactory.getPracticeById(prac.ID)
+        ModDatasets.ShowName = True
+        ModDatasets.ShowPhone1 = True
+        ModDatasets.ShowAddress = True
+        ModDatasets.ShowABN = False
+        Dim obs As New DSOBS
+        Dim rad As New DSRadiology
+        ModDatasets.PopulatePracDataset(obs)
+        ModDatasets.PopulatePracDataset(rad)
+        modDeclare.pracProf = before
+        Dim hdlr As IDBHandler = DBPoolHandlerFactory.GetInstance.getNewHandler
+        Try
+            hdlr.fillDataTable(obs.Patient, "select * from PATIENT where PATIENT_ID = " & pid)
+            hdlr.fillDataTable(rad.Patient, "select * from PATIENT where PATIENT_ID = " & pid)
+        Finally
+            DBPoolHandlerFactory.GetInstance.freeDBHandler(hdlr)
+        End Try
+
+        Assert.Equal("REPORT CLINIC " & t, obs.Practice(0).PRACTICE_NAME)
+        Assert.Equal("Ph: 0362001234", obs.Practice(0).PRACTICE_PHONE1)
+        Assert.Equal("SANDY BAY", obs.Practice(0).PRACTICE_SUBURB)
+        Assert.True(obs.Practice(0).IsPRACTICE_ABNNull())
+        Assert.Equal("REPORT CLINIC " & t, rad.practice(0).PRACTICE_NAME)
+        Assert.Equal("PRINT" & t, obs.Patient(0).PATIENT_LNAME)
+        Assert.Equal("PRINT" & t, rad.Patient(0).PATIENT_LNAME)
+    End Sub
+
 End Class
