@@ -141,7 +141,8 @@ Public MustInherit Class SMSGateway : Implements ISMSGateway
     ''' Like RefreshConfig, but also fetches the credit from the gateway and returns that result.
     ''' </summary>
     Public Overridable Function RefreshConfigComplete(ByRef errmsg As String) As Boolean
-        MyConfig = SMSDBLayer.GetConfig
+        ' Through the gateway's own RefreshConfig, which loads the settings in its config type.
+        RefreshConfig(errmsg)
         Return GetCredit(errmsg)
     End Function
     Public Overridable Function GetCredit(ByRef errmsg As String) As Boolean _

@@ -150,7 +150,7 @@ Public Class SmsTests
             Assert.Equal("+61412000111", stub.Messages.Single().To)
             Assert.Equal("CLINIC", stub.Messages.Single().Campaign)
 
-            Assert.True(gw.GetCredit(err))
+            Assert.True(gw.RefreshConfigComplete(err))
             Assert.Equal(2D, SMSDBLayer.GetConfig().Credit)
 
             Dim bad As New SMS With {.Phone = "0298765432", .Msg = "Hello"}
