@@ -67,7 +67,7 @@ Public Class PCEHRLogDBLayer
     ''' </summary>
     Public Shared Function GetByID(ByVal ID As Integer) As PCEHRLog
 
-        Dim sql As String = "select * from " & TABLE_NAME & " where ID = " & ID
+        Dim sql As String = "select * from " & TABLE_NAME & " where PCEHR_LOG_ID = " & ID
         Return GetSingle(sql)
 
     End Function

@@ -227,7 +227,7 @@ Public Class TemplateMasterDBLayer
             If isNew Then
                 ' The insert procedure returns one row. Column 0 is used as both create and modify
                 ' date, and column 1 is the new TID.
-                reader = hdl.executeQry(sql)
+                reader = hdl.executeQry(cmd)
                 If reader.Read Then
                     With item
                         .setModifyDate(DBFunction.DBToDate(reader(0)))
@@ -236,7 +236,7 @@ Public Class TemplateMasterDBLayer
                     End With
                 End If
             ElseIf item.Is_Dirty() Then
-                reader = hdl.executeQry(sql)
+                reader = hdl.executeQry(cmd)
                 If reader.Read Then
                     With item
                         .setModifyDate(DBFunction.DBToDate(reader(RET_MODIFY_DATE)))

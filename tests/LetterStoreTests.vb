@@ -1,0 +1,129 @@
+Imports Xunit
+Imports HWSCommon
+
+''' <summary>
+''' The document jobs' stores against the test database: letter templates and their sharing, the
+''' correspondence store and the doctors' in-trays, referrals, and the e-health record drafts and log.
+''' </summary>
+<Collection("Database")>
+Public Class LetterStoreTests
+
+    Private Shared mNext As Integer = 700000
+
+    Private Shared Function NewPatientID() As Integer
+        Return Threading.Interlocked.Increment(mNext)
+    End Function
+
+    <Fact>
+    Public Sub TemplateIsSavedUpdatedSharedWithAllAndListedForAnotherUser()
+        Dim tm As New TemplateMaster
+        tm.TName = "Referral letter " & Guid.NewGuid().ToString("N").Substring(0, 8)
+        tm.TType = "LETTER"
+        tm.TStreamTypeStr = "RichTextFormat"
+        tm.setContent("{\rtf1 Dear <Addressee:Name>\par}")
+        TemplateMasterDBLayer.Save(tm)
+        Assert.True(tm.TID > 10)
+
+        tm.setContent("{\rtf1 Dear Doctor\par}")
+        TemplateMasterDBLayer.Save(tm)
+        Dim back As TemplateMaster = TemplateMasterDBLayer.GetByID(tm.TID)
+        Assert.Equal("{\rtf1 Dear Doctor\par}", back.Content)
+        Assert.Equal(tm.TName.ToUpper(), back.TName)
+
+        ' Another user sees it only once it is shared with everyone.
+        Assert.DoesNotContain(TemplateMasterDBLayer.GetByUserID(-5).Cast(Of TemplateMaster)(), Function(t) t.TID = tm.TID)
+        tm.IsShareall = True
+        TemplateMasterDBLayer.saveShare(tm, New TemplateShares)
+        Assert.Contains(TemplateMasterDBLayer.GetByUserID(-5).Cast(Of TemplateMaster)(), Function(t) t.TID = tm.TID)
+    End Sub
+
+    <Fact>
+    Public Sub CorrespondenceGoesThroughTheInTrayAndIsFinalised()
+        Dim patientID As Integer = NewPatientID()
+        Dim corr As New Correspondence
+        corr.PatientID = patientID
+        corr.CorrespondenceType = "Specialist"
+        corr.Subject = "Cardiology report"
+        corr.CorrDate = Today
+        corr.CorrIsLetter = "2"
+        corr.DocumentStatus = "1"
+        corr.DoctorID = patientID
+        corr.PCEHRDocID = "DOC-" & patientID
+        Assert.True(CorrespondenceDBLayer.save(corr, True))
+        Assert.True(corr.ID > 0)
+
+        Dim tray As Correspondences = CorrespondenceDBLayer.getDoctorsIntray(patientID)
+        Assert.Equal(1, tray.Count)
+        Assert.Equal("CARDIOLOGY REPORT", tray(0).Subject)
+
+        ' Stage 3 (awaiting finalising) moves to stage 1; the PCEHR removal marks the subject.
+        corr.CorrIsLetter = "3"
+        CorrespondenceDBLayer.save(corr, True)
+        CorrespondenceDBLayer.FinalizeDocument(corr)
+        CorrespondenceDBLayer.PCEHRRemoved("DOC-" & patientID)
+        Dim back As Correspondence = CorrespondenceDBLayer.getByID(corr.ID)
+        Assert.Equal("1", back.CorrIsLetter)
+        Assert.Equal("CARDIOLOGY REPORT (Removed)", back.Subject)
+        Assert.Empty(CorrespondenceDBLayer.getDoctorsIntray(patientID))
+
+        Assert.True(CorrespondenceDBLayer.delete(back, False))
+        Assert.Null(CorrespondenceDBLayer.getByID(corr.ID))
+    End Sub
+
+    <Fact>
+    Public Sub LastValidReferralIsTheNewestCurrentOneOfTheDoctorElseOfAnyDoctor()
+        Dim patientID As Integer = NewPatientID()
+        Dim old As Referral = NewReferral(patientID, 3, Today.AddMonths(-20))
+        Dim current As Referral = NewReferral(patientID, 3, Today.AddMonths(-2))
+        Dim other As Referral = NewReferral(patientID, 4, Today.AddMonths(-1))
+        ReferralDBLayer.Save(old)
+        ReferralDBLayer.Save(current)
+        ReferralDBLayer.Save(other)
+
+        Assert.Equal(current.ID, ReferralDBLayer.GetLastValidReferralByPatientID(patientID, 3).ID)
+        Assert.Equal(other.ID, ReferralDBLayer.GetLastValidReferralByPatientID(patientID, 9).ID)
+
+        current.Active = False
+        ReferralDBLayer.Save(current)
+        other.Active = False
+        ReferralDBLayer.Save(other)
+        Assert.Null(ReferralDBLayer.GetLastValidReferralByPatientID(patientID, 3))
+    End Sub
+
+    Private Shared Function NewReferral(ByVal patientID As Integer, ByVal doctorID As Integer, ByVal issued As Date) As Referral
+        Dim r As New Referral
+        r.PatientID = patientID
+        r.DoctorID = doctorID
+        r.ProviderNo = "2345671A"
+        r.ProviderFamilyName = "Specialist"
+        r.ReferralPeriodType = Enums.ReferralPeriodType.Standard
+        r.IsRefarralFromGP = True
+        r.ReferralIssueDt = issued
+        r.Active = True
+        Return r
+    End Function
+
+    <Fact>
+    Public Sub HealthRecordDraftAndLogAreStoredAndReadBack()
+        Dim patientID As Integer = NewPatientID()
+        Dim draft As New PCEHRDraft
+        draft.PatientID = patientID
+        draft.StaffID = 1
+        draft.CreateDate = Today
+        draft.DocType = CType(1, GPC.Interfaces.EPCEHRDocType)
+        draft.DataSet = "<summary>allergies: none</summary>"
+        PCEHRDraftDBLayer.Save(draft)
+        Assert.Equal("<summary>allergies: none</summary>", PCEHRDraftDBLayer.GetByID(draft.ID.Value).DataSet)
+
+        Dim log As New PCEHRLog
+        log.LogDate = Today
+        log.LogTime = Now
+        log.LogStaffCode = "DR1"
+        log.PatientID = patientID
+        log.LogText = "Summary uploaded"
+        PCEHRLogDBLayer.Save(log)
+        Assert.True(log.LogID > 0)
+        Assert.Equal("SUMMARY UPLOADED", PCEHRLogDBLayer.GetByID(log.LogID).LogText)
+    End Sub
+
+End Class
