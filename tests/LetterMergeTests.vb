@@ -32,4 +32,22 @@ Public Class LetterMergeTests
         Assert.Equal("Printed " & Today.ToString("ddd',' MMMM dd yyyy") & vbCrLf, header)
     End Sub
 
+    <Fact>
+    Public Sub MergeFillsThePatientsFieldsFromTheDatabase()
+        Dim p As PatientDetails = PatientTests.Register("anna")
+        Dim tmp As New TemplateMaster
+        tmp.TStreamTypeStr = "RichTextFormat"
+        tmp.setContent("{\rtf1\ansi Dear {\field{\*\fldinst MERGEFIELD F}{\fldrslt <Patient Demographics:First Name>}} " & _
+            "{\field{\*\fldinst MERGEFIELD S}{\fldrslt <Patient Demographics:Surname>}}, " & _
+            "born {\field{\*\fldinst MERGEFIELD D}{\fldrslt <Patient Demographics:DOB>}}\par}")
+        Dim ids As New ArrayList
+        ids.Add(New RecordID(RecordIdType.PatientId, p.ID))
+        Dim tx As New TXTextControl.TextControl
+
+        LetterDocument.LoadLetterFromTemplate(tx, tmp, ids, True).Merge()
+
+        Dim surname As String = Globalization.CultureInfo.CurrentCulture.TextInfo.ToTitleCase(p.name.lastName.ToLower())
+        Assert.Equal("Dear Anna " & surname & ", born 17/05/1980" & vbCrLf, tx.Text)
+    End Sub
+
 End Class
