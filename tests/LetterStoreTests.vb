@@ -126,4 +126,28 @@ Public Class LetterStoreTests
         Assert.Equal("SUMMARY UPLOADED", PCEHRLogDBLayer.GetByID(log.LogID).LogText)
     End Sub
 
+    <Fact>
+    Public Sub DirectoryHitsAreAddedOnceBesideTheLocalEntriesWithTheirPages()
+        Dim local As New AddBook
+        local.SourceID = "HPII-1"
+        Dim first As New GPC.SMShared.SMSearchResult
+        first.CurrUrl = "page2"
+        first.PrevUrl = "page1"
+        first.SMObjects.Add(New GPC.SMShared.SMPractioner With {.SourceID = "HPII-1", .LastName = "Online", .Active = True})
+        first.SMObjects.Add(New GPC.SMShared.SMPractioner With {.SourceID = "HPII-2", .LastName = "Second", .Active = True})
+        Dim second As New GPC.SMShared.SMSearchResult
+        second.NextUrl = "page2"
+        second.SMObjects.Add(New GPC.SMShared.SMPractioner With {.SourceID = "HPII-2", .LastName = "Again", .Active = True})
+
+        Dim res As AggregatedResult = AggregatedResult.AggregateResults(
+            New List(Of GPC.SMShared.SMSearchResult) From {first, second}, New List(Of AddBook) From {local})
+
+        ' The local entry never hides an online one; an online one found twice is listed once.
+        Assert.Equal(3, res.AddBooks.Count)
+        Assert.Equal("LOCAL", res.AddBooks(0).Source)
+        Assert.Equal({"HPII-1", "HPII-2"}, res.AddBooks.Skip(1).Select(Function(a) a.SourceID).ToArray())
+        Assert.Equal({"page1"}, res.PrevUrl.ToArray())
+        Assert.Empty(res.NextUrl)
+    End Sub
+
 End Class
