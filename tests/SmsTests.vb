@@ -29,10 +29,17 @@ Public Class SmsTests
             Dim gw = Clickatell(stub)
             Dim err As String = ""
             Dim one = NewSms("0412 345 678", "Your appointment is tomorrow at 9:00")
+            one.PatID = 800000 + New Random().Next(100000)
+            ' Sent by the logged-in staff member, who files it in the patient's correspondence.
+            Dim before As StaffDetails = modDeclare.CurrStaff
+            modDeclare.CurrStaff = New StaffDetails(7)
             Assert.True(gw.SendSMS(one, err))
+            modDeclare.CurrStaff = before
             Dim saved = SMSDBLayer.GetByID(one.ID)
             Assert.True(saved.IsSent)
             Assert.Equal("61412345678", stub.Messages(saved.GatewayMsgID).To)
+            Dim filed = CorrespondenceDBLayer.getByPatientID(one.PatID, Nothing, False, False).Cast(Of Correspondence)().Single()
+            Assert.Equal("SMS", filed.CorrespondenceType)
 
             Dim queued = NewSms("0498765432", "Please call the practice")
             gw.SaveSMS(queued)
