@@ -105,4 +105,134 @@ Public Class ReportTests
         Assert.Equal({highSugar, highPressure}, found)
     End Sub
 
+    Private Shared Function NewLogin() As QueryShares
+        Dim l As Login = LoginTests.NewLogin("Pw1")
+        Return New QueryShares(l.ID, l.StaffCode)
+    End Function
+
+    <Fact>
+    Public Sub ASavedQueryIsSharedUnsharedUpdatedAndDeleted()
+        Dim t = Tag()
+        Dim owner = NewLogin(), first = NewLogin(), second = NewLogin()
+        Dim q As New Query With {.QryName = "Diabetics " & t, .QryDescription = "Diabetic patients", .QryText = "<report root=""PATIENT""/>", .CreatedById = owner.LoginId, .CreatedByName = owner.StaffCode}
+        q.UpdShares.Add(first)
+        q.UpdShares.Add(second)
+        QueryDBLayer.save(q)
+
+        Dim own = QueryDBLayer.getOwnQueries(owner.LoginId).Cast(Of Query)().Single()
+        Assert.Equal(q.QryID, own.QryID)
+        Assert.Equal(owner.StaffCode, own.CreatedByName)
+        Assert.Equal("<report root=""PATIENT""/>", own.QryText)
+        Assert.True(own.QryShared)
+        Assert.Equal(q.QryID, QueryDBLayer.getSharedQueries(second.LoginId).Cast(Of Query)().Single().QryID)
+
+        ' The owner keeps only the first share and renames the query.
+        QueryDBLayer.setQueryDetails(own)
+        QueryDBLayer.setQuerySharings(own)
+        Assert.Equal(2, own.DbShares.Count)
+        own.UpdShares.Add(first)
+        own.QryDescription = "Diabetic patients over 50"
+        QueryDBLayer.save(own)
+        Assert.Empty(QueryDBLayer.getSharedQueries(second.LoginId))
+        Assert.Equal("DIABETICS " & t, QueryDBLayer.getSharedQueries(first.LoginId).Cast(Of Query)().Single().QryName)
+        Dim reread = QueryDBLayer.getOwnQueries(owner.LoginId).Cast(Of Query)().Single()
+        Assert.Equal("DIABETIC PATIENTS OVER 50", reread.QryDescription)
+
+        QueryDBLayer.delete(own)
+        Assert.DoesNotContain(QueryDBLayer.getAllQueries().Cast(Of Query)(), Function(x) x.QryID = q.QryID)
+        Assert.Empty(QueryDBLayer.getSharedQueries(first.LoginId))
+    End Sub
+
+    Private Shared Function Named(ByVal flds As SearchObject.Fields, ByVal dbName As String) As SearchObject.Field
+        Return flds.First(Function(f) Trim(f.DBFieldName) = dbName)
+    End Function
+
+    <Fact>
+    Public Sub AnAdHocPatientReportGivesThePatientsAndTheirMeasurementsLinked()
+        Dim t = Tag()
+        Dim withTwo = NewPatient("REP" & t, "F")
+        Dim withNone = NewPatient("REP" & t, "M")
+        NewPatient("OTHER" & t, "F")
+        Dim measIds = {"HBA1C", "SBP"}.Select(Function(code) CInt(Scalar("insert into PATIENT_MEASUREMENTS (PAT_MEA_ID, PATIENT_ID, PAT_MEA_GPCODE) values (gen_id(GEN_PAT_MEA_ID, 1), " & withTwo & ", '" & code & "') returning PAT_MEA_ID"))).ToArray()
+        ' The clinical sub-items are offered to a logged-in provider only.
+        Dim before As StaffDetails = modDeclare.CurrStaff
+        modDeclare.CurrStaff = New StaffDetails With {.ProvNo = "2426621B"}
+        Dim so As SearchObject.ISearchableObject = CType(New Patient(), SearchObject.ISearchableObjectProvider).getSearchableObject(GetType(Patient))
+        Dim rpt As New SearchObject.Report(so)
+        rpt.selectObject.projections.Add(Named(so.GetPkFields(), "PATIENT_ID"))
+        rpt.selectObject.projections.Add(Named(so.GetSelectableFields(), "PATIENT_SEX"))
+        Dim meas As SearchObject.Field = so.GetSelectableFields().First(Function(f) f.DisplayName = "Measurement")
+        For Each f In meas.SearchableObject.GetMandatoryFields()
+            meas.Fields.Add(f)
+        Next
+        rpt.selectObject.projections.Add(meas)
+        rpt.whereObject.conditions.Add(New SearchObject.SearchCondition(Named(so.GetSearchableFields(False), "PATIENT_LNAME"), SearchObject.operator.Equals, "rep" & t))
+
+        Dim ds As DataSet = New DataSetCreator().GetDataSet(rpt)
+        modDeclare.CurrStaff = before
+        Dim patients As DataTable = ds.Tables(rpt.RootTableName)
+        Assert.Equal({withTwo, withNone}, patients.Rows.Cast(Of DataRow)().Select(Function(r) CInt(r("PATIENT_ID"))).OrderBy(Function(i) i).ToArray())
+        Dim rel As DataRelation = ds.Relations(0)
+        For Each r As DataRow In patients.Rows
+            Dim children = r.GetChildRows(rel).Select(Function(c) CInt(c(meas.RelationName & "PAT_MEA_ID"))).OrderBy(Function(i) i).ToArray()
+            Assert.Equal(If(CInt(r("PATIENT_ID")) = withTwo, measIds, New Integer() {}), children)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub TheClinicalSummaryDatasetIsFilledFromThePatientsRowsAndReadTyped()
+        Dim t = Tag()
+        Dim pid = NewPatient("SUM" & t, "F")
+        Exec("insert into MEDICAL_HISTORY (MEDICAL_HISTORY_ID, PATIENT_ID, MEDICAL_HISTORY_PROBLEMS, MEDICAL_HISTORY_DATE_RECORDED, MEDICAL_HISTORY_IS_ACTIVE) values (gen_id(GEN_MEDICAL_HISTORY_ID, 1), @p0, 'ASTHMA', current_date, '1')", pid)
+        Exec("insert into ALLERGY (ALLERGY_ID, PATIENT_ID, ALLERGY_NAME, ALLERGY_REACTION) values (gen_id(GEN_ALLERGY_ID, 1), @p0, 'PENICILLIN', 'RASH')", pid)
+        Dim ds As New DSSuper
+        Dim hdlr As IDBHandler = DBPoolHandlerFactory.GetInstance.getNewHandler
+        Try
+            hdlr.fillDataTable(ds.Patient, "select * from PATIENT where PATIENT_ID = " & pid)
+            hdlr.fillDataTable(ds.MedicalHistory, "select * from MEDICAL_HISTORY where PATIENT_ID = " & pid)
+            hdlr.fillDataTable(ds.Allergy, "select * from ALLERGY where PATIENT_ID = " & pid)
+        Finally
+            DBPoolHandlerFactory.GetInstance.freeDBHandler(hdlr)
+        End Try
+        Dim patient As DSSuper.PatientRow = ds.Patient(0)
+        Assert.Equal("SUM" & t, patient.PATIENT_LNAME)
+        Assert.Equal("ASTHMA", ds.MedicalHistory(0).MEDICAL_HISTORY_PROBLEMS)
+        Assert.Equal("PENICILLIN", ds.Allergy(0).ALLERGY_NAME)
+        Assert.True(patient.IsPATIENT_DOBNull())
+    End Sub
+
+    <Fact>
+    Public Sub ThePrintedRequestDatasetsTakeThePracticeHeaderAndThePatient()
+        Dim t = Tag()
+        Dim prac As New Practice With {.Name = "REPORT CLINIC " & t, .ABN = "51824753556", .Phone1 = "0362001234", .isDefault = "0", .address = New Address With {.suburb = "Sandy Bay"}}
+        PracticeFactory.savePractice(prac)
+        Dim pid = NewPatient("PRINT" & t, "F")
+        Dim before As Practice = modDeclare.pracProf
+        modDeclare.pracProf = PracticeFactory.getPracticeById(prac.ID)
+        ModDatasets.ShowName = True
+        ModDatasets.ShowPhone1 = True
+        ModDatasets.ShowAddress = True
+        ModDatasets.ShowABN = False
+        Dim obs As New DSOBS
+        Dim rad As New DSRadiology
+        ModDatasets.PopulatePracDataset(obs)
+        ModDatasets.PopulatePracDataset(rad)
+        modDeclare.pracProf = before
+        Dim hdlr As IDBHandler = DBPoolHandlerFactory.GetInstance.getNewHandler
+        Try
+            hdlr.fillDataTable(obs.Patient, "select * from PATIENT where PATIENT_ID = " & pid)
+            hdlr.fillDataTable(rad.Patient, "select * from PATIENT where PATIENT_ID = " & pid)
+        Finally
+            DBPoolHandlerFactory.GetInstance.freeDBHandler(hdlr)
+        End Try
+
+        Assert.Equal("REPORT CLINIC " & t, obs.Practice(0).PRACTICE_NAME)
+        Assert.Equal("Ph: 0362001234", obs.Practice(0).PRACTICE_PHONE1)
+        Assert.Equal("SANDY BAY", obs.Practice(0).PRACTICE_SUBURB)
+        Assert.True(obs.Practice(0).IsPRACTICE_ABNNull())
+        Assert.Equal("REPORT CLINIC " & t, rad.practice(0).PRACTICE_NAME)
+        Assert.Equal("PRINT" & t, obs.Patient(0).PATIENT_LNAME)
+        Assert.Equal("PRINT" & t, rad.Patient(0).PATIENT_LNAME)
+    End Sub
+
 End Class

@@ -29,10 +29,17 @@ Public Class SmsTests
             Dim gw = Clickatell(stub)
             Dim err As String = ""
             Dim one = NewSms("0412 345 678", "Your appointment is tomorrow at 9:00")
+            one.PatID = 800000 + New Random().Next(100000)
+            ' Sent by the logged-in staff member, who files it in the patient's correspondence.
+            Dim before As StaffDetails = modDeclare.CurrStaff
+            modDeclare.CurrStaff = New StaffDetails(7)
             Assert.True(gw.SendSMS(one, err))
+            modDeclare.CurrStaff = before
             Dim saved = SMSDBLayer.GetByID(one.ID)
             Assert.True(saved.IsSent)
             Assert.Equal("61412345678", stub.Messages(saved.GatewayMsgID).To)
+            Dim filed = CorrespondenceDBLayer.getByPatientID(one.PatID, Nothing, False, False).Cast(Of Correspondence)().Single()
+            Assert.Equal("SMS", filed.CorrespondenceType)
 
             Dim queued = NewSms("0498765432", "Please call the practice")
             gw.SaveSMS(queued)
@@ -87,6 +94,11 @@ Public Class SmsTests
             Assert.Equal(4.2D, stored.Smpoldcredit)
             Assert.Equal(54.2D, stored.Smpnewcredit)
             Assert.Equal(54.2D, SMSDBLayer.GetConfig().Credit)
+            stored.Smpamt = 45D
+            Dim edited As New SMSPayments
+            edited.Add(stored)
+            SMSPaymentDBLayer.Save(edited)
+            Assert.Equal(45D, SMSPaymentDBLayer.GetAll().Cast(Of SMSPayment)().Single(Function(p) p.Smpid = py.Smpid).Smpamt)
 
             ' A voucher is good once only.
             Dim again As New SMSPayment With {.Smpvoucherno = "VOUCHER-50", .Smppaiddt = Today}
@@ -145,7 +157,7 @@ Public Class SmsTests
             Assert.Equal("+61412000111", stub.Messages.Single().To)
             Assert.Equal("CLINIC", stub.Messages.Single().Campaign)
 
-            Assert.True(gw.GetCredit(err))
+            Assert.True(gw.RefreshConfigComplete(err))
             Assert.Equal(2D, SMSDBLayer.GetConfig().Credit)
 
             Dim bad As New SMS With {.Phone = "0298765432", .Msg = "Hello"}
