@@ -197,7 +197,7 @@ Public Class FormSettings
 
             'Delete the existing file (overwrite it), by opening a Stream for Writing
             Dim fname As String = GetPath(Paths.Config) + "\formsettings.xml"
-            fsXML = GetFilestream(fname, FileMode.OpenOrCreate, FileAccess.Write, FileShare.None, 3, 500, False, True)
+            fsXML = GetFilestream(fname, FileMode.Create, FileAccess.Write, FileShare.None, 3, 500, False, True)
             ds.WriteXml(fsXML, XmlWriteMode.WriteSchema)
             fsXML.Flush()
 
