@@ -150,4 +150,29 @@ Public Class LetterStoreTests
         Assert.Empty(res.NextUrl)
     End Sub
 
+    <Fact>
+    Public Sub OldLettersMoveIntoTheDocumentStoreAndLoadBackCheckedByTheirHash()
+        Dim p As PatientDetails = PatientTests.Register("Olive")
+        Dim corr As New Correspondence
+        corr.PatientID = p.ID
+        corr.CorrespondenceType = "LETTER"
+        corr.CorrIsLetter = "1"
+        corr.CorrDate = Today
+        corr.Data = "{\rtf1\ansi Dear Doctor\par}"
+        CorrespondenceDBLayer.save(corr, True)
+
+        modDeclare.mv_staff = New StaffDetails(4)
+        CorrespondenceDBLayer.UpdateOlDletters()
+
+        Dim back As Correspondence = CorrespondenceDBLayer.getByID(corr.ID)
+        Assert.True(String.IsNullOrEmpty(back.Data))
+        Assert.StartsWith(PatientDBLayer.getPatientNumber(p.ID) & "_", back.FilePath)
+        Dim tx As New TXTextControl.TextControl
+        LetterDocument.LoadLetterFromCorr(tx, back)
+        Assert.Equal("Dear Doctor" & vbCrLf, tx.Text)
+
+        back.DocumentHash = "0"
+        Assert.Throws(Of IO.InvalidDataException)(Sub() LetterDocument.LoadLetterFromCorr(tx, back))
+    End Sub
+
 End Class
