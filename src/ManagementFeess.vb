@@ -207,6 +207,7 @@ Public Class ManagementFeess
                 End If
                 line = r.ReadLine()
             End While
+            r.Close()
         Else
             Throw New Exception("File not found")
         End If
