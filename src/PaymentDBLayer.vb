@@ -702,7 +702,9 @@ Public Class PaymentDBLayer
     '##ModelId=4564E65100D5
     Public Shared Function getPaymentByReceiptNo(ByVal rcptNo As String)
         Dim ret As Object = Nothing
-
+        ' The payment with that receipt number, with its allocations; Nothing when there is none.
+        Dim pays As Payments = getPayments("select * from payment where PAYMENT_RECEIPT_NO = " & DBFunction.IntToDB(rcptNo))
+        If pays.Count > 0 Then ret = pays(0)
         Return ret
     End Function
 

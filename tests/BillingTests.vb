@@ -1,4 +1,5 @@
 Imports System.Collections.Generic
+Imports System.Data
 Imports System.Linq
 Imports GPC.Application.Common
 Imports Xunit
@@ -235,5 +236,45 @@ Public Class BillingTests
         VoucherDBLayer.setAsWriteOff(w)
         Assert.Equal("W", VoucherDBLayer.GetByID(w.ID.Value).Paid)
         Assert.Equal(20D, PaymentDBLayer.getWriteoffAmount(w.ID.Value))
+    End Sub
+    <Fact>
+    Public Sub TheReportsAgeAndSumTheBillsAndPaymentsOfADoctorAndAReceiptIsFoundAndPrinted()
+        nextAppt += 1
+        Dim code As String = "R" & nextAppt
+        Dim staffId As Integer = CInt(Scalar("insert into STAFF (STAFF_CODE) values ('" & code & "') returning STAFF_ID"))
+        Dim v = NewBill(50D, 30D)
+        v.DoctorID = staffId
+        v.ToLname = "AGEING" & nextAppt
+        VoucherDBLayer.Save(v, False)
+        Dim pmt = PayCash(VoucherDBLayer.GetByID(v.ID.Value), 60D)
+        Dim doctors As New Collection
+        doctors.Add(code)
+
+        Dim bills As DataTable = VoucherDBLayer.getBillReportSummary(doctors, Date.Today, Date.Today, "BILLDOCTOR", False, False)
+        Dim row As DataRow = bills.Rows.Cast(Of DataRow).Single(Function(r) CStr(r("STAFFCODE")) = code)
+        Assert.Equal(80D, CDec(row("TOTAL")))
+        Assert.Equal(60D, CDec(row("PAID")))
+        Assert.Equal(20D, CDec(row("DUE")))
+
+        Dim pays As DataTable = PaymentDBLayer.getPaymentReportSummary(doctors, Date.Today, Date.Today)
+        Assert.Equal(60.0, CDbl(pays.Rows.Cast(Of DataRow).Single(Function(r) CStr(r("DOCTOR")) = code)("CASH")))
+
+        Dim ar As DataTable = VoucherDBLayer.getARPatients()
+        Dim aged As DataRow = ar.Rows.Cast(Of DataRow).Single(Function(r) CStr(r("Desc")) = "AGEING" & nextAppt)
+        Assert.Equal(20.0F, CSng(aged("Current")))
+        Assert.Equal(20.0F, CSng(aged("Total")))
+
+        Dim byReceipt As Payment = PaymentDBLayer.getPaymentByReceiptNo(pmt.ReceiptNo)
+        Assert.Equal(pmt.PaymentID, byReceipt.PaymentID)
+        Assert.Equal(2, byReceipt.ItemPays.Count)
+        Dim view As ReaderHdlr = PaymentDBLayer.getPayView(pmt.PaymentID)
+        Try
+            Assert.True(view.Reader.Read())
+            Assert.Equal(pmt.ReceiptNo, CStr(view.Reader("RECEIPT")))
+            Assert.Equal(60D, CDec(view.Reader("TOTAL")))
+        Finally
+            view.Reader.Close()
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(view.Hdlr)
+        End Try
     End Sub
 End Class
