@@ -277,4 +277,52 @@ Public Class BillingTests
             HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(view.Hdlr)
         End Try
     End Sub
+    <Fact>
+    Public Sub ABankAccountIsAddedItsCodeIsUniqueAndOneAStaffBanksToCannotBeDeleted()
+        nextAppt += 1
+        Dim code As String = "AC" & nextAppt
+        Dim bc As New BankCode
+        bc.Code = code
+        bc.BankName = "Town Bank"
+        bc.BankBSB = "062000"
+        Dim codes As New BankCodes
+        codes.Add(bc)
+        BankCodeDBLayer.Save(codes)
+        Assert.False(bc.IsNew)
+        Dim back As BankCode = BankCodeDBLayer.GetBankCodes(True, True).Cast(Of BankCode).Single(Function(b) b.Code = code)
+        Assert.Equal("TOWN BANK", back.BankName)
+
+        Dim dup As New BankCode
+        dup.Code = code
+        Dim dups As New BankCodes
+        dups.Add(dup)
+        Dim ex = Assert.Throws(Of Exception)(Sub() BankCodeDBLayer.Save(dups))
+        Assert.Equal("Bank Code: " & code & " already exists.", ex.Message)
+
+        Scalar("insert into STAFF (STAFF_CODE, STAFF_BANK_CODE) values ('B" & nextAppt & "', '" & code & "') returning STAFF_ID")
+        back.IsDel = True
+        Dim mine As New BankCodes
+        mine.Add(back)
+        ex = Assert.Throws(Of Exception)(Sub() BankCodeDBLayer.Save(mine))
+        Assert.Contains("currently in use by a staff", ex.Message)
+    End Sub
+
+    <Fact>
+    Public Sub ABillTemplateIsSavedWithItsLayoutAndChangedAgain()
+        Dim t As New LLTemplate
+        t.TemplateName = "Plain " & Guid.NewGuid().ToString("N").Substring(0, 6)
+        t.StaffID = 3
+        t.Data = "<layout>bill</layout>"
+        LLTemplateDBLayer.saveBillTemplate(t)
+        Assert.False(t.IsNew)
+
+        Dim back = LLTemplateDBLayer.getBillTemplateById(t.ID)
+        Assert.Equal("<layout>bill</layout>", back.Data)
+        Assert.Equal(UCase(t.TemplateName), back.TemplateName)
+        back.IsDefault = True
+        back.Data = "<layout>v2</layout>"
+        LLTemplateDBLayer.saveBillTemplate(back)
+        Assert.Equal("<layout>v2</layout>", LLTemplateDBLayer.getBillTemplateById(t.ID).Data)
+        Assert.True(LLTemplateDBLayer.getBillTemplates().Cast(Of LLTemplate).Single(Function(x) x.ID = t.ID).IsDefault)
+    End Sub
 End Class
