@@ -2,6 +2,7 @@ Imports System.Collections.Generic
 Imports System.Data
 Imports System.Linq
 Imports GPC.Application.Common
+Imports GPC.HIC.Interfaces
 Imports Xunit
 
 ' Bills, payments and banking on a fresh database: VoucherDBLayer, PaymentDBLayer and
@@ -324,5 +325,30 @@ Public Class BillingTests
         LLTemplateDBLayer.saveBillTemplate(back)
         Assert.Equal("<layout>v2</layout>", LLTemplateDBLayer.getBillTemplateById(t.ID).Data)
         Assert.True(LLTemplateDBLayer.getBillTemplates().Cast(Of LLTemplate).Single(Function(x) x.ID = t.ID).IsDefault)
+    End Sub
+    <Fact>
+    Public Sub APatientsBillsAreFoundAndOnlyWhatIsOwedCountsAsOutstanding()
+        Dim owed = NewBill(50D, 30D)
+        VoucherDBLayer.Save(owed, False)
+        Dim paid = NewBill(20D)
+        paid.PatientID = owed.PatientID
+        VoucherDBLayer.Save(paid, False)
+        PayCash(VoucherDBLayer.GetByID(paid.ID.Value), 20D)
+
+        Assert.Equal(2, VoucherDBLayer.getBillsByPatientID(owed.PatientID.Value).Count)
+        Dim os = VoucherDBLayer.getOSbyPatientID(owed.PatientID.Value)
+        Assert.Equal(owed.ID, os.Single().ID)
+        Assert.Equal(2, os(0).Services.Count)
+        Dim conds As New List(Of cond)
+        conds.Add(New cond("BILL_INVOICE_NO", "=", paid.InvoiceNo))
+        Assert.Equal(paid.ID, VoucherDBLayer.Search(conds).Single().ID)
+
+        ' A bulk-bill voucher waiting for its claim batch is listed with its lines.
+        Dim bb = NewBill(38.75D)
+        bb.IndFamilyAgency = "B"
+        bb.VoucherStatus = VoucherStatus.AwaitingBatch
+        VoucherDBLayer.Save(bb, False)
+        Dim waiting = VoucherDBLayer.GetAllAwaitingBatch().Cast(Of Voucher).Single(Function(x) x.ID = bb.ID)
+        Assert.Equal(38.75D, waiting.ServicesList(0).ChargeAmount)
     End Sub
 End Class
