@@ -183,8 +183,14 @@ Public Class BillingTests
 
         BankingDetailDBLayer.DeReconcileBankingAll(bks)
         Assert.True(PaymentDBLayer.canUpdate(pmt))
+        ' A line taken out of the closed run goes back to an open run of its bank code; reopening
+        ' the closed run takes it back in.
+        BankingDBLayer.ReverseBankingDetail(BankingDetailDBLayer.GetBankingDetail(closed))
+        Assert.Empty(BankingDetailDBLayer.GetBankingDetail(closed))
+        Assert.NotEqual(run.ID, BankingLines(pmt).Single().BankingID)
         BankingDBLayer.ReverseBanking(bks)
         Assert.True(BankingDBLayer.GetBankingByID(CStr(run.ID))(0).IsOpen)
+        Assert.Equal(run.ID, BankingLines(pmt).Single().BankingID)
     End Sub
 
     <Fact>

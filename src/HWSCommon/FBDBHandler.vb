@@ -91,6 +91,14 @@ Namespace Global.HWSCommon
 
         Public Function executeCmd(ByVal sql As String) As Integer Implements IDBHandler.executeCmd
             Using cmd As New FbCommand(sql, mConn, mTrans)
+                ' A selectable procedure runs only as its rows are fetched, so a select is read through.
+                If sql.TrimStart().StartsWith("select", StringComparison.OrdinalIgnoreCase) Then
+                    Using r As FbDataReader = cmd.ExecuteReader()
+                        While r.Read()
+                        End While
+                    End Using
+                    Return -1
+                End If
                 Return cmd.ExecuteNonQuery()
             End Using
         End Function
