@@ -357,4 +357,36 @@ Public Class BillingTests
         Dim waiting = VoucherDBLayer.GetAllAwaitingBatch().Cast(Of Voucher).Single(Function(x) x.ID = bb.ID)
         Assert.Equal(38.75D, waiting.ServicesList(0).ChargeAmount)
     End Sub
+    <Fact>
+    Public Sub ASavedReportIsStoredWithItsScheduledTaskAndItsNameIsUnique()
+        Dim keep As StaffDetails = mv_staff
+        Try
+            mv_staff = New StaffDetails
+            mv_staff.Key = "RPT"
+            Dim name As String = "TAKINGS " & Guid.NewGuid().ToString("N").Substring(0, 8).ToUpperInvariant()
+            Dim rpt As New ReportDetail
+            rpt.RptName = name
+            rpt.StaffID = 5
+            rpt.StaffCode = "RPT"
+            rpt.Frequency = TaskRecurrence.TaskRecurrencePattern.Weekly
+            rpt.StartDate = Date.Today
+            rpt.AutoEmailids = "owner@practice.test"
+            rpt.IsAutoEmail = True
+            ReportDetailDBLayer.Save(rpt)
+            Assert.True(rpt.ID > 0)
+            Assert.True(rpt.TaskID > 0)
+
+            Dim back As ReportDetail = ReportDetailDBLayer.GetAllSharedReportsByID(5).Cast(Of ReportDetail).Single(Function(x) x.ID = rpt.ID)
+            Assert.Equal(name, back.RptName)
+            Assert.Equal(TaskRecurrence.TaskRecurrencePattern.Weekly, back.Frequency)
+            Assert.Equal(rpt.TaskID, back.Tsk.ID)
+
+            Dim dup As New ReportDetail
+            dup.RptName = name
+            Dim ex = Assert.Throws(Of Exception)(Sub() ReportDetailDBLayer.Save(dup))
+            Assert.Equal("REPORT NAME: " & name & " already exists.", ex.Message)
+        Finally
+            mv_staff = keep
+        End Try
+    End Sub
 End Class
