@@ -274,6 +274,8 @@ Public Class BillingTests
         Dim byReceipt As Payment = PaymentDBLayer.getPaymentByReceiptNo(pmt.ReceiptNo)
         Assert.Equal(pmt.PaymentID, byReceipt.PaymentID)
         Assert.Equal(2, byReceipt.ItemPays.Count)
+        Dim found As Collection = PaymentDBLayer.search(New PaymentDBLayer.PaymentSearchCondition() {New PaymentDBLayer.PaymentSearchCondition(PaymentDBLayer.PaymentSearchFields.ReceiptNo, pmt.ReceiptNo)})
+        Assert.Equal(pmt.PaymentID, CType(found(1), Payment).PaymentID)
         Dim view As ReaderHdlr = PaymentDBLayer.getPayView(pmt.PaymentID)
         Try
             Assert.True(view.Reader.Read())
