@@ -48,10 +48,13 @@ Public Class BillingTests
     <Fact>
     Public Sub RaisingABillForAVisitStoresItWithItsLinesAndAnEditRewritesThem()
         Dim v = NewBill(50D, 30D)
+        v.Hold = True
         VoucherDBLayer.Save(v, False)
 
         Dim back = VoucherDBLayer.GetByID(v.ID.Value)
         Assert.Equal(v.InvoiceNo, back.InvoiceNo)
+        Assert.True(back.Hold)
+        Assert.Equal("N", back.Paid)
         Assert.Equal(Date.Today, back.BillDate.Value)
         Assert.Equal(80D, back.BillTotal)
         Assert.Equal(2, back.Services.Count)
@@ -358,6 +361,11 @@ Public Class BillingTests
         VoucherDBLayer.Save(bb, False)
         Dim waiting = VoucherDBLayer.GetAllAwaitingBatch().Cast(Of Voucher).Single(Function(x) x.ID = bb.ID)
         Assert.Equal(38.75D, waiting.ServicesList(0).ChargeAmount)
+        ' Batched into a claim, the voucher is saved again (BILL_UPD) and leaves the waiting list.
+        waiting.VoucherStatus = VoucherStatus.CanBeTransmitted
+        VoucherDBLayer.Save(waiting, True)
+        Assert.Equal(CInt(VoucherStatus.CanBeTransmitted), VoucherDBLayer.GetByID(bb.ID.Value).VoucherStatus)
+        Assert.DoesNotContain(VoucherDBLayer.GetAllAwaitingBatch().Cast(Of Voucher), Function(x) x.ID = bb.ID)
     End Sub
     <Fact>
     Public Sub ASavedReportIsStoredWithItsScheduledTaskAndItsNameIsUnique()

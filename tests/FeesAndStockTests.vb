@@ -25,7 +25,9 @@ Public Class FeesAndStockTests
     <Fact>
     Public Sub ManagementFeesAreReadFromTheirFileSavedAndWrittenBack()
         Dim code As String = NewServiceItem("Long consult")
-        Assert.Equal(75.5D, ServiceHashtable.getInstance().item(LCase(code)).StandardFee)
+        Dim item As ServiceDetail = ServiceHashtable.getInstance().item(LCase(code))
+        Assert.Equal(75.5D, item.StandardFee)
+        Assert.Equal(75.5D, item.Costs.GetFee("SERVICE_STANDARD_FEE"))
 
         Dim file As String = Path.GetTempFileName()
         IO.File.WriteAllLines(file, New String() {code & ",12.5", "NOSUCHITEM,3"})
