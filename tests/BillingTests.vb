@@ -214,6 +214,12 @@ Public Class BillingTests
         Assert.Equal("P", bill.Paid)
         Assert.Equal(20D, BankingLines(pmt).Single().Amt)
 
+        ' The banking line alone can be taken out on the caller's handler.
+        Dim h As HWSCommon.IDBHandler = HWSCommon.DBPoolHandlerFactory.GetInstance().getNewHandler()
+        BankingDBLayer.DeleteRecord(h, loaded)
+        HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(h)
+        Assert.Empty(BankingLines(pmt))
+
         PaymentDBLayer.delete(loaded)
         Assert.Null(PaymentDBLayer.getPaymentById(pmt.PaymentID))
         Assert.Equal("N", VoucherDBLayer.GetByID(v.ID.Value).Paid)
@@ -398,5 +404,22 @@ Public Class BillingTests
         Finally
             mv_staff = keep
         End Try
+    End Sub
+    <Fact>
+    Public Sub ClosingAllOpenRunsGivesThemOneCloseNumberAndReopeningAllOpensThemAgain()
+        Dim v = NewBill(15D)
+        VoucherDBLayer.Save(v, False)
+        Dim pmt = PayCash(VoucherDBLayer.GetByID(v.ID.Value), 15D)
+        Dim runId As Integer = BankingLines(pmt).Single().BankingID
+
+        Dim open As Bankings = BankingDBLayer.GetOpenBanking()
+        BankingDBLayer.ProcessBankingAll(open, "ST2")
+        Assert.Empty(BankingDBLayer.GetOpenBanking())
+        Dim closed As Banking = BankingDBLayer.GetBankingByID(CStr(runId))(0)
+        Assert.Equal(open(0).BkgCloseNo, closed.BkgCloseNo)
+        Assert.All(open.Cast(Of Banking), Sub(b) Assert.Equal(closed.BkgCloseNo, BankingDBLayer.GetBankingByID(CStr(b.ID))(0).BkgCloseNo))
+
+        BankingDBLayer.ReverseBankingAll(open)
+        Assert.Equal(runId, BankingLines(pmt).Single().BankingID)
     End Sub
 End Class
