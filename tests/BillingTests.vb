@@ -184,6 +184,12 @@ Public Class BillingTests
         Dim ex = Assert.Throws(Of Exception)(Sub() PaymentDBLayer.Save(loaded))
         Assert.Contains("reconciled in banking", ex.Message)
 
+        ' A line un-ticked on the reconciliation screen is saved on its own.
+        Dim onScreen As Bankings = BankingDBLayer.GetBankingByID(CStr(run.ID))
+        onScreen(0).BankingDetails(0).IsReconciled = False
+        BankingDetailDBLayer.Save(onScreen)
+        Assert.True(PaymentDBLayer.canUpdate(pmt))
+        BankingDetailDBLayer.ReconcileBankingAll(bks)
         BankingDetailDBLayer.DeReconcileBankingAll(bks)
         Assert.True(PaymentDBLayer.canUpdate(pmt))
         ' A line taken out of the closed run goes back to an open run of its bank code; reopening
