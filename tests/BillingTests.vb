@@ -286,6 +286,11 @@ Public Class BillingTests
         Assert.Equal(20.0F, CSng(aged("Current")))
         Assert.Equal(20.0F, CSng(aged("Total")))
 
+        Dim patient As DataTable = VoucherDBLayer.getPatientOutsSumm(v.ToID.Value)
+        Assert.Equal(code, CStr(patient.Rows(0)("DOCTOR")))
+        Assert.Equal(20D, CDec(patient.Rows(0)("DUE")))
+        Assert.Equal(20.0F, CSng(VoucherDBLayer.getARAnalysis(staffId).Rows(0)("Total")))
+
         Dim byReceipt As Payment = PaymentDBLayer.getPaymentByReceiptNo(pmt.ReceiptNo)
         Assert.Equal(pmt.PaymentID, byReceipt.PaymentID)
         Assert.Equal(2, byReceipt.ItemPays.Count)
