@@ -355,8 +355,10 @@ Public Class BillingTests
         Assert.True(LLTemplateDBLayer.getBillTemplates().Cast(Of LLTemplate).Single(Function(x) x.ID = t.ID).IsDefault)
     End Sub
     <Fact>
-    Public Sub APatientsBillsAreFoundAndOnlyWhatIsOwedCountsAsOutstanding()
+    Public Sub APatientsBillsAreFoundAndOnlyWhatIsOwedCountsAsOutstandingForThemAndTheirFamily()
         Dim owed = NewBill(50D, 30D)
+        Dim family As Integer = nextAppt
+        owed.PatientID = CInt(Scalar("insert into PATIENT (FAMILY_ID) values (" & family & ") returning PATIENT_ID"))
         VoucherDBLayer.Save(owed, False)
         Dim paid = NewBill(20D)
         paid.PatientID = owed.PatientID
@@ -367,6 +369,7 @@ Public Class BillingTests
         Dim os = VoucherDBLayer.getOSbyPatientID(owed.PatientID.Value)
         Assert.Equal(owed.ID, os.Single().ID)
         Assert.Equal(2, os(0).Services.Count)
+        Assert.Equal(owed.ID, VoucherDBLayer.getOSVouchersbyFamilyID(family).Single().ID)
         Dim conds As New List(Of cond)
         conds.Add(New cond("BILL_INVOICE_NO", "=", paid.InvoiceNo))
         Assert.Equal(paid.ID, VoucherDBLayer.Search(conds).Single().ID)
