@@ -203,4 +203,78 @@ Public Class AppointmentTests
         Assert.Equal(45, AppointmentTypes.getInstance.Find(t.ID).AppDuration)
     End Sub
 
+    <Fact>
+    Public Sub DeletingRemovesTheAppointmentAndTheDNACountButAPastWindowOnlyCancels()
+        Dim staff As Integer = NewStaff(db, "APB7")
+        Dim pat As Integer = NewPatient(db, "DELETED")
+        Scalar(db, "update PATIENT set PATIENT_APP_DNA = 1 where PATIENT_ID = " & pat)
+        Dim dna As Appointment = Book(staff, Today.AddDays(1), pat)
+        Scalar(db, "update APPOINTMENT set APPOINTMENT_STATUS = 'DNA' where APPOINTMENT_ID = " & dna.ID)
+        AppointmentFactory.deleteAppointment(AppointmentFactory.getAppointmentById(dna.ID))
+        Assert.Null(AppointmentFactory.getAppointmentById(dna.ID))
+        Assert.Equal(0, CInt(Scalar(db, "select PATIENT_APP_DNA from PATIENT where PATIENT_ID = " & pat)))
+
+        Dim late As Appointment = Book(staff, Today.AddDays(1), pat)
+        Scalar(db, "update APPOINTMENT set APPOINTMENT_MADE_TIME = '00:00:00' where APPOINTMENT_ID = " & late.ID)
+        Scalar(db, "update SYSTEM_PREFERENCES set SYSTEM_PREF_ALLOW_APPT_DELETE = '0' where SYSTEM_PREF_ID = 1")
+        Try
+            late = AppointmentFactory.getAppointmentById(late.ID)
+            Assert.Equal("MINOLD", Assert.ThrowsAny(Of Exception)(Sub() AppointmentFactory.deleteAppointment(late)).Message)
+        Finally
+            Scalar(db, "update SYSTEM_PREFERENCES set SYSTEM_PREF_ALLOW_APPT_DELETE = '1' where SYSTEM_PREF_ID = 1")
+        End Try
+        Assert.Equal("CANCELLED", AppointmentFactory.getAppointmentById(late.ID).Status)
+    End Sub
+
+    <Fact>
+    Public Sub CutAndPasteDeletesTheOriginalOnlyWhenItsStatusAllows()
+        Dim staff As Integer = NewStaff(db, "APB8")
+        Dim a As Appointment = Book(staff, Today.AddDays(1))
+        Using cut As New AppointmentCopy(a)
+            Assert.True(cut.CanCut())
+            cut.CutComplete()
+        End Using
+        Assert.Null(AppointmentFactory.getAppointmentById(a.ID))
+
+        Dim billed As Appointment = Book(staff, Today.AddDays(1))
+        Scalar(db, "update APPOINTMENT set APPOINTMENT_STATUS = 'BILLED' where APPOINTMENT_ID = " & billed.ID)
+        Using cut As New AppointmentCopy(AppointmentFactory.getAppointmentById(billed.ID))
+            Assert.False(cut.CanCut())
+            cut.RollBack()
+        End Using
+        Assert.NotNull(AppointmentFactory.getAppointmentById(billed.ID))
+    End Sub
+
+    <Fact>
+    Public Sub RemindersAreDueForAppointmentsAndRecallsWithoutALiveSms()
+        Dim doc As Integer = NewStaff(db, "APB9")
+        Dim pat As Integer = NewPatient(db, "SMSDUE")
+        Dim noSms As Integer = NewPatient(db, "NOSMS")
+        Scalar(db, "update PATIENT set PATIENT_DISALLOW_SMS = '1' where PATIENT_ID = " & noSms)
+        Dim d As Date = Today.AddDays(2)
+        Dim a As Appointment = Book(doc, d, pat)
+        Dim skipped As Appointment = Book(doc, d, noSms)
+        Dim cancelled As Appointment = Book(doc, d, pat, 11)
+        Scalar(db, "update APPOINTMENT set APPOINTMENT_STATUS = 'CANCELLED' where APPOINTMENT_ID = " & cancelled.ID)
+        Dim r As AppRecall = AppRecallFactory.createNewAppRecall()
+        r.Name = "SMS RECALL"
+        r.RecallCreated = Today
+        r.RecallDue = d
+        r.RecallPatientID = pat
+        AppRecallFactory.saveRecall(r)
+        Dim pref As HWSCommon.SystemPreferences = CType(901, HWSCommon.SystemPreferences)
+
+        Dim due As DataTable = AppointmentFactory.getDueAppointmentRecordIdsDT(pref, d, Nothing, False)
+        Dim ids As Integer() = due.Rows.Cast(Of DataRow)().Select(Function(x) CInt(x("APPOINTMENT_ID"))).ToArray()
+        Assert.Contains(a.ID, ids)
+        Assert.DoesNotContain(skipped.ID, ids)
+        Assert.DoesNotContain(cancelled.ID, ids)
+        Assert.Contains(r.ID, AppRecallFactory.getDueRecallRecordIdsDT(pref, d).Rows.Cast(Of DataRow)().Select(Function(x) CInt(x("RECALL_ID"))))
+
+        Scalar(db, "insert into SMS (SMS_ID, SMS_APPOINTMENT_ID, SYSTEM_PREFERENCE_ID) values (gen_id(GEN_SMS_ID, 1), " & a.ID & ", 901)")
+        Scalar(db, "insert into SMS (SMS_ID, SMS_RECALL_ID, SYSTEM_PREFERENCE_ID) values (gen_id(GEN_SMS_ID, 1), " & r.ID & ", 901)")
+        Assert.DoesNotContain(a.ID, AppointmentFactory.getDueAppointmentRecordIdsDT(pref, d, Nothing, False).Rows.Cast(Of DataRow)().Select(Function(x) CInt(x("APPOINTMENT_ID"))))
+        Assert.DoesNotContain(r.ID, AppRecallFactory.getDueRecallRecordIdsDT(pref, d).Rows.Cast(Of DataRow)().Select(Function(x) CInt(x("RECALL_ID"))))
+    End Sub
+
 End Class
