@@ -1,0 +1,79 @@
+Imports System.IO
+Imports Xunit
+Imports AllDataObjects
+
+''' <summary>
+''' Tasks through Task and TaskDBLayer against the test database: a task made, assigned, given
+''' an action and an attachment (kept in the document store), found in the assignee's inbox,
+''' completed (its next due date follows the recurrence) and deleted.
+''' </summary>
+<Collection("Database")>
+Public Class TaskTests
+
+    Private ReadOnly db As TestDatabase
+
+    Public Sub New(ByVal fixture As TestDatabase)
+        db = fixture
+    End Sub
+
+    Private Shared Sub LogIn(ByVal id As Integer, ByVal code As String)
+        mv_staff = New StaffDetails(id)
+        mv_staff.Key = code
+    End Sub
+
+    <Fact>
+    Public Sub ATaskIsAssignedActionedAttachedCompletedAndDeleted()
+        Dim owner As Integer = AppointmentTests.NewStaff(db, "TSK1")
+        Dim nurse As Integer = AppointmentTests.NewStaff(db, "TSK2")
+        Dim pat As Integer = AppointmentTests.NewPatient(db, "TASKED")
+        Dim store As String = Path.Combine(Path.GetTempPath(), "i14-store-" & Guid.NewGuid().ToString("N"))
+        HWSCommon.DocumentStoreManager.StorePath = store
+        Dim file As String = Path.Combine(Path.GetTempPath(), "i14-result-" & Guid.NewGuid().ToString("N") & ".txt")
+        System.IO.File.WriteAllText(file, "Hb 120")
+        Try
+            LogIn(owner, "TSK1")
+            Dim t As Task = Task.GetTask(Task.Type.General, -1, pat)
+            t.Subject = "Phone patient about result"
+            t.StartDtTm = Today.AddDays(-1)
+            t.IsActive = True
+            Dim r As New TaskRecurrence()
+            r.TskRecurrPattern = TaskRecurrence.TaskRecurrencePattern.Daily
+            r.Daily = New Daily()
+            r.Daily.EveryNDays = 3
+            t.SetRecurrence(r)
+            t.Detail.AssignedToUsers.Add(nurse)
+            Dim ac As TaskAction = CType(t.AddAction(TaskAction.Type.SimpleAction, Nothing), TaskAction)
+            ac.Notes = "Left a message"
+            Dim att As New TaskAttachment()
+            att.Attachmentdisplayname = "Result"
+            att.FileName = file
+            t.Detail.Attachments.Add(att)
+            TaskDBlayer.Save(t)
+            Assert.True(t.ID > 0)
+
+            LogIn(nurse, "TSK2")
+            Dim inbox As Tasks = TaskDBlayer.GetInboxTasks()
+            Dim mine As Task = inbox.Cast(Of Task)().Single(Function(x) x.ID = t.ID)
+            Assert.Contains("TASKED", mine.PatientName)
+            Assert.Equal("LEFT A MESSAGE", mine.TskActions(0).Notes)
+            Assert.Equal(New Integer() {nurse}, mine.Detail.AssignedToUsers.ToArray())
+            Dim stored As String = mine.Detail.Attachments(0).FileName
+            Assert.Equal("Hb 120", System.IO.File.ReadAllText(HWSCommon.DocumentStoreManager.getDocument(stored)))
+            Assert.Equal(Today.AddDays(-1), mine.DueDtTm.Date)
+
+            TaskDBlayer.CompleteTask(mine)
+            Assert.Equal(Today.AddDays(2), mine.DueDtTm.Date)
+            Dim done As Task = TaskDBlayer.GetByTaskID(t.ID)
+            Assert.Equal(Task.TaskStatus.Completed, done.TskStatus)
+            Assert.DoesNotContain(t.ID, TaskDBlayer.GetInboxTasks().Cast(Of Task)().Select(Function(x) x.ID))
+
+            TaskDBlayer.Delete(done)
+            Assert.Null(TaskDBlayer.GetByTaskID(t.ID))
+            Assert.False(System.IO.File.Exists(Path.Combine(store, stored)))
+        Finally
+            mv_staff = Nothing
+            System.IO.File.Delete(file)
+        End Try
+    End Sub
+
+End Class
