@@ -198,7 +198,7 @@ Public Class TreatmentPlanTemplateDBLayer
 					' returned.
 					child.TreatmentID = item.ID
 					' The same handler carries the template and all its visits.
-					VisitDBLayer.SaveRecur(child, hdlr)
+					VisitTemplateDBLayer.SaveRecur(CType(child, VisitTemplate), hdlr)
 				End If
 			Next
 			item.VisitsDirty = False

@@ -77,23 +77,27 @@ Public Class TreatmentPlanTests
     End Sub
 
     <Fact>
-    Public Sub ATemplatesVisitIsSavedWithItsDueIntervalAndItems()
+    Public Sub ATemplateIsSavedWithItsVisitsDueIntervalsAndItems()
+        Dim tpt As New TreatmentPlanTemplate()
+        tpt.Name = "Shoulder template"
+        tpt.CreateDate = Today
         Dim t As New VisitTemplate()
-        t.TreatmentID = 7001
         t.VisitNo = 1
-        t.VisitDue = 14
+        t.VisitDue = 2
         t.VisitDueType = CInt(VisitDueType.Weeks)
         Dim it As New VisitItem()
         it.ItemNum = "23"
         it.Price = 40D
         t.VisitItemsList.Add(it)
-        VisitTemplateDBLayer.SaveRecur(t)
-        Dim back As VisitTemplate = VisitTemplateDBLayer.GetByID(t.ID)
-        Assert.Equal(14, back.VisitDue.Value)
-        Assert.Equal(CInt(VisitDueType.Weeks), back.VisitDueType.Value)
-        Dim items As New List(Of VisitItem)
-        VisitItemTemplateDBLayer.FillByVisitID(t.ID, items)
-        Assert.Equal(40D, items(0).Price)
+        tpt.VisitsList.Add(t)
+        TreatmentPlanTemplateDBLayer.SaveRecur(tpt)
+
+        Dim back As TreatmentPlanTemplate = TreatmentPlanTemplateDBLayer.GetAll().Single(Function(x) x.ID = tpt.ID)
+        Assert.Equal(1, back.VisitsList.Count)
+        Dim v As VisitTemplate = back.VisitsList(0)
+        Assert.Equal(2, v.VisitDue.Value)
+        Assert.Equal(CInt(VisitDueType.Weeks), v.VisitDueType.Value)
+        Assert.Equal(40D, v.VisitItemsList(0).Price)
     End Sub
 
 End Class
