@@ -204,7 +204,7 @@ Public Class Action
             ActionTime = mvarActionTime
         End Get
         Set(ByVal Value As Date)
-            If Not CmpDateSame(mvarActionTime, Value) Then
+            If mvarActionTime <> Value Then
                 mvarActionTime = Value
                 mvarIsDirty = True
                 mIsEditableDirty = True

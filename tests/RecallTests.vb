@@ -58,6 +58,7 @@ Public Class RecallTests
         Assert.Equal(1, back.NoOfAction)
         Assert.Equal(1, back.Actions.Count)
         Assert.Equal("Phoned, left message", back.Actions(0).Notes)
+        Assert.Equal(CType(AppointmentTests.Scalar(db, "select RECALL_ACTION_TIME from RECALL_ACTION where RECALL_ID = " & r.ID), TimeSpan), back.Actions(0).ActionTime.TimeOfDay)
         Assert.Equal(0, AppRecallFactory.search("('PAP SMEAR RC1')", Nothing, Due.Overdue, False, False, Nothing, Nothing, True, False, False).Rows.Count)
     End Sub
 
