@@ -70,6 +70,13 @@ Public Class AppointmentTests
         Dim ex As Exception = Assert.ThrowsAny(Of Exception)(Sub() AppointmentFactory.saveAppointment(a))
         Assert.Equal("Appointment modified", ex.Message)
         Assert.Equal("REVIEW", AppointmentFactory.getAppointmentById(a.ID).Procedure)
+
+        back.NotesBlob = "Bring the x-rays"
+        AppointmentFactory.updateNotes(back)
+        AppointmentFactory.SaveAppMessage(a.ID, "Running late")
+        back = AppointmentFactory.getAppointmentById(a.ID)
+        Assert.Equal("Bring the x-rays", back.NotesBlob)
+        Assert.Equal("RUNNING LATE", back.Message)
     End Sub
 
     <Fact>
