@@ -156,6 +156,7 @@ Public Class AppointmentTests
         Assert.Equal(25D, CDec(AppointmentFactory.getReceipts(doc, Today)(1)))
         Dim fin As Collection = AppointmentFactory.getFinanceDetails(doc)
         Assert.Equal(New Double() {75.5, 25, 20, 0}, New Double() {CDbl(fin(1)), CDbl(fin(2)), CDbl(fin(3)), CDbl(fin(4))})
+        Assert.Equal(1, AppointmentFactory.getAppointmentById(a.ID).NumOfBills)
         Assert.True(AppointmentFactory.HasAnyPrivateBill(a.ID))
         Assert.False(AppointmentFactory.HasAnyBulkBill(a.ID))
     End Sub
@@ -282,6 +283,8 @@ Public Class AppointmentTests
         Scalar(db, "insert into SMS (SMS_ID, SMS_RECALL_ID, SYSTEM_PREFERENCE_ID) values (gen_id(GEN_SMS_ID, 1), " & r.ID & ", 901)")
         Assert.DoesNotContain(a.ID, AppointmentFactory.getDueAppointmentRecordIdsDT(pref, d, Nothing, False).Rows.Cast(Of DataRow)().Select(Function(x) CInt(x("APPOINTMENT_ID"))))
         Assert.DoesNotContain(r.ID, AppRecallFactory.getDueRecallRecordIdsDT(pref, d).Rows.Cast(Of DataRow)().Select(Function(x) CInt(x("RECALL_ID"))))
+        Assert.Equal(1, AppointmentFactory.getAppointmentById(a.ID).NumOfSMS)
+        Assert.Equal(1, AppRecallFactory.getRecallbyID(r.ID).NumOfSMS)
     End Sub
 
 End Class
