@@ -223,4 +223,116 @@ Public Class ClinicalTests
         note.Immus.Add(immu)
         Assert.Equal(" \pard \i Vaccine: \i0  \par Completed:DTPA \par ", New EncounterTextManager().getSystemText(note))
     End Sub
+
+    <Fact>
+    Public Sub AbdominalExaminationIsSavedReadByNoteAndUpdated()
+        Dim pid As Integer = NewPatientID()
+        Dim exam As New ExamGIT
+        exam.EncounterID = pid
+        exam.PatientID = pid
+        exam.Tenderness = HWSCommon.Enums.YesNo.Yes
+        exam.TendernessNotes = "RIGHT ILIAC FOSSA"
+        exam.RectalExam = HWSCommon.Enums.NormalAbnormal.Abnormal
+        exam.Annotation = System.Text.Encoding.ASCII.GetBytes("drawing")
+        exam.DBImg = "GIT_M1.JPEG"
+        ExamGITDbLayer.Save(exam)
+
+        Dim back As New ExamGIT
+        ExamGITDbLayer.GetByEncID(pid, back)
+        Assert.Equal(exam.ID, back.ID)
+        Assert.Equal(HWSCommon.Enums.YesNo.Yes, back.Tenderness)
+        Assert.Equal(HWSCommon.Enums.NormalAbnormal.Abnormal, back.RectalExam)
+        Assert.Equal("drawing", System.Text.Encoding.ASCII.GetString(back.Annotation))
+        Assert.Equal(exam.GetXML(), back.GetXML())
+        back.Tenderness = HWSCommon.Enums.YesNo.No
+        ExamGITDbLayer.Save(back)
+        Assert.Equal(HWSCommon.Enums.YesNo.No, ExamGITDbLayer.GetByID(exam.ID).Tenderness)
+    End Sub
+
+    <Fact>
+    Public Sub EachBodySystemExaminationKeepsItsFindings()
+        Dim pid As Integer = NewPatientID()
+        Dim gus As New ExamGUS : gus.EncounterID = pid : gus.KidneyExamNotes = "loin pain" : ExamGUSDbLayer.Save(gus)
+        Assert.Equal("LOIN PAIN", ExamGUSDbLayer.GetByID(gus.ID).KidneyExamNotes)
+        Dim hps As New ExamHPS : hps.EncounterID = pid : hps.LymphNotes = "axillary" : ExamHPSDbLayer.Save(hps)
+        Assert.Equal("AXILLARY", ExamHPSDbLayer.GetByID(hps.ID).LymphNotes)
+        Dim lcm As New ExamLocomotor : lcm.EncounterID = pid : lcm.CervicalNotes = "stiff" : ExamLocomoterDbLayer.Save(lcm)
+        Assert.Equal("STIFF", ExamLocomoterDbLayer.GetByID(lcm.ID).CervicalNotes)
+        Dim ende As New ExamEndocrine : ende.EncounterID = pid : ende.ThyroidNotes = "goitre" : ExamEndocrineDbLayer.Save(ende)
+        Assert.Equal("GOITRE", ExamEndocrineDbLayer.GetByID(ende.ID).ThyroidNotes)
+        Dim ent As New ExamEnt : ent.EncounterID = pid : ent.HearingLNotes = "wax" : ExamEntDbLayer.Save(ent)
+        Assert.Equal("WAX", ExamEntDbLayer.GetByID(ent.ID).HearingLNotes)
+        Dim eye As New ExamEye : eye.EncounterID = pid : eye.WithGlassR = "6/6" : ExamEyeDbLayer.Save(eye)
+        Assert.Equal("6/6", ExamEyeDbLayer.GetByEncID(pid, Nothing).WithGlassR)
+        Dim skin As New ExamDS : skin.EncounterID = pid : skin.Notes = "mole on back" : ExamDSDbLayer.Save(skin)
+        Assert.Equal("mole on back", ExamDSDbLayer.GetByEncID(pid, Nothing).Notes)
+    End Sub
+
+    <Fact>
+    Public Sub MeasurementsOfANoteAreReplacedReadAndDeleted()
+        Dim pid As Integer = NewPatientID()
+        Dim note As EncounterNote = NewNote(pid, "bp 150/95 weight 90")
+        ExtractMeasurements.Extract(note, note.Notes, Nothing)
+        EncounterNoteDBLayer.Save(note)
+
+        Dim loaded As EncounterNote = EncounterNoteDBLayer.GetByPatientID(pid, Nothing, Nothing, Nothing, True, True)(0)
+        Assert.Equal(2, loaded.Measurements.Count)
+        Dim m As New Measurement
+        m.PatientID = pid
+        m.EncounterID = loaded.ID
+        m.BPSysSitting = 120
+        m.BPDiaSitting = 80
+        m.Weight = 88
+        MeasurementDBLayer.Save(m, loaded)
+
+        Dim back As New Measurement
+        MeasurementDBLayer.GetByEncID(loaded.ID, back)
+        Assert.Equal(120, back.BPSysSitting)
+        Assert.Equal(80, back.BPDiaSitting)
+        Assert.Equal(88D, back.Weight)
+        Assert.Equal(2, PatientMeasureDBLayer.GetByEncID(loaded.ID).Count)
+        PatientMeasureDBLayer.Delete("WEIGHT", pid, Today)
+        Assert.Equal("BP", PatientMeasureDBLayer.GetByEncID(loaded.ID)(0).GPCode)
+        Assert.Equal(1, PatientMeasureDBLayer.GetByEncID(loaded.ID).Count)
+    End Sub
+
+    <Fact>
+    Public Sub GrowthChartTableAndLastHeightAndWeight()
+        Dim pid As Integer = NewPatientID()
+        Dim dob As New Date(2020, 1, 15)
+        For Each reading As String() In New String()() {New String() {"2020-07-15", "7.5", "66"}, New String() {"2021-01-15", "9.5", "75"}, New String() {"2021-01-15", "9.8", ""}}
+            Dim pm As New PatientMeasure
+            pm.PatientID = pid
+            pm.MeaDate = Date.Parse(reading(0))
+            pm.GPCode = "WEIGHT"
+            pm.ValStr1 = reading(1)
+            PatientMeasureDBLayer.Save(pm)
+            If reading(2) <> "" Then
+                pm = New PatientMeasure
+                pm.PatientID = pid
+                pm.MeaDate = Date.Parse(reading(0))
+                pm.GPCode = "HEIGHT"
+                pm.ValStr1 = reading(2)
+                PatientMeasureDBLayer.Save(pm)
+            End If
+        Next
+
+        Dim pat As New Patient
+        pat.ID = pid
+        pat.DOB = dob
+        Dim chart As DataTable = PatientMeasurementTable.GetGrowthChart(pat, "WEIGHT")
+        Assert.Equal(2, chart.Rows.Count)
+        Assert.Equal(6D, CDec(chart.Rows(0)("month")))
+        Assert.Equal(12D, CDec(chart.Rows(1)("month")))
+        Assert.Equal(9.8D, CDec(chart.Rows(1)("val")))
+
+        Dim table As DataTable = PatientMeasurementTable.GetMeasurementTable(pid, New HWSCommon.MeasurementEnum() {HWSCommon.MeasurementEnum.Height, HWSCommon.MeasurementEnum.Weight})
+        Assert.Equal("75", CStr(table.Select("Date = '2021/01/15'")(0)("HEIGHT")))
+
+        Dim det As New PatientDetails
+        det.ID = pid
+        PatientMeasureDBLayer.GetDevicesInfo(det)
+        Assert.Equal(75, det.LastHt)
+        Assert.Equal(10, det.LastWt)
+    End Sub
 End Class
