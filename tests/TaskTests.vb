@@ -76,4 +76,33 @@ Public Class TaskTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub AGroupsTaskReachesItsMembersAsUnseenUntilSeenAndLeavesWhenArchived()
+        Dim owner As Integer = AppointmentTests.NewStaff(db, "TSK3")
+        Dim member As Integer = AppointmentTests.NewStaff(db, "TSK4")
+        Dim outsider As Integer = AppointmentTests.NewStaff(db, "TSK5")
+        Dim grp As Integer = 7000 + member
+        AppointmentTests.Scalar(db, "insert into USER_GROUP (USERGROUP_ID, STAFFID, GROUPID) values (" & grp & ", " & member & ", " & grp & ")")
+        Try
+            LogIn(owner, "TSK3")
+            Dim t As Task = Task.GetTask(Task.Type.General, -1, -1)
+            t.Subject = "Order vaccines"
+            t.Detail.AssignedToGrps.Add(grp)
+            TaskDBlayer.Save(t)
+
+            LogIn(outsider, "TSK5")
+            Assert.DoesNotContain(t.ID, TaskDBlayer.GetInboxTasks().Cast(Of Task)().Select(Function(x) x.ID))
+            LogIn(member, "TSK4")
+            Dim before As Integer = TaskDBlayer.getTaskCount()(0)
+            Dim mine As Task = TaskDBlayer.GetInboxTasks().Cast(Of Task)().Single(Function(x) x.ID = t.ID)
+            TaskDBlayer.SetSeen(mine)
+            Assert.Equal(before - 1, TaskDBlayer.getTaskCount()(0))
+
+            TaskDBlayer.ArchiveTask(mine)
+            Assert.DoesNotContain(t.ID, TaskDBlayer.GetInboxTasks().Cast(Of Task)().Select(Function(x) x.ID))
+        Finally
+            mv_staff = Nothing
+        End Try
+    End Sub
+
 End Class
