@@ -175,4 +175,43 @@ Public Class LetterStoreTests
         Assert.Throws(Of IO.InvalidDataException)(Sub() LetterDocument.LoadLetterFromCorr(tx, back))
     End Sub
 
+    <Fact>
+    Public Sub LetterGoesOutAsAnHl7ReferralFileAndIsMarkedSentAndLogged()
+        Dim t As String = Guid.NewGuid().ToString("N").Substring(0, 8).ToUpper()
+        Dim prac As New Practice
+        prac.Name = "Practice " & t
+        prac.address = New Address
+        PracticeFactory.savePractice(prac)
+        Dim pat As PatientDetails = PatientTests.Register("Letty")
+        Dim staffId As Integer = CInt(PatientTests.TestScalar("insert into STAFF (STAFF_CODE, STAFF_FNAME, STAFF_LNAME, STAFF_PROVIDER_NO) values ('L" & t.Substring(0, 6) & "', 'ANN', 'SENDER', '2345671A') returning STAFF_ID"))
+        Dim ab As New AddBook
+        ab.FirstName = "Kim"
+        ab.LastName = "Heart" & t
+        ab.ProvNo = "3456781B"
+        ab.MessageId = "heart@clinic"
+        AddBookDbLayer.saveAddBook(ab)
+        Dim corr As New Correspondence
+        corr.PatientID = pat.ID
+        corr.CorrespondenceType = "LETTER"
+        corr.CorrDate = Today
+        CorrespondenceDBLayer.save(corr, True)
+        Dim outbox As String = IO.Path.Combine(IO.Path.GetTempPath(), "outbox-" & t)
+        IO.Directory.CreateDirectory(outbox)
+        Dim pdf As New IO.MemoryStream(Text.Encoding.ASCII.GetBytes("%PDF-1.4 letter"))
+
+        Assert.Equal("SUCCESS", EmailLetter.GenerateEmailLetter("", outbox, corr.ID, prac.ID, pat.ID, staffId, ab.ID, "PDF",
+            HWSCommon.Enums.AddBookMessageType.None, pdf, ab.ID, "", "ACC1"))
+
+        Dim files As String() = IO.Directory.GetFiles(outbox, "*.ref")
+        Assert.Single(files)
+        Dim msg As String = IO.File.ReadAllText(files(0))
+        Assert.StartsWith("MSH|", msg)
+        Assert.Contains("REF^I12", msg)
+        Assert.Contains(Convert.ToBase64String(pdf.ToArray()), msg)
+        Dim back As Correspondence = CorrespondenceDBLayer.getByID(corr.ID)
+        Assert.Equal("SENT", back.EmailStatus)
+        Assert.Equal(IO.Path.GetFileNameWithoutExtension(files(0)), back.EmailMessageCtrlID)
+        Assert.Equal(1, CInt(PatientTests.TestScalar("select count(*) from EMAIL_LOG where CORR_ID = " & corr.ID)))
+    End Sub
+
 End Class
