@@ -71,6 +71,28 @@ Public Class PreferencesTests
     End Sub
 
     <Fact>
+    Public Sub PrinterAndComputerPreferencesStayInTheirFiles()
+        mv_login = LoginTests.NewLogin("Pw1")
+        mv_staff = StaffFactory.getStaffDetailsById(mv_login.StaffID)
+        UserPrefDBLayer.GetPrefsByUser(mv_login.ID)
+        Dim prefs As UserPreferences = UserPreferences.getInstance
+        prefs.Item(Preferences.DefaultLetterPrinter) = "Front desk laser"
+        prefs.Item(Preferences.DefaultLetterPrinterCUPS) = "Tray 2"
+        prefs.MachinePreference(MachinePreference.DelayAfterUsageOfConnect5) = "45"
+        UserPrefDBLayer.savePrintingPref()
+        UserPrefDBLayer.saveComputerPref()
+        prefs.Item(Preferences.DefaultLetterPrinter) = Nothing
+        prefs.Item(Preferences.DefaultLetterPrinterCUPS) = Nothing
+        prefs.MachinePreference(MachinePreference.DelayAfterUsageOfConnect5) = Nothing
+
+        UserPrefDBLayer.loadPrintingPref()
+        UserPrefDBLayer.loadComputerPref()
+        Assert.Equal("Front desk laser", prefs.Item(Preferences.DefaultLetterPrinter))
+        Assert.Equal("Tray 2", prefs.Item(Preferences.DefaultLetterPrinterCUPS))
+        Assert.Equal("45", prefs.MachinePreference(MachinePreference.DelayAfterUsageOfConnect5))
+    End Sub
+
+    <Fact>
     Public Sub SettingsFileAndVersionAreKept()
         SMSettingDB.UpdateSetting(New IO.MemoryStream(System.Text.Encoding.ASCII.GetBytes("<sm><host>one</host></sm>")))
         SMSettingDB.UpdateSetting(New IO.MemoryStream(System.Text.Encoding.ASCII.GetBytes("<sm><host>two</host></sm>")))

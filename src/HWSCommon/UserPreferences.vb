@@ -105,9 +105,9 @@ Namespace Global.HWSCommon
         Path_Print_Demographic
     End Enum
 
-    ''' <summary>Preferences of this machine.</summary>
+    ''' <summary>Preferences of this machine, numbered above 100 (loadComputerPref reads only those).</summary>
     Public Enum MachinePreference
-        DelayAfterUsageOfConnect5 = 1
+        DelayAfterUsageOfConnect5 = 101
     End Enum
 
     ''' <summary>
