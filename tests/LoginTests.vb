@@ -44,6 +44,11 @@ Public Class LoginTests
         UserPrefDBLayer.UpdateSysPref(SysPrefNew.PwdLockAfterFailCount, 3, Nothing)
         UserPrefDBLayer.UpdateSysPref(SysPrefNew.PwdExpiryDueAfterDays, 30, Nothing)
         UserPrefDBLayer.GetSysPrefsNew()
+        ' Failures before the last log-on do not count.
+        For i As Integer = 1 To 2
+            AuditLogDB.LogPasswordMismatch(l.Name)
+            Threading.Thread.Sleep(20)
+        Next
         AuditLogDB.LogLogOn(l.Name)
         For i As Integer = 1 To 2
             Threading.Thread.Sleep(20)
@@ -86,6 +91,8 @@ Public Class LoginTests
 
         LoginFactory.unDeleteLoginbyID(l.ID)
         Assert.Equal(1, LoginFactory.getLoginDetailsbyNamePassword(l.Name, "Pw1").Count)
+        Assert.DoesNotContain(LoginFactory.getAllLoginCollectionNoAdmins().Cast(Of Login)(), Function(x) x.ID = l.ID)
+        Assert.DoesNotContain(LoginFactory.getAllActiveLoginExcept(l.ID).Cast(Of Login)(), Function(x) x.ID = l.ID)
     End Sub
 
     <Fact>
