@@ -105,6 +105,19 @@ Public Class PreferencesTests
     End Sub
 
     <Fact>
+    Public Sub ProvidersBookedAnHourInTheLastWeekCountAsActive()
+        Dim before As Integer = CInt(SystemSettingDBLayer.GetActiveNoOfUsers())
+        Book(LoginTests.NewLogin("Pw1").StaffID, "09:00", "10:30")
+        Book(LoginTests.NewLogin("Pw1").StaffID, "09:00", "09:30")
+        Assert.Equal(before + 1, CInt(SystemSettingDBLayer.GetActiveNoOfUsers()))
+    End Sub
+
+    Private Shared Sub Book(ByVal staffId As Integer, ByVal fromTime As String, ByVal toTime As String)
+        LoginTests.ExecScalar("update STAFF set STAFF_PROVIDER_NO = '2407' || STAFF_ID where STAFF_ID = " & staffId & " returning STAFF_ID")
+        LoginTests.ExecScalar("insert into APPOINTMENT (APPOINTMENT_ID, STAFF_ID, PATIENT_ID, APPOINTMENT_FOR_DATE, APPOINTMENT_FOR_TIME_FROM, APPOINTMENT_FOR_TIME_TO) values (GEN_ID(GEN_APPOINTMENT_ID, 1), " & staffId & ", 1, dateadd(-1 day to current_date), '" & fromTime & "', '" & toTime & "') returning APPOINTMENT_ID")
+    End Sub
+
+    <Fact>
     Public Sub FormLayoutsStayInTheirFileWhenOneShrinks()
         mv_staff = StaffFactory.getStaffDetailsById(LoginTests.NewLogin("Pw1").StaffID)
         FormSettings.writeToFile(Layout(FormsKey.PatientForm, 1000))
