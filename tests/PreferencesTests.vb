@@ -71,6 +71,28 @@ Public Class PreferencesTests
     End Sub
 
     <Fact>
+    Public Sub PrinterAndComputerPreferencesStayInTheirFiles()
+        mv_login = LoginTests.NewLogin("Pw1")
+        mv_staff = StaffFactory.getStaffDetailsById(mv_login.StaffID)
+        UserPrefDBLayer.GetPrefsByUser(mv_login.ID)
+        Dim prefs As UserPreferences = UserPreferences.getInstance
+        prefs.Item(Preferences.DefaultLetterPrinter) = "Front desk laser"
+        prefs.Item(Preferences.DefaultLetterPrinterCUPS) = "Tray 2"
+        prefs.MachinePreference(MachinePreference.DelayAfterUsageOfConnect5) = "45"
+        UserPrefDBLayer.savePrintingPref()
+        UserPrefDBLayer.saveComputerPref()
+        prefs.Item(Preferences.DefaultLetterPrinter) = Nothing
+        prefs.Item(Preferences.DefaultLetterPrinterCUPS) = Nothing
+        prefs.MachinePreference(MachinePreference.DelayAfterUsageOfConnect5) = Nothing
+
+        UserPrefDBLayer.loadPrintingPref()
+        UserPrefDBLayer.loadComputerPref()
+        Assert.Equal("Front desk laser", prefs.Item(Preferences.DefaultLetterPrinter))
+        Assert.Equal("Tray 2", prefs.Item(Preferences.DefaultLetterPrinterCUPS))
+        Assert.Equal("45", prefs.MachinePreference(MachinePreference.DelayAfterUsageOfConnect5))
+    End Sub
+
+    <Fact>
     Public Sub SettingsFileAndVersionAreKept()
         SMSettingDB.UpdateSetting(New IO.MemoryStream(System.Text.Encoding.ASCII.GetBytes("<sm><host>one</host></sm>")))
         SMSettingDB.UpdateSetting(New IO.MemoryStream(System.Text.Encoding.ASCII.GetBytes("<sm><host>two</host></sm>")))
@@ -80,6 +102,19 @@ Public Class PreferencesTests
         Assert.Equal(102, SystemSettingDBLayer.GetDBMajorVersion())
         Assert.Equal(3, SystemSettingDBLayer.GetDBMinorVersion())
         Assert.False(SystemSettingDBLayer.IsDemoDataInserted())
+    End Sub
+
+    <Fact>
+    Public Sub ProvidersBookedAnHourInTheLastWeekCountAsActive()
+        Dim before As Integer = CInt(SystemSettingDBLayer.GetActiveNoOfUsers())
+        Book(LoginTests.NewLogin("Pw1").StaffID, "09:00", "10:30")
+        Book(LoginTests.NewLogin("Pw1").StaffID, "09:00", "09:30")
+        Assert.Equal(before + 1, CInt(SystemSettingDBLayer.GetActiveNoOfUsers()))
+    End Sub
+
+    Private Shared Sub Book(ByVal staffId As Integer, ByVal fromTime As String, ByVal toTime As String)
+        LoginTests.ExecScalar("update STAFF set STAFF_PROVIDER_NO = '2407' || STAFF_ID where STAFF_ID = " & staffId & " returning STAFF_ID")
+        LoginTests.ExecScalar("insert into APPOINTMENT (APPOINTMENT_ID, STAFF_ID, PATIENT_ID, APPOINTMENT_FOR_DATE, APPOINTMENT_FOR_TIME_FROM, APPOINTMENT_FOR_TIME_TO) values (GEN_ID(GEN_APPOINTMENT_ID, 1), " & staffId & ", 1, dateadd(-1 day to current_date), '" & fromTime & "', '" & toTime & "') returning APPOINTMENT_ID")
     End Sub
 
     <Fact>
