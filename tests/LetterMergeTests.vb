@@ -9,6 +9,12 @@ Imports Xunit
 <Collection("Database")>
 Public Class LetterMergeTests
 
+    Private ReadOnly db As TestDatabase
+
+    Public Sub New(ByVal fixture As TestDatabase)
+        db = fixture
+    End Sub
+
     <Fact>
     Public Sub MergeReplacesTheTemplatesFieldsInTheTextAndTheHeader()
         Dim tmp As New TemplateMaster
@@ -48,6 +54,37 @@ Public Class LetterMergeTests
 
         Dim surname As String = Globalization.CultureInfo.CurrentCulture.TextInfo.ToTitleCase(p.name.lastName.ToLower())
         Assert.Equal("Dear Anna " & surname & ", born 17/05/1980" & vbCrLf, tx.Text)
+    End Sub
+
+    <Fact>
+    Public Sub MergeDrawsEachProvidersFieldsFromItsOwnRecord()
+        Dim p As PatientDetails = PatientTests.Register("Fay")
+        Dim doctor As Integer = AppointmentTests.NewStaff(db, "LMD" & p.ID)
+        Dim appt As Appointment = AppointmentTests.Book(doctor, New Date(2031, 3, 4), p.ID)
+        appt.Procedure = "Skin check"
+        AppointmentFactory.saveAppointment(appt)
+        Dim recall As AppRecall = RecallTests.NewRecall(p.ID, doctor, "Pap smear", New Date(2031, 6, 1))
+        Dim addressee As New AddBook
+        addressee.Suburb = "Devonport"
+        modDeclare.mvar_practice = New Practice
+        modDeclare.mvar_practice.Name = "Riverside Clinic"
+
+        Dim tmp As New TemplateMaster
+        tmp.TStreamTypeStr = "RichTextFormat"
+        Dim fields As String() = {"Head of Family:Name", "Appointment:For Date", "Appointment:Procedure",
+            "Addressee:City", "MailMerge:Recall Reason", "Practice:Name"}
+        tmp.setContent("{\rtf1\ansi " & String.Join("|", fields.Select(Function(f, i) "{\field{\*\fldinst MERGEFIELD F" & i & "}{\fldrslt <" & f & ">}}")) & "\par}")
+        Dim ids As New ArrayList
+        ids.Add(New RecordID(RecordIdType.PatientId, p.ID))
+        ids.Add(New RecordID(RecordIdType.AppointmentId, appt.ID))
+        ids.Add(New RecordID(RecordIdType.RecallId, recall.ID))
+        ids.Add(New RecordID(RecordIdType.AddressId, 0) With {.Object = addressee})
+        Dim tx As New TXTextControl.TextControl
+
+        LetterDocument.LoadLetterFromTemplate(tx, tmp, ids, True).Merge()
+
+        Assert.Equal(String.Join("|", {"FAY " & p.name.lastName.ToUpper(),
+            "04/03/2031", "Skin Check", "Devonport", "Pap Smear", "Riverside Clinic"}) & vbCrLf, tx.Text)
     End Sub
 
 End Class

@@ -14,7 +14,7 @@ Public Class RecallTests
         db = fixture
     End Sub
 
-    Private Shared Function NewRecall(ByVal pat As Integer, ByVal doc As Integer, ByVal name As String, ByVal due As Date) As AppRecall
+    Friend Shared Function NewRecall(ByVal pat As Integer, ByVal doc As Integer, ByVal name As String, ByVal due As Date) As AppRecall
         Dim r As AppRecall = AppRecallFactory.createNewAppRecall()
         r.Name = name
         r.Reason = "Check up"
