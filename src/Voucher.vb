@@ -14,8 +14,7 @@ Partial Public Class Voucher
     Implements IEditableObject
     Implements IHDataObject
     Implements IGPCDataObject
-    Implements IBBVoucher
-    Implements IDVAVoucher
+    Implements IVoucher
     Implements IGPCBill
     Implements SearchObject.ISearchableObjectProvider
 
@@ -1962,4 +1961,36 @@ Partial Public Class Voucher
     Public Sub New()
 
     End Sub
+
+    ''' <summary>
+    ''' A new bill of the kind its payer flag (BILL_IND_FAMILY_AGENCY) says, so that the claim
+    ''' engine batches it into a claim of that kind: "D" a DVA voucher, "B" a bulk-bill voucher,
+    ''' any other flag a bill that no claim takes.
+    ''' </summary>
+    Public Shared Function OfKind(ByVal indFamilyAgency As String) As Voucher
+        Select Case indFamilyAgency
+            Case "D"
+                Return New DVAVoucher
+            Case "B"
+                Return New BBVoucher
+            Case Else
+                Return New Voucher
+        End Select
+    End Function
+End Class
+
+''' <summary>
+''' A bulk-bill bill (payer flag "B"): batched into a bulk-bill claim.
+''' </summary>
+Public Class BBVoucher
+    Inherits Voucher
+    Implements IBBVoucher
+End Class
+
+''' <summary>
+''' A veterans' bill (payer flag "D"): batched into a DVA claim.
+''' </summary>
+Public Class DVAVoucher
+    Inherits Voucher
+    Implements IDVAVoucher
 End Class

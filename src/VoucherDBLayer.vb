@@ -76,7 +76,7 @@ Public Class VoucherDBLayer
         Try
             reader = hdlr.executeQry(sql)
             If reader.Read Then
-                ret = New Voucher
+                ret = Voucher.OfKind(FBDBFunction.DBtoString(reader("BILL_IND_FAMILY_AGENCY")))
                 SetData(ret, reader)
             End If
             reader.Close()
@@ -102,7 +102,7 @@ Public Class VoucherDBLayer
         Try
             reader = hdlr.executeQry(sql)
             If reader.Read Then
-                ret = New Voucher
+                ret = Voucher.OfKind(FBDBFunction.DBtoString(reader("BILL_IND_FAMILY_AGENCY")))
                 SetData(ret, reader)
                 ' Nothing is passed instead of hdlr, so the lines are read on a handler of their
                 ' own while the bill reader on hdlr is still open.
@@ -141,7 +141,7 @@ Public Class VoucherDBLayer
         Try
             reader = hdlr.executeQry(sql)
             While reader.Read
-                ret = New Voucher
+                ret = Voucher.OfKind(FBDBFunction.DBtoString(reader("BILL_IND_FAMILY_AGENCY")))
                 SetData(ret, reader)
 
                 list.Add(ret)
@@ -175,7 +175,7 @@ Public Class VoucherDBLayer
         Try
             reader = hdlr.executeQry(sql)
             While reader.Read
-                ret = New Voucher
+                ret = Voucher.OfKind(FBDBFunction.DBtoString(reader("BILL_IND_FAMILY_AGENCY")))
                 SetData(ret, reader)
                 VoucherServiceDBLayer.FillByVoucherID(ret.ID, ret.Services, Nothing, False)
                 ret.ServiceDirty = False

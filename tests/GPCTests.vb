@@ -215,7 +215,7 @@ Public Class GPCTests
     End Function
 
     Private Shared Function Bill(ByVal servicing As String, ByVal total As Decimal, Optional ByVal hospital As Boolean = False) As AllDataObjects.Voucher
-        Dim v As New AllDataObjects.Voucher
+        Dim v As AllDataObjects.Voucher = AllDataObjects.Voucher.OfKind("B")
         v.ServiceTypeCde = "O"
         v.ServicingProviderNum = servicing
         v.PayeeProviderNum = ""
