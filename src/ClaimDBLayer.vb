@@ -1843,14 +1843,46 @@ Public Class ClaimDBLayer
     End Sub
 
     Private Shared Sub LogTransmitting(ByVal c As Claim, ByVal hdlr As HWSCommon.IDBHandler)
+        WriteLog(c.PmsClaimId, Now, "Transmitting", "", hdlr)
     End Sub
 
     Private Shared Sub LogTransmittingFail(ByVal c As Claim, ByVal hdlr As HWSCommon.IDBHandler)
+        WriteLog(c.PmsClaimId, Now, "Transmitting failed", "", hdlr)
     End Sub
 
 
     Private Shared Sub LogTransmitted(ByVal c As Claim, ByVal hdlr As HWSCommon.IDBHandler)
+        WriteLog(c.PmsClaimId, Now, "Transmitted", c.TransactionId, hdlr)
     End Sub
+
+    ''' <summary>
+    ''' Writes one CLAIM_TRANSMISSION_LOG row (claim number, date and time, result, message) on
+    ''' hdlr, or on a handler of its own when hdlr is Nothing, and returns the row's ID.
+    ''' </summary>
+    Private Shared Function WriteLog(ByVal claimId As String, ByVal timeOfTran As Date, ByVal result As String, ByVal message As String, ByVal hdlr As HWSCommon.IDBHandler) As Integer
+        Dim handlr As HWSCommon.IDBHandler = Nothing
+        If hdlr Is Nothing Then
+            handlr = HWSCommon.DBPoolHandlerFactory.GetInstance.getNewHandler
+            hdlr = handlr
+        End If
+        Try
+            Dim cmd As System.Data.IDbCommand = hdlr.getCommand()
+            cmd.CommandText = "insert into CLAIM_TRANSMISSION_LOG (CTL_PMS_CLAIM_ID,CTL_DATE,CTL_TIME,CTL_RESULT,CTL_MESSAGE) values (@CTL_PMS_CLAIM_ID,@CTL_DATE,@CTL_TIME,@CTL_RESULT,@CTL_MESSAGE) returning CTL_ID"
+            cmd.Parameters.Add(New FirebirdSql.Data.FirebirdClient.FbParameter("@CTL_PMS_CLAIM_ID", FBDBFunction.StringToDBParam(claimId, True)))
+            cmd.Parameters.Add(New FirebirdSql.Data.FirebirdClient.FbParameter("@CTL_DATE", timeOfTran.Date))
+            cmd.Parameters.Add(New FirebirdSql.Data.FirebirdClient.FbParameter("@CTL_TIME", timeOfTran))
+            cmd.Parameters.Add(New FirebirdSql.Data.FirebirdClient.FbParameter("@CTL_RESULT", FBDBFunction.StringToDBParam(result, False)))
+            cmd.Parameters.Add(New FirebirdSql.Data.FirebirdClient.FbParameter("@CTL_MESSAGE", FBDBFunction.StringToDBParam(FBDBFunction.MaxTruc(message, 1000), False)))
+            Dim myReader As System.Data.IDataReader = hdlr.executeQry(cmd)
+            myReader.Read()
+            WriteLog = CInt(myReader(0))
+            myReader.Close()
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, False)
+        Catch ex As Exception
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, True)
+            Throw
+        End Try
+    End Function
 
     ''' <summary>
     ''' Deletes children before parents: service lines, bills, encounter episodes, encounters, then
@@ -1920,7 +1952,7 @@ Public Class ClaimDBLayer
     End Function
 
     Public Sub LogTransmission(ByVal claimId As String, ByVal dateOfTrans As Date, ByVal timeOfTran As Date, ByVal result As String, ByVal Message As String, ByRef id As Integer) Implements ClaimFactory.LogTransmission
-
+        id = WriteLog(claimId, dateOfTrans.Date + timeOfTran.TimeOfDay, result, Message, Nothing)
     End Sub
 
     ''' <summary>

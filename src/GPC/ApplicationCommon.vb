@@ -6,8 +6,9 @@ Namespace Global.GPC.Application.Common
     ''' Where a data object stands against its database row. Several names are kept for one state,
     ''' since the data classes and their DB layers were written against different spellings: a new
     ''' object (the default) is Added, also called Create, NewState or Inserted; a changed one is
-    ''' Modified (Update, Updated); one that matches its row is UnModified (Unchanged, Clean, Saved,
-    ''' Fetched).
+    ''' Modified (Update, Updated); one that matches its row is UnModified (Unchanged, Clean,
+    ''' Fetched). Saved is a state of its own that no load or save sets: ACIREncounterDBLayer.Save
+    ''' rewrites every episode of an encounter that is not Saved after clearing them all.
     ''' </summary>
     Public Enum ObjectState
         Added = 0
@@ -21,7 +22,7 @@ Namespace Global.GPC.Application.Common
         UnModified = 3
         Unchanged = 3
         Clean = 3
-        Saved = 3
+        Saved = 7
         Fetched = 3
         [ReadOnly] = 4
         Detached = 5

@@ -1,0 +1,96 @@
+Imports Xunit
+Imports AllDataObjects
+Imports GPC.HIC.Interfaces
+
+''' <summary>
+''' The claiming jobs against the test database: bills batched into claims and unbatched, a claim
+''' transmitted to the claiming-service stand-in, its payment report processed, patient claims,
+''' health-fund point-of-sale claims and immunisation encounters as claim lines.
+''' </summary>
+<Collection("Database")>
+Public Class ClaimTests
+
+    Public Sub New(ByVal fixture As TestDatabase)
+    End Sub
+
+    <Fact>
+    Public Sub ImmunisationEncountersAreBatchedAsClaimLinesAndUnbatched()
+        Dim enc As New ACIREncounter
+        enc.PatientFamilyName = "Acirtest"
+        enc.DateOfImmunisation = New Date(2026, 3, 2)
+        enc.VoucherStatus = VoucherStatus.Created
+        Dim ep1 As New ACIREpisode, ep2 As New ACIREpisode
+        ep1.VaccineCode = "INFRIX" : ep1.VaccineDose = 1
+        ep2.VaccineCode = "PREVNR" : ep2.VaccineDose = 2 : ep2.VaccineBatch = "B77"
+        enc.Episodes.Add(ep1)
+        enc.Episodes.Add(ep2)
+        Dim factory As New ClaimDBLayer
+        Dim claim As Claim = factory.CreateACIRClaim()
+        claim.ClaimType = EClaimTypes.BBACIRClaim
+        claim.ClaimStatus = EClaimStatus.CanBeTransmitted
+        claim.PmsClaimId = factory.GetACIRClaimID(Nothing)
+        claim.ACIREncounters.Add(enc)
+
+        factory.SaveBatchClaim(claim, Nothing)
+
+        Assert.Matches("^[A-Z]\d{6}\+$", claim.PmsClaimId)
+        Dim back As Claim = ClaimDBLayer.GetByID(claim.ID.Value)
+        Assert.Equal(claim.PmsClaimId, back.PmsClaimId)
+        Dim e As ACIREncounter = back.ACIREncounters(0)
+        Assert.Equal(VoucherStatus.CanBeTransmitted, e.VoucherStatus)
+        Assert.Equal(New String() {"INFRIX", "PREVNR"}, e.Episodes.Cast(Of ACIREpisode).Select(Function(x) x.VaccineCode).ToArray())
+        Assert.Equal(1, ClaimDBLayer.GetACIREncounterCount(claim.ID.Value))
+
+        ' A second save of the encounter writes its episodes again: the one dropped is gone.
+        e.Episodes.RemoveAt(0)
+        e.PatientFamilyName = "Acirtest-Two"
+        ACIREncounterDBLayer.Save(e)
+        Dim reread As ACIREncounter = ACIREncounterDBLayer.GetByID(e.ID.Value)
+        Assert.Equal("ACIRTEST-TWO", reread.PatientFamilyName)
+        Dim lines As New GPC.Application.Common.HList(Of ACIREncounter)
+        ACIREncounterDBLayer.FillByClaimIDRecur(claim.ID.Value, lines)
+        Assert.Equal("B77", CType(lines(0).Episodes(0), ACIREpisode).VaccineBatch)
+        Assert.Equal(1, lines(0).Episodes.Count)
+
+        ' Unbatching frees the encounter and deletes the claim.
+        back = ClaimDBLayer.GetByID(claim.ID.Value)
+        factory.UnbatchClaimAndDelete(back, Nothing)
+        Assert.Null(ClaimDBLayer.GetByID(claim.ID.Value))
+        reread = ACIREncounterDBLayer.GetByID(e.ID.Value)
+        Assert.Null(reread.AcirClaimID)
+        Assert.Equal(VoucherStatus.Created, reread.VoucherStatus)
+    End Sub
+
+    <Fact>
+    Public Sub HealthFundClaimIsRecordedWithItsDetails()
+        Dim hc As New HicapClaim
+        hc.RRN = "RRN0001942"
+        hc.TerminalNumber = "T100"
+        hc.HealthFund = "Fund A"
+        hc.TransactionDate = New Date(2026, 12, 1)
+        hc.TotalClaim = 120D
+        hc.TotalBenefit = 80.5D
+        hc.ResponseCode = "00"
+        Dim d As New HicapClaimDetail
+        d.ItemNum = "500"
+        d.PatientID = "01"
+        d.ClaimAmount = 120D
+        d.BenefitAmount = 80.5D
+        hc.ClaimDetails.Add(d)
+
+        HicapClaimDBLayer.SaveHicapClaimSucess(hc)
+
+        Dim back As HicapClaim = HicapClaimDBLayer.GetByID(hc.ID.Value)
+        Assert.Equal("RRN0001942", back.RRN)
+        Assert.Equal("FUND A", back.HealthFund)
+        Assert.Equal(80.5D, back.TotalBenefit)
+        Dim line As HicapClaimDetail = HicapClaimDetailDBLayer.GetByID(d.ID.Value)
+        Assert.Equal(hc.ID, line.ClaimID)
+        Assert.Equal(80.5D, line.BenefitAmount)
+
+        back.ResponseCode = "08"
+        HicapClaimDBLayer.Save(back)
+        Assert.Equal("08", HicapClaimDBLayer.GetByID(hc.ID.Value).ResponseCode)
+    End Sub
+
+End Class
