@@ -1,3 +1,4 @@
+Imports System.Linq
 Imports Xunit
 Imports AllDataObjects
 Imports GPC.HIC.Interfaces
@@ -11,6 +12,53 @@ Imports GPC.HIC.Interfaces
 Public Class ClaimTests
 
     Public Sub New(ByVal fixture As TestDatabase)
+    End Sub
+
+    ''' <summary>A bill of the given payer flag ("B" bulk bill, "D" DVA) awaiting its batch.</summary>
+    Private Shared Function ClaimBill(ByVal kind As String, ByVal charge As Decimal) As Voucher
+        Dim v As Voucher = BillingTests.NewBill(charge)
+        v.IndFamilyAgency = kind
+        v.ServiceTypeCde = "O"
+        v.ServicingProviderNum = "2426591X"
+        v.VoucherStatus = VoucherStatus.AwaitingBatch
+        VoucherDBLayer.Save(v, False)
+        Return v
+    End Function
+
+    ''' <summary>The bills awaiting a batch, as the program lists them, of these IDs only.</summary>
+    Private Shared Function AwaitingBatch(ByVal ParamArray bills() As Voucher) As ArrayList
+        Dim ids = bills.Select(Function(b) b.ID).ToList()
+        Return New ArrayList(VoucherDBLayer.GetAllAwaitingBatch().Cast(Of Voucher).Where(Function(v) ids.Contains(v.ID)).ToList())
+    End Function
+
+    <Fact>
+    Public Sub BillsAreBatchedIntoClaimsOfTheirKindAndUnbatched()
+        Dim bb = ClaimBill("B", 38.75D), dva = ClaimBill("D", 52.5D)
+        Dim factory As New ClaimDBLayer
+
+        Dim claims = Claim.CreateClaim(AwaitingBatch(bb, dva), False, 80)
+        For Each c As Claim In claims
+            factory.SaveBatchClaim(c, Nothing)
+        Next
+
+        Assert.Equal(New EClaimTypes() {EClaimTypes.BBCClaim, EClaimTypes.DVAClaim}, claims.Select(Function(c) c.ClaimType).ToArray())
+        Dim dvaClaim As Claim = ClaimDBLayer.GetByID(claims(1).ID.Value)
+        Assert.Equal(EClaimTypes.DVAClaim, dvaClaim.ClaimType)
+        Assert.Equal(52.5D, dvaClaim.ClaimChargeAmount)
+        Assert.IsType(Of DVAVoucher)(dvaClaim.Vouchers(0))
+        Dim bill As Voucher = VoucherDBLayer.GetByID(bb.ID.Value)
+        Assert.Equal(claims(0).ID, bill.ClaimID)
+        Assert.Equal(claims(0).PmsClaimId, bill.PmsClaimID)
+        Assert.Matches("^[A-Z]\d{4}@$", bill.PmsClaimID)
+        Assert.Equal(VoucherStatus.CanBeTransmitted, bill.VoucherStatus)
+        Assert.Equal("01", bill.MedicareVoucherNum)
+
+        ' Unbatching puts the bill back to Created, without a claim, and deletes the claim.
+        factory.UnbatchClaimAndDelete(dvaClaim, Nothing)
+        Assert.Null(ClaimDBLayer.GetByID(dvaClaim.ID.Value))
+        bill = VoucherDBLayer.GetByID(dva.ID.Value)
+        Assert.Null(bill.ClaimID)
+        Assert.Equal(VoucherStatus.Created, bill.VoucherStatus)
     End Sub
 
     <Fact>
