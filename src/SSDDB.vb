@@ -10,11 +10,11 @@ Public Class SSDDB
 
     End Sub
     Public Sub Rollback(ByVal obj As Object) Implements ClaimFactory.Rollback
-
+        DBPoolHandlerFactory.GetInstance.freeDBHandler(CType(obj, HWSCommon.IDBHandler), True)
     End Sub
 
     Public Sub Commit(ByVal obj As Object) Implements ClaimFactory.Commit
-
+        DBPoolHandlerFactory.GetInstance.freeDBHandler(CType(obj, HWSCommon.IDBHandler), False)
     End Sub
 
     ''' <summary>
@@ -28,7 +28,7 @@ Public Class SSDDB
 
     End Function
     Public Function StartTransaction() As Object Implements ClaimFactory.StartTransaction
-
+        Return DBPoolHandlerFactory.GetInstance.getNewHandler()
     End Function
 
     Public Sub SaveBatchClaim(ByVal claim As IClaimBase, ByRef obj As Object) Implements ClaimFactory.SaveBatchClaim

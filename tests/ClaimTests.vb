@@ -141,4 +141,56 @@ Public Class ClaimTests
         Assert.Equal("08", HicapClaimDBLayer.GetByID(hc.ID.Value).ResponseCode)
     End Sub
 
+    ''' <summary>The first column of the first row of a query on the test database.</summary>
+    Private Shared Function Scalar(ByVal sql As String) As Object
+        Dim h As HWSCommon.IDBHandler = HWSCommon.DBPoolHandlerFactory.GetInstance().getNewHandler()
+        Try
+            Dim r As IDataReader = h.executeQry(sql)
+            Scalar = If(r.Read(), r(0), Nothing)
+            r.Close()
+        Finally
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(h, False)
+        End Try
+    End Function
+
+    <Fact>
+    Public Sub PatientClaimIsStoredWithItsBillAndLinesWhenTransmitted()
+        Dim bill As Voucher = BillingTests.NewBill(60D)
+        VoucherDBLayer.Save(bill, False)
+        Dim pc As New PatientClaim
+        pc.ClaimType = EClaimTypes.GeneralHospital
+        pc.ClaimStatus = EClaimStatus.CanBeTransmitted
+        pc.PatientFamilyName = "Pctest"
+        Dim pv As New PatientVoucher
+        pv.ID = bill.ID
+        Dim line As New PatientVoucherService
+        line.ItemNum = "23"
+        line.ChargeAmount = 60D
+        pv.ServicesList.Add(line)
+        pc.VouchersList.Add(pv)
+
+        ' As the claim engine does it: in a transaction of the factory's.
+        Dim factory As New SSDDB
+        Dim tx As Object = factory.StartTransaction()
+        factory.SetTransmitted(pc, tx)
+        factory.Commit(tx)
+
+        Assert.Equal(CInt(EClaimStatus.Transmitted), Scalar("select PC_CLAIM_STATUS from PATIENT_CLAIM where PC_ID = " & pc.ID.Value))
+        Assert.Equal(pc.ID, VoucherDBLayer.GetByID(bill.ID.Value).PatientClaimID)
+        Assert.Equal(60D, Scalar("select PCS_CHARGE_AMOUNT from PATIENT_CLAIM_SERVICE where PCS_VOUCHER_ID = " & bill.ID.Value))
+    End Sub
+
+    <Fact>
+    Public Sub PatientCheckFindsAWrongMedicareCheckDigitAndVeteranFileNumber()
+        Dim p As New PatientDetails
+        p.medicare = "2123456701"
+        p.DVANo = "NX123456"
+        Assert.Equal("", New HICPatientCheck(p).checkPatient(CheckType.BB))
+        p.medicare = "2123456711"
+        p.DVANo = "ZX123456"
+        Dim msg As String = New HICPatientCheck(p).checkPatient(CheckType.DVA)
+        Assert.Contains("Medicare number is not valid", msg)
+        Assert.Contains(HICPatientCheck.ERR_DVA_VTFILENO_STATECDE, msg)
+    End Sub
+
 End Class
