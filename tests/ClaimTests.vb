@@ -110,7 +110,7 @@ Public Class ClaimTests
     End Sub
 
     <Fact>
-    Public Sub HealthFundClaimIsRecordedWithItsDetails()
+    Public Sub HealthFundClaimIsRecordedWithItsDetailsAndPayments()
         Dim hc As New HicapClaim
         hc.RRN = "RRN0001942"
         hc.TerminalNumber = "T100"
@@ -125,6 +125,11 @@ Public Class ClaimTests
         d.ClaimAmount = 120D
         d.BenefitAmount = 80.5D
         hc.ClaimDetails.Add(d)
+        Dim bill As Voucher = BillingTests.NewBill(120D)
+        VoucherDBLayer.Save(bill, False)
+        bill = VoucherDBLayer.GetByID(bill.ID.Value)
+        bill.ToPayMedicareReport = 80.5D
+        hc.Vouchers.Add(bill)
 
         HicapClaimDBLayer.SaveHicapClaimSucess(hc)
 
@@ -135,6 +140,9 @@ Public Class ClaimTests
         Dim line As HicapClaimDetail = HicapClaimDetailDBLayer.GetByID(d.ID.Value)
         Assert.Equal(hc.ID, line.ClaimID)
         Assert.Equal(80.5D, line.BenefitAmount)
+        ' The fund's benefit is paid against the bill, as a payment of the claim.
+        Assert.Equal(80.5D, PaymentDBLayer.getPaymentsByBillID(bill.ID.Value)(0).PaymentAmount)
+        Assert.Equal(hc.ID.Value, Scalar("select HICAP_CLAIM_ID from PAYMENT where BILL_ID = " & bill.ID.Value))
 
         back.ResponseCode = "08"
         HicapClaimDBLayer.Save(back)
