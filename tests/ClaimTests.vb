@@ -15,8 +15,8 @@ Public Class ClaimTests
     End Sub
 
     ''' <summary>A bill of the given payer flag ("B" bulk bill, "D" DVA) awaiting its batch.</summary>
-    Private Shared Function ClaimBill(ByVal kind As String, ByVal charge As Decimal) As Voucher
-        Dim v As Voucher = BillingTests.NewBill(charge)
+    Private Shared Function ClaimBill(ByVal kind As String, ByVal ParamArray charges() As Decimal) As Voucher
+        Dim v As Voucher = BillingTests.NewBill(charges)
         v.IndFamilyAgency = kind
         v.ServiceTypeCde = "O"
         v.ServicingProviderNum = "2426591X"
@@ -59,6 +59,37 @@ Public Class ClaimTests
         bill = VoucherDBLayer.GetByID(dva.ID.Value)
         Assert.Null(bill.ClaimID)
         Assert.Equal(VoucherStatus.Created, bill.VoucherStatus)
+    End Sub
+
+    <Fact>
+    Public Sub PaymentReportPaysTheBillsOfItsClaimAndExplainsTheLines()
+        Dim bill = ClaimBill("B", 50D, 30D)
+        Dim factory As New ClaimDBLayer
+        Dim c As Claim = Claim.CreateClaim(AwaitingBatch(bill), False, 80)(0)
+        factory.SaveBatchClaim(c, Nothing)
+        Exec("insert into HEXPLANATION_CODE (HEXPL_CODE, HEXPL_DESC) values ('Z7', 'Fee exceeds schedule fee')")
+
+        ' The report as the engine fetches it: the claim settled, a benefit for each line.
+        c = ClaimDBLayer.GetByID(c.ID.Value)
+        c.ClaimStatus = EClaimStatus.Settled
+        c.ClaimBenefitPaid = 75D
+        c.PaymentRunDate = Date.Today
+        c.PaymentRunNum = "R0042"
+        c.PaymentFetched = True
+        Dim lines = CType(c.Vouchers(0), Voucher).ServicesList
+        lines(0).ReportFetched = True : lines(0).ServiceBenefitAmount = 45D : lines(0).ServiceExplanationCode = "Z7"
+        lines(1).ReportFetched = True : lines(1).ServiceBenefitAmount = 30D
+
+        factory.SaveFetchedClaim(c, Nothing)
+
+        Dim back As Voucher = VoucherDBLayer.GetByID(bill.ID.Value)
+        Assert.Equal("H", back.Paid)
+        Assert.Equal(75D, PaymentDBLayer.getPaymentsByBillID(bill.ID.Value).Cast(Of Payment).Sum(Function(p) p.PaymentAmount))
+        Dim reread As Claim = ClaimDBLayer.GetByID(c.ID.Value)
+        Assert.Equal(75D, reread.ClaimBenefitPaid)
+        Assert.Contains("Payment Run Num: R0042", reread.GetText())
+        Assert.Contains("100: Z7 Fee exceeds schedule fee", reread.GetText())
+        Assert.Equal(c.ID, ClaimDBLayer.GetByPaymentRunDateHeaderOnly("R0042", Date.Today, "2426591X").Cast(Of Claim).Single().ID)
     End Sub
 
     <Fact>
@@ -147,6 +178,12 @@ Public Class ClaimTests
         back.ResponseCode = "08"
         HicapClaimDBLayer.Save(back)
         Assert.Equal("08", HicapClaimDBLayer.GetByID(hc.ID.Value).ResponseCode)
+    End Sub
+
+    Private Shared Sub Exec(ByVal sql As String)
+        Dim h As HWSCommon.IDBHandler = HWSCommon.DBPoolHandlerFactory.GetInstance().getNewHandler()
+        h.executeCmd(sql)
+        HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(h, False)
     End Sub
 
     ''' <summary>The first column of the first row of a query on the test database.</summary>
