@@ -2,6 +2,7 @@ Imports System.Linq
 Imports Xunit
 Imports AllDataObjects
 Imports GPC.HIC.Interfaces
+Imports GPC.HIC.Core
 
 ''' <summary>
 ''' The claiming jobs against the test database: bills batched into claims and unbatched, a claim
@@ -59,6 +60,43 @@ Public Class ClaimTests
         bill = VoucherDBLayer.GetByID(dva.ID.Value)
         Assert.Null(bill.ClaimID)
         Assert.Equal(VoucherStatus.Created, bill.VoucherStatus)
+    End Sub
+
+    <Fact>
+    Public Sub ClaimsAreTransmittedFromThePracticeOfTheirDoctor()
+        Exec("insert into PRACTICE (PRACTICE_ID, PRACTICE_MINOR_ID, PRACTICE_PKI_EMAIL) values (9161, 'MNR161', 'pki@practice.example')")
+        Exec("insert into PRACTICE (PRACTICE_ID) values (9162)")
+        Exec("insert into STAFF (STAFF_ID, STAFF_PRACTICE_ID) values (916100, 9161)")
+        Exec("insert into STAFF (STAFF_ID, STAFF_PRACTICE_ID) values (916200, 9162)")
+        Dim bb = ClaimBill("B", 38.75D), dva = ClaimBill("D", 52.5D), other = ClaimBill("B", 20D)
+        For Each b As Voucher In {bb, dva, other}
+            b.DoctorID = If(b Is other, 916200, 916100)
+            VoucherDBLayer.Save(b, True)
+        Next
+        Dim factory As New ClaimDBLayer
+        Dim claims = Claim.CreateClaim(AwaitingBatch(bb, dva, other), False, 1)
+        For Each c As Claim In claims
+            factory.SaveBatchClaim(c, Nothing)
+        Next
+        Dim locations As New GPCLocationProvider
+
+        Assert.Equal(ESendClaimResult.Acknowledged, ClaimManager.SendClaim(claims(0), factory, locations))
+        Dim sent As Claim = ClaimDBLayer.GetByID(claims(0).ID.Value)
+        Assert.Equal(EClaimStatus.Transmitted, sent.ClaimStatus)
+        Assert.Equal(Date.Today, sent.DateOfTransmission.Value)
+        Assert.Equal(VoucherStatus.Transmitted, VoucherDBLayer.GetByID(bb.ID.Value).VoucherStatus)
+        Dim pms As String = sent.PmsClaimId
+        Assert.Equal(3, CInt(Scalar("select count(*) from CLAIM_TRANSMISSION_LOG where CTL_PMS_CLAIM_ID = '" & pms & "'")))
+        Assert.Equal(claims(0).TransactionId, Scalar("select CTL_MESSAGE from CLAIM_TRANSMISSION_LOG where CTL_RESULT = 'Transmitted' and CTL_PMS_CLAIM_ID = '" & pms & "'"))
+
+        ' A veterans' claim is sent with its content stored first, from the doctor's location.
+        Assert.Equal(ESendClaimResult.Acknowledged, ClaimManager.SendClaim(claims(1), factory, locations))
+        Assert.StartsWith("MNR161|pki@practice.example|" & claims(1).PmsClaimId & "|DVA|", ClaimDBLayer.GetByID(claims(1).ID.Value).StoredContent)
+        Assert.Equal(VoucherStatus.Transmitted, VoucherDBLayer.GetByID(dva.ID.Value).VoucherStatus)
+
+        ' A doctor whose practice has no location ID: the service refuses the claim.
+        Assert.Equal(ESendClaimResult.Rejected, ClaimManager.SendClaim(claims(2), factory, locations))
+        Assert.Equal(EClaimStatus.UnacceptableError, ClaimDBLayer.GetByID(claims(2).ID.Value).ClaimStatus)
     End Sub
 
     <Fact>
