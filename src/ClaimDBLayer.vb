@@ -1901,7 +1901,7 @@ Public Class ClaimDBLayer
             hdlr.executeCmd(sql)
             sql = "delete from BILL where BILL_CLAIM_ID = " & c.ID.GetValueOrDefault() & ""
             hdlr.executeCmd(sql)
-            sql = "delete from ACIR_EPISODE where ACIR_EP_ENCOUNTER_ID in (select ACIR_EP_ENCOUNTER_ID from ACIR_ENCOUNTER where ACIR_EN_ACIR_CLAIM_ID = " & c.ID.GetValueOrDefault() & ")"
+            sql = "delete from ACIR_EPISODE where ACIR_EP_ENCOUNTER_ID in (select ACIR_EN_ID from ACIR_ENCOUNTER where ACIR_EN_ACIR_CLAIM_ID = " & c.ID.GetValueOrDefault() & ")"
             hdlr.executeCmd(sql)
             sql = "delete from ACIR_ENCOUNTER where ACIR_EN_ACIR_CLAIM_ID = " & c.ID.GetValueOrDefault() & ""
             hdlr.executeCmd(sql)

@@ -178,6 +178,34 @@ Public Class ClaimTests
         Assert.Equal(VoucherStatus.Created, reread.VoucherStatus)
     End Sub
 
+    ''' <summary>An immunisation claim saved with one encounter of one vaccine.</summary>
+    Private Shared Function AcirClaim(ByVal vaccine As String) As Claim
+        Dim enc As New ACIREncounter
+        enc.VoucherStatus = VoucherStatus.Created
+        Dim ep As New ACIREpisode
+        ep.VaccineCode = vaccine
+        enc.Episodes.Add(ep)
+        Dim factory As New ClaimDBLayer
+        Dim c As Claim = factory.CreateACIRClaim()
+        c.ClaimType = EClaimTypes.BBACIRClaim
+        c.ClaimStatus = EClaimStatus.CanBeTransmitted
+        c.ACIREncounters.Add(enc)
+        factory.SaveBatchClaim(c, Nothing)
+        Return c
+    End Function
+
+    <Fact>
+    Public Sub DeletingAClaimDeletesItsOwnLinesOnly()
+        Dim gone = AcirClaim("MMR"), kept = AcirClaim("VARIX")
+
+        ClaimDBLayer.DeleteClaim(gone, Nothing)
+
+        Assert.Null(ClaimDBLayer.GetByID(gone.ID.Value))
+        Assert.Null(ACIREncounterDBLayer.GetByID(CType(gone.ACIREncounters(0), ACIREncounter).ID.Value))
+        Dim e As ACIREncounter = ClaimDBLayer.GetByID(kept.ID.Value).ACIREncounters(0)
+        Assert.Equal("VARIX", CType(e.Episodes(0), ACIREpisode).VaccineCode)
+    End Sub
+
     <Fact>
     Public Sub HealthFundClaimIsRecordedWithItsDetailsAndPayments()
         Dim hc As New HicapClaim
