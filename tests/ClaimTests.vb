@@ -60,6 +60,15 @@ Public Class ClaimTests
         bill = VoucherDBLayer.GetByID(dva.ID.Value)
         Assert.Null(bill.ClaimID)
         Assert.Equal(VoucherStatus.Created, bill.VoucherStatus)
+        ClaimDBLayer.DeleteVoucher(bill, Nothing)
+        Assert.Null(VoucherDBLayer.GetByID(dva.ID.Value))
+
+        ' A single bill taken out of its claim.
+        factory.SaveUnBatchVoucher(claims(0).Vouchers(0), Nothing)
+        bill = VoucherDBLayer.GetByID(bb.ID.Value)
+        Assert.Null(bill.ClaimID)
+        Assert.Equal("", bill.PmsClaimID)
+        Assert.Equal(VoucherStatus.Created, bill.VoucherStatus)
     End Sub
 
     <Fact>
@@ -128,6 +137,14 @@ Public Class ClaimTests
         Assert.Contains("Payment Run Num: R0042", reread.GetText())
         Assert.Contains("100: Z7 Fee exceeds schedule fee", reread.GetText())
         Assert.Equal(c.ID, ClaimDBLayer.GetByPaymentRunDateHeaderOnly("R0042", Date.Today, "2426591X").Cast(Of Claim).Single().ID)
+        Dim paid As DataRow = ClaimDBLayer.GetClaimsByPaymentDate(Date.Today, Date.Today).Select("CLAIM_ID = " & c.ID.Value).Single()
+        Assert.Equal("R0042", paid("CLAIM_PAYMENT_RUN_NUM"))
+        Assert.Equal(c.ID, ClaimDBLayer.Search(EClaimTypes.BBCClaim, EClaimTypes.DVAClaim, Nothing, "", "Billtest", c.PmsClaimId).Cast(Of Claim).Single().ID)
+
+        ' Accepting the exception accepts the claim and its bill.
+        ClaimDBLayer.AcceptException(reread, Nothing)
+        Assert.Equal(EClaimStatus.Accepted, New ClaimDBLayer().GetClaimByID(c.ID.Value, Nothing).ClaimStatus)
+        Assert.Equal(VoucherStatus.Accepted, VoucherDBLayer.GetByID(bill.ID.Value).VoucherStatus)
     End Sub
 
     <Fact>
