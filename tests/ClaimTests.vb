@@ -168,7 +168,7 @@ Public Class ClaimTests
         factory.SaveBatchClaim(claim, Nothing)
 
         Assert.Matches("^[A-Z]\d{6}\+$", claim.PmsClaimId)
-        Dim back As Claim = ClaimDBLayer.GetByID(claim.ID.Value)
+        Dim back As Claim = factory.GetACIRClaimByID(claim.ID.Value, Nothing)
         Assert.Equal(claim.PmsClaimId, back.PmsClaimId)
         Dim e As ACIREncounter = back.ACIREncounters(0)
         Assert.Equal(VoucherStatus.CanBeTransmitted, e.VoucherStatus)
