@@ -1,5 +1,20 @@
+''' <summary>
+''' A patient's prescriptions as PrescriptionDBLayer.GetByPatientID reads them.
+''' </summary>
 Public Class Prescriptions
+    Inherits HWSCommon.BindingListAdapter
 
+    Default Public ReadOnly Property Item(ByVal index As Integer) As Prescription
+        Get
+            Return CType(List.Item(index), Prescription)
+        End Get
+    End Property
+
+    Public Overrides Function AddNew() As Object
+        Dim p As New Prescription
+        List.Add(p)
+        Return p
+    End Function
 End Class
 ''' <summary>
 ''' Spreads a session's prescribed items over prescriptions. Each prescription holds one type, and a

@@ -686,8 +686,16 @@ Public Class Prescription
         mvarHasPrescriptionItemsRead = bool
     End Sub
 
+    ''' <summary>
+    ''' What stops the prescription being saved, one line a fault, or Nothing: it needs its
+    ''' patient, its prescriber and its date.
+    ''' </summary>
     Public Function IsValid() As String
-        Return Nothing
+        Dim msg As String = Nothing
+        If PatientID <= 0 Then msg &= "No patient for the prescription" & vbNewLine
+        If DoctorID <= 0 Then msg &= "No prescriber for the prescription" & vbNewLine
+        If PrescriptionDate = Nothing Then msg &= "No date for the prescription" & vbNewLine
+        Return msg
     End Function
 #Region "editabels"
     Private mPrescriptionID As Integer

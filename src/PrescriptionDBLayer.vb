@@ -203,7 +203,7 @@ Public Class PrescriptionDBLayer
 
     End Function
     Public Shared Function GetByPatientID(ByVal id As Integer, ByVal readitems As Boolean) As Prescriptions
-
+        Return GetPrescriptions("select * from " & TABLE_NAME & " where PATIENT_ID = " & id & " order by MIMS_PRESCRIPTION_DATE, MIMS_PRESCRIPTION_ID", readitems)
     End Function
     ''' <summary>
     ''' Items are appended through AddNew in MPI_SEQUENCE_NO order. Entries already in the
@@ -472,10 +472,26 @@ Public Class PrescriptionDBLayer
     End Sub
 
     Public Shared Sub readItems(ByVal ps As Prescription)
-
+        GetItems(ps)
     End Sub
     Private Shared Function GetPrescriptions(ByVal cmd As String, ByVal readItems As Boolean) As Prescriptions
-
+        Dim list As New Prescriptions
+        Dim hdlr As IDBHandler
+        Try
+            hdlr = DBPoolHandlerFactory.getInstance.getNewHandler
+            Dim reader As IDataReader = hdlr.executeQry(cmd)
+            Do While reader.Read
+                Dim pr As Prescription = list.AddNew()
+                populatePrescription(pr, reader)
+                If readItems Then GetItems(pr)
+            Loop
+            DBPoolHandlerFactory.getInstance.freeDBHandler(hdlr, False)
+        Catch ex As Exception
+            DBPoolHandlerFactory.getInstance.freeDBHandler(hdlr, True)
+            Trace.WriteLineIf(ErrorHandler.TraceBS.Enabled, "Class: PrescriptionDBLayer; Method: GetPrescriptions; Command: " & cmd & vbCrLf & ex.Message)
+            Throw
+        End Try
+        Return list
     End Function
 
     ''' <summary>

@@ -76,6 +76,56 @@ Public Class MedicationTests
         Assert.Null(MedicationDBLayer.getDefaultDose(5120, 2, 1, True))
     End Sub
 
+    Private Shared Function Item(ByVal name As String, ByVal pbs As PrescriptionItemPBSType) As PrescriptionItem
+        Dim i As New PrescriptionItem
+        i.Name = name
+        i.Qty = "20"
+        i.Dosage = "1 tablet"
+        i.PBSType = pbs
+        Return i
+    End Function
+
+    <Fact>
+    Public Sub PrescriptionsOfASessionAreNumberedSavedAndReadBackForThePatient()
+        Const patient As Integer = 918002
+        LogOnDoctor()
+        Dim session As New PrescriptionSession
+        session.AddItem(Item("Amoxycillin", PrescriptionItemPBSType.PBS))
+        session.AddItem(Item("Atorvastatin", PrescriptionItemPBSType.PBS))
+        session.AddItem(Item("Oxycodone", PrescriptionItemPBSType.Authority))
+        session.SetPatientID(patient)
+        session.SetDoctorID(DoctorID, "RXDOC")
+        session.SetPrescriptionDate(Date.Today)
+
+        For Each p As Prescription In session.ListOfPrescriptions
+            p.ScriptNo = PrescriptionDBLayer.GetScriptNO()
+            PrescriptionDBLayer.save(p)
+        Next
+
+        ' The PBS items share a script; the authority item has one of its own.
+        Dim saved = PrescriptionDBLayer.GetByPatientID(patient, True).Cast(Of Prescription).ToList()
+        Assert.Equal(2, saved.Count)
+        Assert.Equal(New String() {"AMOXYCILLIN", "ATORVASTATIN"}, saved(0).PrescriptionItems.Cast(Of PrescriptionItem).Select(Function(i) i.Name).ToArray())
+        Assert.Equal("OXYCODONE", PrescriptionDBLayer.GetByID(saved(1).PrescriptionID, True).PrescriptionItems(0).Name)
+        Assert.NotEqual(saved(0).ScriptNo, saved(1).ScriptNo)
+        Assert.Equal(3, PrescriptionItemDBLayer.getItemsbyPatientID(patient).Count)
+
+        ' A prescription without its patient is refused.
+        Dim orphan As New PrescriptionSession
+        orphan.AddItem(Item("Amoxycillin", PrescriptionItemPBSType.None))
+        orphan.SetDoctorID(DoctorID, "RXDOC")
+        orphan.SetPrescriptionDate(Date.Today)
+        Assert.Contains("No patient", Assert.Throws(Of Exception)(Sub() PrescriptionDBLayer.save(CType(orphan.ListOfPrescriptions(0), Prescription))).Message)
+    End Sub
+
+    <Fact>
+    Public Sub AuthorityNumberIsTheNextSequenceNumberWithItsCheckDigit()
+        Exec("alter sequence SEQ_AUTHORITY_NO restart with 1233")
+        ' 1234: digit sum 10, Floor(100 / 9) Mod 10 = 1; 1235: sum 11, Floor(110 / 9) Mod 10 = 2.
+        Assert.Equal(12341, PrescriptionItemDBLayer.GetNextAuthNo())
+        Assert.Equal(12352, PrescriptionItemDBLayer.GetNextAuthNo())
+    End Sub
+
     <Fact>
     Public Sub FavouriteInstructionsAreTheLoggedOnPrescribers()
         LogOnDoctor()
