@@ -90,7 +90,9 @@ Public Class MedicationTests
         Const patient As Integer = 918002
         LogOnDoctor()
         Dim session As New PrescriptionSession
-        session.AddItem(Item("Amoxycillin", PrescriptionItemPBSType.PBS))
+        Dim amox = Item("Amoxycillin", PrescriptionItemPBSType.PBS)
+        amox.MIMSProductCode = 77101 : amox.MIMSFormulationCode = 1 : amox.MIMSPackSizeCode = 1
+        session.AddItem(amox)
         session.AddItem(Item("Atorvastatin", PrescriptionItemPBSType.PBS))
         session.AddItem(Item("Oxycodone", PrescriptionItemPBSType.Authority))
         session.SetPatientID(patient)
@@ -109,6 +111,12 @@ Public Class MedicationTests
         Assert.Equal("OXYCODONE", PrescriptionDBLayer.GetByID(saved(1).PrescriptionID, True).PrescriptionItems(0).Name)
         Assert.NotEqual(saved(0).ScriptNo, saved(1).ScriptNo)
         Assert.Equal(3, PrescriptionItemDBLayer.getItemsbyPatientID(patient).Count)
+
+        ' The patients on a drug, as a drug recall finds them.
+        Dim onDrug = PrescriptionItemDBLayer.getPrescItemPatByCodeList(New ArrayList From {New MIMS.Abbreviated.PackSize(77101, 1, 1)})
+        Dim found As PrescItemPatient = onDrug.Cast(Of PrescItemPatient).Single()
+        Assert.Equal(patient, found.PatientID)
+        Assert.Equal(Date.Today, found.LastPrescribed)
 
         ' A prescription without its patient is refused.
         Dim orphan As New PrescriptionSession
