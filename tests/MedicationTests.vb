@@ -135,6 +135,32 @@ Public Class MedicationTests
     End Sub
 
     <Fact>
+    Public Sub PracticeDefinedDrugIsSavedWithItsClassesFoundByNameAndDeleted()
+        Dim rx As New MIMSOwnRx
+        rx.ProductName = "Ownrx mouthwash"
+        rx.FormulationType = "Mouthwash"
+        rx.StrengthW = "1%"
+        rx.QuantityW = "200 mL"
+        rx.PBSRepeatsAllowed = 2
+        rx.Classes.Add(New MIMS.Abbreviated.SubstanceClass With {.Reference = "OWN1", .Name = "Antiseptics"})
+        rx.ClassesModified = True
+
+        MIMSOwnRxDBLayer.Save(rx)
+
+        Dim found As New ArrayList
+        Call New MIMSOwnRxDBLayer().SearchByName("ownrx", False, found)
+        Assert.Equal(rx.UserID, found.Cast(Of MIMSOwnRx).Single().UserID)
+        Assert.Equal("200 ML", MIMSOwnRxDBLayer.GetByID(rx.UserID).Quantity)
+        Dim classes = MIMSOwnRxDBLayer.GetClasses(rx.UserID, New ArrayList)
+        Assert.Equal("ANTISEPTICS", CType(classes(0), MIMS.Abbreviated.SubstanceClass).Name)
+        Assert.Contains(MIMSOwnRxDBLayer.GetAllNonDeleted().Cast(Of MIMSOwnRx), Function(x) x.UserID = rx.UserID)
+
+        rx.IsDeleted = True
+        MIMSOwnRxDBLayer.Save(rx)
+        Assert.DoesNotContain(MIMSOwnRxDBLayer.GetAllNonDeleted().Cast(Of MIMSOwnRx), Function(x) x.UserID = rx.UserID)
+    End Sub
+
+    <Fact>
     Public Sub FavouriteInstructionsAreTheLoggedOnPrescribers()
         LogOnDoctor()
         Dim fav As New Favorite
