@@ -161,6 +161,36 @@ Public Class MedicationTests
     End Sub
 
     <Fact>
+    Public Sub InteractionsBetweenTwoDrugsComeFromTheClassesOfTheirGenerics()
+        For Each sql As String In {
+                "insert into MIMS_GENERIC values (9101, 'WARFARIN')", "insert into MIMS_GENERIC values (9102, 'ASPIRIN')",
+                "insert into MIMS_GENERIC_FORMULATION values (881, 1, 9101)", "insert into MIMS_NON_AU_GENERIC_FORMULATION values (882, 1, 9102)",
+                "insert into MIMS_CLA values (701, 'Anticoagulants')", "insert into MIMS_CLA values (702, 'Salicylates')",
+                "insert into MIMS_GENCLA values (9101, 701)", "insert into MIMS_GENCLA values (9102, 702)",
+                "insert into MIMS_IAEFFECT values (31, 'Increased bleeding')", "insert into MIMS_IATEXT values (41, 'Monitor INR')",
+                "insert into MIMS_IA values (701, 702, 31, 41)",
+                "insert into MIMS_IAACTION values (51, 'Avoid the combination')", "insert into MIMS_IATOACT values (51, 701, 702)"}
+            Exec(sql)
+        Next
+        Dim warfarin As New Medication, aspirin As New Medication
+        warfarin.CurrentMedication = New CurrentMedication With {.MIMSProductCode = 881, .MIMSFormulationCode = 1}
+        aspirin.CurrentMedication = New CurrentMedication With {.MIMSProductCode = 882, .MIMSFormulationCode = 1}
+
+        Dim found As MIMSInteraction = warfarin.GetInteractions(aspirin).Cast(Of MIMSInteraction).Single()
+
+        Assert.Equal("Increased bleeding", found.EffectText)
+        Assert.Equal("Monitor INR", found.IAText)
+        Assert.Equal("WARFARIN", found.GenericName1)
+        Assert.Equal("ASPIRIN", found.GenericName2)
+        found.LoadActions()
+        Assert.Equal("Avoid the combination", found.Actions(0).ActionText)
+        ' The same through the products' procedure.
+        Dim byProduct As MIMSInteraction = MIMSInteractionDBLayer.GetInteractions(881, 1, 882, 1).Cast(Of MIMSInteraction).Single()
+        Assert.Equal("ASPIRIN", byProduct.GenericName2)
+        Assert.Equal("Anticoagulants", byProduct.ClassDesc1)
+    End Sub
+
+    <Fact>
     Public Sub FavouriteInstructionsAreTheLoggedOnPrescribers()
         LogOnDoctor()
         Dim fav As New Favorite

@@ -210,6 +210,65 @@ CREATE TABLE MIMS_OWN_RX_CLASS (
     MIMS_OWN_RX_C_NAME varchar(255)
 );
 
+-- The drug database's interaction data: products' generics (MIMS_GENERIC_FORMULATION, and
+-- MIMS_NON_AU_GENERIC_FORMULATION for those not marketed here), generics' interaction classes
+-- (MIMS_GENCLA, MIMS_CLA), class pairs that interact (MIMS_IA) with their effect and text, and
+-- the actions recommended for a pair (MIMS_IATOACT, MIMS_IAACTION).
+CREATE TABLE MIMS_GENERIC (
+    MIMS_GENERIC_CODE integer NOT NULL PRIMARY KEY,
+    MIMS_GENERIC_NAME varchar(255)
+);
+
+CREATE TABLE MIMS_GENERIC_FORMULATION (
+    MIMS_PRODUCT_CODE integer NOT NULL,
+    MIMS_FORMULATION_CODE integer NOT NULL,
+    MIMS_GENERIC_CODE integer NOT NULL
+);
+
+CREATE TABLE MIMS_NON_AU_GENERIC_FORMULATION (
+    MIMS_PRODUCT_CODE integer NOT NULL,
+    MIMS_FORMULATION_CODE integer NOT NULL,
+    MIMS_GENERIC_CODE integer NOT NULL
+);
+
+CREATE TABLE MIMS_CLA (
+    MIMS_CLACODE integer NOT NULL PRIMARY KEY,
+    MIMS_CLADESC varchar(255)
+);
+
+CREATE TABLE MIMS_GENCLA (
+    MIMS_GENERIC_CODE integer NOT NULL,
+    MIMS_CLACODE integer NOT NULL
+);
+
+CREATE TABLE MIMS_IAEFFECT (
+    MIMS_EFFCODE integer NOT NULL PRIMARY KEY,
+    MIMS_IAEFFECT varchar(255)
+);
+
+CREATE TABLE MIMS_IATEXT (
+    MIMS_IATCODE integer NOT NULL PRIMARY KEY,
+    MIMS_IATEXT varchar(4000)
+);
+
+CREATE TABLE MIMS_IA (
+    MIMS_CLA1CODE integer NOT NULL,
+    MIMS_CLA2CODE integer NOT NULL,
+    MIMS_EFFCODE integer,
+    MIMS_IATCODE integer
+);
+
+CREATE TABLE MIMS_IAACTION (
+    MIMS_ACTCODE integer NOT NULL PRIMARY KEY,
+    MIMS_IAACTION varchar(1000)
+);
+
+CREATE TABLE MIMS_IATOACT (
+    MIMS_ACTCODE integer NOT NULL,
+    MIMS_CLA1CODE integer NOT NULL,
+    MIMS_CLA2CODE integer NOT NULL
+);
+
 SET TERM ^ ;
 
 CREATE PROCEDURE MIMS_CURRENT_MED_INSERT (
@@ -600,6 +659,36 @@ BEGIN
     insert into MIMS_OWN_RX_CLASS (MIMS_OWN_RX_ID, MIMS_OWN_RX_C_REF, MIMS_OWN_RX_C_NAME) values (:P_ID, :P_REF, :P_NAME);
     MIMS_OWN_RX_ID = P_ID;
     suspend;
+END^
+
+-- The interactions between two products: every class of every generic of the first against
+-- every class of every generic of the second, where the pair is in MIMS_IA (the class pair in
+-- the order MIMSInteractionDBLayer looks it up). The column names are those its reader reads.
+CREATE PROCEDURE MIMS_INTERACT (P_PRODUCT1 integer, P_FORM1 integer, P_PRODUCT2 integer, P_FORM2 integer)
+RETURNS (MIMS_CLA1CODE integer, MIMS_CLA2CODE integer, MIMS_EFFCODE integer, MIMS_IAEFFECT varchar(255),
+    MIMS_CLADESC1 varchar(255), MIMS_CLADESC2 varchar(255), MIMS_GENCODE1 integer, MIMS_GENNAME1 varchar(255),
+    MIMS_GENCODE2 integer, MIMS_ENNAME2 varchar(255), MIMS_IATCODE integer, MIMS_IATEXT varchar(4000))
+AS
+BEGIN
+    for select ia.MIMS_CLA1CODE, ia.MIMS_CLA2CODE, ia.MIMS_EFFCODE, e.MIMS_IAEFFECT, c1.MIMS_CLADESC, c2.MIMS_CLADESC,
+            g1.MIMS_GENERIC_CODE, g1.MIMS_GENERIC_NAME, g2.MIMS_GENERIC_CODE, g2.MIMS_GENERIC_NAME, ia.MIMS_IATCODE, t.MIMS_IATEXT
+        from MIMS_GENERIC g1
+        join MIMS_GENCLA gc1 on gc1.MIMS_GENERIC_CODE = g1.MIMS_GENERIC_CODE
+        join MIMS_CLA c1 on c1.MIMS_CLACODE = gc1.MIMS_CLACODE
+        join MIMS_IA ia on ia.MIMS_CLA1CODE = gc1.MIMS_CLACODE
+        join MIMS_GENCLA gc2 on gc2.MIMS_CLACODE = ia.MIMS_CLA2CODE
+        join MIMS_GENERIC g2 on g2.MIMS_GENERIC_CODE = gc2.MIMS_GENERIC_CODE
+        join MIMS_CLA c2 on c2.MIMS_CLACODE = gc2.MIMS_CLACODE
+        left join MIMS_IAEFFECT e on e.MIMS_EFFCODE = ia.MIMS_EFFCODE
+        left join MIMS_IATEXT t on t.MIMS_IATCODE = ia.MIMS_IATCODE
+        where g1.MIMS_GENERIC_CODE in (select MIMS_GENERIC_CODE from MIMS_GENERIC_FORMULATION where MIMS_PRODUCT_CODE = :P_PRODUCT1 and MIMS_FORMULATION_CODE = :P_FORM1
+                                       union select MIMS_GENERIC_CODE from MIMS_NON_AU_GENERIC_FORMULATION where MIMS_PRODUCT_CODE = :P_PRODUCT1 and MIMS_FORMULATION_CODE = :P_FORM1)
+          and g2.MIMS_GENERIC_CODE in (select MIMS_GENERIC_CODE from MIMS_GENERIC_FORMULATION where MIMS_PRODUCT_CODE = :P_PRODUCT2 and MIMS_FORMULATION_CODE = :P_FORM2
+                                       union select MIMS_GENERIC_CODE from MIMS_NON_AU_GENERIC_FORMULATION where MIMS_PRODUCT_CODE = :P_PRODUCT2 and MIMS_FORMULATION_CODE = :P_FORM2)
+        into :MIMS_CLA1CODE, :MIMS_CLA2CODE, :MIMS_EFFCODE, :MIMS_IAEFFECT, :MIMS_CLADESC1, :MIMS_CLADESC2,
+            :MIMS_GENCODE1, :MIMS_GENNAME1, :MIMS_GENCODE2, :MIMS_ENNAME2, :MIMS_IATCODE, :MIMS_IATEXT
+    do
+        suspend;
 END^
 
 SET TERM ; ^
