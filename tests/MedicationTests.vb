@@ -24,7 +24,8 @@ Public Class MedicationTests
     ''' <summary>The prescriber logged on (mv_staff): a doctor of this test class's own.</summary>
     Private Shared Sub LogOnDoctor()
         If StaffFactory.getStaffDetailsById(DoctorID) Is Nothing OrElse StaffFactory.getStaffDetailsById(DoctorID).ID <> DoctorID Then
-            Exec("insert into STAFF (STAFF_ID, STAFF_CODE, STAFF_FNAME, STAFF_LNAME) values (" & DoctorID & ", 'RXDOC', 'Rita', 'Scriptwriter')")
+            Exec("insert into PRACTICE (PRACTICE_ID, PRACTICE_NAME, PRACTICE_ADDRESS1, PRACTICE_SUBURB, PRACTICE_PCODE, PRACTICE_STATE) values (9181, 'Rx Practice', '1 Main St', 'Hobart', '7000', 'TAS')")
+            Exec("insert into STAFF (STAFF_ID, STAFF_CODE, STAFF_FNAME, STAFF_LNAME, STAFF_PRACTICE_ID) values (" & DoctorID & ", 'RXDOC', 'Rita', 'Scriptwriter', 9181)")
         End If
         mv_staff = StaffFactory.getStaffDetailsById(DoctorID)
     End Sub
@@ -188,6 +189,50 @@ Public Class MedicationTests
         Dim byProduct As MIMSInteraction = MIMSInteractionDBLayer.GetInteractions(881, 1, 882, 1).Cast(Of MIMSInteraction).Single()
         Assert.Equal("ASPIRIN", byProduct.GenericName2)
         Assert.Equal("Anticoagulants", byProduct.ClassDesc1)
+    End Sub
+
+    <Fact>
+    Public Sub ElectronicPrescriptionTakesAScriptIDWritesItsMessageAndLogsIt()
+        LogOnDoctor()
+        PrescriptionDBLayer.InsertSCID(DoctorID, New ArrayList From {"2ERXTEST0001A", "2ERXTEST0002B"})
+        Dim scid As String = PrescriptionDBLayer.GetSCID(DoctorID)
+        Assert.Equal("2ERXTEST0001A", scid)
+        Assert.Equal(1, CInt(PrescriptionDBLayer.GetSCIDCount(DoctorID)))
+
+        Dim session As New PrescriptionSession
+        session.AddItem(Item("Amoxycillin", PrescriptionItemPBSType.PBS))
+        session.SetPatientID(918003)
+        session.SetDoctorID(DoctorID, "RXDOC")
+        session.SetPrescriptionDate(Date.Today)
+        Dim presc As Prescription = session.ListOfPrescriptions(0)
+        presc.SCID = scid
+        presc.PrescriptionItems(0).PrintName = "Amoxil 500 mg capsule"
+        Dim patient As New PatientDetails
+        patient.medicare = "2123456701"
+        Dim token As New ElectronicAddress With {.AddressType = ElectronicAddressType.sms, .Value = "0400000000"}
+        Dim tokens As New List(Of ElectronicAddress) From {token}
+        Dim ms As New IO.MemoryStream
+
+        Call New PrescriptionErxEPrescXML().WriteNewRx(ms, presc, patient, mv_staff, tokens)
+
+        Dim xml As String = Text.Encoding.ASCII.GetString(ms.ToArray())
+        Dim doc As New Xml.XmlDocument
+        doc.LoadXml(xml)
+        Assert.Equal(scid, doc.DocumentElement("SCID").InnerText)
+        Assert.Contains("<ItemTradeName>Amoxil 500 mg capsule</ItemTradeName>", xml)
+        Assert.Contains("0400000000", xml)
+
+        ' The message is logged, its acknowledgement stored with it, and its payload read back.
+        Dim id As Integer = PrescriptionDBLayer.Log(DoctorID, 918003, scid, "CONF", "U1", tokens, Nothing, "ERX001", "New", 0)
+        PrescriptionDBLayer.LogStatus(id, 1, "Accepted", Nothing, DateTime.Now, xml)
+        Assert.Equal(xml, PrescriptionDBLayer.GetPayload(scid))
+
+        ' The drug database's AMT name and supplementary flags of a pack.
+        Exec("insert into MIMS_AMT_DESC values ('9311', 'MPP', 'Amoxicillin 500 mg capsule, 20', '0')")
+        Exec("insert into MIMS_LINK_AMT values (77201, 1, 1, '9311')")
+        Exec("insert into MIMS_SUPP_FLAG values (77201, 1, 1, 5, null)")
+        Assert.Equal("Amoxicillin 500 mg capsule", PrescriptionDBLayer.GetAMTGenName(77201, 1, 1))
+        Assert.Equal(RxFlags.S8, PrescriptionDBLayer.GetFlag(77201, 1, 1))
     End Sub
 
     <Fact>

@@ -269,6 +269,57 @@ CREATE TABLE MIMS_IATOACT (
     MIMS_CLA2CODE integer NOT NULL
 );
 
+-- Electronic prescriptions: the pool of script IDs handed to each prescriber (SCRIPT_ID, taken
+-- one at a time by GET_SCID), the log of the exchange's messages (EPRESC_LOG, its IDs from
+-- SEQ_EPRESC_LOG_ID), and the drug database's AMT descriptions, their links to packs and the
+-- supplementary flags of products.
+CREATE SEQUENCE SEQ_EPRESC_LOG_ID;
+
+CREATE TABLE SCRIPT_ID (
+    SCID varchar(50) NOT NULL PRIMARY KEY,
+    STAFF_ID integer
+);
+
+CREATE TABLE EPRESC_LOG (
+    EPRESC_LOG_ID integer NOT NULL PRIMARY KEY,
+    EPRESC_LOG_DATETIME timestamp,
+    EPRESC_STAFF_ID integer,
+    EPRESC_PATIENT_ID integer,
+    EPRESC_SCID varchar(50),
+    EPRESC_CONF_ID varchar(100),
+    EPRESC_UNIQID varchar(100),
+    EPRESC_ADDRESSES varchar(2000),
+    EPRESC_IHI varchar(50),
+    EPRESC_MSGTYPE varchar(20),
+    EPRESC_ACTION varchar(50),
+    EPRESC_STATUS integer,
+    EPRESC_MSG varchar(100),
+    EPRESC_ACK_DATETIME timestamp,
+    PAYLOAD blob sub_type text
+);
+
+CREATE TABLE MIMS_AMT_DESC (
+    AMTCODE varchar(30) NOT NULL,
+    AMTTYPE varchar(10),
+    AMTDESC varchar(1000),
+    OBSOLATE char(1)
+);
+
+CREATE TABLE MIMS_LINK_AMT (
+    PRODUCTCODE integer NOT NULL,
+    FORMCODE integer NOT NULL,
+    PACKCODE integer NOT NULL,
+    AMTCODE varchar(30) NOT NULL
+);
+
+CREATE TABLE MIMS_SUPP_FLAG (
+    PRODUCTCODE integer NOT NULL,
+    FORMCODE integer NOT NULL,
+    PACKCODE integer,
+    FLAGID integer NOT NULL,
+    STRFLAGVAL varchar(1000)
+);
+
 SET TERM ^ ;
 
 CREATE PROCEDURE MIMS_CURRENT_MED_INSERT (
@@ -689,6 +740,19 @@ BEGIN
             :MIMS_GENCODE1, :MIMS_GENNAME1, :MIMS_GENCODE2, :MIMS_ENNAME2, :MIMS_IATCODE, :MIMS_IATEXT
     do
         suspend;
+END^
+
+-- Takes the prescriber's next script ID out of the pool.
+CREATE PROCEDURE GET_SCID (P_STAFF_ID integer)
+RETURNS (SCID varchar(50))
+AS
+BEGIN
+    select first 1 SCID from SCRIPT_ID where STAFF_ID = :P_STAFF_ID order by SCID into :SCID;
+    if (SCID is not null) then
+    begin
+        delete from SCRIPT_ID where SCID = :SCID;
+        suspend;
+    end
 END^
 
 SET TERM ; ^
