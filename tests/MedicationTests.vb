@@ -95,7 +95,11 @@ Public Class MedicationTests
         amox.MIMSProductCode = 77101 : amox.MIMSFormulationCode = 1 : amox.MIMSPackSizeCode = 1
         session.AddItem(amox)
         session.AddItem(Item("Atorvastatin", PrescriptionItemPBSType.PBS))
-        session.AddItem(Item("Oxycodone", PrescriptionItemPBSType.Authority))
+        Dim oxy = Item("Oxycodone", PrescriptionItemPBSType.Authority)
+        oxy.ApprovalNo = "A4471"
+        oxy.AuthorityIndication = "Chronic severe pain"
+        oxy.PrintName = "Oxycodone 5 mg tablet"
+        session.AddItem(oxy)
         session.SetPatientID(patient)
         session.SetDoctorID(DoctorID, "RXDOC")
         session.SetPrescriptionDate(Date.Today)
@@ -109,9 +113,18 @@ Public Class MedicationTests
         Dim saved = PrescriptionDBLayer.GetByPatientID(patient, True).Cast(Of Prescription).ToList()
         Assert.Equal(2, saved.Count)
         Assert.Equal(New String() {"AMOXYCILLIN", "ATORVASTATIN"}, saved(0).PrescriptionItems.Cast(Of PrescriptionItem).Select(Function(i) i.Name).ToArray())
-        Assert.Equal("OXYCODONE", PrescriptionDBLayer.GetByID(saved(1).PrescriptionID, True).PrescriptionItems(0).Name)
+        Dim script As String = PrescDisplayHelper.GetItemDetails(PrescriptionDBLayer.GetByID(saved(1).PrescriptionID, True).PrescriptionItems(0))
+        Assert.StartsWith("Oxycodone 5 Mg Tablet", script)
+        Assert.Contains("Phone Approval No A4471", script)
+        Assert.Contains("Indication for use: Chronic severe pain", script)
         Assert.NotEqual(saved(0).ScriptNo, saved(1).ScriptNo)
         Assert.Equal(3, PrescriptionItemDBLayer.getItemsbyPatientID(patient).Count)
+
+        ' The patient's past prescriptions as a letter lists them.
+        Dim isRtf As Boolean
+        Dim pastRx As String = New PastRxList().GetText(New Dictionary(Of String, Object) From {{"PATIENT_ID", patient}}, isRtf)
+        Assert.True(isRtf)
+        Assert.Contains("ATORVASTATIN", pastRx)
 
         ' The patients on a drug, as a drug recall finds them.
         Dim onDrug = PrescriptionItemDBLayer.getPrescItemPatByCodeList(New ArrayList From {New MIMS.Abbreviated.PackSize(77101, 1, 1)})
