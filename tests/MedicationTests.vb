@@ -62,6 +62,18 @@ Public Class MedicationTests
     End Sub
 
     <Fact>
+    Public Sub EmptyDrugReferencesAreFilledFromTheSamePack()
+        Dim known As New CurrentMedication With {.PatientID = 918004, .MIMSProductCode = 4412, .MIMSFormulationCode = 1, .MIMSPackSizeCode = 2, .Name = "Metformin", .Reference = "mref4412"}
+        CurrentMedicationDBLayer.save(known)
+        Exec("insert into MIMS_CURRENT_MEDICATION (MIMS_PATIENT_ID, MIMS_PRODUCT_CODE, MIMS_FORMULATION_CODE, MIMS_PS_CODE, MIMS_CUR_MED_PRODUCT_NAME) values (918005, 4412, 1, 2, 'METFORMIN')")
+
+        Call New CurrentMedicationDBLayer().UpdateAllEmptyRef()
+
+        Dim imported As CurrentMedication = CurrentMedicationDBLayer.GetCurrentMedications(918005).Cast(Of CurrentMedication).Single()
+        Assert.Equal("MREF4412", imported.Reference)
+    End Sub
+
+    <Fact>
     Public Sub DefaultDoseIsKeptPerPrescriberAndProduct()
         LogOnDoctor()
         Dim dose As New DefaultDose
