@@ -1,6 +1,8 @@
 Imports System.Collections.Generic
+Imports System.Data
 Imports System.Linq
 Imports GPC.Application.Common
+Imports GPC.HIC.Interfaces
 Imports Xunit
 
 ' Bills, payments and banking on a fresh database: VoucherDBLayer, PaymentDBLayer and
@@ -46,10 +48,13 @@ Public Class BillingTests
     <Fact>
     Public Sub RaisingABillForAVisitStoresItWithItsLinesAndAnEditRewritesThem()
         Dim v = NewBill(50D, 30D)
+        v.Hold = True
         VoucherDBLayer.Save(v, False)
 
         Dim back = VoucherDBLayer.GetByID(v.ID.Value)
         Assert.Equal(v.InvoiceNo, back.InvoiceNo)
+        Assert.True(back.Hold)
+        Assert.Equal("N", back.Paid)
         Assert.Equal(Date.Today, back.BillDate.Value)
         Assert.Equal(80D, back.BillTotal)
         Assert.Equal(2, back.Services.Count)
@@ -179,10 +184,22 @@ Public Class BillingTests
         Dim ex = Assert.Throws(Of Exception)(Sub() PaymentDBLayer.Save(loaded))
         Assert.Contains("reconciled in banking", ex.Message)
 
+        ' A line un-ticked on the reconciliation screen is saved on its own.
+        Dim onScreen As Bankings = BankingDBLayer.GetBankingByID(CStr(run.ID))
+        onScreen(0).BankingDetails(0).IsReconciled = False
+        BankingDetailDBLayer.Save(onScreen)
+        Assert.True(PaymentDBLayer.canUpdate(pmt))
+        BankingDetailDBLayer.ReconcileBankingAll(bks)
         BankingDetailDBLayer.DeReconcileBankingAll(bks)
         Assert.True(PaymentDBLayer.canUpdate(pmt))
+        ' A line taken out of the closed run goes back to an open run of its bank code; reopening
+        ' the closed run takes it back in.
+        BankingDBLayer.ReverseBankingDetail(BankingDetailDBLayer.GetBankingDetail(closed))
+        Assert.Empty(BankingDetailDBLayer.GetBankingDetail(closed))
+        Assert.NotEqual(run.ID, BankingLines(pmt).Single().BankingID)
         BankingDBLayer.ReverseBanking(bks)
         Assert.True(BankingDBLayer.GetBankingByID(CStr(run.ID))(0).IsOpen)
+        Assert.Equal(run.ID, BankingLines(pmt).Single().BankingID)
     End Sub
 
     <Fact>
@@ -202,6 +219,12 @@ Public Class BillingTests
         Assert.Equal(20D, bill.PaidAmount)
         Assert.Equal("P", bill.Paid)
         Assert.Equal(20D, BankingLines(pmt).Single().Amt)
+
+        ' The banking line alone can be taken out on the caller's handler.
+        Dim h As HWSCommon.IDBHandler = HWSCommon.DBPoolHandlerFactory.GetInstance().getNewHandler()
+        BankingDBLayer.DeleteRecord(h, loaded)
+        HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(h)
+        Assert.Empty(BankingLines(pmt))
 
         PaymentDBLayer.delete(loaded)
         Assert.Null(PaymentDBLayer.getPaymentById(pmt.PaymentID))
@@ -235,5 +258,182 @@ Public Class BillingTests
         VoucherDBLayer.setAsWriteOff(w)
         Assert.Equal("W", VoucherDBLayer.GetByID(w.ID.Value).Paid)
         Assert.Equal(20D, PaymentDBLayer.getWriteoffAmount(w.ID.Value))
+    End Sub
+    <Fact>
+    Public Sub TheReportsAgeAndSumTheBillsAndPaymentsOfADoctorAndAReceiptIsFoundAndPrinted()
+        nextAppt += 1
+        Dim code As String = "R" & nextAppt
+        Dim staffId As Integer = CInt(Scalar("insert into STAFF (STAFF_CODE) values ('" & code & "') returning STAFF_ID"))
+        Dim v = NewBill(50D, 30D)
+        v.DoctorID = staffId
+        v.ToLname = "AGEING" & nextAppt
+        VoucherDBLayer.Save(v, False)
+        Dim pmt = PayCash(VoucherDBLayer.GetByID(v.ID.Value), 60D)
+        Dim doctors As New Collection
+        doctors.Add(code)
+
+        Dim bills As DataTable = VoucherDBLayer.getBillReportSummary(doctors, Date.Today, Date.Today, "BILLDOCTOR", False, False)
+        Dim row As DataRow = bills.Rows.Cast(Of DataRow).Single(Function(r) CStr(r("STAFFCODE")) = code)
+        Assert.Equal(80D, CDec(row("TOTAL")))
+        Assert.Equal(60D, CDec(row("PAID")))
+        Assert.Equal(20D, CDec(row("DUE")))
+
+        Dim pays As DataTable = PaymentDBLayer.getPaymentReportSummary(doctors, Date.Today, Date.Today)
+        Assert.Equal(60.0, CDbl(pays.Rows.Cast(Of DataRow).Single(Function(r) CStr(r("DOCTOR")) = code)("CASH")))
+
+        Dim ar As DataTable = VoucherDBLayer.getARPatients()
+        Dim aged As DataRow = ar.Rows.Cast(Of DataRow).Single(Function(r) CStr(r("Desc")) = "AGEING" & nextAppt)
+        Assert.Equal(20.0F, CSng(aged("Current")))
+        Assert.Equal(20.0F, CSng(aged("Total")))
+
+        Dim patient As DataTable = VoucherDBLayer.getPatientOutsSumm(v.ToID.Value)
+        Assert.Equal(code, CStr(patient.Rows(0)("DOCTOR")))
+        Assert.Equal(20D, CDec(patient.Rows(0)("DUE")))
+        Assert.Equal(20.0F, CSng(VoucherDBLayer.getARAnalysis(staffId).Rows(0)("Total")))
+
+        Dim byReceipt As Payment = PaymentDBLayer.getPaymentByReceiptNo(pmt.ReceiptNo)
+        Assert.Equal(pmt.PaymentID, byReceipt.PaymentID)
+        Assert.Equal(2, byReceipt.ItemPays.Count)
+        Dim found As Collection = PaymentDBLayer.search(New PaymentDBLayer.PaymentSearchCondition() {New PaymentDBLayer.PaymentSearchCondition(PaymentDBLayer.PaymentSearchFields.ReceiptNo, pmt.ReceiptNo)})
+        Assert.Equal(pmt.PaymentID, CType(found(1), Payment).PaymentID)
+        Dim view As ReaderHdlr = PaymentDBLayer.getPayView(pmt.PaymentID)
+        Try
+            Assert.True(view.Reader.Read())
+            Assert.Equal(pmt.ReceiptNo, CStr(view.Reader("RECEIPT")))
+            Assert.Equal(60D, CDec(view.Reader("TOTAL")))
+        Finally
+            view.Reader.Close()
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(view.Hdlr)
+        End Try
+    End Sub
+    <Fact>
+    Public Sub ABankAccountIsAddedItsCodeIsUniqueAndOneAStaffBanksToCannotBeDeleted()
+        nextAppt += 1
+        Dim code As String = "AC" & nextAppt
+        Dim bc As New BankCode
+        bc.Code = code
+        bc.BankName = "Town Bank"
+        bc.BankBSB = "062000"
+        Dim codes As New BankCodes
+        codes.Add(bc)
+        BankCodeDBLayer.Save(codes)
+        Assert.False(bc.IsNew)
+        Dim back As BankCode = BankCodeDBLayer.GetBankCodes(True, True).Cast(Of BankCode).Single(Function(b) b.Code = code)
+        Assert.Equal("TOWN BANK", back.BankName)
+
+        Dim dup As New BankCode
+        dup.Code = code
+        Dim dups As New BankCodes
+        dups.Add(dup)
+        Dim ex = Assert.Throws(Of Exception)(Sub() BankCodeDBLayer.Save(dups))
+        Assert.Equal("Bank Code: " & code & " already exists.", ex.Message)
+
+        Scalar("insert into STAFF (STAFF_CODE, STAFF_BANK_CODE) values ('B" & nextAppt & "', '" & code & "') returning STAFF_ID")
+        back.IsDel = True
+        Dim mine As New BankCodes
+        mine.Add(back)
+        ex = Assert.Throws(Of Exception)(Sub() BankCodeDBLayer.Save(mine))
+        Assert.Contains("currently in use by a staff", ex.Message)
+    End Sub
+
+    <Fact>
+    Public Sub ABillTemplateIsSavedWithItsLayoutAndChangedAgain()
+        Dim t As New LLTemplate
+        t.TemplateName = "Plain " & Guid.NewGuid().ToString("N").Substring(0, 6)
+        t.StaffID = 3
+        t.Data = "<layout>bill</layout>"
+        LLTemplateDBLayer.saveBillTemplate(t)
+        Assert.False(t.IsNew)
+
+        Dim back = LLTemplateDBLayer.getBillTemplateById(t.ID)
+        Assert.Equal("<layout>bill</layout>", back.Data)
+        Assert.Equal(UCase(t.TemplateName), back.TemplateName)
+        back.IsDefault = True
+        back.Data = "<layout>v2</layout>"
+        LLTemplateDBLayer.saveBillTemplate(back)
+        Assert.Equal("<layout>v2</layout>", LLTemplateDBLayer.getBillTemplateById(t.ID).Data)
+        Assert.True(LLTemplateDBLayer.getBillTemplates().Cast(Of LLTemplate).Single(Function(x) x.ID = t.ID).IsDefault)
+    End Sub
+    <Fact>
+    Public Sub APatientsBillsAreFoundAndOnlyWhatIsOwedCountsAsOutstandingForThemAndTheirFamily()
+        Dim owed = NewBill(50D, 30D)
+        Dim family As Integer = nextAppt
+        owed.PatientID = CInt(Scalar("insert into PATIENT (FAMILY_ID) values (" & family & ") returning PATIENT_ID"))
+        VoucherDBLayer.Save(owed, False)
+        Dim paid = NewBill(20D)
+        paid.PatientID = owed.PatientID
+        VoucherDBLayer.Save(paid, False)
+        PayCash(VoucherDBLayer.GetByID(paid.ID.Value), 20D)
+
+        Assert.Equal(2, VoucherDBLayer.getBillsByPatientID(owed.PatientID.Value).Count)
+        Dim os = VoucherDBLayer.getOSbyPatientID(owed.PatientID.Value)
+        Assert.Equal(owed.ID, os.Single().ID)
+        Assert.Equal(2, os(0).Services.Count)
+        Assert.Equal(owed.ID, VoucherDBLayer.getOSVouchersbyFamilyID(family).Single().ID)
+        Dim conds As New List(Of cond)
+        conds.Add(New cond("BILL_INVOICE_NO", "=", paid.InvoiceNo))
+        Assert.Equal(paid.ID, VoucherDBLayer.Search(conds).Single().ID)
+
+        ' A bulk-bill voucher waiting for its claim batch is listed with its lines.
+        Dim bb = NewBill(38.75D)
+        bb.IndFamilyAgency = "B"
+        bb.VoucherStatus = VoucherStatus.AwaitingBatch
+        VoucherDBLayer.Save(bb, False)
+        Dim waiting = VoucherDBLayer.GetAllAwaitingBatch().Cast(Of Voucher).Single(Function(x) x.ID = bb.ID)
+        Assert.Equal(38.75D, waiting.ServicesList(0).ChargeAmount)
+        ' Batched into a claim, the voucher is saved again (BILL_UPD) and leaves the waiting list.
+        waiting.VoucherStatus = VoucherStatus.CanBeTransmitted
+        VoucherDBLayer.Save(waiting, True)
+        Assert.Equal(CInt(VoucherStatus.CanBeTransmitted), VoucherDBLayer.GetByID(bb.ID.Value).VoucherStatus)
+        Assert.DoesNotContain(VoucherDBLayer.GetAllAwaitingBatch().Cast(Of Voucher), Function(x) x.ID = bb.ID)
+    End Sub
+    <Fact>
+    Public Sub ASavedReportIsStoredWithItsScheduledTaskAndItsNameIsUnique()
+        Dim keep As StaffDetails = mv_staff
+        Try
+            mv_staff = New StaffDetails
+            mv_staff.Key = "RPT"
+            Dim name As String = "TAKINGS " & Guid.NewGuid().ToString("N").Substring(0, 8).ToUpperInvariant()
+            Dim rpt As New ReportDetail
+            rpt.RptName = name
+            rpt.StaffID = 5
+            rpt.StaffCode = "RPT"
+            rpt.Frequency = TaskRecurrence.TaskRecurrencePattern.Weekly
+            rpt.StartDate = Date.Today
+            rpt.AutoEmailids = "owner@practice.test"
+            rpt.IsAutoEmail = True
+            ReportDetailDBLayer.Save(rpt)
+            Assert.True(rpt.ID > 0)
+            Assert.True(rpt.TaskID > 0)
+
+            Dim back As ReportDetail = ReportDetailDBLayer.GetAllSharedReportsByID(5).Cast(Of ReportDetail).Single(Function(x) x.ID = rpt.ID)
+            Assert.Equal(name, back.RptName)
+            Assert.Equal(TaskRecurrence.TaskRecurrencePattern.Weekly, back.Frequency)
+            Assert.Equal(rpt.TaskID, back.Tsk.ID)
+
+            Dim dup As New ReportDetail
+            dup.RptName = name
+            Dim ex = Assert.Throws(Of Exception)(Sub() ReportDetailDBLayer.Save(dup))
+            Assert.Equal("REPORT NAME: " & name & " already exists.", ex.Message)
+        Finally
+            mv_staff = keep
+        End Try
+    End Sub
+    <Fact>
+    Public Sub ClosingAllOpenRunsGivesThemOneCloseNumberAndReopeningAllOpensThemAgain()
+        Dim v = NewBill(15D)
+        VoucherDBLayer.Save(v, False)
+        Dim pmt = PayCash(VoucherDBLayer.GetByID(v.ID.Value), 15D)
+        Dim runId As Integer = BankingLines(pmt).Single().BankingID
+
+        Dim open As Bankings = BankingDBLayer.GetOpenBanking()
+        BankingDBLayer.ProcessBankingAll(open, "ST2")
+        Assert.Empty(BankingDBLayer.GetOpenBanking())
+        Dim closed As Banking = BankingDBLayer.GetBankingByID(CStr(runId))(0)
+        Assert.Equal(open(0).BkgCloseNo, closed.BkgCloseNo)
+        Assert.All(open.Cast(Of Banking), Sub(b) Assert.Equal(closed.BkgCloseNo, BankingDBLayer.GetBankingByID(CStr(b.ID))(0).BkgCloseNo))
+
+        BankingDBLayer.ReverseBankingAll(open)
+        Assert.Equal(runId, BankingLines(pmt).Single().BankingID)
     End Sub
 End Class

@@ -136,4 +136,109 @@ Public Class PatientTests
         Assert.Equal(0, PatientDBLayer.search("", p.name.lastName, "111", "", "").Count)
         Assert.Equal(p.ID, PatientFactory.getPatientById(p.ID).ID)
     End Sub
+    <Fact>
+    Public Sub HealthFundsSaveLoadAndDelete()
+        Dim fundId As String = "F" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        TestSql("insert into PARTICIPANT (PARTICIPANT_ID, PARTICIPANT_NAME) values ('" & fundId & "', 'Test Fund')")
+        Dim p As PatientDetails = Register("Fund")
+        Dim phf As New PatientHealthFund
+        phf.HealthFund = ParticipantDBLayer.GetHealthFundByParticipantID(fundId)
+        phf.FundMembershipNum = "m123"
+        phf.DtExpiry = New Date(2030, 1, 31)
+        p.HealthFunds.add(phf)
+        PatientDBLayer.SaveHealthFunds(p)
+        Assert.True(phf.ID > 0)
+
+        phf.FundUPI = "upi9"
+        PatientDBLayer.SaveHealthFunds(p)
+        Dim back As PatientHealthFundCollection = PatientDBLayer.RetrieveHealthFunds(p)
+        Assert.Equal(1, back.Count)
+        Assert.Equal("Test Fund", back(0).HealthFundName)
+        Assert.Equal("M123", back(0).FundMembershipNum)
+        Assert.Equal("UPI9", back(0).FundUPI)
+        Assert.Equal(New Date(2030, 1, 31), back(0).DtExpiry)
+
+        PatientDBLayer.DeleteHealthFund(back(0))
+        Assert.Equal(0, PatientDBLayer.RetrieveHealthFunds(p).Count)
+    End Sub
+
+    ''' <summary>Runs one statement on a pooled handler (test rows only).</summary>
+    Friend Shared Sub TestSql(ByVal sql As String)
+        Dim h As HWSCommon.IDBHandler = HWSCommon.DBPoolHandlerFactory.GetInstance().getNewHandler()
+        Try
+            h.executeCmd(sql)
+        Finally
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(h)
+        End Try
+    End Sub
+    <Fact>
+    Public Sub WarningPickListMergeRenamesPatientWarnings()
+        Dim p As PatientDetails = Register("Warn")
+        Dim tag As String = Guid.NewGuid().ToString("N").Substring(0, 6).ToUpper()
+        Dim primary As New PickListItem With {.Number = PickListType.Warninig, .Text = "Asthma " & tag}
+        Dim typo As New PickListItem With {.Number = PickListType.Warninig, .Text = "Astma " & tag}
+        Dim wl As PickList = PickListFactory.getInstance().getPickList(PickListType.Warninig)
+        wl.Add(primary)
+        wl.Add(typo)
+        PickListFactory.getInstance().savePickLists(PickListType.Warninig)
+        Assert.True(primary.ID > 0 AndAlso typo.ID > 0)
+        TestSql("insert into PATIENT_WARNING (PATIENT_ID, PATIENT_WARNING_NAME) values (" & p.ID & ", 'ASTMA " & tag & "')")
+
+        PickListFactory.Merge(PickListType.Warninig, primary, New ArrayList From {primary, typo})
+        Assert.Equal("ASTHMA " & tag, TestScalar("select PATIENT_WARNING_NAME from PATIENT_WARNING where PATIENT_ID = " & p.ID))
+        Assert.Equal(0, CInt(TestScalar("select count(*) from PICKLIST where PICKLIST_ID = " & typo.ID)))
+        Assert.Equal(1, CInt(TestScalar("select count(*) from PICKLIST where PICKLIST_ID = " & primary.ID)))
+    End Sub
+
+    <Fact>
+    Public Sub DueReminderMakesCurrentReminders()
+        Dim due As PatientDetails = Register("Due")
+        Dim none As PatientDetails = Register("None")
+        TestSql("insert into PATIENT_REMINDER (PATIENT_ID, PATIENT_REMINDER_NAME, PATIENT_REMINDER_DUE_DATE) values (" & due.ID & ", 'FLU', '2020-03-01')")
+        Dim d As Patient = PatientFactory.getPatientById(due.ID)
+        Assert.True(d.HasCurrentReminders)
+        Assert.Equal(New Date(2020, 3, 1), PatientDBLayer.getPatientDetailsByID(due.ID).NextDateReminder)
+        Assert.False(PatientFactory.getPatientById(none.ID).HasCurrentReminders)
+        Assert.False(PatientDBLayer.getPatientDetailsByID(none.ID).HasCurrentReminders)
+    End Sub
+
+    Friend Shared Function TestScalar(ByVal sql As String) As Object
+        Dim h As HWSCommon.IDBHandler = HWSCommon.DBPoolHandlerFactory.GetInstance().getNewHandler()
+        Try
+            Dim r As IDataReader = h.executeQry(sql)
+            r.Read()
+            Return r(0)
+        Finally
+            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(h)
+        End Try
+    End Function
+    <Fact>
+    Public Sub MoneyOwedByPatientFamilyAndAgency()
+        Dim head As PatientDetails = Register("Owe")
+        Dim kid As PatientDetails = Register("Kid", head.FamilyID)
+        Dim agency As String = "G" & Guid.NewGuid().ToString("N").Substring(0, 8).ToUpper()
+        Dim appt As Integer = CInt(TestScalar("select gen_id(GEN_APPOINTMENT_ID, 1) from rdb$database"))
+        TestSql("insert into APPOINTMENT (APPOINTMENT_ID, PATIENT_ID, APPOINTMENT_FOR_DATE, APPOINTMENT_PROCEDURE, APPOINTMENT_DOCTOR_CODE) values (" & appt & ", " & head.ID & ", '2026-01-10', 'CONSULT', 'DR1')")
+        Dim bill As String = "insert into BILL (BILL_ID, APPOINTMENT_ID, BILL_PATIENT_ID, BILL_DATE, BILL_TOTAL, BILL_PAID_AMOUNT, BILL_PAID, BILL_IND_FAMILY_AGENCY, BILL_TO_AGENCY_CODE, BILL_FOR_LNAME, BILL_FOR_FNAME) values (gen_id(GEN_BILL_ID, 1), "
+        TestSql(bill & appt & ", " & head.ID & ", '2026-01-10', 80, 30, 'P', 'I', null, 'OWE', 'ANN')")
+        TestSql(bill & "null, " & head.ID & ", '2026-01-11', 50, 50, 'F', 'I', null, 'OWE', 'ANN')")
+        TestSql(bill & "null, " & kid.ID & ", '2026-01-12', 40, 0, 'N', 'F', null, 'KID', 'BO')")
+        TestSql(bill & "null, " & kid.ID & ", '2026-01-13', 100, 0, 'N', 'A', '" & agency & "', 'KID', 'BO')")
+
+        Assert.Equal(50D, PatientDBLayer.GetAmtDue(head.ID))
+        Dim own As DataTable = PatientDBLayer.showOutstandings(head.ID)
+        Assert.Equal(1, own.Rows.Count)
+        Assert.Equal("OWE, ANN", own.Rows(0)("Bill For"))
+        Assert.Equal(2, PatientDBLayer.showOutstandings(head.ID, True).Rows.Count)
+        Assert.Equal(100D, AgencyDBLayer.getTotaltoDate("", agency))
+
+        Dim fin As Collection = PatientDBLayer.getFinDetails(head.ID, head.FamilyID)
+        Assert.Equal(130D, CDec(fin(1)))
+        Assert.Equal(50D, CDec(fin(3)))
+        Assert.Equal(90D, CDec(fin(7)))
+
+        Dim stats As ApptFinColls = PatientDBLayer.getApptStats(head.ID)
+        Assert.Equal(1, stats.Count)
+        Assert.Equal(80D, stats(0).Amt)
+    End Sub
 End Class
