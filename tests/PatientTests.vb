@@ -90,6 +90,10 @@ Public Class PatientTests
         PatientDBLayer.UpdateAPPCount(p.ID)
         PatientDBLayer.UpdateAPPCount(p.ID)
         PatientDBLayer.UpdateAPPCount(p.ID, False)
+        PatientDBLayer.UpdatePatientDVA(p.ID, "qx123456")
+        PatientDBLayer.SetLastCheck(p.ID, New Date(2026, 1, 2))
+        PatientDBLayer.UpdatePCEHRStatus(p.ID, "1")
+        PatientDBLayer.UpdatePCEHRConsent(p.ID, True)
 
         Dim back As PatientDetails = PatientDBLayer.getPatientDetailsByID(p.ID)
         Assert.Equal("0499000111", back.ctcDet.mobile)
@@ -101,6 +105,10 @@ Public Class PatientTests
         Assert.Equal("FLAT", back.Dwelling)
         Assert.Equal(1, back.DNACount)
         Assert.Equal(1, back.APPCount)
+        Assert.Equal("QX123456", back.DVANo)
+        Assert.Equal(New Date(2026, 1, 2), back.IHILastCheck.Value)
+        Assert.Equal(PatientPCEHRStatus.Registered, back.PCEHRStatus)
+        Assert.True(PatientDBLayer.GetPCEHRConsent(p.ID))
     End Sub
 
     <Fact>
@@ -240,5 +248,58 @@ Public Class PatientTests
         Dim stats As ApptFinColls = PatientDBLayer.getApptStats(head.ID)
         Assert.Equal(1, stats.Count)
         Assert.Equal(80D, stats(0).Amt)
+    End Sub
+    <Fact>
+    Public Sub CallerIdNameFromNewestSmsInEitherNumberForm()
+        Dim n As String = CStr(New Random().Next(10000000, 99999999))
+        Dim sms As String = "insert into SMS (SMS_ID, SMS_PHONE, PATIENT_NAME, SMS_SENTDATETIME) values (gen_id(GEN_SMS_ID, 1), "
+        TestSql(sms & "'614" & n & "', 'OLD NAME', '2026-01-01 10:00:00')")
+        TestSql(sms & "'614" & n & "', 'NEW NAME', '2026-02-01 10:00:00')")
+        TestSql(sms & "'05" & n & "', 'LANDLINE NAME', '2026-02-01 10:00:00')")
+        Assert.Equal("NEW NAME", PatientDBLayer.GetPateintName("04" & n))
+        Assert.Equal("LANDLINE NAME", PatientDBLayer.GetPateintName("615" & n))
+        Assert.Null(PatientDBLayer.GetPateintName("616" & n))
+    End Sub
+    <Fact>
+    Public Sub FormSearchParsesLastCommaFirstAndWildcards()
+        Dim p As PatientDetails = Register("Fiona")
+        Dim other As PatientDetails = Register("Fiona")
+        PatientDBLayer.UpdatePatientMedicare(p.ID, "4123456789", "1")
+
+        Dim c As New CustomControls.CustomControlCollection()
+        c.Add(New CustomControls.CTextBox With {.Name = "txtSPName", .Text = p.name.lastName & ", fi*"})
+        Dim found As PatientCollection = PatientDBLayer.search(c)
+        Assert.Equal(1, found.Count)
+        Assert.Equal(p.ID, found.Item(0).ID)
+
+        ' PatientDBLayer matches a surname exactly unless it holds "*"; PatientFactory always
+        ' matches it as a prefix.
+        c = New CustomControls.CustomControlCollection()
+        c.Add(New CustomControls.CTextBox With {.Name = "txtSPName", .Text = p.name.lastName.Substring(0, 9)})
+        Assert.Equal(0, PatientDBLayer.search(c).Count)
+        Assert.Equal(1, PatientFactory.search(c).Count)
+        c = New CustomControls.CustomControlCollection()
+        c.Add(New CustomControls.CTextBox With {.Name = "txtSPName", .Text = p.name.lastName.Substring(0, 9) & "*"})
+        Assert.Equal(1, PatientDBLayer.search(c).Count)
+
+        c = New CustomControls.CustomControlCollection()
+        c.Add(New CustomControls.CTextBox With {.Name = "txtSPName", .Text = p.name.lastName & ", f*"})
+        c.Add(New CustomControls.CTextBox With {.Name = "txtSPMedicare", .Text = "412345*"})
+        Dim byBoth As Patients = PatientFactory.search(c)
+        Assert.Equal(1, byBoth.Count)
+        Assert.Equal(p.ID, byBoth(0).ID)
+
+        Dim num As Integer = PatientDBLayer.getPatientNumber(other.ID)
+        Assert.Contains(PatientFactory.search(CStr(num)).Cast(Of Patient)(), Function(x) x.ID = other.ID)
+    End Sub
+    <Fact>
+    Public Sub Above65IsStrictlyOlderThan65Years()
+        Dim old As PatientDetails = Register("Old")
+        Dim young As PatientDetails = Register("Young")
+        TestSql("update PATIENT set PATIENT_DOB = dateadd(-66 year to current_date) where PATIENT_ID = " & old.ID)
+        TestSql("update PATIENT set PATIENT_DOB = dateadd(-65 year to current_date) where PATIENT_ID = " & young.ID)
+        Dim found As Patients = PatientFactory.GetPatientsAbove65()
+        Assert.Contains(found.Cast(Of Patient)(), Function(x) x.ID = old.ID)
+        Assert.DoesNotContain(found.Cast(Of Patient)(), Function(x) x.ID = young.ID)
     End Sub
 End Class
