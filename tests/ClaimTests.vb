@@ -72,6 +72,24 @@ Public Class ClaimTests
     End Sub
 
     <Fact>
+    Public Sub ABatchRolledBackInTheFactorysTransactionLeavesTheBillAwaiting()
+        Dim bill = ClaimBill("D", 30D)
+        Dim factory As New ClaimDBLayer
+        Dim c As Claim = Claim.CreateClaim(AwaitingBatch(bill), False, 80)(0)
+        Dim tx As Object = factory.StartTransaction()
+        factory.SaveBatchClaim(c, tx)
+        factory.Rollback(tx)
+        Assert.Null(ClaimDBLayer.GetByID(c.ID.Value))
+        Assert.Equal(VoucherStatus.AwaitingBatch, VoucherDBLayer.GetByID(bill.ID.Value).VoucherStatus)
+
+        c = Claim.CreateClaim(AwaitingBatch(bill), False, 80)(0)
+        tx = factory.StartTransaction()
+        factory.SaveBatchClaim(c, tx)
+        factory.Commit(tx)
+        Assert.Equal(c.ID, VoucherDBLayer.GetByID(bill.ID.Value).ClaimID)
+    End Sub
+
+    <Fact>
     Public Sub ClaimsAreTransmittedFromThePracticeOfTheirDoctor()
         Exec("insert into PRACTICE (PRACTICE_ID, PRACTICE_MINOR_ID, PRACTICE_PKI_EMAIL) values (9161, 'MNR161', 'pki@practice.example')")
         Exec("insert into PRACTICE (PRACTICE_ID) values (9162)")
@@ -193,6 +211,33 @@ Public Class ClaimTests
         reread = ACIREncounterDBLayer.GetByID(e.ID.Value)
         Assert.Null(reread.AcirClaimID)
         Assert.Equal(VoucherStatus.Created, reread.VoucherStatus)
+    End Sub
+
+    <Fact>
+    Public Sub ABenefitAboveTheChargeIsPaidThroughAnAdjustmentBill()
+        Exec("insert into SERVICE_DETAIL (SERVICE_ID, SERVICE_CODE, SERVICE_H_BILL_DESC) select 5, 'HICADJ', 'HIC ADJ' from RDB$DATABASE where not exists (select 1 from SERVICE_DETAIL where SERVICE_ID = 5)")
+        Dim bill = ClaimBill("B", 50D)
+        Dim factory As New ClaimDBLayer
+        Dim c As Claim = Claim.CreateClaim(AwaitingBatch(bill), False, 80)(0)
+        factory.SaveBatchClaim(c, Nothing)
+        c = ClaimDBLayer.GetByID(c.ID.Value)
+        c.ClaimStatus = EClaimStatus.Paid
+        c.ClaimBenefitPaid = 55D
+        c.PaymentRunDate = Date.Today
+        c.PaymentFetched = True
+        Dim line As VoucherService = CType(c.Vouchers(0), Voucher).ServicesList(0)
+        line.ReportFetched = True
+        line.ServiceBenefitAmount = 55D
+
+        factory.SaveFetchedClaim(c, Nothing)
+
+        ' The line is paid its charge; the 5.00 over it goes to an adjustment bill of the claim.
+        Dim adj As Voucher = ClaimDBLayer.GetByID(c.ID.Value).Vouchers.Cast(Of Voucher).Single(Function(v) v.IsAdj)
+        Assert.Equal(5D, adj.BillTotal)
+        Assert.Equal(bill.ID, adj.Originalbillid)
+        Assert.Equal(5D, PaymentDBLayer.getPaymentsByBillID(adj.ID.Value).Cast(Of Payment).Sum(Function(p) p.PaymentAmount))
+        Assert.Equal(50D, PaymentDBLayer.getPaymentsByBillID(bill.ID.Value).Cast(Of Payment).Sum(Function(p) p.PaymentAmount))
+        Assert.Equal(VoucherStatus.Paid, VoucherDBLayer.GetByID(bill.ID.Value).VoucherStatus)
     End Sub
 
     ''' <summary>An immunisation claim saved with one encounter of one vaccine.</summary>
