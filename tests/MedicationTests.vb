@@ -251,6 +251,9 @@ Public Class MedicationTests
         Dim id As Integer = PrescriptionDBLayer.Log(DoctorID, 918003, scid, "CONF", "U1", tokens, Nothing, "ERX001", "New", 0)
         PrescriptionDBLayer.LogStatus(id, 1, "Accepted", Nothing, DateTime.Now, xml)
         Assert.Equal(xml, PrescriptionDBLayer.GetPayload(scid))
+        Dim logged As EprescLog = PrescriptionDBLayer.GetLog(Date.Today.AddDays(-2).ToString(), Date.Today.AddDays(2).ToString()).Single(Function(l) l.SCID = scid)
+        Assert.Equal("RXDOC", logged.StaffUser)
+        Assert.Equal("Accepted", logged.MSG)
 
         ' The drug database's AMT name and supplementary flags of a pack.
         Exec("insert into MIMS_AMT_DESC values ('9311', 'MPP', 'Amoxicillin 500 mg capsule, 20', '0')")
