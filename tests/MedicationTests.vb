@@ -124,13 +124,21 @@ Public Class MedicationTests
         ' The PBS items share a script; the authority item has one of its own.
         Dim saved = PrescriptionDBLayer.GetByPatientID(patient, True).Cast(Of Prescription).ToList()
         Assert.Equal(2, saved.Count)
-        Assert.Equal(New String() {"AMOXYCILLIN", "ATORVASTATIN"}, saved(0).PrescriptionItems.Cast(Of PrescriptionItem).Select(Function(i) i.Name).ToArray())
+        Assert.Equal(New String() {"AMOXYCILLIN", "ATORVASTATIN"}, saved(0).PrescriptionItems.Cast(Of PrescriptionItem).Select(Function(i) i.Name).OrderBy(Function(n) n).ToArray())
         Dim script As String = PrescDisplayHelper.GetItemDetails(PrescriptionDBLayer.GetByID(saved(1).PrescriptionID, True).PrescriptionItems(0))
         Assert.StartsWith("Oxycodone 5 Mg Tablet", script)
         Assert.Contains("Phone Approval No A4471", script)
         Assert.Contains("Indication for use: Chronic severe pain", script)
         Assert.NotEqual(saved(0).ScriptNo, saved(1).ScriptNo)
         Assert.Equal(3, PrescriptionItemDBLayer.getItemsbyPatientID(patient).Count)
+
+        ' An edit of a saved script rewrites its item.
+        Dim edit As Prescription = PrescriptionDBLayer.GetByID(saved(0).PrescriptionID, True)
+        edit.PrescriptionItems.Cast(Of PrescriptionItem).Single(Function(i) i.Name = "ATORVASTATIN").Dosage = "2 tablets"
+        PrescriptionDBLayer.save(edit)
+        Dim reread As Prescription = PrescriptionDBLayer.GetByID(saved(0).PrescriptionID, True)
+        Assert.Equal("2 TABLETS", reread.PrescriptionItems.Cast(Of PrescriptionItem).Single(Function(i) i.Name = "ATORVASTATIN").Dosage)
+        Assert.Equal(patient, reread.PatientID)
 
         ' The patient's past prescriptions as a letter lists them.
         Dim isRtf As Boolean
