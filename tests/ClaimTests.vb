@@ -53,6 +53,7 @@ Public Class ClaimTests
         Assert.Matches("^[A-Z]\d{4}@$", bill.PmsClaimID)
         Assert.Equal(VoucherStatus.CanBeTransmitted, bill.VoucherStatus)
         Assert.Equal("01", bill.MedicareVoucherNum)
+        Assert.Contains(ClaimDBLayer.GetAllBatched().Cast(Of Claim), Function(x) x.ID = claims(0).ID)
 
         ' Unbatching puts the bill back to Created, without a claim, and deletes the claim.
         factory.UnbatchClaimAndDelete(dvaClaim, Nothing)
@@ -112,6 +113,7 @@ Public Class ClaimTests
         Assert.Equal(EClaimStatus.Transmitted, sent.ClaimStatus)
         Assert.Equal(Date.Today, sent.DateOfTransmission.Value)
         Assert.Equal(VoucherStatus.Transmitted, VoucherDBLayer.GetByID(bb.ID.Value).VoucherStatus)
+        Assert.Contains(ClaimDBLayer.GetAllOutstandingClaims().Cast(Of Claim), Function(x) x.ID = sent.ID)
         Dim pms As String = sent.PmsClaimId
         Assert.Equal(3, CInt(Scalar("select count(*) from CLAIM_TRANSMISSION_LOG where CTL_PMS_CLAIM_ID = '" & pms & "'")))
         Assert.Equal(claims(0).TransactionId, Scalar("select CTL_MESSAGE from CLAIM_TRANSMISSION_LOG where CTL_RESULT = 'Transmitted' and CTL_PMS_CLAIM_ID = '" & pms & "'"))
