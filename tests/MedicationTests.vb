@@ -255,6 +255,21 @@ Public Class MedicationTests
         Assert.Contains("<ItemTradeName>Amoxil 500 mg capsule</ItemTradeName>", xml)
         Assert.Contains("0400000000", xml)
 
+        ' The script is saved with its SCID; the exchange's status is written to it.
+        PrescriptionDBLayer.save(presc)
+        presc.ERXStatus = "SENT"
+        PrescriptionDBLayer.UpdateErxStatus(presc)
+        Dim stored As Prescription = PrescriptionDBLayer.GetByID(presc.PrescriptionID, True)
+        Assert.Equal(scid, stored.SCID)
+        Assert.Equal("SENT", stored.ERXStatus)
+
+        ' Cancelling the item writes it in the Cancelled state, without its token.
+        Dim cancel As New IO.MemoryStream
+        Call New PrescriptionErxEPrescXML().WriteCancelRx(cancel, stored, stored.PrescriptionItems(0), patient, mv_staff)
+        Dim cancelXml As String = Text.Encoding.ASCII.GetString(cancel.ToArray())
+        Assert.Contains("Cancelled", cancelXml)
+        Assert.DoesNotContain("0400000000", cancelXml)
+
         ' The message is logged, its acknowledgement stored with it, and its payload read back.
         Dim id As Integer = PrescriptionDBLayer.Log(DoctorID, 918003, scid, "CONF", "U1", tokens, Nothing, "ERX001", "New", 0)
         PrescriptionDBLayer.LogStatus(id, 1, "Accepted", Nothing, DateTime.Now, xml)
