@@ -1966,12 +1966,13 @@ Partial Public Class Voucher
 
     ''' <summary>
     ''' A new bill of the kind its payer flag (BILL_IND_FAMILY_AGENCY) says, so that the claim
-    ''' engine batches it into a claim of that kind: "D" a DVA voucher, "B" a bulk-bill voucher,
-    ''' any other flag a bill that no claim takes.
+    ''' engine batches it into a claim of that kind: "D" and "L" (the veterans' allied-health bills,
+    ''' which BILL_ONLY_HIC_DVA also batches) a DVA voucher, "B" a bulk-bill voucher, any other flag
+    ''' a bill that no claim takes.
     ''' </summary>
     Public Shared Function OfKind(ByVal indFamilyAgency As String) As Voucher
         Select Case indFamilyAgency
-            Case "D"
+            Case "D", "L"
                 Return New DVAVoucher
             Case "B"
                 Return New BBVoucher
