@@ -1316,6 +1316,9 @@ Public Class Obstetric : Implements IEditableObject
         mvarIsNew = False
     End Sub
     Private Sub GetRecords()
+        'Get records for obstrecord
+        ObstetricRecordDBLayer.GetByObsID(Me.mvarRecords, Me.ID)
+        mvarHasRecords = True
     End Sub
     Private Sub GetUSSRecords()
         'Get records for obstrecord

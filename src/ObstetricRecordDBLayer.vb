@@ -91,6 +91,30 @@ Public Class ObstetricRecordDBLayer
     ''' <summary>
     ''' Deletes every visit of a pregnancy.
     ''' </summary>
+    ''' <summary>
+    ''' Fills recs, emptied first, with the visit records of one pregnancy in date order.
+    ''' </summary>
+    Public Shared Sub GetByObsID(ByVal recs As ObstetricRecords, ByVal obsId As Integer)
+        Dim hdlr As IDBHandler = DBPoolHandlerFactory.GetInstance.getNewHandler()
+        recs.Clear()
+        Try
+            Dim cmd As FbCommand = hdlr.getCommand
+            cmd.CommandText = "select * from OBSTETRIC_RECORD where POBS_ID = @POBS_ID order by OBSREC_RECDATE, OBSREC_ID"
+            cmd.Parameters.Add("@POBS_ID", obsId)
+            Dim rdr As IDataReader = cmd.ExecuteReader()
+            Do While rdr.Read()
+                Dim rec As New ObstetricRecord()
+                populateObsRecord(rec, rdr)
+                recs.Add(rec)
+            Loop
+            rdr.Close()
+            DBPoolHandlerFactory.GetInstance.freeDBHandler(hdlr, False)
+        Catch ex As Exception
+            DBPoolHandlerFactory.GetInstance.freeDBHandler(hdlr, True)
+            Throw ex
+        End Try
+    End Sub
+
     Public Shared Sub DeleteByObsID(ByVal obsId As Integer, ByVal hdlr As IDBHandler)
         Dim cmd As FbCommand = hdlr.getCommand
         cmd.CommandText = "delete from OBSTETRIC_RECORD where POBS_ID = @POBS_ID"

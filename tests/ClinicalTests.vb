@@ -335,4 +335,57 @@ Public Class ClinicalTests
         Assert.Equal(75, det.LastHt)
         Assert.Equal(10, det.LastWt)
     End Sub
+
+    <Fact>
+    Public Sub AntenatalRecordWithVisitsResultsScansAndBabies()
+        Dim pid As Integer = NewPatientID()
+        Exec("insert into PATIENT (PATIENT_ID, PATIENT_FNAME, PATIENT_LNAME, PATIENT_PREG_CODE) values (" & pid & ", 'Ann', 'Obs" & pid & "', 'G1P0')")
+        Dim obs As New Obstetric
+        obs.PatientID = pid
+        obs.PregnancyNo = 1
+        obs.EDC = New Date(2030, 3, 1)
+        Dim visit As New ObstetricRecord
+        visit.RecordDate = New Date(2029, 9, 1)
+        visit.BPSys = 110
+        obs.AddRecord(visit)
+        Dim baby As ObsBaby = CType(obs.Babies.AddNew(), ObsBaby)
+        baby.Name.firstName = "Zoe"
+        ObstetricDBLayer.Save(obs)
+
+        Dim loaded As Obstetric = ObstetricDBLayer.getByPatientID(pid)(0)
+        Assert.Equal(obs.ID, loaded.ID)
+        Assert.Equal(New Date(2030, 3, 1), loaded.EDC)
+        Assert.Equal(110, loaded.Records(0).BPSys)
+        Assert.Equal("ZOE", loaded.Babies(0).Name.firstName)
+        Dim result As ObsPath = CType(loaded.Paths.AddNew(), ObsPath)
+        result.Hb = "120"
+        Dim scan As ObsUS = CType(loaded.USS.AddNew(), ObsUS)
+        scan.Weeks = "12"
+        ObstetricDBLayer.Save(loaded)
+        Dim paths As New ObsPaths(Nothing)
+        ObstetricDBLayer.getObstetricPath(paths, obs.ID)
+        Assert.Equal("120", paths(0).Hb)
+        Dim scans As New ObsUSS(Nothing)
+        ObstetricDBLayer.getObstetricUS(scans, obs.ID)
+        Assert.Equal("12", scans(0).Weeks)
+
+        Dim onList As ObstetricPatient = ObstetricPatientDBLayer.getObstetricPatients().Cast(Of ObstetricPatient)().Single(Function(p) p.PatientLastName = "Obs" & pid)
+        Assert.Equal("G1P0", onList.PatientPregCode)
+        Assert.Equal(New Date(2030, 3, 1), onList.ObsEDC)
+    End Sub
+
+    <Fact>
+    Public Sub VisitAddedToAStoredPregnancyWithoutVisitsIsSaved()
+        Dim pid As Integer = NewPatientID()
+        Dim obs As New Obstetric
+        obs.PatientID = pid
+        ObstetricDBLayer.Save(obs)
+
+        Dim loaded As Obstetric = ObstetricDBLayer.getByPatientID(pid)(0)
+        Dim visit As ObstetricRecord = CType(loaded.Records.AddNew(), ObstetricRecord)
+        visit.ObsID = loaded.ID
+        visit.BPSys = 125
+        ObstetricDBLayer.Save(loaded)
+        Assert.Equal(125, ObstetricDBLayer.getByPatientID(pid)(0).Records(0).BPSys)
+    End Sub
 End Class
