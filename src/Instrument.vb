@@ -307,12 +307,15 @@ Public Class InstrumentDBLayer
             ' up a sequence value. This has to run before the statement text is set, because it
             ' replaces CommandText.
             Dim id As Integer = AddParamsID(Conn, cmd, "@INSTRUMENT_ID", "SEQ_INSTRUMENT_ID")
+            ' AddParams binds @INSTRUMENT_ID again: a new row takes the drawn ID, others keep theirs.
+            cmd.Parameters.Clear()
 
             If item.RowState = Added Then
                 ' Set before AddParams, which takes the item's values at that moment. On an Added
                 ' row the setter leaves the state Added, so the insert branch below is still
                 ' taken.
                 item.CreateDate = Date.Today
+                item.InstrumentID = id
             End If
 
             AddParams(cmd, item)
