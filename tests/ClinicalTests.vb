@@ -446,4 +446,30 @@ Public Class ClinicalTests
         Assert.True(DAOPatEdn.Delete(other, bar, 1))
         Assert.Equal(0, DAOPatEdn.GetTreeByID(leaf.ID).Count)
     End Sub
+
+    Private Function CanUpdate(ByVal note As EncounterNote, ByVal hours As Integer) As Boolean
+        Exec("update SYSTEM_PREFERENCES set SYSTEM_PREF_ENCOUNTER_EDIT_HR = " & hours)
+        Dim h As HWSCommon.IDBHandler = HWSCommon.DBPoolHandlerFactory.GetInstance.getNewHandler
+        Try
+            Return New EncounterRules().canUpadte(note, h)
+        Finally
+            HWSCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(h)
+            Exec("update SYSTEM_PREFERENCES set SYSTEM_PREF_ENCOUNTER_EDIT_HR = null")
+        End Try
+    End Function
+
+    <Fact>
+    Public Sub NoteMayBeEditedOnlyWithinTheEditWindow()
+        Dim pid As Integer = NewPatientID()
+        Dim fresh As EncounterNote = NewNote(pid, "fresh")
+        EncounterNoteDBLayer.Save(fresh)
+        Dim old As EncounterNote = NewNote(pid, "old")
+        old.NotesDate = Today.AddDays(-1)
+        EncounterNoteDBLayer.Save(old)
+
+        Assert.True(CanUpdate(fresh, 2))
+        Assert.False(CanUpdate(fresh, 0))
+        Assert.False(CanUpdate(old, 2))
+        Assert.True(CanUpdate(old, 50))
+    End Sub
 End Class

@@ -1533,7 +1533,7 @@ CREATE TABLE INSTRUMENT (
 
 -- Patient-education booklets: a tree of folders (no file) and booklets (a file in the document
 -- store). BK_LINEAGE is the path of IDs from the root, "/1/5/", so a subtree is LIKE lineage || '%'.
-CREATE GENERATOR GEN_BK_ID;
+CREATE GENERATOR GEN_BOOKLET_ID;
 
 CREATE TABLE BOOKLET (
     BK_ID integer NOT NULL PRIMARY KEY,
@@ -1559,7 +1559,7 @@ RETURNS (BK_ID integer, BK_LINEAGE varchar(1000), BK_FILENAME varchar(200), BK_D
 AS
 DECLARE VARIABLE PARENT_LINEAGE varchar(1000);
 BEGIN
-    BK_ID = GEN_ID(GEN_BK_ID, 1);
+    BK_ID = GEN_ID(GEN_BOOKLET_ID, 1);
     PARENT_LINEAGE = NULL;
     SELECT BK_LINEAGE FROM BOOKLET WHERE BK_ID = :PARENTID INTO :PARENT_LINEAGE;
     BK_LINEAGE = COALESCE(PARENT_LINEAGE, '/') || BK_ID || '/';
