@@ -472,4 +472,45 @@ Public Class ClinicalTests
         Assert.False(CanUpdate(old, 2))
         Assert.True(CanUpdate(old, 50))
     End Sub
+
+    <Fact>
+    Public Sub SymptomsOfAGroupGoIntoTheNoteXmlAndItsText()
+        Dim entry As EncSymptomType = CType(EncSymptomType.getList()(EnmEncSymptomType.MH_Depression), EncSymptomType)
+        Assert.Equal(SymptomGroup.MentalHealth, entry.EncSymptomGroup)
+        Dim symptoms As New EncSymptoms
+        Dim mood As New EncSymptom
+        mood.EnmEncSymptomType = EnmEncSymptomType.MH_Depression
+        mood.Name = EncSymptomType.GetName(EnmEncSymptomType.MH_Depression)
+        mood.SymptomGroup = entry.EncSymptomGroup
+        mood.Severity = HWSCommon.Enums.Severity.Moderate
+        mood.Diagnosis = HWSCommon.Enums.EncDiagType.Yes
+        mood.Duration = "3"
+        mood.DurationType = HWSCommon.Enums.DurationType.Week
+        symptoms.Add(mood)
+        Assert.Same(mood, symptoms.GetByEnm(EnmEncSymptomType.MH_Depression))
+        Assert.Equal("Moderate Depression for 3 Weeks.", mood.GetText())
+
+        Dim note As New EncounterNote
+        note.XML = "<encnote>" & symptoms.GetXMLByGroup(SymptomGroup.MentalHealth, "mentalhealth") & "</encnote>"
+        Assert.Contains("Depression: diagnosis: Yes, severity: Moderate", New EncounterTextManager().getPlainXSLSystemText(note))
+        symptoms.ClearByGroup(SymptomGroup.MentalHealth)
+        Assert.Equal(0, symptoms.Count)
+    End Sub
+
+    <Fact>
+    Public Sub JointRangeOfMovementRoundTripsThroughXml()
+        Dim knee As New JointSymptom
+        knee.JointSymptomType = HWSCommon.Enums.JointSymptomType.ROM
+        knee.Side = HWSCommon.Enums.Side.Left
+        knee.JointName = "Knee"
+        knee.ActivePassive = "Active"
+        knee.Flexion = "120"
+        Dim doc As New System.Xml.XmlDocument
+        doc.LoadXml(knee.GetXML())
+        Dim back As JointSymptom = JointSymptom.LoadFromXML(doc.DocumentElement)
+        Assert.Equal("LEFT Knee Active ROM (deg): Flexion - 120", back.GetText())
+        Dim it As System.Xml.XPath.XPathNodeIterator = doc.CreateNavigator().Select("joint_symptom")
+        it.MoveNext()
+        Assert.Equal(back.GetText(), JointSymptom.LoadFromXML(it).GetText())
+    End Sub
 End Class
