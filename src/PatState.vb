@@ -110,7 +110,7 @@ Public MustInherit Class DvHandler
 		Try
 			stinfo = New ProcessStartInfo
 			' The program runs from its own folder, so relative paths it uses resolve there.
-			stinfo.WorkingDirectory = IO.Path.GetDirectoryName(Me.DeviceProperties.Exe) & "\"
+			stinfo.WorkingDirectory = IO.Path.GetDirectoryName(Me.DeviceProperties.Exe) & IO.Path.DirectorySeparatorChar
 			stinfo.FileName = Me.DeviceProperties.Exe
 			stinfo.Arguments = args
 			Me.Prcs = Process.Start(stinfo)
