@@ -513,4 +513,55 @@ Public Class ClinicalTests
         it.MoveNext()
         Assert.Equal(back.GetText(), JointSymptom.LoadFromXML(it).GetText())
     End Sub
+
+    Private Sub AddReading(ByVal pid As Integer, ByVal code As String, ByVal v1 As String, Optional ByVal v2 As String = "")
+        Dim pm As New PatientMeasure
+        pm.PatientID = pid
+        pm.MeaDate = Today
+        pm.GPCode = code
+        pm.ValStr1 = v1
+        pm.ValStr2 = v2
+        PatientMeasureDBLayer.Save(pm)
+    End Sub
+
+    Private Function RegisterPatient(ByVal icpc As String) As Integer
+        Dim pid As Integer = NewPatientID()
+        Exec("insert into PATIENT (PATIENT_ID, PATIENT_FNAME, PATIENT_LNAME) values (" & pid & ", 'Reg', 'Patient" & pid & "')")
+        Exec("insert into MEDICAL_HISTORY (MEDICAL_HISTORY_ID, PATIENT_ID, MEDICAL_HISTORY_PROBLEMS, ICPCCODE, MEDICAL_HISTORY_DATE_OF_PROBLEM) values (gen_id(GEN_MEDICAL_HISTORY_ID, 1), " & pid & ", 'CODED " & icpc & "', '" & icpc & "', '2020-01-01')")
+        Return pid
+    End Function
+
+    <Fact>
+    Public Sub HeartDiseaseRegisterCountsTargetsAndMedicines()
+        Dim before As DataRow = PatientMeasureDBLayer.GetCHDDS().Tables("CHD_STAT").Rows(0)
+        Dim pid As Integer = RegisterPatient("K75")
+        AddReading(pid, "BP", "130", "80")
+        Exec("insert into MIMS_CURRENT_MEDICATION (MIMS_PATIENT_ID, MIMS_CUR_MED_PRODUCT_NAME, MPI_ITEM_GENERIC_NAME, MIMS_CUR_MED_REF) values (" & pid & ", 'Cartia', 'Aspirin', 'ASP" & pid & "')")
+
+        Dim ds As DataSet = PatientMeasureDBLayer.GetCHDDS()
+        Dim row As DataRow = ds.Tables("CHD_DATA").Select("PATIENT_ID = " & pid)(0)
+        Assert.Equal("CODED K75", row("LAST_CHD"))
+        Assert.Equal("Cartia", row("LAST_ASPIRIN"))
+        Assert.Equal(130.0, CDbl(row("SYSTOLIC")))
+        Dim stat As DataRow = ds.Tables("CHD_STAT").Rows(0)
+        For Each col As String In New String() {"TOT_PATIENT", "PATIENT_ASPIRIN", "PATIENT_BP", "PATIENT_MI"}
+            Assert.Equal(CInt(before(col)) + 1, CInt(stat(col)))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub DiabetesRegisterBandsTheLatestHbA1c()
+        Dim before As DataRow = PatientMeasureDBLayer.GetDiabetesDS().Tables("DIABETES_STAT").Rows(0)
+        Dim pid As Integer = RegisterPatient("T90")
+        AddReading(pid, "HBA1C", "9.2")
+        AddReading(pid, "TOTAL_CHOLESTROL", "3.5")
+
+        Dim ds As DataSet = PatientMeasureDBLayer.GetDiabetesDS()
+        Assert.Equal("CODED T90", ds.Tables("DIABETES_DATA").Select("PATIENT_ID = " & pid)(0)("LAST_DIABETES"))
+        Dim stat As DataRow = ds.Tables("DIABETES_STAT").Rows(0)
+        For Each col As String In New String() {"TOT_PATIENT", "PATIENT_HBA1C8_10", "PATIENT_CHOL"}
+            Assert.Equal(CInt(before(col)) + 1, CInt(stat(col)))
+        Next
+        Assert.Equal(CInt(before("PATIENT_HBA1C")), CInt(stat("PATIENT_HBA1C")))
+    End Sub
 End Class

@@ -1,0 +1,41 @@
+-- Current medications of a patient (MIMS_CURRENT_MEDICATION): the columns the current-medication
+-- layer and the typed datasets name; MPI_ITEM_GENERIC_NAME is the generic the drug-class lists
+-- (aspirin, statins, beta-blockers) are read by.
+CREATE GENERATOR GEN_MIMS_CUR_MED_ID;
+
+CREATE TABLE MIMS_CURRENT_MEDICATION (
+    MIMS_CUR_MED_ID integer NOT NULL PRIMARY KEY,
+    MIMS_PATIENT_ID integer,
+    MIMS_CUR_MED_PRODUCT_NAME varchar(200),
+    MIMS_CUR_MED_BRAND_NAME varchar(200),
+    MPI_ITEM_GENERIC_NAME varchar(200),
+    MIMS_CUR_MED_REF varchar(60),
+    MIMS_CUR_MED_FORMULATION_TYPE varchar(60),
+    MIMS_CUR_MED_STRENGTH varchar(60),
+    MIMS_CUR_MED_DOSAGE varchar(100),
+    MIMS_CUR_MED_FREQUENCY varchar(100),
+    MIMS_CUR_MED_INSTRUCTIONS varchar(1000),
+    MIMS_CUR_MED_QTY integer,
+    MIMS_CUR_MED_REPEATS integer,
+    MIMS_CUR_MED_DATE_FROM date,
+    MIMS_CUR_MED_DATE_TO date,
+    MIMS_CUR_MED_IS_GENERIC char(1),
+    MIMS_CUR_MED_IS_DELETED char(1),
+    MIMS_CUR_MED_IS_S8 char(1),
+    MIMS_CUR_MED_REG_24 char(1),
+    MIMS_CUR_MED_PBS_TYPE varchar(10),
+    MIMS_CUR_MED_PBS_CAT varchar(10),
+    MIMS_CUR_MED_AUTHORITY_IND char(1),
+    MIMS_CUR_MED_AUTHORITY_NO varchar(30),
+    MIMS_CUR_MED_APPROVAL_NO varchar(30),
+    MIMS_CUR_MED_OWN_RX_ID integer
+);
+
+SET TERM ^ ;
+
+CREATE TRIGGER MIMS_CURRENT_MEDICATION_BI FOR MIMS_CURRENT_MEDICATION ACTIVE BEFORE INSERT POSITION 0 AS
+BEGIN
+    IF (NEW.MIMS_CUR_MED_ID IS NULL) THEN NEW.MIMS_CUR_MED_ID = GEN_ID(GEN_MIMS_CUR_MED_ID, 1);
+END^
+
+SET TERM ; ^
