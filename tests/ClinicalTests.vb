@@ -564,4 +564,25 @@ Public Class ClinicalTests
         Next
         Assert.Equal(CInt(before("PATIENT_HBA1C")), CInt(stat("PATIENT_HBA1C")))
     End Sub
+
+    <Fact>
+    Public Sub RtfOfAStoredNoteNamesItsAuthorAndCarriesAnnotations()
+        Dim pid As Integer = NewPatientID()
+        Exec("insert into STAFF (STAFF_CODE, STAFF_TITLE, STAFF_FNAME, STAFF_LNAME) values ('N" & pid & "', 'Dr', 'Jane', 'Note" & pid & "')")
+        Dim note As EncounterNote = NewNote(pid, "Chest clear")
+        note.NotesDate = New Date(2026, 3, 4)
+        note.StaffCode = "N" & pid
+        EncounterNoteDBLayer.Save(note)
+
+        Dim loaded As EncounterNote = EncounterNoteDBLayer.GetByPatientID(pid, Nothing, Nothing, Nothing, True, True)(0)
+        Dim ann As New EncounterAnnotate
+        ann.Doctor = "Dr Smith"
+        ann.Notes = "Reviewed"
+        loaded.AnnotatedNotes.Add(ann)
+        Dim rtf As String = New EncounterTextManager().getRTF(loaded, False)
+        Assert.StartsWith("{\pard\par\b 04/03/2026\b0 \par \b Dr Jane Note" & pid & "\b0 \par ", rtf)
+        Assert.Contains("Chest clear", rtf)
+        Assert.Contains("Annotation: Dr Smith", rtf)
+        Assert.Contains("Reviewed", rtf)
+    End Sub
 End Class
