@@ -89,8 +89,7 @@ Public MustInherit Class DvHandler
 		ext = UCase(IO.Path.GetExtension(GetOutFilename()(0)))
 		For Each f As String In System.IO.Directory.GetFiles(IO.Path.GetDirectoryName(GetOutFilename()(0)))
 			Try
-				f = UCase(f)
-				If f.EndsWith(ext) Then
+				If UCase(f).EndsWith(ext) Then
 					System.IO.File.Delete(f)
 				End If
 			Catch ex As Exception

@@ -86,7 +86,7 @@ Public Class DeviceTests
     End Sub
 
     <Fact>
-    Public Sub EcgIsRecordedStoredAndViewed()
+    Public Sub EcgIsRecordedStoredViewedAndPrinted()
         Dim pat As PatientDetails = NewPatient("F")
         Dim props As DeviceProperties = NewDevice(DeviceProperties.EnmDeviceType.Cardioview)
         Dim dv As DvHandlerCardio = CType(DeviceFactory.GetInstance().GetDevice(props, pat), DvHandlerCardio)
@@ -110,6 +110,11 @@ Public Class DeviceTests
             Dim closed As New Threading.ManualResetEvent(False)
             AddHandler dv.Closed, Sub(s, e) closed.Set()
             dv.View(stored, Nothing)
+            Assert.True(Await(closed))
+            dv.Prcs.WaitForExit()
+            Assert.Equal(0, dv.Prcs.ExitCode)
+            closed.Reset()
+            Assert.True(dv.Print(stored, Nothing))
             Assert.True(Await(closed))
             dv.Prcs.WaitForExit()
             Assert.Equal(0, dv.Prcs.ExitCode)
