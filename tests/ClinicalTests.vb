@@ -45,8 +45,12 @@ Public Class ClinicalTests
 
         Dim loaded As EncounterNote = EncounterNoteDBLayer.GetByPatientID(pid, Nothing, Nothing, Nothing, True, True)(0)
         Assert.Equal(note.ID, loaded.ID)
+        loaded.Subject = "Follow-up"
+        EncounterNoteDBLayer.Save(loaded)
+
+        loaded = EncounterNoteDBLayer.GetByPatientID(pid, Nothing, Nothing, Nothing, True, True)(0)
         Assert.Equal(4, loaded.Measurements.Count)
-        Assert.Equal("Review. bp 130/85, weight 80 height 160" & "BP 130/85 Weight 80 Height 160 BMI 31.25" & vbCrLf, _
+        Assert.Equal("Follow-up" & vbCrLf & "Review. bp 130/85, weight 80 height 160" & "BP 130/85 Weight 80 Height 160 BMI 31.25" & vbCrLf, _
                      New EncounterTextManager().getPlainText(loaded))
     End Sub
 
