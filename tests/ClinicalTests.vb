@@ -181,8 +181,9 @@ Public Class ClinicalTests
     Public Sub VaccineCatalogueAndThePlansForThePatientsAge()
         Dim id As Integer = NewPatientID()
         Exec("insert into HVAC_CATEGORY values (" & id & ", 'Childhood')")
-        Exec("insert into HVACCINE_MASTER values (" & id & ", " & id & ", 'Vaccine " & id & "', 'V', '0', '0')")
-        Exec("insert into HVACCINE_MASTER values (" & id + 1 & ", " & id & ", 'Old " & id & "', 'V', '1', '0')")
+        Dim vid As Integer = VaccineMasterDBLayer.GetNextVaccineID()
+        Exec("insert into HVACCINE_MASTER values (" & vid & ", " & id & ", 'Vaccine " & id & "', 'V', '0', '0')")
+        Exec("insert into HVACCINE_MASTER values (" & VaccineMasterDBLayer.GetNextVaccineID() & ", " & id & ", 'Old " & id & "', 'V', '1', '0')")
         Exec("insert into VACCINATION_PLAN values (" & id & ", 'Plan A " & id & "', '1', 0, 1000, null, '0')")
         Exec("insert into VACCINATION_PLAN values (" & id + 1 & ", 'Plan F " & id & "', '1', 0, 1000, 'F', '0')")
         Exec("insert into VACCINATION_PLAN values (" & id + 2 & ", 'Plan ATSI " & id & "', '1', 0, 1000, null, '1')")
@@ -194,7 +195,18 @@ Public Class ClinicalTests
         Next
         Assert.Contains("Vaccine " & id, names)
         Assert.DoesNotContain("Old " & id, names)
-        Assert.Equal("Childhood", CStr(VaccineMasterDBLayer.GetVaccineList().Select("HVACM_ID = " & id)(0)("HVACC_CAT_NAME")))
+        Assert.Equal("Childhood", CStr(VaccineMasterDBLayer.GetVaccineList().Select("HVACM_ID = " & vid)(0)("HVACC_CAT_NAME")))
+        Dim list As DataTable = VaccineMasterDBLayer.GetVaccineList()
+        Dim added As DataRow = list.NewRow()
+        added("HVACM_ID") = VaccineMasterDBLayer.GetNextVaccineID()
+        added("HVACC_ID") = id
+        added("HVACM_VAC_NAME") = "New " & id
+        list.Rows.Add(added)
+        list.Select("HVACM_ID = " & vid)(0)("HVACM_ISNOTACIR") = "1"
+        VaccineMasterDBLayer.SaveVaccineList(list)
+        Dim acir As DataTable = VaccineMasterDBLayer.GetActiveAcirVaccineList()
+        Assert.Equal("New " & id, CStr(acir.Select("HVACM_ID = " & CInt(added("HVACM_ID")))(0)("HVACM_VAC_NAME")))
+        Assert.Empty(acir.Select("HVACC_ID = " & id & " and HVACM_ID <> " & CInt(added("HVACM_ID"))))
 
         Dim pat As New PatientDetails
         pat.ID = id
