@@ -430,37 +430,44 @@ Public Class ClinicalTests
     <Fact>
     Public Sub BookletsAreFiledInTheStoreAndTheTree()
         Dim id As Integer = NewPatientID()
-        HWSCommon.DocumentStoreManager.StorePath = IO.Path.Combine(IO.Path.GetTempPath(), "i17store" & id)
-        modDeclare.mv_login = New Login(id)
-        modDeclare.mv_login.Name = "author" & id
-        Dim source As String = IO.Path.Combine(IO.Path.GetTempPath(), "asthma" & id & ".pdf")
-        IO.File.WriteAllText(source, "asthma plan")
-        Dim bar As New System.Windows.Forms.ProgressBar
+        Dim oldStore As String = HWSCommon.DocumentStoreManager.StorePath
+        Dim oldLogin As Login = modDeclare.mv_login
+        Try
+            HWSCommon.DocumentStoreManager.StorePath = IO.Path.Combine(IO.Path.GetTempPath(), "i17store" & id)
+            modDeclare.mv_login = New Login(id)
+            modDeclare.mv_login.Name = "author" & id
+            Dim source As String = IO.Path.Combine(IO.Path.GetTempPath(), "asthma" & id & ".pdf")
+            IO.File.WriteAllText(source, "asthma plan")
+            Dim bar As New System.Windows.Forms.ProgressBar
 
-        Dim folder As New DOBranchUser
-        folder.DisplayName = "Respiratory " & id
-        folder.ParentID = -1
-        Dim leaf As New DoLeafUser
-        leaf.DisplayName = "Asthma plan"
-        leaf.Filename = source
-        folder.Children.Add(leaf)
-        Assert.True(DAOPatEdn.InsertBranch(folder, bar, 1))
-        Assert.Equal("/" & folder.ID & "/" & leaf.ID & "/", leaf.Lineage)
-        Assert.Equal("asthma plan", IO.File.ReadAllText(HWSCommon.DocumentStoreManager.getDocument(leaf.Filename)))
+            Dim folder As New DOBranchUser
+            folder.DisplayName = "Respiratory " & id
+            folder.ParentID = -1
+            Dim leaf As New DoLeafUser
+            leaf.DisplayName = "Asthma plan"
+            leaf.Filename = source
+            folder.Children.Add(leaf)
+            Assert.True(DAOPatEdn.InsertBranch(folder, bar, 1))
+            Assert.Equal("/" & folder.ID & "/" & leaf.ID & "/", leaf.Lineage)
+            Assert.Equal("asthma plan", IO.File.ReadAllText(HWSCommon.DocumentStoreManager.getDocument(leaf.Filename)))
 
-        Dim other As New DOBranchUser
-        other.DisplayName = "Chronic " & id
-        other.ParentID = -1
-        Assert.True(DAOPatEdn.Insert(other, bar, 1))
-        folder.ParentID = other.ID
-        Assert.Equal(1, DAOPatEdn.Update(folder))
-        Assert.Equal("/" & other.ID & "/" & folder.ID & "/" & leaf.ID & "/", leaf.Lineage)
-        Dim stored As DOBaseUser = DAOPatEdn.GetTree().Cast(Of DOBaseUser)().Single(Function(b) b.ID = leaf.ID)
-        Assert.Equal(leaf.Lineage, stored.Lineage)
-        Assert.Equal(("author" & id).ToUpper(), stored.OwnerName.ToUpper())
+            Dim other As New DOBranchUser
+            other.DisplayName = "Chronic " & id
+            other.ParentID = -1
+            Assert.True(DAOPatEdn.Insert(other, bar, 1))
+            folder.ParentID = other.ID
+            Assert.Equal(1, DAOPatEdn.Update(folder))
+            Assert.Equal("/" & other.ID & "/" & folder.ID & "/" & leaf.ID & "/", leaf.Lineage)
+            Dim stored As DOBaseUser = DAOPatEdn.GetTree().Cast(Of DOBaseUser)().Single(Function(b) b.ID = leaf.ID)
+            Assert.Equal(leaf.Lineage, stored.Lineage)
+            Assert.Equal(("author" & id).ToUpper(), stored.OwnerName.ToUpper())
 
-        Assert.True(DAOPatEdn.Delete(other, bar, 1))
-        Assert.Equal(0, DAOPatEdn.GetTreeByID(leaf.ID).Count)
+            Assert.True(DAOPatEdn.Delete(other, bar, 1))
+            Assert.Equal(0, DAOPatEdn.GetTreeByID(leaf.ID).Count)
+        Finally
+            HWSCommon.DocumentStoreManager.StorePath = oldStore
+            modDeclare.mv_login = oldLogin
+        End Try
     End Sub
 
     Private Function CanUpdate(ByVal note As EncounterNote, ByVal hours As Integer) As Boolean

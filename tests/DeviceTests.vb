@@ -9,10 +9,16 @@ Imports AllDataObjects
 ''' </summary>
 <Collection("Database")>
 Public Class DeviceTests
+    Implements IDisposable
     Private ReadOnly db As TestDatabase
+    Private ReadOnly oldStore As String = HWSCommon.DocumentStoreManager.StorePath
 
     Public Sub New(ByVal fixture As TestDatabase)
         db = fixture
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        HWSCommon.DocumentStoreManager.StorePath = oldStore
     End Sub
 
     Private Function NewPatient(ByVal sex As String) As PatientDetails
