@@ -89,8 +89,7 @@ Public MustInherit Class DvHandler
 		ext = UCase(IO.Path.GetExtension(GetOutFilename()(0)))
 		For Each f As String In System.IO.Directory.GetFiles(IO.Path.GetDirectoryName(GetOutFilename()(0)))
 			Try
-				f = UCase(f)
-				If f.EndsWith(ext) Then
+				If UCase(f).EndsWith(ext) Then
 					System.IO.File.Delete(f)
 				End If
 			Catch ex As Exception
@@ -110,7 +109,7 @@ Public MustInherit Class DvHandler
 		Try
 			stinfo = New ProcessStartInfo
 			' The program runs from its own folder, so relative paths it uses resolve there.
-			stinfo.WorkingDirectory = IO.Path.GetDirectoryName(Me.DeviceProperties.Exe) & "\"
+			stinfo.WorkingDirectory = IO.Path.GetDirectoryName(Me.DeviceProperties.Exe) & IO.Path.DirectorySeparatorChar
 			stinfo.FileName = Me.DeviceProperties.Exe
 			stinfo.Arguments = args
 			Me.Prcs = Process.Start(stinfo)

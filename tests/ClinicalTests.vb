@@ -45,8 +45,12 @@ Public Class ClinicalTests
 
         Dim loaded As EncounterNote = EncounterNoteDBLayer.GetByPatientID(pid, Nothing, Nothing, Nothing, True, True)(0)
         Assert.Equal(note.ID, loaded.ID)
+        loaded.Subject = "Follow-up"
+        EncounterNoteDBLayer.Save(loaded)
+
+        loaded = EncounterNoteDBLayer.GetByPatientID(pid, Nothing, Nothing, Nothing, True, True)(0)
         Assert.Equal(4, loaded.Measurements.Count)
-        Assert.Equal("Review. bp 130/85, weight 80 height 160" & "BP 130/85 Weight 80 Height 160 BMI 31.25" & vbCrLf, _
+        Assert.Equal("Follow-up" & vbCrLf & "Review. bp 130/85, weight 80 height 160" & "BP 130/85 Weight 80 Height 160 BMI 31.25" & vbCrLf, _
                      New EncounterTextManager().getPlainText(loaded))
     End Sub
 
@@ -177,8 +181,9 @@ Public Class ClinicalTests
     Public Sub VaccineCatalogueAndThePlansForThePatientsAge()
         Dim id As Integer = NewPatientID()
         Exec("insert into HVAC_CATEGORY values (" & id & ", 'Childhood')")
-        Exec("insert into HVACCINE_MASTER values (" & id & ", " & id & ", 'Vaccine " & id & "', 'V', '0', '0')")
-        Exec("insert into HVACCINE_MASTER values (" & id + 1 & ", " & id & ", 'Old " & id & "', 'V', '1', '0')")
+        Dim vid As Integer = VaccineMasterDBLayer.GetNextVaccineID()
+        Exec("insert into HVACCINE_MASTER values (" & vid & ", " & id & ", 'Vaccine " & id & "', 'V', '0', '0')")
+        Exec("insert into HVACCINE_MASTER values (" & VaccineMasterDBLayer.GetNextVaccineID() & ", " & id & ", 'Old " & id & "', 'V', '1', '0')")
         Exec("insert into VACCINATION_PLAN values (" & id & ", 'Plan A " & id & "', '1', 0, 1000, null, '0')")
         Exec("insert into VACCINATION_PLAN values (" & id + 1 & ", 'Plan F " & id & "', '1', 0, 1000, 'F', '0')")
         Exec("insert into VACCINATION_PLAN values (" & id + 2 & ", 'Plan ATSI " & id & "', '1', 0, 1000, null, '1')")
@@ -190,7 +195,18 @@ Public Class ClinicalTests
         Next
         Assert.Contains("Vaccine " & id, names)
         Assert.DoesNotContain("Old " & id, names)
-        Assert.Equal("Childhood", CStr(VaccineMasterDBLayer.GetVaccineList().Select("HVACM_ID = " & id)(0)("HVACC_CAT_NAME")))
+        Assert.Equal("Childhood", CStr(VaccineMasterDBLayer.GetVaccineList().Select("HVACM_ID = " & vid)(0)("HVACC_CAT_NAME")))
+        Dim list As DataTable = VaccineMasterDBLayer.GetVaccineList()
+        Dim added As DataRow = list.NewRow()
+        added("HVACM_ID") = VaccineMasterDBLayer.GetNextVaccineID()
+        added("HVACC_ID") = id
+        added("HVACM_VAC_NAME") = "New " & id
+        list.Rows.Add(added)
+        list.Select("HVACM_ID = " & vid)(0)("HVACM_ISNOTACIR") = "1"
+        VaccineMasterDBLayer.SaveVaccineList(list)
+        Dim acir As DataTable = VaccineMasterDBLayer.GetActiveAcirVaccineList()
+        Assert.Equal("New " & id, CStr(acir.Select("HVACM_ID = " & CInt(added("HVACM_ID")))(0)("HVACM_VAC_NAME")))
+        Assert.Empty(acir.Select("HVACC_ID = " & id & " and HVACM_ID <> " & CInt(added("HVACM_ID"))))
 
         Dim pat As New PatientDetails
         pat.ID = id
@@ -334,5 +350,262 @@ Public Class ClinicalTests
         PatientMeasureDBLayer.GetDevicesInfo(det)
         Assert.Equal(75, det.LastHt)
         Assert.Equal(10, det.LastWt)
+    End Sub
+
+    <Fact>
+    Public Sub AntenatalRecordWithVisitsResultsScansAndBabies()
+        Dim pid As Integer = NewPatientID()
+        Exec("insert into PATIENT (PATIENT_ID, PATIENT_FNAME, PATIENT_LNAME, PATIENT_PREG_CODE) values (" & pid & ", 'Ann', 'Obs" & pid & "', 'G1P0')")
+        Dim obs As New Obstetric
+        obs.PatientID = pid
+        obs.PregnancyNo = 1
+        obs.EDC = New Date(2030, 3, 1)
+        Dim visit As New ObstetricRecord
+        visit.RecordDate = New Date(2029, 9, 1)
+        visit.BPSys = 110
+        obs.AddRecord(visit)
+        Dim baby As ObsBaby = CType(obs.Babies.AddNew(), ObsBaby)
+        baby.Name.firstName = "Zoe"
+        ObstetricDBLayer.Save(obs)
+
+        Dim loaded As Obstetric = ObstetricDBLayer.getByPatientID(pid)(0)
+        Assert.Equal(obs.ID, loaded.ID)
+        Assert.Equal(New Date(2030, 3, 1), loaded.EDC)
+        Assert.Equal(110, loaded.Records(0).BPSys)
+        Assert.Equal("ZOE", loaded.Babies(0).Name.firstName)
+        Dim result As ObsPath = CType(loaded.Paths.AddNew(), ObsPath)
+        result.Hb = "120"
+        Dim scan As ObsUS = CType(loaded.USS.AddNew(), ObsUS)
+        scan.Weeks = "12"
+        ObstetricDBLayer.Save(loaded)
+        Dim paths As New ObsPaths(Nothing)
+        ObstetricDBLayer.getObstetricPath(paths, obs.ID)
+        Assert.Equal("120", paths(0).Hb)
+        Dim scans As New ObsUSS(Nothing)
+        ObstetricDBLayer.getObstetricUS(scans, obs.ID)
+        Assert.Equal("12", scans(0).Weeks)
+
+        Dim onList As ObstetricPatient = ObstetricPatientDBLayer.getObstetricPatients().Cast(Of ObstetricPatient)().Single(Function(p) p.PatientLastName = "Obs" & pid)
+        Assert.Equal("G1P0", onList.PatientPregCode)
+        Assert.Equal(New Date(2030, 3, 1), onList.ObsEDC)
+    End Sub
+
+    <Fact>
+    Public Sub VisitAddedToAStoredPregnancyWithoutVisitsIsSaved()
+        Dim pid As Integer = NewPatientID()
+        Dim obs As New Obstetric
+        obs.PatientID = pid
+        ObstetricDBLayer.Save(obs)
+
+        Dim loaded As Obstetric = ObstetricDBLayer.getByPatientID(pid)(0)
+        Dim visit As ObstetricRecord = CType(loaded.Records.AddNew(), ObstetricRecord)
+        visit.ObsID = loaded.ID
+        visit.BPSys = 125
+        ObstetricDBLayer.Save(loaded)
+        Assert.Equal(125, ObstetricDBLayer.getByPatientID(pid)(0).Records(0).BPSys)
+    End Sub
+
+    <Fact>
+    Public Sub InstrumentsAreTracedByPatientAndLoadAndSoftDeleted()
+        Dim pid As Integer = NewPatientID()
+        Dim load As String = "LOAD" & pid
+        Dim inst As New Instrument
+        inst.PatientID = pid
+        inst.InstrumentName = "Forceps"
+        inst.LoadNumber = load
+        inst.UsedDate = Today
+        InstrumentDBLayer.Save(inst)
+        inst.Notes = "Resterilised"
+        InstrumentDBLayer.Save(inst)
+
+        Dim byPatient As GPC.Application.Common.HList(Of Instrument) = InstrumentDBLayer.GetInstrumentsByPatientID(pid, New GPC.Application.Common.HList(Of Instrument))
+        Assert.Equal(inst.InstrumentID, byPatient.Single().InstrumentID)
+        Assert.Equal("Resterilised", byPatient.Single().Notes)
+        Assert.Equal(Today, byPatient.Single().CreateDate)
+        InstrumentDBLayer.Delete(inst.InstrumentID)
+        Assert.Empty(InstrumentDBLayer.GetInstrumentsByPatientID(pid, New GPC.Application.Common.HList(Of Instrument)))
+        Assert.Equal(pid, InstrumentDBLayer.GetInstrumentsByLoadNumber(load).Single().PatientID)
+    End Sub
+
+    <Fact>
+    Public Sub BookletsAreFiledInTheStoreAndTheTree()
+        Dim id As Integer = NewPatientID()
+        Dim oldStore As String = HWSCommon.DocumentStoreManager.StorePath
+        Dim oldLogin As Login = modDeclare.mv_login
+        Try
+            HWSCommon.DocumentStoreManager.StorePath = IO.Path.Combine(IO.Path.GetTempPath(), "i17store" & id)
+            modDeclare.mv_login = New Login(id)
+            modDeclare.mv_login.Name = "author" & id
+            Dim source As String = IO.Path.Combine(IO.Path.GetTempPath(), "asthma" & id & ".pdf")
+            IO.File.WriteAllText(source, "asthma plan")
+            Dim bar As New System.Windows.Forms.ProgressBar
+
+            Dim folder As New DOBranchUser
+            folder.DisplayName = "Respiratory " & id
+            folder.ParentID = -1
+            Dim leaf As New DoLeafUser
+            leaf.DisplayName = "Asthma plan"
+            leaf.Filename = source
+            folder.Children.Add(leaf)
+            Assert.True(DAOPatEdn.InsertBranch(folder, bar, 1))
+            Assert.Equal("/" & folder.ID & "/" & leaf.ID & "/", leaf.Lineage)
+            Assert.Equal("asthma plan", IO.File.ReadAllText(HWSCommon.DocumentStoreManager.getDocument(leaf.Filename)))
+
+            Dim other As New DOBranchUser
+            other.DisplayName = "Chronic " & id
+            other.ParentID = -1
+            Assert.True(DAOPatEdn.Insert(other, bar, 1))
+            folder.ParentID = other.ID
+            Assert.Equal(1, DAOPatEdn.Update(folder))
+            Assert.Equal("/" & other.ID & "/" & folder.ID & "/" & leaf.ID & "/", leaf.Lineage)
+            Dim stored As DOBaseUser = DAOPatEdn.GetTree().Cast(Of DOBaseUser)().Single(Function(b) b.ID = leaf.ID)
+            Assert.Equal(leaf.Lineage, stored.Lineage)
+            Assert.Equal(("author" & id).ToUpper(), stored.OwnerName.ToUpper())
+
+            Assert.True(DAOPatEdn.Delete(other, bar, 1))
+            Assert.Equal(0, DAOPatEdn.GetTreeByID(leaf.ID).Count)
+        Finally
+            HWSCommon.DocumentStoreManager.StorePath = oldStore
+            modDeclare.mv_login = oldLogin
+        End Try
+    End Sub
+
+    Private Function CanUpdate(ByVal note As EncounterNote, ByVal hours As Integer) As Boolean
+        Exec("update SYSTEM_PREFERENCES set SYSTEM_PREF_ENCOUNTER_EDIT_HR = " & hours)
+        Dim h As HWSCommon.IDBHandler = HWSCommon.DBPoolHandlerFactory.GetInstance.getNewHandler
+        Try
+            Return New EncounterRules().canUpadte(note, h)
+        Finally
+            HWSCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(h)
+            Exec("update SYSTEM_PREFERENCES set SYSTEM_PREF_ENCOUNTER_EDIT_HR = null")
+        End Try
+    End Function
+
+    <Fact>
+    Public Sub NoteMayBeEditedOnlyWithinTheEditWindow()
+        Dim pid As Integer = NewPatientID()
+        Dim fresh As EncounterNote = NewNote(pid, "fresh")
+        EncounterNoteDBLayer.Save(fresh)
+        Dim old As EncounterNote = NewNote(pid, "old")
+        old.NotesDate = Today.AddDays(-1)
+        EncounterNoteDBLayer.Save(old)
+
+        Assert.True(CanUpdate(fresh, 2))
+        Assert.False(CanUpdate(fresh, 0))
+        Assert.False(CanUpdate(old, 2))
+        Assert.True(CanUpdate(old, 50))
+    End Sub
+
+    <Fact>
+    Public Sub SymptomsOfAGroupGoIntoTheNoteXmlAndItsText()
+        Dim entry As EncSymptomType = CType(EncSymptomType.getList()(EnmEncSymptomType.MH_Depression), EncSymptomType)
+        Assert.Equal(SymptomGroup.MentalHealth, entry.EncSymptomGroup)
+        Dim symptoms As New EncSymptoms
+        Dim mood As New EncSymptom
+        mood.EnmEncSymptomType = EnmEncSymptomType.MH_Depression
+        mood.Name = EncSymptomType.GetName(EnmEncSymptomType.MH_Depression)
+        mood.SymptomGroup = entry.EncSymptomGroup
+        mood.Severity = HWSCommon.Enums.Severity.Moderate
+        mood.Diagnosis = HWSCommon.Enums.EncDiagType.Yes
+        mood.Duration = "3"
+        mood.DurationType = HWSCommon.Enums.DurationType.Week
+        symptoms.Add(mood)
+        Assert.Same(mood, symptoms.GetByEnm(EnmEncSymptomType.MH_Depression))
+        Assert.Equal("Moderate Depression for 3 Weeks.", mood.GetText())
+
+        Dim note As New EncounterNote
+        note.XML = "<encnote>" & symptoms.GetXMLByGroup(SymptomGroup.MentalHealth, "mentalhealth") & "</encnote>"
+        Assert.Contains("Depression: diagnosis: Yes, severity: Moderate", New EncounterTextManager().getPlainXSLSystemText(note))
+        symptoms.ClearByGroup(SymptomGroup.MentalHealth)
+        Assert.Equal(0, symptoms.Count)
+    End Sub
+
+    <Fact>
+    Public Sub JointRangeOfMovementRoundTripsThroughXml()
+        Dim knee As New JointSymptom
+        knee.JointSymptomType = HWSCommon.Enums.JointSymptomType.ROM
+        knee.Side = HWSCommon.Enums.Side.Left
+        knee.JointName = "Knee"
+        knee.ActivePassive = "Active"
+        knee.Flexion = "120"
+        Dim doc As New System.Xml.XmlDocument
+        doc.LoadXml(knee.GetXML())
+        Dim back As JointSymptom = JointSymptom.LoadFromXML(doc.DocumentElement)
+        Assert.Equal("LEFT Knee Active ROM (deg): Flexion - 120", back.GetText())
+        Dim it As System.Xml.XPath.XPathNodeIterator = doc.CreateNavigator().Select("joint_symptom")
+        it.MoveNext()
+        Assert.Equal(back.GetText(), JointSymptom.LoadFromXML(it).GetText())
+    End Sub
+
+    Private Sub AddReading(ByVal pid As Integer, ByVal code As String, ByVal v1 As String, Optional ByVal v2 As String = "")
+        Dim pm As New PatientMeasure
+        pm.PatientID = pid
+        pm.MeaDate = Today
+        pm.GPCode = code
+        pm.ValStr1 = v1
+        pm.ValStr2 = v2
+        PatientMeasureDBLayer.Save(pm)
+    End Sub
+
+    Private Function RegisterPatient(ByVal icpc As String) As Integer
+        Dim pid As Integer = NewPatientID()
+        Exec("insert into PATIENT (PATIENT_ID, PATIENT_FNAME, PATIENT_LNAME) values (" & pid & ", 'Reg', 'Patient" & pid & "')")
+        Exec("insert into MEDICAL_HISTORY (MEDICAL_HISTORY_ID, PATIENT_ID, MEDICAL_HISTORY_PROBLEMS, ICPCCODE, MEDICAL_HISTORY_DATE_OF_PROBLEM) values (gen_id(GEN_MEDICAL_HISTORY_ID, 1), " & pid & ", 'CODED " & icpc & "', '" & icpc & "', '2020-01-01')")
+        Return pid
+    End Function
+
+    <Fact>
+    Public Sub HeartDiseaseRegisterCountsTargetsAndMedicines()
+        Dim before As DataRow = PatientMeasureDBLayer.GetCHDDS().Tables("CHD_STAT").Rows(0)
+        Dim pid As Integer = RegisterPatient("K75")
+        AddReading(pid, "BP", "130", "80")
+        Exec("insert into MIMS_CURRENT_MEDICATION (MIMS_PATIENT_ID, MIMS_CUR_MED_PRODUCT_NAME, MPI_ITEM_GENERIC_NAME, MIMS_CUR_MED_REF) values (" & pid & ", 'Cartia', 'Aspirin', 'ASP" & pid & "')")
+
+        Dim ds As DataSet = PatientMeasureDBLayer.GetCHDDS()
+        Dim row As DataRow = ds.Tables("CHD_DATA").Select("PATIENT_ID = " & pid)(0)
+        Assert.Equal("CODED K75", row("LAST_CHD"))
+        Assert.Equal("Cartia", row("LAST_ASPIRIN"))
+        Assert.Equal(130.0, CDbl(row("SYSTOLIC")))
+        Dim stat As DataRow = ds.Tables("CHD_STAT").Rows(0)
+        For Each col As String In New String() {"TOT_PATIENT", "PATIENT_ASPIRIN", "PATIENT_BP", "PATIENT_MI"}
+            Assert.Equal(CInt(before(col)) + 1, CInt(stat(col)))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub DiabetesRegisterBandsTheLatestHbA1c()
+        Dim before As DataRow = PatientMeasureDBLayer.GetDiabetesDS().Tables("DIABETES_STAT").Rows(0)
+        Dim pid As Integer = RegisterPatient("T90")
+        AddReading(pid, "HBA1C", "9.2")
+        AddReading(pid, "TOTAL_CHOLESTROL", "3.5")
+
+        Dim ds As DataSet = PatientMeasureDBLayer.GetDiabetesDS()
+        Assert.Equal("CODED T90", ds.Tables("DIABETES_DATA").Select("PATIENT_ID = " & pid)(0)("LAST_DIABETES"))
+        Dim stat As DataRow = ds.Tables("DIABETES_STAT").Rows(0)
+        For Each col As String In New String() {"TOT_PATIENT", "PATIENT_HBA1C8_10", "PATIENT_CHOL"}
+            Assert.Equal(CInt(before(col)) + 1, CInt(stat(col)))
+        Next
+        Assert.Equal(CInt(before("PATIENT_HBA1C")), CInt(stat("PATIENT_HBA1C")))
+    End Sub
+
+    <Fact>
+    Public Sub RtfOfAStoredNoteNamesItsAuthorAndCarriesAnnotations()
+        Dim pid As Integer = NewPatientID()
+        Exec("insert into STAFF (STAFF_CODE, STAFF_TITLE, STAFF_FNAME, STAFF_LNAME) values ('N" & pid & "', 'Dr', 'Jane', 'Note" & pid & "')")
+        Dim note As EncounterNote = NewNote(pid, "Chest clear")
+        note.NotesDate = New Date(2026, 3, 4)
+        note.StaffCode = "N" & pid
+        EncounterNoteDBLayer.Save(note)
+
+        Dim loaded As EncounterNote = EncounterNoteDBLayer.GetByPatientID(pid, Nothing, Nothing, Nothing, True, True)(0)
+        Dim ann As New EncounterAnnotate
+        ann.Doctor = "Dr Smith"
+        ann.Notes = "Reviewed"
+        loaded.AnnotatedNotes.Add(ann)
+        Dim rtf As String = New EncounterTextManager().getRTF(loaded, False)
+        Assert.StartsWith("{\pard\par\b 04/03/2026\b0 \par \b Dr Jane Note" & pid & "\b0 \par ", rtf)
+        Assert.Contains("Chest clear", rtf)
+        Assert.Contains("Annotation: Dr Smith", rtf)
+        Assert.Contains("Reviewed", rtf)
     End Sub
 End Class
