@@ -703,7 +703,9 @@ Public Class PaymentDBLayer
     Public Shared Function getPaymentByReceiptNo(ByVal rcptNo As String)
         Dim ret As Object = Nothing
         ' The payment with that receipt number, with its allocations; Nothing when there is none.
-        Dim pays As Payments = getPayments("select * from payment where PAYMENT_RECEIPT_NO = " & DBFunction.IntToDB(rcptNo))
+        Dim cmd As New FirebirdSql.Data.FirebirdClient.FbCommand("select * from payment where PAYMENT_RECEIPT_NO = @PAYMENT_RECEIPT_NO")
+        cmd.Parameters.Add("@PAYMENT_RECEIPT_NO", FBDBFunction.StringToDBParam(rcptNo, False))
+        Dim pays As Payments = getPayments(Nothing, True, cmd)
         If pays.Count > 0 Then ret = pays(0)
         Return ret
     End Function
@@ -819,7 +821,7 @@ Public Class PaymentDBLayer
     End Sub
 
     '##ModelId=4564E6510120
-    Private Shared Function getPayments(ByVal qry As String, Optional ByVal readItems As Boolean = True) As Payments
+    Private Shared Function getPayments(ByVal qry As String, Optional ByVal readItems As Boolean = True, Optional ByVal cmd As IDbCommand = Nothing) As Payments
         Dim item As BillItemPay
         Dim ret As Payments
         Dim strCmd As String
@@ -829,7 +831,7 @@ Public Class PaymentDBLayer
         Dim objHdlr2 As IDBHandler = Nothing
         Try
             objHdlr = DBPoolHandlerFactory.getInstance().getNewHandler
-            Dim objReader As IDataReader = objHdlr.executeQry(strCmd)
+            Dim objReader As IDataReader = If(cmd Is Nothing, objHdlr.executeQry(strCmd), objHdlr.executeQry(cmd))
             Dim pay As Payment
             While objReader.Read()
                 pay = New Payment
