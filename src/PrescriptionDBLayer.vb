@@ -203,7 +203,9 @@ Public Class PrescriptionDBLayer
 
     End Function
     Public Shared Function GetByPatientID(ByVal id As Integer, ByVal readitems As Boolean) As Prescriptions
-        Return GetPrescriptions("select * from " & TABLE_NAME & " where PATIENT_ID = " & id & " order by MIMS_PRESCRIPTION_DATE, MIMS_PRESCRIPTION_ID", readitems)
+        Dim cmd As New FirebirdSql.Data.FirebirdClient.FbCommand("select * from " & TABLE_NAME & " where PATIENT_ID = @PATIENT_ID order by MIMS_PRESCRIPTION_DATE, MIMS_PRESCRIPTION_ID")
+        cmd.Parameters.Add("@PATIENT_ID", id)
+        Return GetPrescriptions(cmd, readitems)
     End Function
     ''' <summary>
     ''' Items are appended through AddNew in MPI_SEQUENCE_NO order. Entries already in the
@@ -474,7 +476,7 @@ Public Class PrescriptionDBLayer
     Public Shared Sub readItems(ByVal ps As Prescription)
         GetItems(ps)
     End Sub
-    Private Shared Function GetPrescriptions(ByVal cmd As String, ByVal readItems As Boolean) As Prescriptions
+    Private Shared Function GetPrescriptions(ByVal cmd As IDbCommand, ByVal readItems As Boolean) As Prescriptions
         Dim list As New Prescriptions
         Dim hdlr As IDBHandler
         Try
@@ -488,7 +490,7 @@ Public Class PrescriptionDBLayer
             DBPoolHandlerFactory.getInstance.freeDBHandler(hdlr, False)
         Catch ex As Exception
             DBPoolHandlerFactory.getInstance.freeDBHandler(hdlr, True)
-            Trace.WriteLineIf(ErrorHandler.TraceBS.Enabled, "Class: PrescriptionDBLayer; Method: GetPrescriptions; Command: " & cmd & vbCrLf & ex.Message)
+            Trace.WriteLineIf(ErrorHandler.TraceBS.Enabled, "Class: PrescriptionDBLayer; Method: GetPrescriptions; Command: " & cmd.CommandText & vbCrLf & ex.Message)
             Throw
         End Try
         Return list
