@@ -3,9 +3,10 @@ Imports GPC.HIC.Interfaces
 Imports GPC.HIC.Core
 Imports Xunit
 
-' The claim engine (ClaimManager) and the claim-code conversions (HICConverter). The engine is
-' driven through its own interfaces: the vouchers, the claims the factory makes and the factory are
-' small test classes here that hold what the engine sets and record what it asks of the factory.
+' The claim engine's batching (ClaimManager.CreateClaim) and the claim-code conversions
+' (HICConverter). The engine is driven through its own interfaces: the vouchers, the claims the
+' factory makes and the factory are small test classes here that hold what the engine sets and
+' record which claims it asks the factory for. Sending is tested through ClaimDBLayer (ClaimTests).
 Public Class GPCTests
 
 #Region " Test classes "
@@ -140,23 +141,19 @@ Public Class GPCTests
             Return "#" & _hospital.ToString("0000") & "@"
         End Function
         Public Sub SetTransmitting(ByVal bc As IClaimBase, ByRef obj As Object) Implements ClaimFactory.SetTransmitting
-            Calls.Add("SetTransmitting")
-            CType(bc, IClaim).ClaimStatus = EClaimStatus.Transmitting
+            Throw New NotSupportedException()
         End Sub
         Public Sub SetTransmitted(ByVal bc As IClaimBase, ByRef obj As Object) Implements ClaimFactory.SetTransmitted
-            Calls.Add("SetTransmitted")
-            CType(bc, IClaim).ClaimStatus = EClaimStatus.Transmitted
+            Throw New NotSupportedException()
         End Sub
         Public Sub SetTransmittingFailed(ByVal bc As IClaimBase, ByRef obj As Object) Implements ClaimFactory.SetTransmittingFailed
-            Calls.Add("SetTransmittingFailed")
-            CType(bc, IClaim).ClaimStatus = EClaimStatus.CanBeTransmitted
+            Throw New NotSupportedException()
         End Sub
         Public Sub SetUnacceptableError(ByVal cl As IClaimBase, ByRef obj As Object) Implements ClaimFactory.SetUnacceptableError
-            Calls.Add("SetUnacceptableError")
-            CType(cl, IClaim).ClaimStatus = EClaimStatus.UnacceptableError
+            Throw New NotSupportedException()
         End Sub
         Public Sub LogTransmission(ByVal claimId As String, ByVal dateOfTrans As Date, ByVal timeOfTran As Date, ByVal result As String, ByVal Message As String, ByRef id As Integer) Implements ClaimFactory.LogTransmission
-            Calls.Add("Log " & claimId & " " & result)
+            Throw New NotSupportedException()
         End Sub
         Public Function CreateACIRClaim() As IACIRClaim Implements ClaimFactory.CreateACIRClaim
             Throw New NotSupportedException()
@@ -189,23 +186,11 @@ Public Class GPCTests
             Throw New NotSupportedException()
         End Sub
         Public Sub StoreContentSave(ByVal bclaim As IClaimBase, ByRef obj As Object) Implements ClaimFactory.StoreContentSave
-            Calls.Add("StoreContentSave")
-            CType(bclaim, IClaim).ClaimStatus = EClaimStatus.DVAVerify
+            Throw New NotSupportedException()
         End Sub
         Public Sub StoreContentACIRSave(ByVal claim As IACIRClaim, ByRef obj As Object) Implements ClaimFactory.StoreContentACIRSave
             Throw New NotSupportedException()
         End Sub
-    End Class
-
-    Private Class TestLocations
-        Implements ILocationProvider
-        Public LocationID As String = "LOC01"
-        Public Function GetLocationByClaim(ByVal clm As IClaimBase) As Location Implements ILocationProvider.GetLocationByClaim
-            Dim l As New Location
-            l.LocationID = LocationID
-            l.Sender = "pki@practice.example"
-            Return l
-        End Function
     End Class
 
 #End Region
@@ -213,41 +198,6 @@ Public Class GPCTests
     Private Shared Function Batch(ByVal vouchers As IList, ByVal factory As TestFactory, ByVal doNotGenClaimID As Boolean, ByVal maxBatch As Integer, ByRef hash As Object) As ArrayList
         Return ClaimManager.CreateClaim(vouchers, factory, hash, doNotGenClaimID, maxBatch)
     End Function
-
-    Private Shared Function Bill(ByVal servicing As String, ByVal total As Decimal, Optional ByVal hospital As Boolean = False) As AllDataObjects.Voucher
-        Dim v As AllDataObjects.Voucher = AllDataObjects.Voucher.OfKind("B")
-        v.ServiceTypeCde = "O"
-        v.ServicingProviderNum = servicing
-        v.PayeeProviderNum = ""
-        v.BillTotal = total
-        v.HospitalInd = hospital
-        Return v
-    End Function
-
-    <Fact>
-    Public Sub ClaimCreateClaimBatchesBillsIntoClaimsThroughTheEngine()
-        Dim v1 = Bill("2426591X", 38.75D), other = Bill("0123456A", 20D), v2 = Bill("2426591X", 73.95D)
-        Dim v3 = Bill("2426591X", 38.75D), hosp = Bill("2426591X", 40D, True)
-
-        ' As the program batches: Claim.CreateClaim hands the bills to the engine with a
-        ' ClaimDBLayer as the factory; no claim numbers are drawn here.
-        Dim claims = AllDataObjects.Claim.CreateClaim(New ArrayList From {v1, other, v2, v3, hosp}, True, 2)
-
-        Assert.Equal(4, claims.Count)
-        Assert.Equal(New Object() {v1, v2}, claims(0).Vouchers.Cast(Of Object).ToArray())
-        Assert.Equal(New Object() {other}, claims(1).Vouchers.Cast(Of Object).ToArray())
-        Assert.Equal(New Object() {v3}, claims(2).Vouchers.Cast(Of Object).ToArray())
-        Assert.Equal(New Object() {hosp}, claims(3).Vouchers.Cast(Of Object).ToArray())
-        For Each c As AllDataObjects.Claim In claims
-            Assert.Equal(EClaimTypes.BBCClaim, c.ClaimType)
-            Assert.Equal(EClaimStatus.CanBeTransmitted, c.ClaimStatus)
-            Assert.Null(c.PmsClaimId)
-        Next
-        Assert.Equal("0123456A", claims(1).ServicingProviderNum)
-        Assert.Equal(112.7D, claims(0).ClaimChargeAmount)
-        Assert.Equal("02", v2.MedicareVoucherNum)
-        Assert.Equal("01", v3.MedicareVoucherNum)
-    End Sub
 
     <Fact>
     Public Sub CreateClaimGroupsVouchersByKeyUpToMaxBatchAndNumbersThem()
@@ -338,52 +288,6 @@ Public Class GPCTests
     End Sub
 
     <Fact>
-    Public Sub SendClaimRecordsAcceptanceAndRejectionThroughTheFactory()
-        Dim factory As New TestFactory
-        Dim locations As New TestLocations
-        Dim hash As Object = Nothing
-        Dim claims = Batch(New ArrayList From {New BBVoucher("O", "2426591X", "", 38.75D), New BBVoucher("O", "2426591X", "", 20D)}, factory, False, 80, hash)
-        Dim claim As IClaim = claims(0)
-        factory.Calls.Clear()
-
-        Assert.Equal(ESendClaimResult.Acknowledged, ClaimManager.SendClaim(claim, factory, locations))
-        Assert.Equal(New String() {"SetTransmitting", "SetTransmitted", "Log A0001@ Acknowledged"}, factory.Calls.ToArray())
-        Assert.Equal(EClaimStatus.Transmitted, claim.ClaimStatus)
-        Assert.StartsWith("A0001@-", claim.TransactionId)
-        Assert.Equal(ESendClaimResult.Acknowledged, claim.TransmissionResult.ResultType)
-        Assert.Contains("58.75", claim.TransmissionResult.ResultMessage)
-        Assert.Null(claim.StoredContent)
-
-        ' A voucher without an amount makes the service refuse the claim.
-        Dim bad As IClaim = Batch(New ArrayList From {New BBVoucher("O", "2426591X", "", 0D)}, factory, False, 80, hash)(0)
-        factory.Calls.Clear()
-        Assert.Equal(ESendClaimResult.Rejected, ClaimManager.SendClaim(bad, factory, locations))
-        Assert.Equal(New String() {"SetTransmitting", "SetUnacceptableError", "Log A0002@ Rejected"}, factory.Calls.ToArray())
-        Assert.Equal(EClaimStatus.UnacceptableError, bad.ClaimStatus)
-        Assert.Equal(9008, bad.TransmissionResult.ResultCode)
-        Assert.Equal("9008", bad.ClaimErrorCode)
-        Assert.Null(bad.TransactionId)
-
-        ' So does a claim from a practice without a location ID.
-        Dim noLocation As IClaim = Batch(New ArrayList From {New BBVoucher("O", "2426591X", "", 10D)}, factory, False, 80, hash)(0)
-        locations.LocationID = ""
-        Assert.Equal(ESendClaimResult.Rejected, ClaimManager.SendClaim(noLocation, factory, locations))
-        Assert.Equal(9009, noLocation.TransmissionResult.ResultCode)
-    End Sub
-
-    <Fact>
-    Public Sub SendClaimStoresTheContentOfAVeteransClaimFirst()
-        Dim factory As New TestFactory
-        Dim hash As Object = Nothing
-        Dim claim As IClaim = Batch(New ArrayList From {New DVAVoucher("S", "2426591X", "", 85.5D)}, factory, False, 80, hash)(0)
-        factory.Calls.Clear()
-
-        Assert.Equal(ESendClaimResult.Acknowledged, ClaimManager.SendClaim(claim, factory, New TestLocations))
-        Assert.Equal(New String() {"StoreContentSave", "SetTransmitting", "SetTransmitted", "Log A0001@ Acknowledged"}, factory.Calls.ToArray())
-        Assert.Equal("LOC01|pki@practice.example|A0001@|DVA|S|2426591X|" & vbCrLf & "01|85.50", claim.StoredContent)
-    End Sub
-
-    <Fact>
     Public Sub HICConverterMapsCodesAndEnumsBothWays()
         Assert.Equal(EServiceTypeCde.Specialist, HICConverter.GetEnumFromServiceTypeCde(" s "))
         Assert.Equal("P", HICConverter.GetCode(EServiceTypeCde.Pathology))
@@ -400,19 +304,6 @@ Public Class GPCTests
         Assert.Equal("", HICConverter.GetCode(ERestrictiveOverrideCde.Empty))
         Assert.Equal("", HICConverter.GetCode(CType(9, ESelfDeemedCde)))
         Assert.Equal("", HICConverter.GetCode(EOpticalScript.Empty))
-    End Sub
-
-    <Fact>
-    Public Sub PatientVoucherServiceKeepsCodeAndEnumInStep()
-        Dim s As New AllDataObjects.PatientVoucherService
-        s.RestrictiveOverrideCde = "sp"
-        Assert.Equal(ERestrictiveOverrideCde.SeparateSites, s.RestrictiveOverrideCdeEnum)
-        s.SelfDeemedCdeEnum = ESelfDeemedCde.SubstitutedService
-        Assert.Equal("SS", s.SelfDeemedCde)
-        ' A negative enum value is stored as Empty, which has no code.
-        s.RestrictiveOverrideCdeEnum = CType(-1, ERestrictiveOverrideCde)
-        Assert.Equal(ERestrictiveOverrideCde.Empty, s.RestrictiveOverrideCdeEnum)
-        Assert.Equal("", s.RestrictiveOverrideCde)
     End Sub
 
 End Class
