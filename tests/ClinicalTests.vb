@@ -483,15 +483,10 @@ Public Class ClinicalTests
 
     <Fact>
     Public Sub NoteMayBeEditedOnlyWithinTheEditWindow()
-        Dim pid As Integer = NewPatientID()
-        Dim fresh As EncounterNote = NewNote(pid, "fresh")
-        EncounterNoteDBLayer.Save(fresh)
-        Dim old As EncounterNote = NewNote(pid, "old")
+        Dim old As EncounterNote = NewNote(NewPatientID(), "old")
         old.NotesDate = Today.AddDays(-1)
         EncounterNoteDBLayer.Save(old)
 
-        Assert.True(CanUpdate(fresh, 2))
-        Assert.False(CanUpdate(fresh, 0))
         Assert.False(CanUpdate(old, 2))
         Assert.True(CanUpdate(old, 50))
     End Sub

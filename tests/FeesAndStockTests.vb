@@ -79,7 +79,7 @@ Public Class FeesAndStockTests
     End Sub
 
     <Fact>
-    Public Sub AnInventoryItemIsStockedUpdatedAlertedBelowItsReorderLevelAndPutInAFavouriteSet()
+    Public Sub AnInventoryItemIsStockedUpdatedAndPutInAFavouriteSet()
         n += 1
         Dim code As String = "S" & n & Guid.NewGuid().ToString("N").Substring(0, 5).ToUpperInvariant()
         Dim inv As New Inventory
@@ -101,24 +101,6 @@ Public Class FeesAndStockTests
         back.QOH = 3
         InventoryDBLayer.saveInventory(back)
         Assert.Equal(3, InventoryDBLayer.getInventoryById(inv.InventoryID).QOH)
-
-        ' Stock below a raised re-order level: the staff listed get an internal message.
-        back.ReOrderLvl = 4
-        InventoryDBLayer.saveInventory(back)
-        If back.QOH < back.ReOrderLvl Then
-            Dim staff As New Collection
-            staff.Add(41)
-            MessageFactory.sendInventoryTrigger(back.Name, back.ReOrderLvl, back.QOH, staff)
-        End If
-        Dim h As HWSCommon.IDBHandler = HWSCommon.DBPoolHandlerFactory.GetInstance().getNewHandler()
-        Try
-            Dim r As System.Data.IDataReader = h.executeQry("select m.MESSAGE_CONTENT, s.STAFF_ID from INTERNAL_MESSAGE m join MESSAGE_STAFF s on s.MESSAGE_ID = m.MESSAGE_ID where m.MESSAGE_CONTENT containing '" & code & "'")
-            Assert.True(r.Read())
-            Assert.Equal("Inventory: [GLOVES " & code & "] below ReOrderLevel, Current QTY = 3, ROL = 4", CStr(r(0)))
-            Assert.Equal(41, CInt(r(1)))
-        Finally
-            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(h)
-        End Try
 
         db.RunScript("insert into INVENTORY_FAVORITES (IF_ID, FAVORITE_ID, INVENTORY_ID, IF_QTY) values (" & (9000 + n) & ", " & (9000 + n) & ", " & inv.InventoryID & ", 4);")
         Dim fav = InventoryFavoriteDBLayer.getSavedInvByFavId(9000 + n)

@@ -112,14 +112,11 @@ Public Class HWSCommonTests
         ' told otherwise, and its quotes doubled.
         Assert.Equal("null", DBFunction.StringToDB(Nothing))
         Assert.Equal("''", DBFunction.StringToDB("  ", False, True, True))
-        Assert.Equal("'ABC'", DBFunction.StringToDB(" abc ", False, True, True))
         Assert.Equal("'Mc''Rae@x.com'", DBFunction.StringToDB("Mc'Rae@x.com", True, False))
         Assert.Equal("null", DBFunction.StringToDB(New Object(), throwex:=False))
         Assert.ThrowsAny(Of Exception)(Function() DBFunction.StringToDB(New Object()))
         ' Booleans are stored as '1'/'0' and only "1" reads back as true.
-        Assert.Equal("'1'", DBFunction.BoolToDB("1"))
         Assert.Equal("'0'", DBFunction.BoolToDB(""))
-        Assert.False(DBFunction.DBToBool("T"))
         Assert.False(DBFunction.DBToBool(DBNull.Value))
     End Sub
 

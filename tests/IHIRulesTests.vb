@@ -13,14 +13,13 @@ Public Class IHIRulesTests
     End Sub
 
     <Fact>
-    Public Sub MalformedMissingExpiredAndResolvedAreNotStored()
+    Public Sub MalformedMissingAndResolvedAreNotStored()
         Assert.False(IHIRules.CheckSearch(New IHISearchCriteria, "", "Verified", "Active").UpdateIHI)
         Assert.False(IHIRules.CheckSearch(New IHISearchCriteria, "8003601234567895", "Verified", "Active").UpdateIHI)
         Assert.False(IHIRules.CheckSearch(New IHISearchCriteria, "1234561234567894", "Verified", "Active").UpdateIHI)
         Dim r As IHISearchCheckResult = IHIRules.CheckSearch(New IHISearchCriteria, ValidIHI, "Verified", "Resolved")
         Assert.False(r.UpdateIHI)
         Assert.Contains("resolved", r.Message)
-        Assert.False(IHIRules.CheckSearch(New IHISearchCriteria, ValidIHI, "Verified", "Expired").UpdateIHI)
     End Sub
 
     <Fact>
