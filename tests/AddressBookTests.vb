@@ -8,10 +8,6 @@ Public Class AddressBookTests
     Public Sub New(ByVal fixture As TestDatabase)
     End Sub
 
-    Private Shared Function Tag() As String
-        Return "Z" & Guid.NewGuid().ToString("N").Substring(0, 10).ToUpper()
-    End Function
-
     Private Shared Function NewEntry(ByVal staffId As Integer, ByVal lastName As String, ByVal isPrivate As Boolean, ByVal category As String) As AddBook
         Dim ab As New AddBook
         ab.StaffID = staffId

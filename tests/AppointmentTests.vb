@@ -1,4 +1,3 @@
-Imports FirebirdSql.Data.FirebirdClient
 Imports Xunit
 
 ''' <summary>
@@ -9,27 +8,15 @@ Imports Xunit
 <Collection("Database")>
 Public Class AppointmentTests
 
-    Private ReadOnly db As TestDatabase
-
     Public Sub New(ByVal fixture As TestDatabase)
-        db = fixture
     End Sub
 
-    Friend Shared Function Scalar(ByVal db As TestDatabase, ByVal sql As String) As Object
-        Using c As New FbConnection(db.ConnectionString)
-            c.Open()
-            Using cmd As New FbCommand(sql, c)
-                Return cmd.ExecuteScalar()
-            End Using
-        End Using
+    Friend Shared Function NewStaff(ByVal code As String) As Integer
+        Return CInt(ExecuteScalar("insert into STAFF (STAFF_CODE, STAFF_FNAME, STAFF_LNAME, STAFF_PROVIDER_NO) values ('" & code & "', 'ANN', '" & code & "', '2345671A') returning STAFF_ID"))
     End Function
 
-    Friend Shared Function NewStaff(ByVal db As TestDatabase, ByVal code As String) As Integer
-        Return CInt(Scalar(db, "insert into STAFF (STAFF_CODE, STAFF_FNAME, STAFF_LNAME, STAFF_PROVIDER_NO) values ('" & code & "', 'ANN', '" & code & "', '2345671A') returning STAFF_ID"))
-    End Function
-
-    Friend Shared Function NewPatient(ByVal db As TestDatabase, ByVal lname As String) As Integer
-        Return CInt(Scalar(db, "insert into PATIENT (PATIENT_FNAME, PATIENT_LNAME, PATIENT_MOBILE) values ('BOB', '" & lname & "', '0400000000') returning PATIENT_ID"))
+    Friend Shared Function NewPatient(ByVal lname As String) As Integer
+        Return CInt(ExecuteScalar("insert into PATIENT (PATIENT_FNAME, PATIENT_LNAME, PATIENT_MOBILE) values ('BOB', '" & lname & "', '0400000000') returning PATIENT_ID"))
     End Function
 
     Friend Shared Function Book(ByVal staffId As Integer, ByVal forDate As Date, Optional ByVal patientId As Integer = -1, Optional ByVal hour As Double = 9) As Appointment
@@ -49,7 +36,7 @@ Public Class AppointmentTests
 
     <Fact>
     Public Sub BookingAndChangingAnAppointmentStoresItAndKeepsTheTimestampCheck()
-        Dim staff As Integer = NewStaff(db, "APB1")
+        Dim staff As Integer = NewStaff("APB1")
         Dim a As Appointment = Book(staff, Today.AddDays(3))
         Assert.False(a.IsNew)
         Assert.Equal(Today, a.MadeDate)
@@ -81,15 +68,15 @@ Public Class AppointmentTests
 
     <Fact>
     Public Sub RulesRefuseChangesToPastAndBilledAppointments()
-        Dim staff As Integer = NewStaff(db, "APB2")
+        Dim staff As Integer = NewStaff("APB2")
         Dim old As Appointment = Book(staff, Today.AddDays(2))
-        Scalar(db, "update APPOINTMENT set APPOINTMENT_FOR_DATE = current_date - 5, APPOINTMENT_MADE_DATE = current_date - 6 where APPOINTMENT_ID = " & old.ID)
+        ExecuteSql("update APPOINTMENT set APPOINTMENT_FOR_DATE = current_date - 5, APPOINTMENT_MADE_DATE = current_date - 6 where APPOINTMENT_ID = " & old.ID)
         old = AppointmentFactory.getAppointmentById(old.ID)
         old.Procedure = "Late"
         Assert.Equal("DAYOLD", Assert.ThrowsAny(Of Exception)(Sub() AppointmentFactory.saveAppointment(old)).Message)
 
         Dim billed As Appointment = Book(staff, Today.AddDays(2))
-        Scalar(db, "update APPOINTMENT set APPOINTMENT_STATUS = 'BILLED' where APPOINTMENT_ID = " & billed.ID)
+        ExecuteSql("update APPOINTMENT set APPOINTMENT_STATUS = 'BILLED' where APPOINTMENT_ID = " & billed.ID)
         billed.Procedure = "After billing"
         Assert.Equal("BILLED", Assert.ThrowsAny(Of Exception)(Sub() AppointmentFactory.saveAppointment(billed)).Message)
         Assert.Equal("BILLED", billed.Status)
@@ -97,9 +84,9 @@ Public Class AppointmentTests
 
     <Fact>
     Public Sub TheBookListsTheDaysAppointmentsWithWhatThePatientOwes()
-        Dim staff As Integer = NewStaff(db, "APB3")
-        Dim pat As Integer = NewPatient(db, "BOOKLIST")
-        Scalar(db, "update PATIENT set PATIENT_AMOUNT_DUE = 12.5 where PATIENT_ID = " & pat)
+        Dim staff As Integer = NewStaff("APB3")
+        Dim pat As Integer = NewPatient("BOOKLIST")
+        ExecuteSql("update PATIENT set PATIENT_AMOUNT_DUE = 12.5 where PATIENT_ID = " & pat)
         Dim d As Date = Today.AddDays(4)
         Dim late As Appointment = Book(staff, d, pat, 10)
         Dim early As Appointment = Book(staff, d, pat, 9)
@@ -124,7 +111,7 @@ Public Class AppointmentTests
 
     <Fact>
     Public Sub OpeningAnAppointmentMarksItInUseAndCountsTheOthersWhoHaveItOpen()
-        Dim staff As Integer = NewStaff(db, "APB4")
+        Dim staff As Integer = NewStaff("APB4")
         Dim a As Appointment = Book(staff, Today.AddDays(1))
         mv_staff = New StaffDetails(staff)
         mv_staff.Key = "APB4"
@@ -144,13 +131,13 @@ Public Class AppointmentTests
 
     <Fact>
     Public Sub DaySheetTotalsSumTheDoctorsBillsAndReceipts()
-        Dim doc As Integer = NewStaff(db, "APB5")
+        Dim doc As Integer = NewStaff("APB5")
         Dim a As Appointment = Book(doc, Today)
-        Dim bill1 As Integer = CInt(Scalar(db, "insert into BILL (BILL_ID, BILL_DOCTOR_ID, BILL_DATE, BILL_TOTAL, APPOINTMENT_ID, BILL_IND_FAMILY_AGENCY) values (gen_id(GEN_BILL_ID, 1), " & doc & ", current_date, 30, " & a.ID & ", 'F') returning BILL_ID"))
-        Scalar(db, "insert into BILL (BILL_ID, BILL_DOCTOR_ID, BILL_DATE, BILL_TOTAL) values (gen_id(GEN_BILL_ID, 1), " & doc & ", current_date, 45.5)")
-        Scalar(db, "insert into BILL (BILL_ID, BILL_DOCTOR_ID, BILL_DATE, BILL_TOTAL) values (gen_id(GEN_BILL_ID, 1), " & doc & ", current_date - 1, 20)")
-        Dim pay As Integer = CInt(Scalar(db, "insert into PAYMENT (PAYMENT_ID, PAYMENT_SEQUENCE, BILL_ID, PAYMENT_DATE, PAYMENT_AMOUNT, PAYMENT_WRITTEN_OFF_AMOUNT) values (gen_id(GEN_PAYMENT_ID, 1), 1, " & bill1 & ", current_date, 25, 0) returning PAYMENT_ID"))
-        Scalar(db, "insert into BILL_PAY (PAYMENT_ID, PAYMENT_SEQUENCE, BILL_ID, BILL_PAY_AMOUNT, BILL_PAY_DOCTOR_ID) values (" & pay & ", 1, " & bill1 & ", 25, " & doc & ")")
+        Dim bill1 As Integer = CInt(ExecuteScalar("insert into BILL (BILL_ID, BILL_DOCTOR_ID, BILL_DATE, BILL_TOTAL, APPOINTMENT_ID, BILL_IND_FAMILY_AGENCY) values (gen_id(GEN_BILL_ID, 1), " & doc & ", current_date, 30, " & a.ID & ", 'F') returning BILL_ID"))
+        ExecuteSql("insert into BILL (BILL_ID, BILL_DOCTOR_ID, BILL_DATE, BILL_TOTAL) values (gen_id(GEN_BILL_ID, 1), " & doc & ", current_date, 45.5)")
+        ExecuteSql("insert into BILL (BILL_ID, BILL_DOCTOR_ID, BILL_DATE, BILL_TOTAL) values (gen_id(GEN_BILL_ID, 1), " & doc & ", current_date - 1, 20)")
+        Dim pay As Integer = CInt(ExecuteScalar("insert into PAYMENT (PAYMENT_ID, PAYMENT_SEQUENCE, BILL_ID, PAYMENT_DATE, PAYMENT_AMOUNT, PAYMENT_WRITTEN_OFF_AMOUNT) values (gen_id(GEN_PAYMENT_ID, 1), 1, " & bill1 & ", current_date, 25, 0) returning PAYMENT_ID"))
+        ExecuteSql("insert into BILL_PAY (PAYMENT_ID, PAYMENT_SEQUENCE, BILL_ID, BILL_PAY_AMOUNT, BILL_PAY_DOCTOR_ID) values (" & pay & ", 1, " & bill1 & ", 25, " & doc & ")")
 
         Assert.Equal(75.5D, CDec(AppointmentFactory.getBills(doc, Today)(1)))
         Assert.Equal(25D, CDec(AppointmentFactory.getReceipts(doc, Today)(1)))
@@ -163,9 +150,9 @@ Public Class AppointmentTests
 
     <Fact>
     Public Sub ConsumablesUsedAtAVisitAreReplacedAndReadBack()
-        Dim staff As Integer = NewStaff(db, "APB6")
+        Dim staff As Integer = NewStaff("APB6")
         Dim a As Appointment = Book(staff, Today.AddDays(1))
-        Dim inv As Integer = CInt(Scalar(db, "insert into INVENTORY (INVENTORY_ID, INVENTORY_CODE, INVENTORY_RETAIL_PRICE) values ((select coalesce(max(INVENTORY_ID), 0) + 1 from INVENTORY), 'GAUZE', 4.5) returning INVENTORY_ID"))
+        Dim inv As Integer = CInt(ExecuteScalar("insert into INVENTORY (INVENTORY_ID, INVENTORY_CODE, INVENTORY_RETAIL_PRICE) values ((select coalesce(max(INVENTORY_ID), 0) + 1 from INVENTORY), 'GAUZE', 4.5) returning INVENTORY_ID"))
         For Each qty As Integer In New Integer() {2, 3}
             Dim used As New InventoryUsedItem()
             used.AppID = a.ID
@@ -213,30 +200,30 @@ Public Class AppointmentTests
 
     <Fact>
     Public Sub DeletingRemovesTheAppointmentAndTheDNACountButAPastWindowOnlyCancels()
-        Dim staff As Integer = NewStaff(db, "APB7")
-        Dim pat As Integer = NewPatient(db, "DELETED")
-        Scalar(db, "update PATIENT set PATIENT_APP_DNA = 1 where PATIENT_ID = " & pat)
+        Dim staff As Integer = NewStaff("APB7")
+        Dim pat As Integer = NewPatient("DELETED")
+        ExecuteSql("update PATIENT set PATIENT_APP_DNA = 1 where PATIENT_ID = " & pat)
         Dim dna As Appointment = Book(staff, Today.AddDays(1), pat)
-        Scalar(db, "update APPOINTMENT set APPOINTMENT_STATUS = 'DNA' where APPOINTMENT_ID = " & dna.ID)
+        ExecuteSql("update APPOINTMENT set APPOINTMENT_STATUS = 'DNA' where APPOINTMENT_ID = " & dna.ID)
         AppointmentFactory.deleteAppointment(AppointmentFactory.getAppointmentById(dna.ID))
         Assert.Null(AppointmentFactory.getAppointmentById(dna.ID))
-        Assert.Equal(0, CInt(Scalar(db, "select PATIENT_APP_DNA from PATIENT where PATIENT_ID = " & pat)))
+        Assert.Equal(0, CInt(ExecuteScalar("select PATIENT_APP_DNA from PATIENT where PATIENT_ID = " & pat)))
 
         Dim late As Appointment = Book(staff, Today.AddDays(1), pat)
-        Scalar(db, "update APPOINTMENT set APPOINTMENT_MADE_TIME = '00:00:00' where APPOINTMENT_ID = " & late.ID)
-        Scalar(db, "update SYSTEM_PREFERENCES set SYSTEM_PREF_ALLOW_APPT_DELETE = '0' where SYSTEM_PREF_ID = 1")
+        ExecuteSql("update APPOINTMENT set APPOINTMENT_MADE_TIME = '00:00:00' where APPOINTMENT_ID = " & late.ID)
+        ExecuteSql("update SYSTEM_PREFERENCES set SYSTEM_PREF_ALLOW_APPT_DELETE = '0' where SYSTEM_PREF_ID = 1")
         Try
             late = AppointmentFactory.getAppointmentById(late.ID)
             Assert.Equal("MINOLD", Assert.ThrowsAny(Of Exception)(Sub() AppointmentFactory.deleteAppointment(late)).Message)
         Finally
-            Scalar(db, "update SYSTEM_PREFERENCES set SYSTEM_PREF_ALLOW_APPT_DELETE = '1' where SYSTEM_PREF_ID = 1")
+            ExecuteSql("update SYSTEM_PREFERENCES set SYSTEM_PREF_ALLOW_APPT_DELETE = '1' where SYSTEM_PREF_ID = 1")
         End Try
         Assert.Equal("CANCELLED", AppointmentFactory.getAppointmentById(late.ID).Status)
     End Sub
 
     <Fact>
     Public Sub CutAndPasteDeletesTheOriginalOnlyWhenItsStatusAllows()
-        Dim staff As Integer = NewStaff(db, "APB8")
+        Dim staff As Integer = NewStaff("APB8")
         Dim a As Appointment = Book(staff, Today.AddDays(1))
         Using cut As New AppointmentCopy(a)
             Assert.True(cut.CanCut())
@@ -245,7 +232,7 @@ Public Class AppointmentTests
         Assert.Null(AppointmentFactory.getAppointmentById(a.ID))
 
         Dim billed As Appointment = Book(staff, Today.AddDays(1))
-        Scalar(db, "update APPOINTMENT set APPOINTMENT_STATUS = 'BILLED' where APPOINTMENT_ID = " & billed.ID)
+        ExecuteSql("update APPOINTMENT set APPOINTMENT_STATUS = 'BILLED' where APPOINTMENT_ID = " & billed.ID)
         Using cut As New AppointmentCopy(AppointmentFactory.getAppointmentById(billed.ID))
             Assert.False(cut.CanCut())
             cut.RollBack()
@@ -255,15 +242,15 @@ Public Class AppointmentTests
 
     <Fact>
     Public Sub RemindersAreDueForAppointmentsAndRecallsWithoutALiveSms()
-        Dim doc As Integer = NewStaff(db, "APB9")
-        Dim pat As Integer = NewPatient(db, "SMSDUE")
-        Dim noSms As Integer = NewPatient(db, "NOSMS")
-        Scalar(db, "update PATIENT set PATIENT_DISALLOW_SMS = '1' where PATIENT_ID = " & noSms)
+        Dim doc As Integer = NewStaff("APB9")
+        Dim pat As Integer = NewPatient("SMSDUE")
+        Dim noSms As Integer = NewPatient("NOSMS")
+        ExecuteSql("update PATIENT set PATIENT_DISALLOW_SMS = '1' where PATIENT_ID = " & noSms)
         Dim d As Date = Today.AddDays(2)
         Dim a As Appointment = Book(doc, d, pat)
         Dim skipped As Appointment = Book(doc, d, noSms)
         Dim cancelled As Appointment = Book(doc, d, pat, 11)
-        Scalar(db, "update APPOINTMENT set APPOINTMENT_STATUS = 'CANCELLED' where APPOINTMENT_ID = " & cancelled.ID)
+        ExecuteSql("update APPOINTMENT set APPOINTMENT_STATUS = 'CANCELLED' where APPOINTMENT_ID = " & cancelled.ID)
         Dim r As AppRecall = AppRecallFactory.createNewAppRecall()
         r.Name = "SMS RECALL"
         r.RecallCreated = Today
@@ -279,8 +266,8 @@ Public Class AppointmentTests
         Assert.DoesNotContain(cancelled.ID, ids)
         Assert.Contains(r.ID, AppRecallFactory.getDueRecallRecordIdsDT(pref, d).Rows.Cast(Of DataRow)().Select(Function(x) CInt(x("RECALL_ID"))))
 
-        Scalar(db, "insert into SMS (SMS_ID, SMS_APPOINTMENT_ID, SYSTEM_PREFERENCE_ID) values (gen_id(GEN_SMS_ID, 1), " & a.ID & ", 901)")
-        Scalar(db, "insert into SMS (SMS_ID, SMS_RECALL_ID, SYSTEM_PREFERENCE_ID) values (gen_id(GEN_SMS_ID, 1), " & r.ID & ", 901)")
+        ExecuteSql("insert into SMS (SMS_ID, SMS_APPOINTMENT_ID, SYSTEM_PREFERENCE_ID) values (gen_id(GEN_SMS_ID, 1), " & a.ID & ", 901)")
+        ExecuteSql("insert into SMS (SMS_ID, SMS_RECALL_ID, SYSTEM_PREFERENCE_ID) values (gen_id(GEN_SMS_ID, 1), " & r.ID & ", 901)")
         Assert.DoesNotContain(a.ID, AppointmentFactory.getDueAppointmentRecordIdsDT(pref, d, Nothing, False).Rows.Cast(Of DataRow)().Select(Function(x) CInt(x("APPOINTMENT_ID"))))
         Assert.DoesNotContain(r.ID, AppRecallFactory.getDueRecallRecordIdsDT(pref, d).Rows.Cast(Of DataRow)().Select(Function(x) CInt(x("RECALL_ID"))))
         Assert.Equal(1, AppointmentFactory.getAppointmentById(a.ID).NumOfSMS)

@@ -144,23 +144,13 @@ Public Class BillingTests
         Assert.Equal(60D, lines(0).Amt)
         Assert.Equal("CASH", lines(0).AmtTypeDisplay)
     End Sub
-    Private Shared Function Scalar(ByVal sql As String) As Object
-        Dim h As HWSCommon.IDBHandler = HWSCommon.DBPoolHandlerFactory.GetInstance().getNewHandler()
-        Try
-            Dim r As System.Data.IDataReader = h.executeQry(sql)
-            r.Read()
-            Return r(0)
-        Finally
-            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(h)
-        End Try
-    End Function
 
     <Fact>
     Public Sub ABankingRunClosesReconcilesAndReopensAndAReconciledPaymentCannotChange()
         ' A doctor of our own banks to a bank code of our own, so the run holds only this payment.
         nextAppt += 1
         Dim code As String = "BK" & nextAppt
-        Dim staffId As Integer = CInt(Scalar("insert into STAFF (STAFF_CODE, STAFF_BANK_CODE) values ('S" & nextAppt & "', '" & code & "') returning STAFF_ID"))
+        Dim staffId As Integer = CInt(ExecuteScalar("insert into STAFF (STAFF_CODE, STAFF_BANK_CODE) values ('S" & nextAppt & "', '" & code & "') returning STAFF_ID"))
         Dim v = NewBill(40D)
         v.DoctorID = staffId
         VoucherDBLayer.Save(v, False)
@@ -263,7 +253,7 @@ Public Class BillingTests
     Public Sub TheReportsAgeAndSumTheBillsAndPaymentsOfADoctorAndAReceiptIsFoundAndPrinted()
         nextAppt += 1
         Dim code As String = "R" & nextAppt
-        Dim staffId As Integer = CInt(Scalar("insert into STAFF (STAFF_CODE) values ('" & code & "') returning STAFF_ID"))
+        Dim staffId As Integer = CInt(ExecuteScalar("insert into STAFF (STAFF_CODE) values ('" & code & "') returning STAFF_ID"))
         Dim v = NewBill(50D, 30D)
         v.DoctorID = staffId
         v.ToLname = "AGEING" & nextAppt
@@ -328,7 +318,7 @@ Public Class BillingTests
         Dim ex = Assert.Throws(Of Exception)(Sub() BankCodeDBLayer.Save(dups))
         Assert.Equal("Bank Code: " & code & " already exists.", ex.Message)
 
-        Scalar("insert into STAFF (STAFF_CODE, STAFF_BANK_CODE) values ('B" & nextAppt & "', '" & code & "') returning STAFF_ID")
+        ExecuteScalar("insert into STAFF (STAFF_CODE, STAFF_BANK_CODE) values ('B" & nextAppt & "', '" & code & "') returning STAFF_ID")
         back.IsDel = True
         Dim mine As New BankCodes
         mine.Add(back)
@@ -358,7 +348,7 @@ Public Class BillingTests
     Public Sub APatientsBillsAreFoundAndOnlyWhatIsOwedCountsAsOutstandingForThemAndTheirFamily()
         Dim owed = NewBill(50D, 30D)
         Dim family As Integer = nextAppt
-        owed.PatientID = CInt(Scalar("insert into PATIENT (FAMILY_ID) values (" & family & ") returning PATIENT_ID"))
+        owed.PatientID = CInt(ExecuteScalar("insert into PATIENT (FAMILY_ID) values (" & family & ") returning PATIENT_ID"))
         VoucherDBLayer.Save(owed, False)
         Dim paid = NewBill(20D)
         paid.PatientID = owed.PatientID

@@ -92,10 +92,10 @@ Public Class ClaimTests
 
     <Fact>
     Public Sub ClaimsAreTransmittedFromThePracticeOfTheirDoctor()
-        Exec("insert into PRACTICE (PRACTICE_ID, PRACTICE_MINOR_ID, PRACTICE_PKI_EMAIL) values (9161, 'MNR161', 'pki@practice.example')")
-        Exec("insert into PRACTICE (PRACTICE_ID) values (9162)")
-        Exec("insert into STAFF (STAFF_ID, STAFF_PRACTICE_ID) values (916100, 9161)")
-        Exec("insert into STAFF (STAFF_ID, STAFF_PRACTICE_ID) values (916200, 9162)")
+        ExecuteSql("insert into PRACTICE (PRACTICE_ID, PRACTICE_MINOR_ID, PRACTICE_PKI_EMAIL) values (9161, 'MNR161', 'pki@practice.example')")
+        ExecuteSql("insert into PRACTICE (PRACTICE_ID) values (9162)")
+        ExecuteSql("insert into STAFF (STAFF_ID, STAFF_PRACTICE_ID) values (916100, 9161)")
+        ExecuteSql("insert into STAFF (STAFF_ID, STAFF_PRACTICE_ID) values (916200, 9162)")
         Dim bb = ClaimBill("B", 38.75D), dva = ClaimBill("D", 52.5D), other = ClaimBill("B", 20D)
         For Each b As Voucher In {bb, dva, other}
             b.DoctorID = If(b Is other, 916200, 916100)
@@ -115,8 +115,8 @@ Public Class ClaimTests
         Assert.Equal(VoucherStatus.Transmitted, VoucherDBLayer.GetByID(bb.ID.Value).VoucherStatus)
         Assert.Contains(ClaimDBLayer.GetAllOutstandingClaims().Cast(Of Claim), Function(x) x.ID = sent.ID)
         Dim pms As String = sent.PmsClaimId
-        Assert.Equal(3, CInt(Scalar("select count(*) from CLAIM_TRANSMISSION_LOG where CTL_PMS_CLAIM_ID = '" & pms & "'")))
-        Assert.Equal(claims(0).TransactionId, Scalar("select CTL_MESSAGE from CLAIM_TRANSMISSION_LOG where CTL_RESULT = 'Transmitted' and CTL_PMS_CLAIM_ID = '" & pms & "'"))
+        Assert.Equal(3, CInt(ExecuteScalar("select count(*) from CLAIM_TRANSMISSION_LOG where CTL_PMS_CLAIM_ID = '" & pms & "'")))
+        Assert.Equal(claims(0).TransactionId, ExecuteScalar("select CTL_MESSAGE from CLAIM_TRANSMISSION_LOG where CTL_RESULT = 'Transmitted' and CTL_PMS_CLAIM_ID = '" & pms & "'"))
 
         ' A veterans' claim is sent with its content stored first, from the doctor's location.
         Assert.Equal(ESendClaimResult.Acknowledged, ClaimManager.SendClaim(claims(1), factory, locations))
@@ -134,7 +134,7 @@ Public Class ClaimTests
         Dim factory As New ClaimDBLayer
         Dim c As Claim = Claim.CreateClaim(AwaitingBatch(bill), False, 80)(0)
         factory.SaveBatchClaim(c, Nothing)
-        Exec("insert into HEXPLANATION_CODE (HEXPL_CODE, HEXPL_DESC) values ('Z7', 'Fee exceeds schedule fee')")
+        ExecuteSql("insert into HEXPLANATION_CODE (HEXPL_CODE, HEXPL_DESC) values ('Z7', 'Fee exceeds schedule fee')")
 
         ' The report as the engine fetches it: the claim settled, a benefit for each line.
         c = ClaimDBLayer.GetByID(c.ID.Value)
@@ -217,7 +217,7 @@ Public Class ClaimTests
 
     <Fact>
     Public Sub ABenefitAboveTheChargeIsPaidThroughAnAdjustmentBill()
-        Exec("insert into SERVICE_DETAIL (SERVICE_ID, SERVICE_CODE, SERVICE_H_BILL_DESC) select 5, 'HICADJ', 'HIC ADJ' from RDB$DATABASE where not exists (select 1 from SERVICE_DETAIL where SERVICE_ID = 5)")
+        ExecuteSql("insert into SERVICE_DETAIL (SERVICE_ID, SERVICE_CODE, SERVICE_H_BILL_DESC) select 5, 'HICADJ', 'HIC ADJ' from RDB$DATABASE where not exists (select 1 from SERVICE_DETAIL where SERVICE_ID = 5)")
         Dim bill = ClaimBill("B", 50D)
         Dim factory As New ClaimDBLayer
         Dim c As Claim = Claim.CreateClaim(AwaitingBatch(bill), False, 80)(0)
@@ -303,30 +303,12 @@ Public Class ClaimTests
         Assert.Equal(80.5D, line.BenefitAmount)
         ' The fund's benefit is paid against the bill, as a payment of the claim.
         Assert.Equal(80.5D, PaymentDBLayer.getPaymentsByBillID(bill.ID.Value)(0).PaymentAmount)
-        Assert.Equal(hc.ID.Value, Scalar("select HICAP_CLAIM_ID from PAYMENT where BILL_ID = " & bill.ID.Value))
+        Assert.Equal(hc.ID.Value, ExecuteScalar("select HICAP_CLAIM_ID from PAYMENT where BILL_ID = " & bill.ID.Value))
 
         back.ResponseCode = "08"
         HicapClaimDBLayer.Save(back)
         Assert.Equal("08", HicapClaimDBLayer.GetByID(hc.ID.Value).ResponseCode)
     End Sub
-
-    Private Shared Sub Exec(ByVal sql As String)
-        Dim h As HWSCommon.IDBHandler = HWSCommon.DBPoolHandlerFactory.GetInstance().getNewHandler()
-        h.executeCmd(sql)
-        HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(h, False)
-    End Sub
-
-    ''' <summary>The first column of the first row of a query on the test database.</summary>
-    Private Shared Function Scalar(ByVal sql As String) As Object
-        Dim h As HWSCommon.IDBHandler = HWSCommon.DBPoolHandlerFactory.GetInstance().getNewHandler()
-        Try
-            Dim r As IDataReader = h.executeQry(sql)
-            Scalar = If(r.Read(), r(0), Nothing)
-            r.Close()
-        Finally
-            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(h, False)
-        End Try
-    End Function
 
     <Fact>
     Public Sub PatientClaimIsStoredWithItsBillAndLinesWhenTransmitted()
@@ -350,9 +332,9 @@ Public Class ClaimTests
         factory.SetTransmitted(pc, tx)
         factory.Commit(tx)
 
-        Assert.Equal(CInt(EClaimStatus.Transmitted), Scalar("select PC_CLAIM_STATUS from PATIENT_CLAIM where PC_ID = " & pc.ID.Value))
+        Assert.Equal(CInt(EClaimStatus.Transmitted), ExecuteScalar("select PC_CLAIM_STATUS from PATIENT_CLAIM where PC_ID = " & pc.ID.Value))
         Assert.Equal(pc.ID, VoucherDBLayer.GetByID(bill.ID.Value).PatientClaimID)
-        Assert.Equal(60D, Scalar("select PCS_CHARGE_AMOUNT from PATIENT_CLAIM_SERVICE where PCS_VOUCHER_ID = " & bill.ID.Value))
+        Assert.Equal(60D, ExecuteScalar("select PCS_CHARGE_AMOUNT from PATIENT_CLAIM_SERVICE where PCS_VOUCHER_ID = " & bill.ID.Value))
     End Sub
 
     <Fact>

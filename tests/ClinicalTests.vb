@@ -1,5 +1,4 @@
 Imports Xunit
-Imports FirebirdSql.Data.FirebirdClient
 Imports AllDataObjects
 
 ''' <summary>
@@ -8,24 +7,12 @@ Imports AllDataObjects
 ''' </summary>
 <Collection("Database")>
 Public Class ClinicalTests
-    Private ReadOnly db As TestDatabase
-
     Public Sub New(ByVal fixture As TestDatabase)
-        db = fixture
     End Sub
 
     ''' <summary>A patient ID no other test uses (no PATIENT row is needed by these jobs).</summary>
     Private Function NewPatientID() As Integer
-        Return CInt(Scalar("select gen_id(GEN_PATIENT_ID, 1) from rdb$database"))
-    End Function
-
-    Private Function Scalar(ByVal sql As String) As Object
-        Using conn As New FbConnection(db.ConnectionString)
-            conn.Open()
-            Using cmd As New FbCommand(sql, conn)
-                Return cmd.ExecuteScalar()
-            End Using
-        End Using
+        Return CInt(ExecuteScalar("select gen_id(GEN_PATIENT_ID, 1) from rdb$database"))
     End Function
 
     Private Shared Function NewNote(ByVal patientId As Integer, ByVal text As String) As EncounterNote
@@ -52,15 +39,6 @@ Public Class ClinicalTests
         Assert.Equal(4, loaded.Measurements.Count)
         Assert.Equal("Follow-up" & vbCrLf & "Review. bp 130/85, weight 80 height 160" & "BP 130/85 Weight 80 Height 160 BMI 31.25" & vbCrLf, _
                      New EncounterTextManager().getPlainText(loaded))
-    End Sub
-
-    Private Sub Exec(ByVal sql As String)
-        Using conn As New FbConnection(db.ConnectionString)
-            conn.Open()
-            Using cmd As New FbCommand(sql, conn)
-                cmd.ExecuteNonQuery()
-            End Using
-        End Using
     End Sub
 
     <Fact>
@@ -105,7 +83,7 @@ Public Class ClinicalTests
         Assert.Equal("EX-SMOKER", back.SmokingHabit)
         Assert.Equal(10, back.SmokingNoInDay)
         Assert.Equal(2, back.AlcoholStdDrinks)
-        Assert.Equal(1, CInt(Scalar("select count(*) from PATIENT_S_A_HABIT where PATIENT_ID = " & pid)))
+        Assert.Equal(1, CInt(ExecuteScalar("select count(*) from PATIENT_S_A_HABIT where PATIENT_ID = " & pid)))
     End Sub
 
     <Fact>
@@ -138,8 +116,8 @@ Public Class ClinicalTests
     <Fact>
     Public Sub FamilyHistoryIsReadInProblemDateOrder()
         Dim pid As Integer = NewPatientID()
-        Exec("insert into FAMILY_HISTORY (PATIENT_ID, FAMILY_HISTORY_PROBLEMS, FAMILY_HISTORY_DATE_OF_PROBLEM) values (" & pid & ", 'DIABETES', '2010-01-01')")
-        Exec("insert into FAMILY_HISTORY (PATIENT_ID, FAMILY_HISTORY_PROBLEMS, FAMILY_HISTORY_DATE_OF_PROBLEM) values (" & pid & ", 'STROKE', '1990-01-01')")
+        ExecuteSql("insert into FAMILY_HISTORY (PATIENT_ID, FAMILY_HISTORY_PROBLEMS, FAMILY_HISTORY_DATE_OF_PROBLEM) values (" & pid & ", 'DIABETES', '2010-01-01')")
+        ExecuteSql("insert into FAMILY_HISTORY (PATIENT_ID, FAMILY_HISTORY_PROBLEMS, FAMILY_HISTORY_DATE_OF_PROBLEM) values (" & pid & ", 'STROKE', '1990-01-01')")
         Dim back As FamilyHistories = FamilyHistoryDBLayer.getMedHistByPatient(pid)
         Assert.Equal(2, back.Count)
         Assert.Equal("STROKE", CType(back(0), FamilyHistory).Condition)
@@ -149,12 +127,12 @@ Public Class ClinicalTests
     <Fact>
     Public Sub NoteTermsAreFoundByKeywordAndSavedIntoTheHistory()
         Dim pid As Integer = NewPatientID()
-        Exec("insert into ICPC2KEY values (" & pid & ", 'WHEEZY" & pid & "')")
-        Exec("insert into ICPC2TRM values (" & pid & ", 'Wheeze', 'Wheezing', 'R03', '001', 30, 'A')")
-        Exec("insert into ICPC2TRM values (" & pid + 1 & ", 'Wheeze test', 'Wheeze test', 'R33', '002', 70, 'A')")
-        Exec("insert into ICPC2LNK values (" & pid & ", " & pid & ")")
-        Exec("insert into ICPC2LNK values (" & pid & ", " & pid + 1 & ")")
-        Exec("insert into MED_CODE_LOOKUP values ('W" & pid & "', 'WHEEZY" & pid & " CHEST', 'D', null)")
+        ExecuteSql("insert into ICPC2KEY values (" & pid & ", 'WHEEZY" & pid & "')")
+        ExecuteSql("insert into ICPC2TRM values (" & pid & ", 'Wheeze', 'Wheezing', 'R03', '001', 30, 'A')")
+        ExecuteSql("insert into ICPC2TRM values (" & pid + 1 & ", 'Wheeze test', 'Wheeze test', 'R33', '002', 70, 'A')")
+        ExecuteSql("insert into ICPC2LNK values (" & pid & ", " & pid & ")")
+        ExecuteSql("insert into ICPC2LNK values (" & pid & ", " & pid + 1 & ")")
+        ExecuteSql("insert into MED_CODE_LOOKUP values ('W" & pid & "', 'WHEEZY" & pid & " CHEST', 'D', null)")
 
         Assert.Equal(2, EncICPCTermDBLayer.KeywordSearch("wheezy" & pid, HWSCommon.Enums.ICPCCodeType.CODETYPE_UNDEFINED).Rows.Count)
         Dim found As DataTable = EncICPCTermDBLayer.KeywordSearch("wheezy" & pid, HWSCommon.Enums.ICPCCodeType.DIAGNOSIS)
@@ -180,14 +158,14 @@ Public Class ClinicalTests
     <Fact>
     Public Sub VaccineCatalogueAndThePlansForThePatientsAge()
         Dim id As Integer = NewPatientID()
-        Exec("insert into HVAC_CATEGORY values (" & id & ", 'Childhood')")
+        ExecuteSql("insert into HVAC_CATEGORY values (" & id & ", 'Childhood')")
         Dim vid As Integer = VaccineMasterDBLayer.GetNextVaccineID()
-        Exec("insert into HVACCINE_MASTER values (" & vid & ", " & id & ", 'Vaccine " & id & "', 'V', '0', '0')")
-        Exec("insert into HVACCINE_MASTER values (" & VaccineMasterDBLayer.GetNextVaccineID() & ", " & id & ", 'Old " & id & "', 'V', '1', '0')")
-        Exec("insert into VACCINATION_PLAN values (" & id & ", 'Plan A " & id & "', '1', 0, 1000, null, '0')")
-        Exec("insert into VACCINATION_PLAN values (" & id + 1 & ", 'Plan F " & id & "', '1', 0, 1000, 'F', '0')")
-        Exec("insert into VACCINATION_PLAN values (" & id + 2 & ", 'Plan ATSI " & id & "', '1', 0, 1000, null, '1')")
-        Exec("insert into VACCINATION_PLAN values (" & id + 3 & ", 'Plan old " & id & "', '1', 1000, 2000, null, '0')")
+        ExecuteSql("insert into HVACCINE_MASTER values (" & vid & ", " & id & ", 'Vaccine " & id & "', 'V', '0', '0')")
+        ExecuteSql("insert into HVACCINE_MASTER values (" & VaccineMasterDBLayer.GetNextVaccineID() & ", " & id & ", 'Old " & id & "', 'V', '1', '0')")
+        ExecuteSql("insert into VACCINATION_PLAN values (" & id & ", 'Plan A " & id & "', '1', 0, 1000, null, '0')")
+        ExecuteSql("insert into VACCINATION_PLAN values (" & id + 1 & ", 'Plan F " & id & "', '1', 0, 1000, 'F', '0')")
+        ExecuteSql("insert into VACCINATION_PLAN values (" & id + 2 & ", 'Plan ATSI " & id & "', '1', 0, 1000, null, '1')")
+        ExecuteSql("insert into VACCINATION_PLAN values (" & id + 3 & ", 'Plan old " & id & "', '1', 1000, 2000, null, '0')")
 
         Dim names As New List(Of String)
         For Each v As Vaccine In VaccineDBLayer.GetVaccineList()
@@ -222,9 +200,9 @@ Public Class ClinicalTests
     <Fact>
     Public Sub ImmunisationsOfAPatientAndTheDueListAndTheNoteText()
         Dim pid As Integer = NewPatientID()
-        Exec("insert into PATIENT_VACC_CARE_PLAN (PATIENT_ID, PVCP_VM_NAME, PVCP_DATE_DUE, PVCP_DATE_COMPLETED) values (" & pid & ", 'MMR', '2020-02-01', '2020-02-01')")
-        Exec("insert into PATIENT_VACC_CARE_PLAN (PATIENT_ID, PVCP_VM_NAME, PVCP_DATE_DUE) values (" & pid & ", 'DTPA', '2020-01-01')")
-        Exec("insert into PATIENT_VACC_CARE_PLAN (PATIENT_ID, PVCP_VM_NAME, PVCP_DATE_DUE) values (" & pid & ", 'FLU', '2999-01-01')")
+        ExecuteSql("insert into PATIENT_VACC_CARE_PLAN (PATIENT_ID, PVCP_VM_NAME, PVCP_DATE_DUE, PVCP_DATE_COMPLETED) values (" & pid & ", 'MMR', '2020-02-01', '2020-02-01')")
+        ExecuteSql("insert into PATIENT_VACC_CARE_PLAN (PATIENT_ID, PVCP_VM_NAME, PVCP_DATE_DUE) values (" & pid & ", 'DTPA', '2020-01-01')")
+        ExecuteSql("insert into PATIENT_VACC_CARE_PLAN (PATIENT_ID, PVCP_VM_NAME, PVCP_DATE_DUE) values (" & pid & ", 'FLU', '2999-01-01')")
 
         Dim all As DataTable = PatientVaccineDBLayer.getPatientVaccinesbyPatientIDDT(pid)
         Assert.Equal(New String() {"DTPA", "MMR", "FLU"}, all.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("PVCP_VM_NAME"))).ToArray())
@@ -355,7 +333,7 @@ Public Class ClinicalTests
     <Fact>
     Public Sub AntenatalRecordWithVisitsResultsScansAndBabies()
         Dim pid As Integer = NewPatientID()
-        Exec("insert into PATIENT (PATIENT_ID, PATIENT_FNAME, PATIENT_LNAME, PATIENT_PREG_CODE) values (" & pid & ", 'Ann', 'Obs" & pid & "', 'G1P0')")
+        ExecuteSql("insert into PATIENT (PATIENT_ID, PATIENT_FNAME, PATIENT_LNAME, PATIENT_PREG_CODE) values (" & pid & ", 'Ann', 'Obs" & pid & "', 'G1P0')")
         Dim obs As New Obstetric
         obs.PatientID = pid
         obs.PregnancyNo = 1
@@ -471,13 +449,13 @@ Public Class ClinicalTests
     End Sub
 
     Private Function CanUpdate(ByVal note As EncounterNote, ByVal hours As Integer) As Boolean
-        Exec("update SYSTEM_PREFERENCES set SYSTEM_PREF_ENCOUNTER_EDIT_HR = " & hours)
+        ExecuteSql("update SYSTEM_PREFERENCES set SYSTEM_PREF_ENCOUNTER_EDIT_HR = " & hours)
         Dim h As HWSCommon.IDBHandler = HWSCommon.DBPoolHandlerFactory.GetInstance.getNewHandler
         Try
             Return New EncounterRules().canUpadte(note, h)
         Finally
             HWSCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(h)
-            Exec("update SYSTEM_PREFERENCES set SYSTEM_PREF_ENCOUNTER_EDIT_HR = null")
+            ExecuteSql("update SYSTEM_PREFERENCES set SYSTEM_PREF_ENCOUNTER_EDIT_HR = null")
         End Try
     End Function
 
@@ -544,8 +522,8 @@ Public Class ClinicalTests
 
     Private Function RegisterPatient(ByVal icpc As String) As Integer
         Dim pid As Integer = NewPatientID()
-        Exec("insert into PATIENT (PATIENT_ID, PATIENT_FNAME, PATIENT_LNAME) values (" & pid & ", 'Reg', 'Patient" & pid & "')")
-        Exec("insert into MEDICAL_HISTORY (MEDICAL_HISTORY_ID, PATIENT_ID, MEDICAL_HISTORY_PROBLEMS, ICPCCODE, MEDICAL_HISTORY_DATE_OF_PROBLEM) values (gen_id(GEN_MEDICAL_HISTORY_ID, 1), " & pid & ", 'CODED " & icpc & "', '" & icpc & "', '2020-01-01')")
+        ExecuteSql("insert into PATIENT (PATIENT_ID, PATIENT_FNAME, PATIENT_LNAME) values (" & pid & ", 'Reg', 'Patient" & pid & "')")
+        ExecuteSql("insert into MEDICAL_HISTORY (MEDICAL_HISTORY_ID, PATIENT_ID, MEDICAL_HISTORY_PROBLEMS, ICPCCODE, MEDICAL_HISTORY_DATE_OF_PROBLEM) values (gen_id(GEN_MEDICAL_HISTORY_ID, 1), " & pid & ", 'CODED " & icpc & "', '" & icpc & "', '2020-01-01')")
         Return pid
     End Function
 
@@ -554,7 +532,7 @@ Public Class ClinicalTests
         Dim before As DataRow = PatientMeasureDBLayer.GetCHDDS().Tables("CHD_STAT").Rows(0)
         Dim pid As Integer = RegisterPatient("K75")
         AddReading(pid, "BP", "130", "80")
-        Exec("insert into MIMS_CURRENT_MEDICATION (MIMS_PATIENT_ID, MIMS_CUR_MED_PRODUCT_NAME, MPI_ITEM_GENERIC_NAME, MIMS_CUR_MED_REF) values (" & pid & ", 'Cartia', 'Aspirin', 'ASP" & pid & "')")
+        ExecuteSql("insert into MIMS_CURRENT_MEDICATION (MIMS_PATIENT_ID, MIMS_CUR_MED_PRODUCT_NAME, MPI_ITEM_GENERIC_NAME, MIMS_CUR_MED_REF) values (" & pid & ", 'Cartia', 'Aspirin', 'ASP" & pid & "')")
 
         Dim ds As DataSet = PatientMeasureDBLayer.GetCHDDS()
         Dim row As DataRow = ds.Tables("CHD_DATA").Select("PATIENT_ID = " & pid)(0)
@@ -586,7 +564,7 @@ Public Class ClinicalTests
     <Fact>
     Public Sub RtfOfAStoredNoteNamesItsAuthorAndCarriesAnnotations()
         Dim pid As Integer = NewPatientID()
-        Exec("insert into STAFF (STAFF_CODE, STAFF_TITLE, STAFF_FNAME, STAFF_LNAME) values ('N" & pid & "', 'Dr', 'Jane', 'Note" & pid & "')")
+        ExecuteSql("insert into STAFF (STAFF_CODE, STAFF_TITLE, STAFF_FNAME, STAFF_LNAME) values ('N" & pid & "', 'Dr', 'Jane', 'Note" & pid & "')")
         Dim note As EncounterNote = NewNote(pid, "Chest clear")
         note.NotesDate = New Date(2026, 3, 4)
         note.StaffCode = "N" & pid

@@ -1,5 +1,4 @@
 Imports Xunit
-Imports FirebirdSql.Data.FirebirdClient
 Imports AllDataObjects
 
 ''' <summary>
@@ -10,11 +9,9 @@ Imports AllDataObjects
 <Collection("Database")>
 Public Class DeviceTests
     Implements IDisposable
-    Private ReadOnly db As TestDatabase
     Private ReadOnly oldStore As String = HWSCommon.DocumentStoreManager.StorePath
 
     Public Sub New(ByVal fixture As TestDatabase)
-        db = fixture
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -23,10 +20,7 @@ Public Class DeviceTests
 
     Private Function NewPatient(ByVal sex As String) As PatientDetails
         Dim pat As New PatientDetails
-        Using conn As New FbConnection(db.ConnectionString)
-            conn.Open()
-            pat.ID = CInt(New FbCommand("select gen_id(GEN_PATIENT_ID, 1) from rdb$database", conn).ExecuteScalar())
-        End Using
+        pat.ID = CInt(ExecuteScalar("select gen_id(GEN_PATIENT_ID, 1) from rdb$database"))
         pat.name.firstName = "Dev"
         pat.name.lastName = "Patient" & pat.ID
         pat.DOB = Today.AddYears(-40)

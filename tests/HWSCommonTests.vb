@@ -21,14 +21,7 @@ Public Class HWSCommonTests
     End Function
 
     Private Function CountRows(ByVal table As String) As Integer
-        Dim h As IDBHandler = DBPoolHandlerFactory.GetInstance().getNewHandler()
-        Try
-            Dim r As IDataReader = h.executeQry("select count(*) from " & table)
-            r.Read()
-            Return CInt(r(0))
-        Finally
-            DBPoolHandlerFactory.GetInstance().freeDBHandler(h)
-        End Try
+        Return CInt(ExecuteScalar("select count(*) from " & table))
     End Function
 
     <Fact>

@@ -6,35 +6,13 @@ Imports HWSCommon
 <Collection("Database")>
 Public Class InvestigationTests
 
-    Private ReadOnly db As TestDatabase
-
     Public Sub New(ByVal fixture As TestDatabase)
-        db = fixture
-    End Sub
-
-    Private Shared Function Tag() As String
-        Return Guid.NewGuid().ToString("N").Substring(0, 10).ToUpperInvariant()
-    End Function
-
-    Private Shared Function Scalar(ByVal sql As String) As Object
-        Dim h As IDBHandler = DBPoolHandlerFactory.GetInstance().getNewHandler()
-        Try
-            Dim r As IDataReader = h.executeQry(sql)
-            If Not r.Read() Then Return Nothing
-            Return r(0)
-        Finally
-            DBPoolHandlerFactory.GetInstance().freeDBHandler(h)
-        End Try
-    End Function
-
-    Private Sub Exec(ByVal sql As String)
-        db.RunScript(sql & ";")
     End Sub
 
     ' A requesting doctor (staff are set up outside this library).
     Private Function NewDoctor(ByVal t As String) As StaffDetails
         Dim code As String = "D" & t.Substring(0, 8)
-        Exec("insert into STAFF (STAFF_CODE, STAFF_TITLE, STAFF_FNAME, STAFF_LNAME, STAFF_PROVIDER_NO, STAFF_DELETED) values ('" & code & "', 'Dr', 'Ann', 'Smith', '2345678A', '0')")
+        ExecuteSql("insert into STAFF (STAFF_CODE, STAFF_TITLE, STAFF_FNAME, STAFF_LNAME, STAFF_PROVIDER_NO, STAFF_DELETED) values ('" & code & "', 'Dr', 'Ann', 'Smith', '2345678A', '0')")
         Return StaffFactory.getStaffByCode(code)
     End Function
 
@@ -52,9 +30,9 @@ Public Class InvestigationTests
 
     ' A new request for two tests and one observation, as the request screen fills it.
     Private Function NewRequest(ByVal t As String, ByVal pat As PatientDetails, ByVal doc As StaffDetails, ByVal lab As Pathology) As PathologyRequest
-        Exec("insert into PD_REQUEST_MASTER (PD_REQUEST_MASTER_NAME, PD_REQUEST_MASTER_CODE, PD_REQUEST_MASTER_CODE_TYPE) values ('FBC " & t & "', '26604007', 'SCT')")
-        Exec("insert into PD_REQUEST_MASTER (PD_REQUEST_MASTER_NAME, PD_REQUEST_MASTER_CODE, PD_REQUEST_MASTER_CODE_TYPE) values ('LFT " & t & "', '26958001', 'SCT')")
-        Exec("insert into PD_OBSERVATION_MASTER (PD_OBSERVATION_MASTER_NAME) values ('Fatigue " & t & "')")
+        ExecuteSql("insert into PD_REQUEST_MASTER (PD_REQUEST_MASTER_NAME, PD_REQUEST_MASTER_CODE, PD_REQUEST_MASTER_CODE_TYPE) values ('FBC " & t & "', '26604007', 'SCT')")
+        ExecuteSql("insert into PD_REQUEST_MASTER (PD_REQUEST_MASTER_NAME, PD_REQUEST_MASTER_CODE, PD_REQUEST_MASTER_CODE_TYPE) values ('LFT " & t & "', '26958001', 'SCT')")
+        ExecuteSql("insert into PD_OBSERVATION_MASTER (PD_OBSERVATION_MASTER_NAME) values ('Fatigue " & t & "')")
         Dim pr As New PathologyRequest
         pr.RequestedPatient = pat
         pr.RequestingDoctor = doc
@@ -117,8 +95,8 @@ Public Class InvestigationTests
         RadiologySettingDBLayer.Save(layout)
         Assert.Equal(12, RadiologySettingDBLayer.GetByID(rad.ID).PatientNameLeft)
 
-        Exec("insert into RD_REQUEST_MASTER (RD_REQUEST_MASTER_NAME) values ('XRAY KNEE " & t & "')")
-        Exec("insert into RD_OBSERVATION_MASTER (RD_OBSERVATION_MASTER_NAME) values ('PAIN " & t & "')")
+        ExecuteSql("insert into RD_REQUEST_MASTER (RD_REQUEST_MASTER_NAME) values ('XRAY KNEE " & t & "')")
+        ExecuteSql("insert into RD_OBSERVATION_MASTER (RD_OBSERVATION_MASTER_NAME) values ('PAIN " & t & "')")
         Dim exams As New RDItems
         For Each it As RDItem In RDItemDBLayer.GetAllNonDeleted()
             If it.Name.EndsWith(t) Then
@@ -280,7 +258,7 @@ Public Class InvestigationTests
     Public Sub EOrderMessageIsWrittenFromTheRequestAndMarksItUploaded()
         Dim t As String = Tag()
         Dim typeId As Integer = 1000 + New Random().Next(900000)
-        Exec("insert into EORDER_PATH_TYPE (EORDER_PATH_TYPE_ID, FILEPREFIX, SEQ_NO, DEFAULT_RECEIVE_APP, DEFAULT_RECEIVE_FAC) values (" & typeId & ", 'EO" & t.Substring(0, 6) & "', 0, 'LABAPP', 'LABFAC')")
+        ExecuteSql("insert into EORDER_PATH_TYPE (EORDER_PATH_TYPE_ID, FILEPREFIX, SEQ_NO, DEFAULT_RECEIVE_APP, DEFAULT_RECEIVE_FAC) values (" & typeId & ", 'EO" & t.Substring(0, 6) & "', 0, 'LABAPP', 'LABFAC')")
         Dim prac As New Practice
         prac.Name = "Practice " & t
         prac.address = New Address
@@ -319,7 +297,7 @@ Public Class InvestigationTests
         Assert.Equal("U", back.UploadStatus)
         Assert.Equal(msgId, back.UploadMessageID)
         Assert.Equal("1", back.UploadSeqNo)
-        Assert.Equal(pr.ID & "-2", Scalar("select PD_REQUEST_UP_PLACER_NO from PD_REQUEST_ISSUED where PD_REQUEST_ID = " & pr.ID & " and PD_REQUEST_MASTER_NAME = 'LFT " & t & "'"))
+        Assert.Equal(pr.ID & "-2", ExecuteScalar("select PD_REQUEST_UP_PLACER_NO from PD_REQUEST_ISSUED where PD_REQUEST_ID = " & pr.ID & " and PD_REQUEST_MASTER_NAME = 'LFT " & t & "'"))
         ' Each message to the lab takes its next sequence number.
         Assert.Equal(2, order.GenerateHL7(order.GetMessageID(PracticeFactory.getPracticeById(pracId)), pr.ID, typeId, pracId, New IO.MemoryStream).SequenceNo)
     End Sub
@@ -327,8 +305,8 @@ Public Class InvestigationTests
     <Fact>
     Public Sub MissingResultsTickedAreIgnoredAndTheOthersStay()
         Dim lab As String = "LAB" & Tag()
-        Exec("insert into MISSING_PATH (SENDING_FACILITY, MESSAGE_SEQUENCE_NO, IGNORE) values ('" & lab & "', '17', '0')")
-        Exec("insert into MISSING_PATH (SENDING_FACILITY, MESSAGE_SEQUENCE_NO, IGNORE) values ('" & lab & "', '18', '0')")
+        ExecuteSql("insert into MISSING_PATH (SENDING_FACILITY, MESSAGE_SEQUENCE_NO, IGNORE) values ('" & lab & "', '17', '0')")
+        ExecuteSql("insert into MISSING_PATH (SENDING_FACILITY, MESSAGE_SEQUENCE_NO, IGNORE) values ('" & lab & "', '18', '0')")
         Assert.True(HL7MessageProcessDBLayer.HasMissingResult())
         Dim dt As DataTable = HL7MessageProcessDBLayer.GetMissingResult()
         For Each dr As DataRow In dt.Select("SENDING_FACILITY = '" & lab & "' and MESSAGE_SEQUENCE_NO = '17'")
@@ -352,7 +330,7 @@ Public Class InvestigationTests
         pf.myRequests = pr.SelectedRequests
         FavoriteDBlayer.save(pf)
 
-        Exec("insert into RD_REQUEST_MASTER (RD_REQUEST_MASTER_NAME) values ('CT HEAD " & t & "')")
+        ExecuteSql("insert into RD_REQUEST_MASTER (RD_REQUEST_MASTER_NAME) values ('CT HEAD " & t & "')")
         Dim rf As New Favorite
         rf.Name = "Head " & t
         rf.Type = FavoriteDBlayer.RADIOLOGY_TYPE
@@ -436,7 +414,7 @@ Public Class InvestigationTests
     End Function
 
     Private Shared Function ImportedID(ByVal t As String) As Integer
-        Return CInt(Scalar("select PD_PORQ_ID from PD_PATIENT_OBSERVATION_REQUEST where PATIENT_OBS_FILLER_ORDER_NO = 'FO" & t & "'"))
+        Return CInt(ExecuteScalar("select PD_PORQ_ID from PD_PATIENT_OBSERVATION_REQUEST where PATIENT_OBS_FILLER_ORDER_NO = 'FO" & t & "'"))
     End Function
 
     Private Shared Function InList(ByVal coll As HL7RequestDBObjectCollection, ByVal id As Integer) As Boolean
@@ -479,8 +457,8 @@ Public Class InvestigationTests
         Assert.Equal("135", rq.Results(0).ResOBXObsValue)
         Assert.True(rq.hasBloodGroup)
         Assert.Equal("O Rh(D) Positive", rq.BloodGroupValue)
-        Assert.Equal("ACK" & t & ".HL7", Scalar("select PD_MSG_ACK_FILE_NAME from PD_MSG_DETAILS where PD_MSG_ACK_SENT = '1' and PD_MSG_FILE_NAME_ID = 'RES" & t & ".ORU'"))
-        Assert.Equal(id, CInt(Scalar("select PD_PORQ_ID from PD_MSG_PROCESSED where PD_MSG_CONTROL_ID = 'MC" & t & "'")))
+        Assert.Equal("ACK" & t & ".HL7", ExecuteScalar("select PD_MSG_ACK_FILE_NAME from PD_MSG_DETAILS where PD_MSG_ACK_SENT = '1' and PD_MSG_FILE_NAME_ID = 'RES" & t & ".ORU'"))
+        Assert.Equal(id, CInt(ExecuteScalar("select PD_PORQ_ID from PD_MSG_PROCESSED where PD_MSG_CONTROL_ID = 'MC" & t & "'")))
 
         ' The same file read again adds no request.
         Assert.Equal(0, HL7MessageProcessDBLayer.saveResults(ReceivedResult(t, -1, pat)))
@@ -523,7 +501,7 @@ Public Class InvestigationTests
 
         HL7MessageProcessDBLayer.delete(rq)
         Assert.Null(ForPatient(pat, rq.ID))
-        Assert.Equal(0, CInt(Scalar("select count(*) from PD_PATIENT_OBSERVATION_RESULT where PD_PORQ_ID = " & rq.ID)))
+        Assert.Equal(0, CInt(ExecuteScalar("select count(*) from PD_PATIENT_OBSERVATION_RESULT where PD_PORQ_ID = " & rq.ID)))
     End Sub
 
 End Class

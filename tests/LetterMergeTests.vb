@@ -9,10 +9,7 @@ Imports Xunit
 <Collection("Database")>
 Public Class LetterMergeTests
 
-    Private ReadOnly db As TestDatabase
-
     Public Sub New(ByVal fixture As TestDatabase)
-        db = fixture
     End Sub
 
     <Fact>
@@ -59,7 +56,7 @@ Public Class LetterMergeTests
     <Fact>
     Public Sub MergeDrawsEachProvidersFieldsFromItsOwnRecord()
         Dim p As PatientDetails = PatientTests.Register("Fay")
-        Dim doctor As Integer = AppointmentTests.NewStaff(db, "LMD" & p.ID)
+        Dim doctor As Integer = AppointmentTests.NewStaff("LMD" & p.ID)
         Dim appt As Appointment = AppointmentTests.Book(doctor, New Date(2031, 3, 4), p.ID)
         appt.Procedure = "Skin check"
         AppointmentFactory.saveAppointment(appt)

@@ -183,7 +183,7 @@ Public Class LetterStoreTests
         prac.address = New Address
         PracticeFactory.savePractice(prac)
         Dim pat As PatientDetails = PatientTests.Register("Letty")
-        Dim staffId As Integer = CInt(PatientTests.TestScalar("insert into STAFF (STAFF_CODE, STAFF_FNAME, STAFF_LNAME, STAFF_PROVIDER_NO) values ('L" & t.Substring(0, 6) & "', 'ANN', 'SENDER', '2345671A') returning STAFF_ID"))
+        Dim staffId As Integer = CInt(ExecuteScalar("insert into STAFF (STAFF_CODE, STAFF_FNAME, STAFF_LNAME, STAFF_PROVIDER_NO) values ('L" & t.Substring(0, 6) & "', 'ANN', 'SENDER', '2345671A') returning STAFF_ID"))
         Dim ab As New AddBook
         ab.FirstName = "Kim"
         ab.LastName = "Heart" & t
@@ -211,7 +211,7 @@ Public Class LetterStoreTests
         Dim back As Correspondence = CorrespondenceDBLayer.getByID(corr.ID)
         Assert.Equal("SENT", back.EmailStatus)
         Assert.Equal(IO.Path.GetFileNameWithoutExtension(files(0)), back.EmailMessageCtrlID)
-        Assert.Equal(1, CInt(PatientTests.TestScalar("select count(*) from EMAIL_LOG where CORR_ID = " & corr.ID)))
+        Assert.Equal(1, CInt(ExecuteScalar("select count(*) from EMAIL_LOG where CORR_ID = " & corr.ID)))
     End Sub
 
 End Class

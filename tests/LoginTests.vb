@@ -11,7 +11,7 @@ Public Class LoginTests
     ''' <summary>A new staff member with a login of a unique (upper-case) name; returns the login.</summary>
     Friend Shared Function NewLogin(ByVal password As String, Optional ByVal status As String = "N") As Login
         Dim code As String = "C" & (Now.Ticks Mod 100000000).ToString()
-        Dim staffId As Integer = CInt(ExecScalar("insert into STAFF (STAFF_CODE, STAFF_FNAME, STAFF_LNAME) values ('" & code & "', 'Ann', 'Lee') returning STAFF_ID"))
+        Dim staffId As Integer = CInt(ExecuteScalar("insert into STAFF (STAFF_CODE, STAFF_FNAME, STAFF_LNAME) values ('" & code & "', 'Ann', 'Lee') returning STAFF_ID"))
         Dim l As New Login
         l.Name = "U" & code
         l.Password = password
@@ -20,17 +20,6 @@ Public Class LoginTests
         l.StaffCode = code
         LoginFactory.saveLogin(l)
         Return CType(LoginFactory.getLoginDetailsbyName(l.Name)(1), Login)
-    End Function
-
-    Friend Shared Function ExecScalar(ByVal sql As String) As Object
-        Dim h As IDBHandler = DBPoolHandlerFactory.GetInstance.getNewHandler()
-        Try
-            Dim r As IDataReader = h.executeQry(sql)
-            r.Read()
-            Return r(0)
-        Finally
-            DBPoolHandlerFactory.GetInstance.freeDBHandler(h)
-        End Try
     End Function
 
     <Fact>
@@ -67,7 +56,7 @@ Public Class LoginTests
         Assert.False(AuditLogDB.IsUserLocked(l.Name))
         Assert.False(AuditLogDB.IsExpired(l.Name))
         Dim old As Login = NewLogin("Old1")
-        ExecScalar("insert into AUDIT_LOG (AUDIT_LOG_ID, LOGIN_NAME, AUDIT_LOG_TIME, AUDIT_LOG_EVENT_TYPE) values (GEN_ID(GEN_AUDIT_LOG_ID, 1), '" & old.Name & "', dateadd(-40 day to current_timestamp), 'PH') returning AUDIT_LOG_ID")
+        ExecuteScalar("insert into AUDIT_LOG (AUDIT_LOG_ID, LOGIN_NAME, AUDIT_LOG_TIME, AUDIT_LOG_EVENT_TYPE) values (GEN_ID(GEN_AUDIT_LOG_ID, 1), '" & old.Name & "', dateadd(-40 day to current_timestamp), 'PH') returning AUDIT_LOG_ID")
         Assert.True(AuditLogDB.IsExpired(old.Name))
     End Sub
 

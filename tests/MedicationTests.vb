@@ -15,17 +15,11 @@ Public Class MedicationTests
     Public Sub New(ByVal fixture As TestDatabase)
     End Sub
 
-    Private Shared Sub Exec(ByVal sql As String)
-        Dim h As HWSCommon.IDBHandler = HWSCommon.DBPoolHandlerFactory.GetInstance().getNewHandler()
-        h.executeCmd(sql)
-        HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(h, False)
-    End Sub
-
     ''' <summary>The prescriber logged on (mv_staff): a doctor of this test class's own.</summary>
     Private Shared Sub LogOnDoctor()
         If StaffFactory.getStaffDetailsById(DoctorID) Is Nothing OrElse StaffFactory.getStaffDetailsById(DoctorID).ID <> DoctorID Then
-            Exec("insert into PRACTICE (PRACTICE_ID, PRACTICE_NAME, PRACTICE_ADDRESS1, PRACTICE_SUBURB, PRACTICE_PCODE, PRACTICE_STATE) values (9181, 'Rx Practice', '1 Main St', 'Hobart', '7000', 'TAS')")
-            Exec("insert into STAFF (STAFF_ID, STAFF_CODE, STAFF_FNAME, STAFF_LNAME, STAFF_PRACTICE_ID) values (" & DoctorID & ", 'RXDOC', 'Rita', 'Scriptwriter', 9181)")
+            ExecuteSql("insert into PRACTICE (PRACTICE_ID, PRACTICE_NAME, PRACTICE_ADDRESS1, PRACTICE_SUBURB, PRACTICE_PCODE, PRACTICE_STATE) values (9181, 'Rx Practice', '1 Main St', 'Hobart', '7000', 'TAS')")
+            ExecuteSql("insert into STAFF (STAFF_ID, STAFF_CODE, STAFF_FNAME, STAFF_LNAME, STAFF_PRACTICE_ID) values (" & DoctorID & ", 'RXDOC', 'Rita', 'Scriptwriter', 9181)")
         End If
         mv_staff = StaffFactory.getStaffDetailsById(DoctorID)
     End Sub
@@ -65,7 +59,7 @@ Public Class MedicationTests
     Public Sub EmptyDrugReferencesAreFilledFromTheSamePack()
         Dim known As New CurrentMedication With {.PatientID = 918004, .MIMSProductCode = 4412, .MIMSFormulationCode = 1, .MIMSPackSizeCode = 2, .Name = "Metformin", .Reference = "mref4412"}
         CurrentMedicationDBLayer.save(known)
-        Exec("insert into MIMS_CURRENT_MEDICATION (MIMS_PATIENT_ID, MIMS_PRODUCT_CODE, MIMS_FORMULATION_CODE, MIMS_PS_CODE, MIMS_CUR_MED_PRODUCT_NAME) values (918005, 4412, 1, 2, 'METFORMIN')")
+        ExecuteSql("insert into MIMS_CURRENT_MEDICATION (MIMS_PATIENT_ID, MIMS_PRODUCT_CODE, MIMS_FORMULATION_CODE, MIMS_PS_CODE, MIMS_CUR_MED_PRODUCT_NAME) values (918005, 4412, 1, 2, 'METFORMIN')")
 
         Call New CurrentMedicationDBLayer().UpdateAllEmptyRef()
 
@@ -162,7 +156,7 @@ Public Class MedicationTests
 
     <Fact>
     Public Sub AuthorityNumberIsTheNextSequenceNumberWithItsCheckDigit()
-        Exec("alter sequence SEQ_AUTHORITY_NO restart with 1233")
+        ExecuteSql("alter sequence SEQ_AUTHORITY_NO restart with 1233")
         ' 1234: digit sum 10, Floor(100 / 9) Mod 10 = 1; 1235: sum 11, Floor(110 / 9) Mod 10 = 2.
         Assert.Equal(12341, PrescriptionItemDBLayer.GetNextAuthNo())
         Assert.Equal(12352, PrescriptionItemDBLayer.GetNextAuthNo())
@@ -204,7 +198,7 @@ Public Class MedicationTests
                 "insert into MIMS_IAEFFECT values (31, 'Increased bleeding')", "insert into MIMS_IATEXT values (41, 'Monitor INR')",
                 "insert into MIMS_IA values (701, 702, 31, 41)",
                 "insert into MIMS_IAACTION values (51, 'Avoid the combination')", "insert into MIMS_IATOACT values (51, 701, 702)"}
-            Exec(sql)
+            ExecuteSql(sql)
         Next
         Dim warfarin As New Medication, aspirin As New Medication
         warfarin.CurrentMedication = New CurrentMedication With {.MIMSProductCode = 881, .MIMSFormulationCode = 1}
@@ -279,9 +273,9 @@ Public Class MedicationTests
         Assert.Equal("Accepted", logged.MSG)
 
         ' The drug database's AMT name and supplementary flags of a pack.
-        Exec("insert into MIMS_AMT_DESC values ('9311', 'MPP', 'Amoxicillin 500 mg capsule, 20', '0')")
-        Exec("insert into MIMS_LINK_AMT values (77201, 1, 1, '9311')")
-        Exec("insert into MIMS_SUPP_FLAG values (77201, 1, 1, 5, null)")
+        ExecuteSql("insert into MIMS_AMT_DESC values ('9311', 'MPP', 'Amoxicillin 500 mg capsule, 20', '0')")
+        ExecuteSql("insert into MIMS_LINK_AMT values (77201, 1, 1, '9311')")
+        ExecuteSql("insert into MIMS_SUPP_FLAG values (77201, 1, 1, 5, null)")
         Assert.Equal("Amoxicillin 500 mg capsule", PrescriptionDBLayer.GetAMTGenName(77201, 1, 1))
         Assert.Equal(RxFlags.S8, PrescriptionDBLayer.GetFlag(77201, 1, 1))
     End Sub

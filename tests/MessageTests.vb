@@ -9,17 +9,14 @@ Imports AllDataObjects
 <Collection("Database")>
 Public Class MessageTests
 
-    Private ReadOnly db As TestDatabase
-
     Public Sub New(ByVal fixture As TestDatabase)
-        db = fixture
     End Sub
 
     <Fact>
     Public Sub AMessageReachesEachRecipientIsFiledForThePatientAndCanBeDeleted()
-        Dim a As Integer = AppointmentTests.NewStaff(db, "MSA1")
-        Dim b As Integer = AppointmentTests.NewStaff(db, "MSB1")
-        Dim patId As Integer = AppointmentTests.NewPatient(db, "MESSAGED")
+        Dim a As Integer = AppointmentTests.NewStaff("MSA1")
+        Dim b As Integer = AppointmentTests.NewStaff("MSB1")
+        Dim patId As Integer = AppointmentTests.NewPatient("MESSAGED")
         Dim m As New Message()
         m.Importance = "H"
         m.Subject = "Bloods back"
@@ -48,7 +45,7 @@ Public Class MessageTests
         Dim orig As Collection = MessageFactory.getSubjMessagebyID(m.ID)
         Assert.Equal("Bloods back", orig(1))
         Assert.Contains("MESSAGED", CStr(orig(3)))
-        Assert.Equal("Please review the bloods" & vbNewLine & "From: MSS1 To: MSA1,MSB1", CStr(AppointmentTests.Scalar(db, "select PATIENT_CORRESPONDENCE_BLOB from PATIENT_CORRESPONDENCE where PATIENT_ID = " & patId & " and PATIENT_CORRESPONDENCE_TYPE = 'MESSAGE'")))
+        Assert.Equal("Please review the bloods" & vbNewLine & "From: MSS1 To: MSA1,MSB1", CStr(ExecuteScalar("select PATIENT_CORRESPONDENCE_BLOB from PATIENT_CORRESPONDENCE where PATIENT_ID = " & patId & " and PATIENT_CORRESPONDENCE_TYPE = 'MESSAGE'")))
 
         MessageFactory.deleteMessage(m.ID)
         Assert.Equal(0, MessageFactory.getSentMessagesbyCode("MSS1").Rows.Count)
@@ -56,7 +53,7 @@ Public Class MessageTests
 
     <Fact>
     Public Sub AStockBelowItsReorderLevelIsReportedToTheGivenStaff()
-        Dim a As Integer = AppointmentTests.NewStaff(db, "MSA2")
+        Dim a As Integer = AppointmentTests.NewStaff("MSA2")
         Dim ids As New Collection()
         ids.Add(a)
         MessageFactory.sendInventoryTrigger("Gloves MS2", 10, 3, ids)

@@ -147,7 +147,7 @@ Public Class PatientTests
     <Fact>
     Public Sub HealthFundsSaveLoadAndDelete()
         Dim fundId As String = "F" & Guid.NewGuid().ToString("N").Substring(0, 8)
-        TestSql("insert into PARTICIPANT (PARTICIPANT_ID, PARTICIPANT_NAME) values ('" & fundId & "', 'Test Fund')")
+        ExecuteSql("insert into PARTICIPANT (PARTICIPANT_ID, PARTICIPANT_NAME) values ('" & fundId & "', 'Test Fund')")
         Dim p As PatientDetails = Register("Fund")
         Dim phf As New PatientHealthFund
         phf.HealthFund = ParticipantDBLayer.GetHealthFundByParticipantID(fundId)
@@ -170,15 +170,6 @@ Public Class PatientTests
         Assert.Equal(0, PatientDBLayer.RetrieveHealthFunds(p).Count)
     End Sub
 
-    ''' <summary>Runs one statement on a pooled handler (test rows only).</summary>
-    Friend Shared Sub TestSql(ByVal sql As String)
-        Dim h As HWSCommon.IDBHandler = HWSCommon.DBPoolHandlerFactory.GetInstance().getNewHandler()
-        Try
-            h.executeCmd(sql)
-        Finally
-            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(h)
-        End Try
-    End Sub
     <Fact>
     Public Sub WarningPickListMergeRenamesPatientWarnings()
         Dim p As PatientDetails = Register("Warn")
@@ -190,19 +181,19 @@ Public Class PatientTests
         wl.Add(typo)
         PickListFactory.getInstance().savePickLists(PickListType.Warninig)
         Assert.True(primary.ID > 0 AndAlso typo.ID > 0)
-        TestSql("insert into PATIENT_WARNING (PATIENT_ID, PATIENT_WARNING_NAME) values (" & p.ID & ", 'ASTMA " & tag & "')")
+        ExecuteSql("insert into PATIENT_WARNING (PATIENT_ID, PATIENT_WARNING_NAME) values (" & p.ID & ", 'ASTMA " & tag & "')")
 
         PickListFactory.Merge(PickListType.Warninig, primary, New ArrayList From {primary, typo})
-        Assert.Equal("ASTHMA " & tag, TestScalar("select PATIENT_WARNING_NAME from PATIENT_WARNING where PATIENT_ID = " & p.ID))
-        Assert.Equal(0, CInt(TestScalar("select count(*) from PICKLIST where PICKLIST_ID = " & typo.ID)))
-        Assert.Equal(1, CInt(TestScalar("select count(*) from PICKLIST where PICKLIST_ID = " & primary.ID)))
+        Assert.Equal("ASTHMA " & tag, ExecuteScalar("select PATIENT_WARNING_NAME from PATIENT_WARNING where PATIENT_ID = " & p.ID))
+        Assert.Equal(0, CInt(ExecuteScalar("select count(*) from PICKLIST where PICKLIST_ID = " & typo.ID)))
+        Assert.Equal(1, CInt(ExecuteScalar("select count(*) from PICKLIST where PICKLIST_ID = " & primary.ID)))
     End Sub
 
     <Fact>
     Public Sub DueReminderMakesCurrentReminders()
         Dim due As PatientDetails = Register("Due")
         Dim none As PatientDetails = Register("None")
-        TestSql("insert into PATIENT_REMINDER (PATIENT_ID, PATIENT_REMINDER_NAME, PATIENT_REMINDER_DUE_DATE) values (" & due.ID & ", 'FLU', '2020-03-01')")
+        ExecuteSql("insert into PATIENT_REMINDER (PATIENT_ID, PATIENT_REMINDER_NAME, PATIENT_REMINDER_DUE_DATE) values (" & due.ID & ", 'FLU', '2020-03-01')")
         Dim d As Patient = PatientFactory.getPatientById(due.ID)
         Assert.True(d.HasCurrentReminders)
         Assert.Equal(New Date(2020, 3, 1), PatientDBLayer.getPatientDetailsByID(due.ID).NextDateReminder)
@@ -210,28 +201,18 @@ Public Class PatientTests
         Assert.False(PatientDBLayer.getPatientDetailsByID(none.ID).HasCurrentReminders)
     End Sub
 
-    Friend Shared Function TestScalar(ByVal sql As String) As Object
-        Dim h As HWSCommon.IDBHandler = HWSCommon.DBPoolHandlerFactory.GetInstance().getNewHandler()
-        Try
-            Dim r As IDataReader = h.executeQry(sql)
-            r.Read()
-            Return r(0)
-        Finally
-            HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(h)
-        End Try
-    End Function
     <Fact>
     Public Sub MoneyOwedByPatientFamilyAndAgency()
         Dim head As PatientDetails = Register("Owe")
         Dim kid As PatientDetails = Register("Kid", head.FamilyID)
         Dim agency As String = "G" & Guid.NewGuid().ToString("N").Substring(0, 8).ToUpper()
-        Dim appt As Integer = CInt(TestScalar("select gen_id(GEN_APPOINTMENT_ID, 1) from rdb$database"))
-        TestSql("insert into APPOINTMENT (APPOINTMENT_ID, PATIENT_ID, APPOINTMENT_FOR_DATE, APPOINTMENT_PROCEDURE, APPOINTMENT_DOCTOR_CODE) values (" & appt & ", " & head.ID & ", '2026-01-10', 'CONSULT', 'DR1')")
+        Dim appt As Integer = CInt(ExecuteScalar("select gen_id(GEN_APPOINTMENT_ID, 1) from rdb$database"))
+        ExecuteSql("insert into APPOINTMENT (APPOINTMENT_ID, PATIENT_ID, APPOINTMENT_FOR_DATE, APPOINTMENT_PROCEDURE, APPOINTMENT_DOCTOR_CODE) values (" & appt & ", " & head.ID & ", '2026-01-10', 'CONSULT', 'DR1')")
         Dim bill As String = "insert into BILL (BILL_ID, APPOINTMENT_ID, BILL_PATIENT_ID, BILL_DATE, BILL_TOTAL, BILL_PAID_AMOUNT, BILL_PAID, BILL_IND_FAMILY_AGENCY, BILL_TO_AGENCY_CODE, BILL_FOR_LNAME, BILL_FOR_FNAME) values (gen_id(GEN_BILL_ID, 1), "
-        TestSql(bill & appt & ", " & head.ID & ", '2026-01-10', 80, 30, 'P', 'I', null, 'OWE', 'ANN')")
-        TestSql(bill & "null, " & head.ID & ", '2026-01-11', 50, 50, 'F', 'I', null, 'OWE', 'ANN')")
-        TestSql(bill & "null, " & kid.ID & ", '2026-01-12', 40, 0, 'N', 'F', null, 'KID', 'BO')")
-        TestSql(bill & "null, " & kid.ID & ", '2026-01-13', 100, 0, 'N', 'A', '" & agency & "', 'KID', 'BO')")
+        ExecuteSql(bill & appt & ", " & head.ID & ", '2026-01-10', 80, 30, 'P', 'I', null, 'OWE', 'ANN')")
+        ExecuteSql(bill & "null, " & head.ID & ", '2026-01-11', 50, 50, 'F', 'I', null, 'OWE', 'ANN')")
+        ExecuteSql(bill & "null, " & kid.ID & ", '2026-01-12', 40, 0, 'N', 'F', null, 'KID', 'BO')")
+        ExecuteSql(bill & "null, " & kid.ID & ", '2026-01-13', 100, 0, 'N', 'A', '" & agency & "', 'KID', 'BO')")
 
         Assert.Equal(50D, PatientDBLayer.GetAmtDue(head.ID))
         Dim own As DataTable = PatientDBLayer.showOutstandings(head.ID)
@@ -253,9 +234,9 @@ Public Class PatientTests
     Public Sub CallerIdNameFromNewestSmsInEitherNumberForm()
         Dim n As String = CStr(New Random().Next(10000000, 99999999))
         Dim sms As String = "insert into SMS (SMS_ID, SMS_PHONE, PATIENT_NAME, SMS_SENTDATETIME) values (gen_id(GEN_SMS_ID, 1), "
-        TestSql(sms & "'614" & n & "', 'OLD NAME', '2026-01-01 10:00:00')")
-        TestSql(sms & "'614" & n & "', 'NEW NAME', '2026-02-01 10:00:00')")
-        TestSql(sms & "'05" & n & "', 'LANDLINE NAME', '2026-02-01 10:00:00')")
+        ExecuteSql(sms & "'614" & n & "', 'OLD NAME', '2026-01-01 10:00:00')")
+        ExecuteSql(sms & "'614" & n & "', 'NEW NAME', '2026-02-01 10:00:00')")
+        ExecuteSql(sms & "'05" & n & "', 'LANDLINE NAME', '2026-02-01 10:00:00')")
         Assert.Equal("NEW NAME", PatientDBLayer.GetPateintName("04" & n))
         Assert.Equal("LANDLINE NAME", PatientDBLayer.GetPateintName("615" & n))
         Assert.Null(PatientDBLayer.GetPateintName("616" & n))
@@ -296,8 +277,8 @@ Public Class PatientTests
     Public Sub Above65IsStrictlyOlderThan65Years()
         Dim old As PatientDetails = Register("Old")
         Dim young As PatientDetails = Register("Young")
-        TestSql("update PATIENT set PATIENT_DOB = dateadd(-66 year to current_date) where PATIENT_ID = " & old.ID)
-        TestSql("update PATIENT set PATIENT_DOB = dateadd(-65 year to current_date) where PATIENT_ID = " & young.ID)
+        ExecuteSql("update PATIENT set PATIENT_DOB = dateadd(-66 year to current_date) where PATIENT_ID = " & old.ID)
+        ExecuteSql("update PATIENT set PATIENT_DOB = dateadd(-65 year to current_date) where PATIENT_ID = " & young.ID)
         Dim found As Patients = PatientFactory.GetPatientsAbove65()
         Assert.Contains(found.Cast(Of Patient)(), Function(x) x.ID = old.ID)
         Assert.DoesNotContain(found.Cast(Of Patient)(), Function(x) x.ID = young.ID)

@@ -11,7 +11,7 @@ Public Class PracticeTests
     <Fact>
     Public Sub StaffRecordIsReadByIdAndByCode()
         Dim l As Login = LoginTests.NewLogin("Pw1")
-        LoginTests.ExecScalar("update STAFF set STAFF_PROVIDER_NO = '2401' || STAFF_ID, STAFF_R_SUBURB = 'Hobart', STAFF_MOBILE = '0400111222' where STAFF_ID = " & l.StaffID & " returning STAFF_ID")
+        ExecuteScalar("update STAFF set STAFF_PROVIDER_NO = '2401' || STAFF_ID, STAFF_R_SUBURB = 'Hobart', STAFF_MOBILE = '0400111222' where STAFF_ID = " & l.StaffID & " returning STAFF_ID")
 
         Dim s As StaffDetails = StaffFactory.getStaffByCode(l.StaffCode)
         Assert.Equal(l.StaffID, s.ID)
@@ -79,7 +79,7 @@ Public Class PracticeTests
         Assert.Equal("1", PracticeFactory.getDefaultPractice().isDefault)
 
         Dim l As Login = LoginTests.NewLogin("Pw1")
-        LoginTests.ExecScalar("update STAFF set STAFF_PRACTICE_ID = " & p.ID & " where STAFF_ID = " & l.StaffID & " returning STAFF_ID")
+        ExecuteScalar("update STAFF set STAFF_PRACTICE_ID = " & p.ID & " where STAFF_ID = " & l.StaffID & " returning STAFF_ID")
         Assert.Equal("8003621566684455", PracticeFactory.GetHPIO(StaffFactory.getStaffDetailsById(l.StaffID)))
     End Sub
 

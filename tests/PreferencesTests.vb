@@ -113,8 +113,8 @@ Public Class PreferencesTests
     End Sub
 
     Private Shared Sub Book(ByVal staffId As Integer, ByVal fromTime As String, ByVal toTime As String)
-        LoginTests.ExecScalar("update STAFF set STAFF_PROVIDER_NO = '2407' || STAFF_ID where STAFF_ID = " & staffId & " returning STAFF_ID")
-        LoginTests.ExecScalar("insert into APPOINTMENT (APPOINTMENT_ID, STAFF_ID, PATIENT_ID, APPOINTMENT_FOR_DATE, APPOINTMENT_FOR_TIME_FROM, APPOINTMENT_FOR_TIME_TO) values (GEN_ID(GEN_APPOINTMENT_ID, 1), " & staffId & ", 1, dateadd(-1 day to current_date), '" & fromTime & "', '" & toTime & "') returning APPOINTMENT_ID")
+        ExecuteScalar("update STAFF set STAFF_PROVIDER_NO = '2407' || STAFF_ID where STAFF_ID = " & staffId & " returning STAFF_ID")
+        ExecuteScalar("insert into APPOINTMENT (APPOINTMENT_ID, STAFF_ID, PATIENT_ID, APPOINTMENT_FOR_DATE, APPOINTMENT_FOR_TIME_FROM, APPOINTMENT_FOR_TIME_TO) values (GEN_ID(GEN_APPOINTMENT_ID, 1), " & staffId & ", 1, dateadd(-1 day to current_date), '" & fromTime & "', '" & toTime & "') returning APPOINTMENT_ID")
     End Sub
 
     <Fact>
@@ -142,7 +142,7 @@ Public Class PreferencesTests
     <Fact>
     Public Sub LicenceKeyIsStoredEncryptedAndRefused()
         LicenseManager.SaveKey("PRAC77", "ABCD-1234-EFGH-5678")
-        Dim stored As Byte() = CType(LoginTests.ExecScalar("select SS_KEY from SYSTEM_SETTINGS where SS_ID = 1"), Byte())
+        Dim stored As Byte() = CType(ExecuteScalar("select SS_KEY from SYSTEM_SETTINGS where SS_ID = 1"), Byte())
         Assert.Equal(32, stored.Length)
         Assert.DoesNotContain("ABCD", System.Text.Encoding.ASCII.GetString(stored))
         Assert.Equal("PRAC77", SystemSettingDBLayer.GetMinorID())

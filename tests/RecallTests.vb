@@ -8,10 +8,7 @@ Imports AllDataObjects
 <Collection("Database")>
 Public Class RecallTests
 
-    Private ReadOnly db As TestDatabase
-
     Public Sub New(ByVal fixture As TestDatabase)
-        db = fixture
     End Sub
 
     Friend Shared Function NewRecall(ByVal pat As Integer, ByVal doc As Integer, ByVal name As String, ByVal due As Date) As AppRecall
@@ -29,8 +26,8 @@ Public Class RecallTests
 
     <Fact>
     Public Sub ARecallIsSavedFoundByTheListAndActionedAtTheFrontDesk()
-        Dim doc As Integer = AppointmentTests.NewStaff(db, "RCD1")
-        Dim pat As Integer = AppointmentTests.NewPatient(db, "RECALLED")
+        Dim doc As Integer = AppointmentTests.NewStaff("RCD1")
+        Dim pat As Integer = AppointmentTests.NewPatient("RECALLED")
         Dim r As AppRecall = NewRecall(pat, doc, "PAP SMEAR RC1", Today.AddDays(-2))
         Assert.False(r.IsNew)
         r.Reason = "Repeat test"
@@ -58,14 +55,14 @@ Public Class RecallTests
         Assert.Equal(1, back.NoOfAction)
         Assert.Equal(1, back.Actions.Count)
         Assert.Equal("Phoned, left message", back.Actions(0).Notes)
-        Assert.Equal(CType(AppointmentTests.Scalar(db, "select RECALL_ACTION_TIME from RECALL_ACTION where RECALL_ID = " & r.ID), TimeSpan), back.Actions(0).ActionTime.TimeOfDay)
+        Assert.Equal(CType(ExecuteScalar("select RECALL_ACTION_TIME from RECALL_ACTION where RECALL_ID = " & r.ID), TimeSpan), back.Actions(0).ActionTime.TimeOfDay)
         Assert.Equal(0, AppRecallFactory.search("('PAP SMEAR RC1')", Nothing, Due.Overdue, False, False, Nothing, Nothing, True, False, False).Rows.Count)
     End Sub
 
     <Fact>
     Public Sub MergingRenamesTheRecallsAndDeletedOnesLeaveThePatientsList()
-        Dim doc As Integer = AppointmentTests.NewStaff(db, "RCD2")
-        Dim pat As Integer = AppointmentTests.NewPatient(db, "MERGED")
+        Dim doc As Integer = AppointmentTests.NewStaff("RCD2")
+        Dim pat As Integer = AppointmentTests.NewPatient("MERGED")
         Dim keep As AppRecall = NewRecall(pat, doc, "FLU SHOT RC2", Today.AddDays(5))
         Dim gone As AppRecall = NewRecall(pat, doc, "INFLUENZA RC2", Today.AddDays(6))
         AppRecallFactory.MergeRecall("INFLUENZA RC2", "FLU SHOT RC2")

@@ -86,7 +86,7 @@ Public Class SearchObjectTests
         End Try
     End Sub
 
-    Private Shared Function FieldNamed(ByVal flds As Fields, ByVal dbName As String) As Field
+    Friend Shared Function FieldNamed(ByVal flds As Fields, ByVal dbName As String) As Field
         Return flds.First(Function(f) Trim(f.DBFieldName) = dbName)
     End Function
 

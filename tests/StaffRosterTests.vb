@@ -7,15 +7,12 @@ Imports AllDataObjects
 <Collection("Database")>
 Public Class StaffRosterTests
 
-    Private ReadOnly db As TestDatabase
-
     Public Sub New(ByVal fixture As TestDatabase)
-        db = fixture
     End Sub
 
     <Fact>
     Public Sub ARosteredSessionMakesTheStaffMemberAvailableForSlotsItCovers()
-        Dim staff As Integer = AppointmentTests.NewStaff(db, "ROS1")
+        Dim staff As Integer = AppointmentTests.NewStaff("ROS1")
         Dim s As New StaffRoster()
         s.StaffID = staff
         s.StaffCode = "ROS1"
@@ -45,7 +42,7 @@ Public Class StaffRosterTests
 
     <Fact>
     Public Sub AbsencesAreAddedChangedAndDeletedInOneSave()
-        Dim staff As Integer = AppointmentTests.NewStaff(db, "AWY1")
+        Dim staff As Integer = AppointmentTests.NewStaff("AWY1")
         Dim who As New StaffDetails(staff)
         who.Key = "AWY1"
         Dim away As New StaffAway()

@@ -10,10 +10,7 @@ Imports AllDataObjects
 <Collection("Database")>
 Public Class TaskTests
 
-    Private ReadOnly db As TestDatabase
-
     Public Sub New(ByVal fixture As TestDatabase)
-        db = fixture
     End Sub
 
     Private Shared Sub LogIn(ByVal id As Integer, ByVal code As String)
@@ -23,9 +20,9 @@ Public Class TaskTests
 
     <Fact>
     Public Sub ATaskIsAssignedActionedAttachedCompletedAndDeleted()
-        Dim owner As Integer = AppointmentTests.NewStaff(db, "TSK1")
-        Dim nurse As Integer = AppointmentTests.NewStaff(db, "TSK2")
-        Dim pat As Integer = AppointmentTests.NewPatient(db, "TASKED")
+        Dim owner As Integer = AppointmentTests.NewStaff("TSK1")
+        Dim nurse As Integer = AppointmentTests.NewStaff("TSK2")
+        Dim pat As Integer = AppointmentTests.NewPatient("TASKED")
         Dim store As String = Path.Combine(Path.GetTempPath(), "i14-store-" & Guid.NewGuid().ToString("N"))
         HWSCommon.DocumentStoreManager.StorePath = store
         Dim file As String = Path.Combine(Path.GetTempPath(), "i14-result-" & Guid.NewGuid().ToString("N") & ".txt")
@@ -78,11 +75,11 @@ Public Class TaskTests
 
     <Fact>
     Public Sub AGroupsTaskReachesItsMembersAsUnseenUntilSeenAndLeavesWhenArchived()
-        Dim owner As Integer = AppointmentTests.NewStaff(db, "TSK3")
-        Dim member As Integer = AppointmentTests.NewStaff(db, "TSK4")
-        Dim outsider As Integer = AppointmentTests.NewStaff(db, "TSK5")
+        Dim owner As Integer = AppointmentTests.NewStaff("TSK3")
+        Dim member As Integer = AppointmentTests.NewStaff("TSK4")
+        Dim outsider As Integer = AppointmentTests.NewStaff("TSK5")
         Dim grp As Integer = 7000 + member
-        AppointmentTests.Scalar(db, "insert into USER_GROUP (USERGROUP_ID, STAFFID, GROUPID) values (" & grp & ", " & member & ", " & grp & ")")
+        ExecuteSql("insert into USER_GROUP (USERGROUP_ID, STAFFID, GROUPID) values (" & grp & ", " & member & ", " & grp & ")")
         Try
             LogIn(owner, "TSK3")
             Dim t As Task = Task.GetTask(Task.Type.General, -1, -1)

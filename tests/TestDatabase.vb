@@ -112,3 +112,37 @@ End Class
 Public Class DatabaseCollection
     Implements ICollectionFixture(Of TestDatabase)
 End Class
+
+''' <summary>
+''' One statement on the test database (FBDBHandler's connection string), committed on its own:
+''' the rows a test sets up, and what it reads back, outside the library.
+''' </summary>
+Public Module TestDatabaseSql
+    ''' <summary>The first column of the first row (Nothing when there is none), also of an insert or update ... returning.</summary>
+    Public Function ExecuteScalar(ByVal sql As String) As Object
+        Using conn As New FbConnection(HWSCommon.FBDBHandler.connStr)
+            conn.Open()
+            Using cmd As New FbCommand(sql, conn)
+                Return cmd.ExecuteScalar()
+            End Using
+        End Using
+    End Function
+
+    ''' <summary>Runs a statement; its parameters @p0, @p1, ... take the values in order.</summary>
+    Public Sub ExecuteSql(ByVal sql As String, ByVal ParamArray values As Object())
+        Using conn As New FbConnection(HWSCommon.FBDBHandler.connStr)
+            conn.Open()
+            Using cmd As New FbCommand(sql, conn)
+                For i As Integer = 0 To values.Length - 1
+                    cmd.Parameters.AddWithValue("@p" & i, values(i))
+                Next
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+    End Sub
+
+    ''' <summary>Ten letters and digits no other test uses, for the names of a test's own rows.</summary>
+    Public Function Tag() As String
+        Return Guid.NewGuid().ToString("N").Substring(0, 10).ToUpperInvariant()
+    End Function
+End Module

@@ -8,10 +8,7 @@ Imports AllDataObjects
 <Collection("Database")>
 Public Class TreatmentPlanTests
 
-    Private ReadOnly db As TestDatabase
-
     Public Sub New(ByVal fixture As TestDatabase)
-        db = fixture
     End Sub
 
     Private Shared Function NewVisit(ByVal no As Integer, ByVal price As Decimal) As Visit
@@ -31,7 +28,7 @@ Public Class TreatmentPlanTests
 
     <Fact>
     Public Sub APlanIsSavedWithItsVisitsAndItemsAndAVisitTakenOutIsDeleted()
-        Dim pat As Integer = AppointmentTests.NewPatient(db, "PLANNED")
+        Dim pat As Integer = AppointmentTests.NewPatient("PLANNED")
         Dim tp As New TreatmentPlan()
         tp.PatientID = pat
         tp.Name = "Knee rehab"
@@ -54,12 +51,12 @@ Public Class TreatmentPlanTests
         back = TreatmentPlanDBLayer.GetByPatientID(pat)(0)
         Assert.Equal("KNEE REHAB STAGE 2", back.Name)
         Assert.Equal(1, back.VisitsList.Count)
-        Assert.Equal(0, CInt(AppointmentTests.Scalar(db, "select count(*) from VISIT_ITEM where VI_VISIT_ID = " & second.ID)))
+        Assert.Equal(0, CInt(ExecuteScalar("select count(*) from VISIT_ITEM where VI_VISIT_ID = " & second.ID)))
     End Sub
 
     <Fact>
     Public Sub AVisitChangedElsewhereSinceItWasReadIsRefused()
-        Dim pat As Integer = AppointmentTests.NewPatient(db, "STALEVISIT")
+        Dim pat As Integer = AppointmentTests.NewPatient("STALEVISIT")
         Dim tp As New TreatmentPlan()
         tp.PatientID = pat
         tp.Name = "Back"
