@@ -130,13 +130,4 @@ Public Class HWSCommonTests
         Assert.Throws(Of System.IO.FileNotFoundException)(Function() DocumentStoreManager.getDocument(name))
         System.IO.Directory.Delete(DocumentStoreManager.StorePath, True)
     End Sub
-
-    Private Function ReadTable(ByVal sql As String) As DataTable
-        Dim h As IDBHandler = DBPoolHandlerFactory.GetInstance().getNewHandler()
-        Try
-            Return h.getDataTable(sql)
-        Finally
-            DBPoolHandlerFactory.GetInstance().freeDBHandler(h)
-        End Try
-    End Function
 End Class

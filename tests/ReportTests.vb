@@ -14,12 +14,7 @@ Public Class ReportTests
     End Function
 
     Private Shared Function Ids(ByVal sql As String) As List(Of Integer)
-        Dim hdlr As IDBHandler = DBPoolHandlerFactory.GetInstance.getNewHandler
-        Try
-            Return hdlr.getDataTable(sql).Rows.Cast(Of DataRow)().Select(Function(r) CInt(r(0))).ToList()
-        Finally
-            DBPoolHandlerFactory.GetInstance.freeDBHandler(hdlr)
-        End Try
+        Return ReadTable(sql).Rows.Cast(Of DataRow)().Select(Function(r) CInt(r(0))).ToList()
     End Function
 
     <Fact>

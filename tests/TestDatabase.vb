@@ -128,6 +128,15 @@ Public Module TestDatabaseSql
         End Using
     End Function
 
+    ''' <summary>The rows a query gives.</summary>
+    Public Function ReadTable(ByVal sql As String) As DataTable
+        Dim t As New DataTable()
+        Using da As New FbDataAdapter(sql, HWSCommon.FBDBHandler.connStr)
+            da.Fill(t)
+        End Using
+        Return t
+    End Function
+
     ''' <summary>Runs a statement; its parameters @p0, @p1, ... take the values in order.</summary>
     Public Sub ExecuteSql(ByVal sql As String, ByVal ParamArray values As Object())
         Using conn As New FbConnection(HWSCommon.FBDBHandler.connStr)
