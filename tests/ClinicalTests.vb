@@ -10,11 +10,6 @@ Public Class ClinicalTests
     Public Sub New(ByVal fixture As TestDatabase)
     End Sub
 
-    ''' <summary>A patient ID no other test uses (no PATIENT row is needed by these jobs).</summary>
-    Private Function NewPatientID() As Integer
-        Return CInt(ExecuteScalar("select gen_id(GEN_PATIENT_ID, 1) from rdb$database"))
-    End Function
-
     Private Shared Function NewNote(ByVal patientId As Integer, ByVal text As String) As EncounterNote
         Dim note As New EncounterNote
         note.PatientID = patientId

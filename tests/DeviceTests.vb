@@ -20,7 +20,7 @@ Public Class DeviceTests
 
     Private Function NewPatient(ByVal sex As String) As PatientDetails
         Dim pat As New PatientDetails
-        pat.ID = CInt(ExecuteScalar("select gen_id(GEN_PATIENT_ID, 1) from rdb$database"))
+        pat.ID = NewPatientID()
         pat.name.firstName = "Dev"
         pat.name.lastName = "Patient" & pat.ID
         pat.DOB = Today.AddYears(-40)

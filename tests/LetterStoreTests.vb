@@ -8,12 +8,6 @@ Imports HWSCommon
 <Collection("Database")>
 Public Class LetterStoreTests
 
-    Private Shared mNext As Integer = 700000
-
-    Private Shared Function NewPatientID() As Integer
-        Return Threading.Interlocked.Increment(mNext)
-    End Function
-
     <Fact>
     Public Sub TemplateIsSavedUpdatedSharedWithAllAndListedForAnotherUser()
         Dim tm As New TemplateMaster

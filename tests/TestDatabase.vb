@@ -150,6 +150,11 @@ Public Module TestDatabaseSql
         End Using
     End Sub
 
+    ''' <summary>A patient ID no other test uses, from the patients' generator (no PATIENT row is made).</summary>
+    Public Function NewPatientID() As Integer
+        Return CInt(ExecuteScalar("select gen_id(GEN_PATIENT_ID, 1) from rdb$database"))
+    End Function
+
     ''' <summary>Ten letters and digits no other test uses, for the names of a test's own rows.</summary>
     Public Function Tag() As String
         Return Guid.NewGuid().ToString("N").Substring(0, 10).ToUpperInvariant()
