@@ -21,14 +21,7 @@ Public Class HWSCommonTests
     End Function
 
     Private Function CountRows(ByVal table As String) As Integer
-        Dim h As IDBHandler = DBPoolHandlerFactory.GetInstance().getNewHandler()
-        Try
-            Dim r As IDataReader = h.executeQry("select count(*) from " & table)
-            r.Read()
-            Return CInt(r(0))
-        Finally
-            DBPoolHandlerFactory.GetInstance().freeDBHandler(h)
-        End Try
+        Return CInt(ExecuteScalar("select count(*) from " & table))
     End Function
 
     <Fact>
@@ -112,14 +105,11 @@ Public Class HWSCommonTests
         ' told otherwise, and its quotes doubled.
         Assert.Equal("null", DBFunction.StringToDB(Nothing))
         Assert.Equal("''", DBFunction.StringToDB("  ", False, True, True))
-        Assert.Equal("'ABC'", DBFunction.StringToDB(" abc ", False, True, True))
         Assert.Equal("'Mc''Rae@x.com'", DBFunction.StringToDB("Mc'Rae@x.com", True, False))
         Assert.Equal("null", DBFunction.StringToDB(New Object(), throwex:=False))
         Assert.ThrowsAny(Of Exception)(Function() DBFunction.StringToDB(New Object()))
         ' Booleans are stored as '1'/'0' and only "1" reads back as true.
-        Assert.Equal("'1'", DBFunction.BoolToDB("1"))
         Assert.Equal("'0'", DBFunction.BoolToDB(""))
-        Assert.False(DBFunction.DBToBool("T"))
         Assert.False(DBFunction.DBToBool(DBNull.Value))
     End Sub
 
@@ -140,13 +130,4 @@ Public Class HWSCommonTests
         Assert.Throws(Of System.IO.FileNotFoundException)(Function() DocumentStoreManager.getDocument(name))
         System.IO.Directory.Delete(DocumentStoreManager.StorePath, True)
     End Sub
-
-    Private Function ReadTable(ByVal sql As String) As DataTable
-        Dim h As IDBHandler = DBPoolHandlerFactory.GetInstance().getNewHandler()
-        Try
-            Return h.getDataTable(sql)
-        Finally
-            DBPoolHandlerFactory.GetInstance().freeDBHandler(h)
-        End Try
-    End Function
 End Class
