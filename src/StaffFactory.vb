@@ -91,7 +91,7 @@ Public Class StaffFactory
 
     ''' <summary>
     ''' The STAFF row of one staff member as a table, or of every staff member not deleted when id
-    ''' is -1.
+    ''' is -1, with the columns of the staff member's practice (the letters' doctor fields read both).
     ''' </summary>
     Public Shared Function getStaffDT(ByVal id As Integer) As DataTable
         Dim dt As New DataTable("STAFF")
@@ -100,9 +100,9 @@ Public Class StaffFactory
             hdlr = DBPoolHandlerFactory.GetInstance.getNewHandler
             Dim cmd As FbCommand = CType(hdlr.getCommand, FbCommand)
             If id = -1 Then
-                cmd.CommandText = "select * from staff where STAFF_DELETED <> '1' or STAFF_DELETED is null order by STAFF_LNAME, STAFF_FNAME"
+                cmd.CommandText = "select * from staff left join practice on PRACTICE_ID = STAFF_PRACTICE_ID where STAFF_DELETED <> '1' or STAFF_DELETED is null order by STAFF_LNAME, STAFF_FNAME"
             Else
-                cmd.CommandText = "select * from staff where STAFF_ID = @STAFF_ID"
+                cmd.CommandText = "select * from staff left join practice on PRACTICE_ID = STAFF_PRACTICE_ID where STAFF_ID = @STAFF_ID"
                 cmd.Parameters.Add("@STAFF_ID", FbDbType.Integer).Value = id
             End If
             Dim reader As IDataReader = hdlr.executeQry(cmd)

@@ -396,7 +396,7 @@ Public Class InvestigationTests
     End Sub
 
     ' A received result as the caller's parser fills it: one OBR with its PIT text and OBX lines.
-    Private Shared Function ReceivedResult(ByVal t As String, ByVal requestId As Integer, ByVal pat As PatientDetails) As HL7RequestDBObjectCollection
+    Friend Shared Function ReceivedResult(ByVal t As String, ByVal requestId As Integer, ByVal pat As PatientDetails) As HL7RequestDBObjectCollection
         Dim coll As New HL7RequestDBObjectCollection
         coll.FileName = "RES" & t & ".oru"
         coll.FileControl = "FC" & t

@@ -87,4 +87,96 @@ Public Class LetterMergeTests
             "04/03/2031", "Skin Check", "Devonport", "Pap Smear", "Riverside Clinic"}) & vbCrLf, tx.Text)
     End Sub
 
+    <Fact>
+    Public Sub MergeFillsTheDoctorAndClinicalFieldsFromThePatientsRecord()
+        Dim p As PatientDetails = PatientTests.Register("Cleo")
+        Dim doctor As Integer = AppointmentTests.NewStaff(db, "LCD" & p.ID)
+        db.RunScript("insert into PRACTICE (PRACTICE_ID, PRACTICE_NAME, PRACTICE_SUBURB) values (" & doctor + 800000 & ", 'Bay Clinic', 'Sandy Bay');" & vbLf & _
+            "update STAFF set STAFF_TITLE = 'Dr', STAFF_PRACTICE_ID = " & doctor + 800000 & " where STAFF_ID = " & doctor & ";" & vbLf & _
+            "insert into PAP (PATIENT_ID, PAPDATE, RESULT) values (" & p.ID & ", '2030-02-03', 1);" & vbLf & _
+            "insert into PATIENT_VACC_CARE_PLAN (PATIENT_ID, PVCP_VM_NAME, PVCP_DATE_DUE) values (" & p.ID & ", 'MMR', '2031-01-01');")
+        Dim note As New EncounterNote
+        note.PatientID = p.ID
+        note.NotesDate = New Date(2031, 1, 2)
+        note.Notes = "Chest clear"
+        EncounterNoteDBLayer.Save(note)
+        Dim weight As New PatientMeasure
+        weight.PatientID = p.ID
+        weight.MeaDate = New Date(2031, 1, 2)
+        weight.GPCode = "WEIGHT"
+        weight.ValStr1 = "70"
+        PatientMeasureDBLayer.Save(weight)
+        Dim allergies As New Allergies
+        Dim a As Allergy = CType(allergies.AddNew(), Allergy)
+        a.setPatientId(p.ID)
+        a.AllergyName = "penicillin"
+        a.Reaction = "rash"
+        a.Active = True
+        AllergyDBLayer.save(allergies)
+        Dim histories As New MedicalHistories
+        Dim mh As MedicalHistory = CType(histories.AddNew(), MedicalHistory)
+        mh.setPatientId(p.ID)
+        mh.Condition = "asthma"
+        mh.HistoryDate = New Date(2001, 5, 1)
+        MedicalHistoryDBLayer.save(histories)
+        Dim habit As New PatientHabit
+        habit.PatientID = p.ID
+        habit.SmokingHabit = "smoker"
+        habit.SmokingNoInDay = 10
+        habit.SmokingFreq = "daily"
+        habit.AlcoholConsumption = "social"
+        PatientHabitDBLayer.savePatientHabit(habit)
+        Dim obs As New Obstetric
+        obs.PatientID = p.ID
+        obs.PregnancyNo = 1
+        obs.EDC = New Date(2031, 9, 1)
+        Dim visit As New ObstetricRecord
+        visit.RecordDate = New Date(2031, 1, 2)
+        visit.BPSys = 110
+        visit.BPDia = 70
+        obs.AddRecord(visit)
+        ObstetricDBLayer.Save(obs)
+        HL7MessageProcessDBLayer.saveResults(InvestigationTests.ReceivedResult("LCD" & p.ID, -1, p))
+        Dim session As New PrescriptionSession
+        Dim rx As New PrescriptionItem
+        rx.Name = "Amoxycillin"
+        rx.Dosage = "1 capsule"
+        session.AddItem(rx)
+        session.SetPatientID(p.ID)
+        session.SetDoctorID(doctor, "LCD" & p.ID)
+        session.SetPrescriptionDate(New Date(2031, 1, 2))
+        PrescriptionDBLayer.save(CType(session.ListOfPrescriptions(0), Prescription))
+        Dim vaccine As Integer = CInt(PatientVaccineDBLayer.getPatientVaccinesbyPatientIDDT(p.ID).Rows(0)("PVCP_ID"))
+
+        Dim tmp As New TemplateMaster
+        tmp.TStreamTypeStr = "RichTextFormat"
+        Dim fields As String() = {"Doctor:Name", "Doctor:Provider Number", "Doctor:City", "Immunisation:Vaccine Name",
+            "Clinical Details:Allergies", "Clinical Details:History List", "Clinical Details:Pap Smears",
+            "Clinical Details:Smoking", "Clinical Details:Alcohol", "Clinical Details:EDC", "Clinical Details:Antenatal Visits", "Clinical Details:Prescription List",
+            "Summary:Progress Notes (All)", "Summary:Investigation Results (All)"}
+        tmp.setContent("{\rtf1\ansi " & String.Join("|", fields.Select(Function(f, i) "{\field{\*\fldinst MERGEFIELD F" & i & "}{\fldrslt <" & f & ">}}")) & _
+            "|{\field{\*\fldinst HYPERLINK ""WEIGHT""}{\fldrslt <Clinical Details:Measurements>}}\par}")
+        Dim ids As New ArrayList
+        ids.Add(New RecordID(RecordIdType.PatientId, p.ID))
+        ids.Add(New RecordID(RecordIdType.DoctorID, doctor))
+        ids.Add(New RecordID(RecordIdType.ImmunID, vaccine))
+        Dim tx As New TXTextControl.TextControl
+        Dim before As StaffDetails = mv_staff
+        mv_staff = StaffFactory.getStaffDetailsById(doctor)
+        Try
+            LetterDocument.LoadLetterFromTemplate(tx, tmp, ids, True).Merge()
+        Finally
+            mv_staff = before
+        End Try
+
+        ' Tables come out as rows of tab-ended cells (shown here as ~).
+        Assert.Equal(String.Join(vbCrLf, {"Dr Ann Lcd" & p.ID & "|2345671A|Sandy Bay|Mmr|Allergy~Reaction~", "PENICILLIN~RASH~",
+            "|Date~Condition~", "01/05/2001~ASTHMA~", "|03/02/2030~Negative~",
+            "|SMOKER 10 DAILY|SOCIAL|01/09/2031|Date~Gest~FH~BP~Weight~FHH~Urine~Oed~Presentation~Comment~", "02/01/2031~~~110/70~~~~~~~",
+            "|Date~Name~Strength~Dosage/Freq~", "02/01/2031~AMOXYCILLIN~~1 CAPSULE ~",
+            "|", "02/01/2031", "Chest clear ",
+            "|Haemoglobin normal.", "Comment: LCD" & p.ID, "", "", "_____________", "", "",
+            "|Date~WEIGHT~", "02/01/2031~70~", "", ""}), tx.Text.Replace(vbTab, "~"))
+    End Sub
+
 End Class

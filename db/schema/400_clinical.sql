@@ -262,6 +262,14 @@ CREATE TABLE PATIENT_VACC_CARE_PLAN (
     PVCP_COMMENT varchar(1000)
 );
 
+-- Pap smears of a patient (PapSmearDBLayer, the pap-smear search criteria); RESULT is the code of
+-- SearchListFactory.GetPapList.
+CREATE TABLE PAP (
+    PATIENT_ID integer,
+    PAPDATE date,
+    RESULT integer
+);
+
 SET TERM ^ ;
 
 CREATE TRIGGER PATIENT_ENCOUNTER_BI FOR PATIENT_ENCOUNTER ACTIVE BEFORE INSERT POSITION 0 AS
@@ -433,6 +441,8 @@ BEGIN
         PATIENT_ALCOHOL_CONCERNED = :ALCOHOL_CONCERNED, PATIENT_ALCOHOL_COMMENTS = :ALCOHOL_COMMENTS,
         PATIENT_SUBSTANCE_ABUSE = :SUBSTANCE_ABUSE
     WHERE PATIENT_S_A_HABIT_ID = :PATIENT_S_A_HABIT_ID;
+    -- The patient row names its habit record (the letters' smoking and alcohol fields read it).
+    UPDATE PATIENT SET PATIENT_S_A_HABIT_ID = :PATIENT_S_A_HABIT_ID WHERE PATIENT_ID = :PATIENT_ID;
     SUSPEND;
 END^
 
