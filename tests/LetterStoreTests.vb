@@ -38,6 +38,36 @@ Public Class LetterStoreTests
     End Sub
 
     <Fact>
+    Public Sub TemplateSharedWithOneLoginIsListedForItAndUnsharedAgain()
+        Dim tm As New TemplateMaster
+        tm.TName = "Shared letter " & Guid.NewGuid().ToString("N").Substring(0, 8)
+        tm.TStreamTypeStr = "RichTextFormat"
+        tm.setContent("{\rtf1 Dear Doctor\par}")
+        TemplateMasterDBLayer.Save(tm)
+        Dim ann As Login = LoginTests.NewLogin("pw1")
+        Dim bob As Login = LoginTests.NewLogin("pw2")
+        Dim entryOf = Function(shares As TemplateShares, l As Login) shares.Cast(Of TemplateShare)().Single(Function(s) s.Loginid = l.ID)
+        Dim listed = Function(l As Login) TemplateMasterDBLayer.GetByUserID(l.ID).Cast(Of TemplateMaster)().Any(Function(t) t.TID = tm.TID)
+
+        Dim users As TemplateShares = TemplateMasterDBLayer.findSharedUsers(tm)
+        Assert.Equal(ann.StaffCode, entryOf(users, ann).StaffCode)
+        Assert.False(entryOf(users, ann).Share)
+        entryOf(users, ann).Share = True
+        TemplateMasterDBLayer.saveShare(tm, users)
+        Assert.True(listed(ann))
+        Assert.False(listed(bob))
+
+        ' Read back, the login it is shared with is ticked and unchanged; unticked, it is unshared.
+        users = TemplateMasterDBLayer.findSharedUsers(tm)
+        Assert.True(entryOf(users, ann).Share)
+        Assert.False(entryOf(users, ann).ShareChanged)
+        Assert.False(entryOf(users, bob).Share)
+        entryOf(users, ann).Share = False
+        TemplateMasterDBLayer.saveShare(users)
+        Assert.False(listed(ann))
+    End Sub
+
+    <Fact>
     Public Sub CorrespondenceGoesThroughTheInTrayAndIsFinalised()
         Dim patientID As Integer = NewPatientID()
         Dim corr As New Correspondence
