@@ -41,11 +41,23 @@ Public Class LetterMergeTests
     <Fact>
     Public Sub MergeFillsThePatientsFieldsFromTheDatabase()
         Dim p As PatientDetails = PatientTests.Register("anna")
+        Dim ref As New Referral
+        ref.PatientID = p.ID
+        ref.ProviderTitle = "Dr"
+        ref.ProviderFamilyName = "Osler"
+        ref.Address1 = "9 Hill St"
+        ref.ReferralPeriodType = HWSCommon.Enums.ReferralPeriodType.Indefinite
+        ref.ReferralIssueDt = New Date(2020, 2, 3)
+        ref.Active = True
+        ReferralDBLayer.Save(ref)
         Dim tmp As New TemplateMaster
         tmp.TStreamTypeStr = "RichTextFormat"
         tmp.setContent("{\rtf1\ansi Dear {\field{\*\fldinst MERGEFIELD F}{\fldrslt <Patient Demographics:First Name>}} " & _
             "{\field{\*\fldinst MERGEFIELD S}{\fldrslt <Patient Demographics:Surname>}}, " & _
-            "born {\field{\*\fldinst MERGEFIELD D}{\fldrslt <Patient Demographics:DOB>}}\par}")
+            "born {\field{\*\fldinst MERGEFIELD D}{\fldrslt <Patient Demographics:DOB>}}, " & _
+            "referred by {\field{\*\fldinst MERGEFIELD R}{\fldrslt <Patient Demographics:Referral Doctor>}} " & _
+            "({\field{\*\fldinst MERGEFIELD A}{\fldrslt <Patient Demographics:Referral Doctor Address>}}) " & _
+            "on {\field{\*\fldinst MERGEFIELD T}{\fldrslt <Patient Demographics:Referral Date>}}\par}")
         Dim ids As New ArrayList
         ids.Add(New RecordID(RecordIdType.PatientId, p.ID))
         Dim tx As New TXTextControl.TextControl
@@ -53,7 +65,7 @@ Public Class LetterMergeTests
         LetterDocument.LoadLetterFromTemplate(tx, tmp, ids, True).Merge()
 
         Dim surname As String = Globalization.CultureInfo.CurrentCulture.TextInfo.ToTitleCase(p.name.lastName.ToLower())
-        Assert.Equal("Dear Anna " & surname & ", born 17/05/1980" & vbCrLf, tx.Text)
+        Assert.Equal("Dear Anna " & surname & ", born 17/05/1980, referred by Dr Osler (9 Hill St) on 03/02/2020" & vbCrLf, tx.Text)
     End Sub
 
     <Fact>
