@@ -228,7 +228,8 @@ Public MustInherit Class BaseMerger
             ElseIf tef.DataType = FieldDataType.DateLong Then
                 Return DirectCast(MyRec(tef.DBFieldName), Date).ToString("ddd',' MMMM dd yyyy")
             ElseIf tef.DataType = FieldDataType.Time Then
-                Return DirectCast(MyRec(tef.DBFieldName), Date).ToString("HH:mm")
+                ' A TIME column comes back as a TimeSpan, which DBToDate turns into a time of day.
+                Return DBToDate(MyRec(tef.DBFieldName)).ToString("HH:mm")
             Else
                 Return DBtoString(MyRec(tef.DBFieldName).ToString)
             End If

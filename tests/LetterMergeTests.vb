@@ -83,7 +83,7 @@ Public Class LetterMergeTests
 
         Dim tmp As New TemplateMaster
         tmp.TStreamTypeStr = "RichTextFormat"
-        Dim fields As String() = {"Head of Family:Name", "Appointment:For Date", "Appointment:Procedure",
+        Dim fields As String() = {"Head of Family:Name", "Appointment:For Date", "Appointment:For Time From", "Appointment:Procedure",
             "Addressee:City", "MailMerge:Recall Reason", "Practice:Name"}
         tmp.setContent("{\rtf1\ansi " & String.Join("|", fields.Select(Function(f, i) "{\field{\*\fldinst MERGEFIELD F" & i & "}{\fldrslt <" & f & ">}}")) & "\par}")
         Dim ids As New ArrayList
@@ -96,7 +96,27 @@ Public Class LetterMergeTests
         LetterDocument.LoadLetterFromTemplate(tx, tmp, ids, True).Merge()
 
         Assert.Equal(String.Join("|", {"FAY " & p.name.lastName.ToUpper(),
-            "04/03/2031", "Skin Check", "Devonport", "Pap Smear", "Riverside Clinic"}) & vbCrLf, tx.Text)
+            "04/03/2031", "09:00", "Skin Check", "Devonport", "Pap Smear", "Riverside Clinic"}) & vbCrLf, tx.Text)
+    End Sub
+
+    <Fact>
+    Public Sub PlainTextMergeReplacesEachProvidersFields()
+        Dim p As PatientDetails = PatientTests.Register("Ines")
+        Dim doctor As Integer = AppointmentTests.NewStaff(db, "LPT" & p.ID)
+        Dim appt As Appointment = AppointmentTests.Book(doctor, New Date(2031, 5, 6), p.ID, 14.5)
+        Dim ids As New RecordIDs
+        ids.Add(New RecordID(RecordIdType.PatientId, p.ID))
+        ids.Add(New RecordID(RecordIdType.DoctorID, doctor))
+        ids.Add(New RecordID(RecordIdType.AppointmentId, appt.ID))
+        Dim tmp As New TemplateMaster
+        tmp.TStreamTypeStr = "RichTextFormat"
+        tmp.setContent("{\rtf1 \par}")
+        Dim doc As LetterDocument = LetterDocument.LoadLetterFromTemplate(New TXTextControl.TextControl, tmp, Nothing, True)
+
+        Dim text As String = doc.Merge("<<Patient Demographics:First Name>>, <<Doctor:Lastname>> sees you on " & _
+            "<<Appointment:For Date>> at <<Appointment:For Time From>>. <<Patient Demographics:First Name>>", ids, Nothing)
+
+        Assert.Equal("Ines, Lpt" & p.ID & " sees you on 06/05/2031 at 14:30. Ines", text)
     End Sub
 
     <Fact>
