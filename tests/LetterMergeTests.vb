@@ -190,9 +190,9 @@ Public Class LetterMergeTests
             "|{\field{\*\fldinst HYPERLINK ""WEIGHT""}{\fldrslt <Clinical Details:Measurements>}}\par}")
         Dim ids As New ArrayList
         ids.Add(New RecordID(RecordIdType.PatientId, p.ID))
-        ids.Add(New RecordID(RecordIdType.DoctorID, doctor))
         ids.Add(New RecordID(RecordIdType.ImmunID, vaccine))
         Dim tx As New TXTextControl.TextControl
+        ' No doctor is named: the letter is the logged-on doctor's.
         Dim before As StaffDetails = mv_staff
         mv_staff = StaffFactory.getStaffDetailsById(doctor)
         Try
