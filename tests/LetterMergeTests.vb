@@ -9,7 +9,10 @@ Imports Xunit
 <Collection("Database")>
 Public Class LetterMergeTests
 
+    Private ReadOnly db As TestDatabase
+
     Public Sub New(ByVal fixture As TestDatabase)
+        db = fixture
     End Sub
 
     <Fact>
@@ -99,7 +102,7 @@ Public Class LetterMergeTests
     <Fact>
     Public Sub PlainTextMergeReplacesEachProvidersFields()
         Dim p As PatientDetails = PatientTests.Register("Ines")
-        Dim doctor As Integer = AppointmentTests.NewStaff(db, "LPT" & p.ID)
+        Dim doctor As Integer = AppointmentTests.NewStaff("LPT" & p.ID)
         Dim appt As Appointment = AppointmentTests.Book(doctor, New Date(2031, 5, 6), p.ID, 14.5)
         Dim ids As New RecordIDs
         ids.Add(New RecordID(RecordIdType.PatientId, p.ID))
@@ -119,7 +122,7 @@ Public Class LetterMergeTests
     <Fact>
     Public Sub MergeFillsTheDoctorAndClinicalFieldsFromThePatientsRecord()
         Dim p As PatientDetails = PatientTests.Register("Cleo")
-        Dim doctor As Integer = AppointmentTests.NewStaff(db, "LCD" & p.ID)
+        Dim doctor As Integer = AppointmentTests.NewStaff("LCD" & p.ID)
         db.RunScript("insert into PRACTICE (PRACTICE_ID, PRACTICE_NAME, PRACTICE_SUBURB) values (" & doctor + 800000 & ", 'Bay Clinic', 'Sandy Bay');" & vbLf & _
             "update STAFF set STAFF_TITLE = 'Dr', STAFF_PRACTICE_ID = " & doctor + 800000 & " where STAFF_ID = " & doctor & ";" & vbLf & _
             "insert into PAP (PATIENT_ID, PAPDATE, RESULT) values (" & p.ID & ", '2030-02-03', 1);" & vbLf & _
