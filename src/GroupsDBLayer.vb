@@ -113,8 +113,7 @@ Public Class GroupsDBLayer
                         sqlSelect += DBFunction.IntToDB(g.Id)
                         sqlSelect += ")"
                         Try
-                            r = odbc.executeQry(sqlSelect)
-                            r.Read()
+                            odbc.executeCmd(sqlSelect)
                             g.IsDirty = False
                             If r IsNot Nothing Then r.Close()
                         Catch ex As Exception

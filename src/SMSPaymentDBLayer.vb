@@ -87,9 +87,7 @@ Public Class SMSPaymentDBLayer
                            sql = sql & DBFunction.TimeStampToDB(payment.Smppaiddt, DBFunction.TimeRange.None)
                            sql = sql & ")"
                            Try
-                               ' Selected and read: a selectable procedure runs only as its row is fetched.
-                               r = dbh.executeQry(sql)
-                               r.Read()
+                               dbh.executeCmd(sql)
                                payment.IsDirty = False
                                If r IsNot Nothing Then r.Close()
                            Catch ex As Exception

@@ -63,8 +63,7 @@ Public Class UserGroupDBLayer
                     qry = qry + ")"
 
                     Try
-                        myDR = objDBHandler.executeQry(qry)
-                        myDR.Read()
+                        objDBHandler.executeCmd(qry)
                         lobjUserGroup.IsDirty = False
                         If myDR IsNot Nothing Then myDR.Close()
                     Catch ex As Exception
