@@ -89,9 +89,6 @@ Public Class ObstetricRecordDBLayer
     End Sub
 
     ''' <summary>
-    ''' Deletes every visit of a pregnancy.
-    ''' </summary>
-    ''' <summary>
     ''' Fills recs, emptied first, with the visit records of one pregnancy in date order.
     ''' </summary>
     Public Shared Sub GetByObsID(ByVal recs As ObstetricRecords, ByVal obsId As Integer)
@@ -115,6 +112,9 @@ Public Class ObstetricRecordDBLayer
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Deletes every visit of a pregnancy.
+    ''' </summary>
     Public Shared Sub DeleteByObsID(ByVal obsId As Integer, ByVal hdlr As IDBHandler)
         Dim cmd As FbCommand = hdlr.getCommand
         cmd.CommandText = "delete from OBSTETRIC_RECORD where POBS_ID = @POBS_ID"
