@@ -1952,7 +1952,7 @@ Public Class ClaimDBLayer
     End Function
 
     Public Sub LogTransmission(ByVal claimId As String, ByVal dateOfTrans As Date, ByVal timeOfTran As Date, ByVal result As String, ByVal Message As String, ByRef id As Integer) Implements ClaimFactory.LogTransmission
-        id = WriteLog(claimId, dateOfTrans.Date + timeOfTran.TimeOfDay, result, Message, Nothing)
+        id = WriteLog(claimId, HWSCommon.DBFunction.CombineDateTime(dateOfTrans, timeOfTran), result, Message, Nothing)
     End Sub
 
     ''' <summary>
