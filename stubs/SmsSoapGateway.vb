@@ -86,7 +86,7 @@ Namespace SmsGateways
                     Dim text As String = Nothing
                     If Not Errors.TryGetValue(CInt(p("errorCode")), text) Then text = "Unknown error"
                     Return Reply(op, "ErrorMessageReturn", "xsd:string", SecurityElement.Escape(text))
-                Case "GetSmsReplies", "GetSmsReplies1"
+                Case "GetSmsReplies"
                     Dim items As New List(Of String)
                     If Login(p("username"), p("password")) IsNot Nothing AndAlso replies.ContainsKey(p("campaignId")) Then
                         items = replies(p("campaignId"))
