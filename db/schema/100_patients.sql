@@ -1,7 +1,7 @@
 -- Patients and the people around them: PATIENT, FAMILY and STAFF, with the columns that
 -- PatientDBLayer, PatientFactory, FamilyDBLayer, StaffFactory, the letter merge fields and the
 -- typed datasets (DSOBS, DSRadiology) read and write. Flags are char(1) '1'/'0'; long notes are
--- text blobs. A row inserted without its ID gets the next value of its generator.
+-- text blobs. A row inserted without its ID gets the next value of its generator or identity.
 
 CREATE GENERATOR GEN_PATIENT_ID;
 CREATE GENERATOR GEN_PATIENT_NUMBER;
