@@ -60,6 +60,8 @@ Public Class FamilyDBLayer
                 "(select min(PATIENT_ID) from PATIENT where FAMILY_ID = @FAMILY_ID)"
             cmd.Parameters.Add("@FAMILY_ID", FbDbType.Integer).Value = oldFamilyId
             hdlr.executeCmd(cmd)
+            cmd.CommandText = "update FAMILY set FAMILY_HEAD = (select min(PATIENT_ID) from PATIENT where FAMILY_ID = @FAMILY_ID) where FAMILY_ID = @FAMILY_ID"
+            hdlr.executeCmd(cmd)
         End If
     End Sub
 

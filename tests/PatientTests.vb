@@ -64,6 +64,7 @@ Public Class PatientTests
         Dim heads As PatientCollection = PatientDBLayer.getHeadByFamilyID(head.FamilyID)
         Assert.Equal(1, heads.Count)
         Assert.Equal(member.ID, heads.Item(0).ID)
+        Assert.Equal("MIA", ExecuteScalar("select FAMILY_HEAD_FNAME from FAMILY where FAMILY_ID = " & head.FamilyID))
 
         ' The member joins the head's new family and is not its head.
         Dim m As PatientDetails = PatientDBLayer.getPatientDetailsByID(member.ID)
