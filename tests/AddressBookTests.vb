@@ -77,6 +77,19 @@ Public Class AddressBookTests
     End Sub
 
     <Fact>
+    Public Sub DirectoryPracticeKeepsItsNameAndIsMatchedByIt()
+        Dim t As String = Tag()
+        Dim dir As New SMPractice With {.Name = "Clinic " & t, .SourceID = "prac-" & t, .Active = True}
+        Dim local As AddBook = AddBook.FromSMPractice(dir)
+        AddBookDbLayer.saveAddBook(local)
+
+        Dim db As ILocalAddressBookDB = New AddBookDbLayer()
+        db.UpdateSMObject(dir)
+        Assert.Equal("CLINIC " & t, AddBookDbLayer.getAddressBookById(local.ID).PracticeName)
+        Assert.Equal(local.ID, AddBookDbLayer.MatchSMObject(New SMPractice With {.Name = dir.Name}).ID)
+    End Sub
+
+    <Fact>
     Public Sub SpecialtySavedAndListedByCodeType()
         Dim t As String = Tag()
         Dim sp As New Specialty With {.SpecialtyName = "Cardiology " & t, .SpecialtyCode = "394579002", .SpecialtyCodeType = "SNOMED-SPEC"}

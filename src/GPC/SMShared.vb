@@ -94,6 +94,13 @@ Namespace Global.GPC.SMShared
     Public Class SMPractice
         Inherits SMObject
         Public Property Name As String
+            Get
+                Return PracticeName
+            End Get
+            Set(ByVal value As String)
+                PracticeName = value
+            End Set
+        End Property
         Public Property HPIO As String
         Public Property ServiceTypeText As String
     End Class
