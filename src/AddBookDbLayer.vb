@@ -777,8 +777,8 @@ Public Class AddBookDbLayer
                 sql &= " and AB_HPII=@AB_HPII"
                 cmd.Parameters.Add("@AB_HPII", FBDBFunction.StringToDBParam(sc.Identifier, True))
             ElseIf sc.IdentifierType = "http://ns.electronichealth.net.au/id/medicare-provider-number" Then
-                sql &= " and AB_HPIO=@AB_HPIO"
-                cmd.Parameters.Add("@AB_HPIO", FBDBFunction.StringToDBParam(sc.Identifier, True))
+                sql &= " and AB_PROV_NO=@AB_PROV_NO"
+                cmd.Parameters.Add("@AB_PROV_NO", FBDBFunction.StringToDBParam(sc.Identifier, True))
             ElseIf sc.IdentifierType = "http://ns.electronichealth.net.au/id/hi/hpii/1.0" Then
                 sql &= " and AB_HPII=@AB_HPII"
                 cmd.Parameters.Add("@AB_HPII", FBDBFunction.StringToDBParam(sc.Identifier, True))

@@ -36,8 +36,11 @@ Public Class AddressBookTests
         Assert.Contains(others.Cast(Of AddBook)(), Function(a) a.ID = shared_.ID)
 
         own.Suburb = "Devonport"
+        own.ProvNo = t
         AddBookDbLayer.saveAddBook(own)
         Assert.Equal("DEVONPORT", AddBookDbLayer.getAddressBookById(own.ID).Suburb)
+        Dim byProvNo As New SMSearchCriteria With {.Identifier = t, .IdentifierType = "http://ns.electronichealth.net.au/id/medicare-provider-number"}
+        Assert.Equal(own.ID, AddBookDbLayer.Search(byProvNo).Single().ID)
 
         Dim sc As New SMSearchCriteria With {.LastName = t}
         Assert.Equal(2, AddBookDbLayer.Search(sc).Count)
