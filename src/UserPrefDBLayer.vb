@@ -175,6 +175,7 @@ Public Class UserPrefDBLayer
                             CmdStr &= IntToDB(thisPref.Value) & ","
                             CmdStr &= StringToDB(thisPref.StrValue, False, True, True) & ", @PREF_BLOB)"
                             myCmd.CommandText = CmdStr
+                            myCmd.Parameters.Clear()
 
                             ' A missing blob and a zero-length blob are treated alike: both add
                             ' the parameter with only its type and no value.

@@ -71,6 +71,15 @@ Public Class PreferencesTests
     End Sub
 
     <Fact>
+    Public Sub DirtySystemPreferencesAreAllSaved()
+        UserPreferences.getInstance.SystemPrefNew(SysPrefNew.PwdExpiryDueAfterDays) = New SystemPref With {.SysPrefType = SysPrefNew.PwdExpiryDueAfterDays, .Value = 90}
+        UserPreferences.getInstance.SystemPrefNew(SysPrefNew.PwdLockAfterFailCount) = New SystemPref With {.SysPrefType = SysPrefNew.PwdLockAfterFailCount, .Value = 5}
+        UserPrefDBLayer.SaveSysPrefsNew()
+        Assert.Equal(90, ExecuteScalar("select PREF_VALUE from SYS_PREF where PREF_ID = " & SysPrefNew.PwdExpiryDueAfterDays))
+        Assert.Equal(5, ExecuteScalar("select PREF_VALUE from SYS_PREF where PREF_ID = " & SysPrefNew.PwdLockAfterFailCount))
+    End Sub
+
+    <Fact>
     Public Sub PrinterAndComputerPreferencesStayInTheirFiles()
         mv_login = LoginTests.NewLogin("Pw1")
         mv_staff = StaffFactory.getStaffDetailsById(mv_login.StaffID)
