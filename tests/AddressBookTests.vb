@@ -36,8 +36,11 @@ Public Class AddressBookTests
         Assert.Contains(others.Cast(Of AddBook)(), Function(a) a.ID = shared_.ID)
 
         own.Suburb = "Devonport"
+        own.ProvNo = t
         AddBookDbLayer.saveAddBook(own)
         Assert.Equal("DEVONPORT", AddBookDbLayer.getAddressBookById(own.ID).Suburb)
+        Dim byProvNo As New SMSearchCriteria With {.Identifier = t, .IdentifierType = "http://ns.electronichealth.net.au/id/medicare-provider-number"}
+        Assert.Equal(own.ID, AddBookDbLayer.Search(byProvNo).Single().ID)
 
         Dim sc As New SMSearchCriteria With {.LastName = t}
         Assert.Equal(2, AddBookDbLayer.Search(sc).Count)
@@ -74,6 +77,19 @@ Public Class AddressBookTests
         ' With no source ID match, the provider number finds the entry.
         Dim byProv As New SMPractioner With {.ProviderNumber = dir.ProviderNumber}
         Assert.Equal(local.ID, AddBookDbLayer.MatchSMObject(byProv).ID)
+    End Sub
+
+    <Fact>
+    Public Sub DirectoryPracticeKeepsItsNameAndIsMatchedByIt()
+        Dim t As String = Tag()
+        Dim dir As New SMPractice With {.Name = "Clinic " & t, .SourceID = "prac-" & t, .Active = True}
+        Dim local As AddBook = AddBook.FromSMPractice(dir)
+        AddBookDbLayer.saveAddBook(local)
+
+        Dim db As ILocalAddressBookDB = New AddBookDbLayer()
+        db.UpdateSMObject(dir)
+        Assert.Equal("CLINIC " & t, AddBookDbLayer.getAddressBookById(local.ID).PracticeName)
+        Assert.Equal(local.ID, AddBookDbLayer.MatchSMObject(New SMPractice With {.Name = dir.Name}).ID)
     End Sub
 
     <Fact>
