@@ -4,7 +4,7 @@ Imports AllDataObjects
 ''' <summary>
 ''' Internal staff messages through MessageFactory and MessageStaffFactory against the test
 ''' database: sending to several staff (filed in the patient's correspondence), the sent list,
-''' the re-order warning and deleting.
+''' the re-order warning, deleting, and a recipient reading, archiving and deleting their copy.
 ''' </summary>
 <Collection("Database")>
 Public Class MessageTests
@@ -60,6 +60,29 @@ Public Class MessageTests
         Dim row As DataRow = MessageFactory.getSentMessagesbyCode("SYSTEM").Rows.Cast(Of DataRow)().Single(Function(x) CStr(x("MESSAGE_CONTENT")).Contains("Gloves MS2"))
         Assert.Equal("Inventory: [Gloves MS2] below ReOrderLevel, Current QTY = 3, ROL = 10", row("MESSAGE_CONTENT"))
         Assert.Equal(a, CInt(row("STAFF_ID")))
+    End Sub
+
+    <Fact>
+    Public Sub ARecipientReadsUnreadsArchivesUnarchivesAndDeletesAMessage()
+        Dim a As Integer = AppointmentTests.NewStaff("MSA3")
+        Dim ids As New Collection()
+        ids.Add(a)
+        MessageFactory.sendInventoryTrigger("Swabs MS3", 10, 3, ids)
+        Dim id As Integer = CInt(MessageStaffFactory.getNewMessagesbyLogin("MSA3", a).Rows(0)("MESSAGE_ID"))
+
+        MessageStaffFactory.markAsReadMessage(a, id)
+        Assert.Equal(0, MessageStaffFactory.getNewMessagesbyLogin("MSA3", a).Rows.Count)
+        Assert.False(IsDBNull(MessageStaffFactory.getMessagesbyLogin("MSA3", a).Rows(0)("MESSAGE_READ_DATE_TIME")))
+        MessageStaffFactory.markAsUnReadMessage(a, id)
+        Assert.Equal(1, MessageStaffFactory.getNewMessagesbyLogin("MSA3", a).Rows.Count)
+        MessageStaffFactory.archiveMessage(a, id)
+        Assert.Equal(0, MessageStaffFactory.getMessagesbyLogin("MSA3", a).Rows.Count)
+        Assert.Equal(1, MessageStaffFactory.getArchivedMessagesbyLogin("MSA3", a).Rows.Count)
+        MessageStaffFactory.unArchiveMessage(a, id)
+        Assert.Equal(0, MessageStaffFactory.getArchivedMessagesbyLogin("MSA3", a).Rows.Count)
+        Assert.Equal(1, MessageStaffFactory.getMessagesbyLogin("MSA3", a).Rows.Count)
+        MessageStaffFactory.deleteMessage(a, id)
+        Assert.Equal(0, MessageStaffFactory.getMessagesbyLogin("MSA3", a).Rows.Count)
     End Sub
 
 End Class
