@@ -960,13 +960,13 @@ Public Class Task
                     coNextDueDT = coDueDt.AddDays(Recurrence.Daily.EveryNDays)
                 End If
             Case TaskRecurrence.TaskRecurrencePattern.Weekly
-                ' Jumps N whole weeks, then scans forward 0 to 7 days for the first day present in
+                ' Jumps N whole weeks, then scans forward 0 to 7 days for the first day marked in
                 ' DaysOfWeekHash. The landed day itself counts (nn = 0). If no day is found, the
                 ' date stays at the jump.
                 coNextDueDT = coDueDt.AddDays(7 * Recurrence.Weekly.RecurEveryNWeeks)
                 Dim nn As Integer
                 For nn = 0 To 7
-                    If Not Recurrence.Weekly.DaysOfWeekHash(coNextDueDT.AddDays(nn).DayOfWeek) Is Nothing Then
+                    If Recurrence.Weekly.DaysOfWeekHash(coNextDueDT.AddDays(nn).DayOfWeek) = True Then
                         coNextDueDT = coNextDueDT.AddDays(nn)
                         Exit For
                     End If

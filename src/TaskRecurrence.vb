@@ -361,7 +361,7 @@ Public Class Daily
             Return _iseveryweekday
         End Get
         Set(ByVal Value As Boolean)
-            _iseveryweekday = False
+            _iseveryweekday = Value
         End Set
     End Property
 
@@ -460,7 +460,7 @@ Public Class Weekly
         Next
         While (tmp >= 0) AndAlso (i >= 0)
             Dim dys As Integer = CInt(evs(i))
-            If _DysOfWeek >= dys Then
+            If tmp >= dys Then
                 _DaysOfWeekHash([Enum].Parse(GetType(DayOfWeek), dys)) = True
                 tmp = tmp - dys
             End If

@@ -102,4 +102,46 @@ Public Class TaskTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub AWeekdayTaskAndAWeeklyTaskComeDueOnTheirNextDay()
+        Dim owner As Integer = AppointmentTests.NewStaff("TSK6")
+        Dim monday As Date = Today.AddDays(-((Today.DayOfWeek + 6) Mod 7))
+        Try
+            LogIn(owner, "TSK6")
+            Dim weekday As Task = Task.GetTask(Task.Type.General, -1, -1)
+            weekday.Subject = "Check the fridge"
+            weekday.StartDtTm = monday.AddDays(-3)
+            weekday.IsActive = True
+            Dim r As New TaskRecurrence()
+            r.TskRecurrPattern = TaskRecurrence.TaskRecurrencePattern.Daily
+            r.Daily = New Daily()
+            r.Daily.IsEveryWeekday = True
+            weekday.SetRecurrence(r)
+            TaskDBlayer.Save(weekday)
+            Dim loaded As Task = TaskDBlayer.GetByTaskID(weekday.ID)
+            Dim completing As New Threading.Thread(Sub() TaskDBlayer.CompleteTask(loaded))
+            completing.IsBackground = True
+            completing.Start()
+            Assert.True(completing.Join(60000), "completing an every-weekday task did not end")
+            Assert.Equal(Today.AddDays(If(Today.DayOfWeek = DayOfWeek.Friday, 3, If(Today.DayOfWeek = DayOfWeek.Saturday, 2, 1))), loaded.DueDtTm.Date)
+
+            Dim weekly As Task = Task.GetTask(Task.Type.General, -1, -1)
+            weekly.Subject = "Order the vaccines"
+            weekly.StartDtTm = monday
+            weekly.IsActive = True
+            r = New TaskRecurrence()
+            r.TskRecurrPattern = TaskRecurrence.TaskRecurrencePattern.Weekly
+            r.Weekly = New Weekly()
+            r.Weekly.DysOfWeek = DayOfWeek.Wednesday
+            r.Weekly.RecurEveryNWeeks = 1
+            weekly.SetRecurrence(r)
+            TaskDBlayer.Save(weekly)
+            loaded = TaskDBlayer.GetByTaskID(weekly.ID)
+            TaskDBlayer.CompleteTask(loaded)
+            Assert.Equal(monday.AddDays(9), loaded.DueDtTm.Date)
+        Finally
+            mv_staff = Nothing
+        End Try
+    End Sub
+
 End Class
