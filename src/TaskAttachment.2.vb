@@ -142,6 +142,8 @@ Public Class TaskAttachmentDBLayer
                     Throw ex
                 End Try
 
+            Else
+                bSuccess = True
             End If
 
             ' This is reached without success when the upload returned False. A handler owned by

@@ -144,4 +144,28 @@ Public Class TaskTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub AttachmentsDeletedAndAddedBesideAnUnchangedOneAreSaved()
+        Dim owner As Integer = AppointmentTests.NewStaff("TSK7")
+        HWSCommon.DocumentStoreManager.StorePath = Path.Combine(Path.GetTempPath(), "i24-store-" & Guid.NewGuid().ToString("N"))
+        Dim file As String = Path.Combine(Path.GetTempPath(), "i24-letter-" & Guid.NewGuid().ToString("N") & ".txt")
+        System.IO.File.WriteAllText(file, "Dear doctor")
+        Try
+            LogIn(owner, "TSK7")
+            Dim t As Task = Task.GetTask(Task.Type.General, -1, -1)
+            t.Subject = "File the letters"
+            t.Detail.Attachments.Add(New TaskAttachment() With {.Attachmentdisplayname = "FIRST", .FileName = file})
+            t.Detail.Attachments.Add(New TaskAttachment() With {.Attachmentdisplayname = "SECOND", .FileName = file})
+            TaskDBlayer.Save(t)
+            t = TaskDBlayer.GetByTaskID(t.ID)
+            t.Detail.Attachments.Cast(Of TaskAttachment)().Single(Function(x) x.Attachmentdisplayname = "SECOND").IsDeleted = True
+            t.Detail.Attachments.Add(New TaskAttachment() With {.Taskid = t.ID, .Attachmentdisplayname = "THIRD", .FileName = file})
+            TaskDBlayer.Save(t)
+            Assert.Equal(New String() {"FIRST", "THIRD"}, TaskAttachmentDBLayer.GetByTaskID(t.ID).Cast(Of TaskAttachment)().Select(Function(x) x.Attachmentdisplayname).OrderBy(Function(x) x).ToArray())
+        Finally
+            mv_staff = Nothing
+            System.IO.File.Delete(file)
+        End Try
+    End Sub
+
 End Class
