@@ -434,6 +434,11 @@ Public Class ClinicalTests
             Dim stored As DOBaseUser = DAOPatEdn.GetTree().Cast(Of DOBaseUser)().Single(Function(b) b.ID = leaf.ID)
             Assert.Equal(leaf.Lineage, stored.Lineage)
             Assert.Equal(("author" & id).ToUpper(), stored.OwnerName.ToUpper())
+            ' Another user's tree holds the author's folders, though not the author's own booklet.
+            Dim author As Login = modDeclare.mv_login
+            modDeclare.mv_login = New Login(id + 1)
+            Assert.Equal({other.ID, folder.ID}, DAOPatEdn.GetTree().Cast(Of DOBaseUser)().Select(Function(b) b.ID).Where(Function(b) b = other.ID OrElse b = folder.ID OrElse b = leaf.ID))
+            modDeclare.mv_login = author
 
             Assert.True(DAOPatEdn.Delete(other, bar, 1))
             Assert.Equal(0, DAOPatEdn.GetTreeByID(leaf.ID).Count)
