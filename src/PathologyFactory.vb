@@ -236,6 +236,7 @@ Public Class PathologyFactory
         ' Any stored number is cast to the enum without a range check, so an undefined value is
         ' kept as it is.
         p.EorderPathType = DirectCast(FBDBFunction.DBToIntZero(reader, "PD_PATHOLOGY_EORDER_TYPE"), HWSCommon.Enums.PathologyEorderType)
+        p.clearNew()
     End Sub
 
     ''' <summary>

@@ -366,6 +366,7 @@ Public Class InvestigationTests
         Dim lab As Pathology = NewLab(Tag())
         lab.Name = "Renamed " & lab.Code
         PathologyFactory.savePathology(lab)
+        Assert.Equal(1, PathologyFactory.getPathologyByCode(lab.Code).Count)
         Assert.Equal("RENAMED " & lab.Code, PathologyFactory.getPathologyById(lab.ID).Name)
         Assert.Contains(PathologyFactory.getAllPathology().Cast(Of Pathology)(), Function(p) p.ID = lab.ID)
         lab.isDeleted = "1"
