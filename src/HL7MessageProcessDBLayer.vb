@@ -1192,7 +1192,7 @@ Public Class HL7MessageProcessDBLayer
         sql += " left outer join patient on patient.patient_id = PD_PATIENT_OBSERVATION_REQUEST.patient_id "
         sql += " where PORQ_OBS_IS_FOLLOW_UP = '1'  {1}  {2} "
 
-        Return getQuickGet(sql, True, True)
+        Return getQuickGet(sql, True)
 
     End Function
 

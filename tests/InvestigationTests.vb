@@ -490,6 +490,7 @@ Public Class InvestigationTests
         Assert.False(rq.Active)
         Assert.False(InList(HL7MessageProcessDBLayer.getQuickUnSeenRequests(), rq.ID))
         Assert.True(InList(HL7MessageProcessDBLayer.getQuickDoctorsFollowupRequests("2345678A"), rq.ID))
+        Assert.True(InList(HL7MessageProcessDBLayer.getQuickFollowupRequests(), rq.ID))
         Assert.False(HL7MessageProcessDBLayer.hasPendingResults(pat.ID))
 
         ' The reviewer's notes and a cleared follow-up go back through PORQ_UPDATE.
