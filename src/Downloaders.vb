@@ -170,7 +170,7 @@ Public Class Downloaders
                             Next
                         End If
                     End If
-                Else
+                ElseIf Not dl.IsNew Then
                     drs = dt.Select("ID=" & dl.ID)
                     If drs.Length > 0 Then
                         For Each dr In drs

@@ -374,6 +374,20 @@ Public Class InvestigationTests
         Assert.DoesNotContain(PathologyFactory.getAllPathology().Cast(Of Pathology)(), Function(p) p.ID = lab.ID)
     End Sub
 
+    <Fact>
+    Public Sub EveryNewDownloadProgramIsKept()
+        Downloaders.StaffID = 900000 + New Random().Next(99999)
+        Dim dls As Downloaders = Downloaders.getInstance()
+        For i As Integer = 1 To 3
+            CType(dls.AddNew(), Downloader).Name = "Lab " & i
+        Next
+        dls.Save()
+        Dim staff As Integer = Downloaders.StaffID
+        Downloaders.StaffID = staff + 1
+        Downloaders.StaffID = staff
+        Assert.Equal({"LAB 1", "LAB 2", "LAB 3"}, Downloaders.getInstance().Cast(Of Downloader)().Select(Function(d) d.Name))
+    End Sub
+
     ' A received result as the caller's parser fills it: one OBR with its PIT text and OBX lines.
     Friend Shared Function ReceivedResult(ByVal t As String, ByVal requestId As Integer, ByVal pat As PatientDetails) As HL7RequestDBObjectCollection
         Dim coll As New HL7RequestDBObjectCollection
