@@ -366,11 +366,26 @@ Public Class InvestigationTests
         Dim lab As Pathology = NewLab(Tag())
         lab.Name = "Renamed " & lab.Code
         PathologyFactory.savePathology(lab)
+        Assert.Equal(1, PathologyFactory.getPathologyByCode(lab.Code).Count)
         Assert.Equal("RENAMED " & lab.Code, PathologyFactory.getPathologyById(lab.ID).Name)
         Assert.Contains(PathologyFactory.getAllPathology().Cast(Of Pathology)(), Function(p) p.ID = lab.ID)
         lab.isDeleted = "1"
         PathologyFactory.savePathology(lab)
         Assert.DoesNotContain(PathologyFactory.getAllPathology().Cast(Of Pathology)(), Function(p) p.ID = lab.ID)
+    End Sub
+
+    <Fact>
+    Public Sub EveryNewDownloadProgramIsKept()
+        Downloaders.StaffID = 900000 + New Random().Next(99999)
+        Dim dls As Downloaders = Downloaders.getInstance()
+        For i As Integer = 1 To 3
+            CType(dls.AddNew(), Downloader).Name = "Lab " & i
+        Next
+        dls.Save()
+        Dim staff As Integer = Downloaders.StaffID
+        Downloaders.StaffID = staff + 1
+        Downloaders.StaffID = staff
+        Assert.Equal({"LAB 1", "LAB 2", "LAB 3"}, Downloaders.getInstance().Cast(Of Downloader)().Select(Function(d) d.Name))
     End Sub
 
     ' A received result as the caller's parser fills it: one OBR with its PIT text and OBX lines.
@@ -489,6 +504,7 @@ Public Class InvestigationTests
         Assert.False(rq.Active)
         Assert.False(InList(HL7MessageProcessDBLayer.getQuickUnSeenRequests(), rq.ID))
         Assert.True(InList(HL7MessageProcessDBLayer.getQuickDoctorsFollowupRequests("2345678A"), rq.ID))
+        Assert.True(InList(HL7MessageProcessDBLayer.getQuickFollowupRequests(), rq.ID))
         Assert.False(HL7MessageProcessDBLayer.hasPendingResults(pat.ID))
 
         ' The reviewer's notes and a cleared follow-up go back through PORQ_UPDATE.
