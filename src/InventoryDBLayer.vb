@@ -68,9 +68,8 @@ Public Class InventoryDBLayer
 
             While reader.Read()
 
-                inv = New Inventory
+                inv = New Inventory(reader("inventory_id"))
 
-                inv.setId(reader("inventory_id"))
                 setInventory(reader, inv)
                 inv.clearDirty()
                 invColl.add(inv)
@@ -111,9 +110,8 @@ Public Class InventoryDBLayer
 
             While reader.Read()
 
-                inv = New Inventory
+                inv = New Inventory(reader("inventory_id"))
 
-                inv.setId(reader("inventory_id"))
                 setInventory(reader, inv)
                 inv.clearDirty()
                 invColl.add(inv)

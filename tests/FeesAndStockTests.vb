@@ -101,6 +101,15 @@ Public Class FeesAndStockTests
         back.QOH = 3
         InventoryDBLayer.saveInventory(back)
         Assert.Equal(3, InventoryDBLayer.getInventoryById(inv.InventoryID).QOH)
+        ' Found by name or by code, a counted item is saved over its own row.
+        Dim byName As Inventory = InventoryDBLayer.getInventoryByName("Gloves " & code)(0)
+        byName.QOH = 4
+        InventoryDBLayer.saveInventory(byName)
+        Dim byCode As Inventory = InventoryDBLayer.getInventoryByCode("INV" & code)(0)
+        Assert.Equal(4, byCode.QOH)
+        byCode.QOH = 6
+        InventoryDBLayer.saveInventory(byCode)
+        Assert.Equal(6, InventoryDBLayer.getInventoryById(inv.InventoryID).QOH)
 
         db.RunScript("insert into INVENTORY_FAVORITES (IF_ID, FAVORITE_ID, INVENTORY_ID, IF_QTY) values (" & (9000 + n) & ", " & (9000 + n) & ", " & inv.InventoryID & ", 4);")
         Dim fav = InventoryFavoriteDBLayer.getSavedInvByFavId(9000 + n)
