@@ -110,6 +110,10 @@ Public Class FeesAndStockTests
         byCode.QOH = 6
         InventoryDBLayer.saveInventory(byCode)
         Assert.Equal(6, InventoryDBLayer.getInventoryById(inv.InventoryID).QOH)
+        ' A second item with the same code is refused.
+        Dim twin As New Inventory
+        twin.Code = code
+        Assert.Equal("Inventory Code already exists!", Assert.Throws(Of Exception)(Sub() InventoryDBLayer.saveInventory(twin)).Message)
 
         db.RunScript("insert into INVENTORY_FAVORITES (IF_ID, FAVORITE_ID, INVENTORY_ID, IF_QTY) values (" & (9000 + n) & ", " & (9000 + n) & ", " & inv.InventoryID & ", 4);")
         Dim fav = InventoryFavoriteDBLayer.getSavedInvByFavId(9000 + n)

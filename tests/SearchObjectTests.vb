@@ -127,7 +127,7 @@ Public Class SearchObjectTests
         db.RunScript(
             "insert into INVENTORY (INVENTORY_ID, INVENTORY_CODE, INVENTORY_NAME) values (1, 'SYR', 'SYRINGE');" & vbLf &
             "insert into INVENTORY (INVENTORY_ID, INVENTORY_CODE, INVENTORY_NAME) values (2, 'BAND', 'BANDAGE');" & vbLf &
-            "insert into INVENTORY (INVENTORY_ID, INVENTORY_CODE, INVENTORY_NAME) values (3, 'SYR', 'SYRINGE 5ML');" & vbLf &
+            "insert into INVENTORY (INVENTORY_ID, INVENTORY_CODE, INVENTORY_NAME) values (3, 'SYR5', 'SYRINGE 5ML');" & vbLf &
             "insert into INVENTORY_USED (INVENTORY_USED_ID, APPOINTMENT_ID, INVENTORY_ID, INVENTORY_USED_QTY) values (10, 100, 1, 2);" & vbLf &
             "insert into INVENTORY_USED (INVENTORY_USED_ID, APPOINTMENT_ID, INVENTORY_ID, INVENTORY_USED_QTY) values (11, 101, 2, 1);" & vbLf &
             "insert into INVENTORY_USED (INVENTORY_USED_ID, APPOINTMENT_ID, INVENTORY_ID, INVENTORY_USED_QTY) values (12, 102, 3, 5);")
@@ -143,7 +143,7 @@ Public Class SearchObjectTests
             rpt.selectObject.projections.Add(inv)
 
             Dim cond As Field = so.GetSearchableFields(True).First(Function(f) f.DisplayName = "Inventory")
-            cond.WhereObject.conditions.Add(New SearchObject.SearchCondition(FieldNamed(cond.SearchableObject.GetSearchableFields(False), "INVENTORY_CODE"), [operator].Equals, "syr"))
+            cond.WhereObject.conditions.Add(New SearchObject.SearchCondition(FieldNamed(cond.SearchableObject.GetSearchableFields(False), "INVENTORY_CODE"), [operator].Like, "syr%"))
             rpt.whereObject.subitems.Add(cond)
 
             Dim ds As DataSet = so.GetDataSet(rpt)
