@@ -248,6 +248,8 @@ Public Class BillingTests
         VoucherDBLayer.setAsWriteOff(w)
         Assert.Equal("W", VoucherDBLayer.GetByID(w.ID.Value).Paid)
         Assert.Equal(20D, PaymentDBLayer.getWriteoffAmount(w.ID.Value))
+        ' Written off, it owes nothing in the outstanding reports.
+        Assert.Equal(0D, CDec(VoucherDBLayer.getPatientOutsSumm(w.ToID.Value).Rows(0)("DUE")))
     End Sub
     <Fact>
     Public Sub TheReportsAgeAndSumTheBillsAndPaymentsOfADoctorAndAReceiptIsFoundAndPrinted()
