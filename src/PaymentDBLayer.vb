@@ -305,7 +305,7 @@ Public Class PaymentDBLayer
                 strCmd += pay.PaymentID & ","
                 strCmd += pay.PaymentSequence & ","
                 strCmd += DBFunction.DateToDB(pay.PaymentRcvdDate) & ","
-                strCmd += DBFunction.StringToDB(Now.ToString("hh:mm:ss"), throwex:=False) & ","
+                strCmd += DBFunction.StringToDB(Now.ToString("HH:mm:ss"), throwex:=False) & ","
                 strCmd += pay.PaymentAmount & ","
                 ''Not relevant as we only want to persist the 3 modifyable amounts.
                 strCmd += "null,"
@@ -357,7 +357,7 @@ Public Class PaymentDBLayer
                 strCmd = "SELECT * FROM PAYMENT_INSERT("
                 strCmd += pay.PaymentSequence & ","
                 strCmd += DBFunction.DateToDB(pay.PaymentRcvdDate) & ","
-                strCmd += DBFunction.StringToDB(Now.ToString("hh:mm:ss"), throwex:=False) & ","
+                strCmd += DBFunction.StringToDB(Now.ToString("HH:mm:ss"), throwex:=False) & ","
                 strCmd += pay.PaymentAmount & ","
                 ''Not relevant as we have already persisted the 3 modifyable amounts.
                 strCmd += "null,"

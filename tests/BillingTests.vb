@@ -251,6 +251,28 @@ Public Class BillingTests
         ' Written off, it owes nothing in the outstanding reports.
         Assert.Equal(0D, CDec(VoucherDBLayer.getPatientOutsSumm(w.ToID.Value).Rows(0)("DUE")))
     End Sub
+
+    ''' <summary>The payment's time, taken and amended, is the 24-hour clock's. The process's clock
+    ''' is put at 14:xx (on the same UTC date) so that a 12-hour time would show.</summary>
+    <Fact>
+    Public Sub APaymentsTimeIsStoredOnThe24HourClock()
+        Dim v = NewBill(40D)
+        VoucherDBLayer.Save(v, False)
+        Dim tz As String = Environment.GetEnvironmentVariable("TZ")
+        Dim k As Integer = 14 - Date.UtcNow.Hour
+        Environment.SetEnvironmentVariable("TZ", If(k < 0, "Etc/GMT+" & -k, "Etc/GMT-" & k))
+        TimeZoneInfo.ClearCachedData()
+        Try
+            Dim pmt = PayCash(VoucherDBLayer.GetByID(v.ID.Value), 40D)
+            Dim sql As String = "select PAYMENT_TIME from PAYMENT where PAYMENT_ID = " & pmt.PaymentID
+            Assert.InRange((Now.TimeOfDay - CType(ExecuteScalar(sql), TimeSpan)).TotalSeconds, 0, 10)
+            PaymentDBLayer.Save(PaymentDBLayer.getPaymentById(pmt.PaymentID))
+            Assert.InRange((Now.TimeOfDay - CType(ExecuteScalar(sql), TimeSpan)).TotalSeconds, 0, 10)
+        Finally
+            Environment.SetEnvironmentVariable("TZ", tz)
+            TimeZoneInfo.ClearCachedData()
+        End Try
+    End Sub
     <Fact>
     Public Sub TheReportsAgeAndSumTheBillsAndPaymentsOfADoctorAndAReceiptIsFoundAndPrinted()
         nextAppt += 1
