@@ -161,6 +161,7 @@ Public Class ClinicalTests
         ExecuteSql("insert into VACCINATION_PLAN values (" & id + 1 & ", 'Plan F " & id & "', '1', 0, 1000, 'F', '0')")
         ExecuteSql("insert into VACCINATION_PLAN values (" & id + 2 & ", 'Plan ATSI " & id & "', '1', 0, 1000, null, '1')")
         ExecuteSql("insert into VACCINATION_PLAN values (" & id + 3 & ", 'Plan old " & id & "', '1', 1000, 2000, null, '0')")
+        ExecuteSql("insert into VACCINATION_PLAN values (" & id + 4 & ", 'Plan 4m " & id & "', '1', 4, 5, null, '0')")
 
         Dim names As New List(Of String)
         For Each v As Vaccine In VaccineDBLayer.GetVaccineList()
@@ -190,6 +191,13 @@ Public Class ClinicalTests
             If p.Name.EndsWith(" " & id) Then plans.Add(p.Name)
         Next
         Assert.Equal(New String() {"Plan A " & id}, plans.ToArray())
+        ' A baby's age is its completed months.
+        pat.DOB = Today.AddMonths(-4)
+        plans.Clear()
+        For Each p As VaccinationPlan In VaccinationPlanDBLayer.getPlansbyAge(pat)
+            If p.Name.EndsWith(" " & id) Then plans.Add(p.Name)
+        Next
+        Assert.Equal(New String() {"Plan A " & id, "Plan 4m " & id}, plans.ToArray())
     End Sub
 
     <Fact>

@@ -476,12 +476,18 @@ END^
 
 -- The active plans whose age band (months) holds the patient's age, for the patient's sex
 -- (VP_SEX blank: any) and, for VP_ATSI_ONLY plans, Aboriginal or Torres Strait Islander patients.
+-- The age is the completed months from DOB when it is given, else AGE_IN_MONTHS.
 CREATE PROCEDURE VACCINATION_PLAN_SELECT (
     PATIENT_ID integer, DOB date, AGE_IN_MONTHS integer, SEX varchar(10), ATSI char(1))
 RETURNS (VP_ID integer, VP_NAME varchar(100), VP_ACTIVE char(1), VM_AGE_IN_MONTHS_LOWER integer,
     VM_AGE_IN_MONTHS_UPPER integer)
 AS
 BEGIN
+    IF (DOB IS NOT NULL) THEN
+    BEGIN
+        AGE_IN_MONTHS = DATEDIFF(MONTH FROM DOB TO CURRENT_DATE);
+        IF (DATEADD(AGE_IN_MONTHS MONTH TO DOB) > CURRENT_DATE) THEN AGE_IN_MONTHS = AGE_IN_MONTHS - 1;
+    END
     FOR SELECT VP_ID, VP_NAME, VP_ACTIVE, VM_AGE_IN_MONTHS_LOWER, VM_AGE_IN_MONTHS_UPPER
         FROM VACCINATION_PLAN
         WHERE VP_ACTIVE = '1'
