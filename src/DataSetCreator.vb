@@ -12,6 +12,24 @@ Public Class DataSetCreator
     End Sub
 
     Private mvarMainTable As String = ""
+    ' Firebird 3 takes names of 31 characters at most: joined columns are selected under short
+    ' aliases, and getTable gives each column back the long name that the relations and the report read.
+    Private mvarLongNames As New Hashtable
+
+    Private Function colAlias(ByVal longName As String) As String
+        colAlias = "C" & mvarLongNames.Count
+        mvarLongNames.Add(colAlias, UCase(Trim(longName)))
+    End Function
+
+    Private Function getTable(ByVal hdlr As IDBHandler, ByVal sql As String) As DataTable
+        Dim dt As DataTable = hdlr.getDataTable(sql)
+        Dim c As DataColumn
+        For Each c In dt.Columns
+            ' A field chosen twice keeps its alias the second time, as the fill would rename it.
+            If mvarLongNames.ContainsKey(c.ColumnName) AndAlso Not dt.Columns.Contains(mvarLongNames(c.ColumnName)) Then c.ColumnName = mvarLongNames(c.ColumnName)
+        Next
+        Return dt
+    End Function
 
     Public Function GetDataSet(ByVal rpt As Report) As DataSet
         Dim ds As New DataSet
@@ -95,9 +113,9 @@ Public Class DataSetCreator
         fromstr = fd.TableName & " " & fd.RelationName
         For Each f In fd.Fields
             If f.FieldType <> FieldType.Subitem Then
-                ' Aliases combine the relation and field names so columns from joined tables
-                ' cannot collide. For example, "V.Date as VDate,".
-                select1 = select1 & fd.RelationName & "." & f.DBFieldName & " as " & fd.RelationName & f.DBFieldName & ","
+                ' Column names combine the relation and field names so columns from joined tables
+                ' cannot collide. For example, "V.Date as C0," gives the column VDATE.
+                select1 = select1 & fd.RelationName & "." & f.DBFieldName & " as " & colAlias(fd.RelationName & f.DBFieldName) & ","
             End If
             If f.FieldType = FieldType.Subitem Then
                 If f.SubItemType = SubItemType.Parent Then
@@ -120,7 +138,7 @@ Public Class DataSetCreator
         sql &= wherestring
 
         Debug.WriteLine(sql)
-        rs = hdlr.getDataTable(sql)
+        rs = getTable(hdlr, sql)
         rs.TableName = fd.RelationName
         ds.Tables.Add(rs)
         If Not parentfield Is Nothing Then
@@ -153,9 +171,9 @@ Public Class DataSetCreator
         Dim f As Field
         For Each f In fd.Fields
             If f.FieldType <> FieldType.Subitem AndAlso f.FieldType <> FieldType.CalculatedField Then
-                s = s & " " & fd.RelationName & "." & f.DBFieldName & " as " & fd.RelationName & f.DBFieldName & ","
+                s = s & " " & fd.RelationName & "." & f.DBFieldName & " as " & colAlias(fd.RelationName & f.DBFieldName) & ","
             ElseIf f.FieldType = FieldType.CalculatedField Then
-                s = s & " " & fd.RelationName & "." & f.DBFieldName & " as " & fd.RelationName & f.CalculatedFieldFormatter.getFieldName & ","
+                s = s & " " & fd.RelationName & "." & f.DBFieldName & " as " & colAlias(fd.RelationName & f.CalculatedFieldFormatter.getFieldName) & ","
 
             Else
                 If f.SubItemType = SubItemType.Parent Then
@@ -269,7 +287,7 @@ Public Class DataSetCreator
         sql &= sqlpart
 
         Debug.WriteLine(sql)
-        Return hdlr.getdataTable(sql)
+        Return getTable(hdlr, sql)
 
     End Function
     ' adds  where condition

@@ -143,6 +143,35 @@ Public Class ReportTests
     End Sub
 
     <Fact>
+    Public Sub APatientReportGivesThePathologyRequestsAndTheirLabUnderColumnNamesLongerThanTheServerTakes()
+        Dim t = Tag()
+        Dim pid = NewPatient("PATH" & t)
+        Dim lab = CInt(ExecuteScalar("insert into PD_PATHOLOGY (PD_PATHOLOGY_NAME, PD_PATHOLOGY_ADDRESS1) values ('LAB " & t & "', '1 LAB ST') returning PD_PATHOLOGY_ID"))
+        Dim req = CInt(ExecuteScalar("insert into PD_REQUEST (PATIENT_ID, PD_REQUEST_PATHOLOGY_ID) values (" & pid & ", " & lab & ") returning PD_REQUEST_ID"))
+        Dim before As StaffDetails = modDeclare.CurrStaff
+        modDeclare.CurrStaff = New StaffDetails With {.ProvNo = "2426621B"}
+        Dim so As SearchObject.ISearchableObject = CType(New Patient(), SearchObject.ISearchableObjectProvider).getSearchableObject(GetType(Patient))
+        Dim rpt As New SearchObject.Report(so)
+        rpt.selectObject.projections.Add(SearchObjectTests.FieldNamed(so.GetPkFields(), "PATIENT_ID"))
+        Dim reqs As SearchObject.Field = so.GetSelectableFields().First(Function(f) f.DisplayName = "Pathology Request")
+        For Each f In reqs.SearchableObject.GetMandatoryFields()
+            reqs.Fields.Add(f)
+        Next
+        Dim labOf As SearchObject.Field = reqs.SearchableObject.GetSelectableFields().First(Function(f) f.DisplayName = "Pathology")
+        labOf.Fields.Add(SearchObjectTests.FieldNamed(labOf.SearchableObject.GetSelectableFields(False), "PD_PATHOLOGY_ADDRESS1"))
+        reqs.Fields.Add(labOf)
+        rpt.selectObject.projections.Add(reqs)
+        rpt.whereObject.conditions.Add(New SearchObject.SearchCondition(SearchObjectTests.FieldNamed(so.GetSearchableFields(False), "PATIENT_LNAME"), SearchObject.operator.Equals, "path" & t))
+
+        Dim ds As DataSet = so.GetDataSet(rpt)
+        modDeclare.CurrStaff = before
+        Dim request As DataRow = ds.Tables(rpt.RootTableName).Rows.Cast(Of DataRow)().Single().GetChildRows(ds.Relations(0)).Single()
+        Assert.Equal(req, CInt(request("PAT_PATH_REQPD_REQUEST_ID")))
+        Assert.Equal(lab, CInt(request("PAT_PATH_REQPD_REQUEST_PATHOLOGY_ID")))
+        Assert.Equal("1 LAB ST", CStr(request("PD_PATHOLOGYPD_PATHOLOGY_ADDRESS1")))
+    End Sub
+
+    <Fact>
     Public Sub TheClinicalSummaryDatasetIsFilledFromThePatientsRowsAndReadTyped()
         Dim t = Tag()
         Dim pid = NewPatient("SUM" & t, "F")
