@@ -9,17 +9,18 @@ Public Class Age : Implements ICalculatedFieldFormatter
 	Private mvarCond As String = ""
 
 	Public Function getDbOperator(ByVal op As SearchObject.[operator]) As String Implements SearchObject.ICalculatedFieldFormatter.getDbOperator
+		' A later birth date is a younger patient, so the comparison of ages turns round on the date.
 		Select Case op
 			Case SearchObject.[operator].Equals
 				Return "="
 			Case SearchObject.[operator].LessThan
-				Return "<"
-			Case SearchObject.[operator].LessThanOrEquals
-				Return "<="
-			Case SearchObject.[operator].MoreThan
 				Return ">"
-			Case SearchObject.[operator].MoreThanOrEquals
+			Case SearchObject.[operator].LessThanOrEquals
 				Return ">="
+			Case SearchObject.[operator].MoreThan
+				Return "<"
+			Case SearchObject.[operator].MoreThanOrEquals
+				Return "<="
 		End Select
 	End Function
 

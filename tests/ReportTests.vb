@@ -172,6 +172,23 @@ Public Class ReportTests
     End Sub
 
     <Fact>
+    Public Sub AnAgeConditionSelectsThePatientsOlderThanTheAge()
+        Dim t = Tag()
+        Dim byAge = {30, 45, 70}.ToDictionary(Function(age) age, Function(age) NewPatient("AGE" & t))
+        For Each p In byAge
+            ExecuteSql("update PATIENT set PATIENT_DOB = @p0 where PATIENT_ID = @p1", Today.AddYears(-p.Key).AddDays(-1), p.Value)
+        Next
+        Dim so As SearchObject.ISearchableObject = CType(New Patient(), SearchObject.ISearchableObjectProvider).getSearchableObject(GetType(Patient))
+        Dim rpt As New SearchObject.Report(so)
+        rpt.selectObject.projections.Add(SearchObjectTests.FieldNamed(so.GetPkFields(), "PATIENT_ID"))
+        rpt.whereObject.conditions.Add(New SearchObject.SearchCondition(SearchObjectTests.FieldNamed(so.GetSearchableFields(False), "PATIENT_LNAME"), SearchObject.operator.Equals, "age" & t))
+        rpt.whereObject.conditions.Add(New SearchObject.SearchCondition(so.GetSearchableFields(False).First(Function(f) f.DisplayName = "Age"), SearchObject.operator.MoreThan, "40"))
+
+        Dim found = so.GetDataSet(rpt).Tables(rpt.RootTableName).Rows.Cast(Of DataRow)().Select(Function(r) CInt(r("PATIENT_ID"))).OrderBy(Function(i) i).ToArray()
+        Assert.Equal({byAge(45), byAge(70)}, found)
+    End Sub
+
+    <Fact>
     Public Sub TheClinicalSummaryDatasetIsFilledFromThePatientsRowsAndReadTyped()
         Dim t = Tag()
         Dim pid = NewPatient("SUM" & t, "F")
