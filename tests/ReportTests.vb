@@ -189,6 +189,29 @@ Public Class ReportTests
     End Sub
 
     <Fact>
+    Public Sub APaymentReportGivesThePaymentsGstAndItsBillsAmountAndDiscount()
+        Dim billId = CInt(ExecuteScalar("insert into BILL (BILL_ID, BILL_SUBTOTAL, BILL_GST, BILL_TOTAL) values (gen_id(GEN_BILL_ID, 1), 100, 10, 110) returning BILL_ID"))
+        Dim payId = CInt(ExecuteScalar("insert into PAYMENT (PAYMENT_ID, BILL_ID, PAYMENT_AMOUNT, PAYMENT_CASH_AMOUNT) values (gen_id(GEN_PAYMENT_ID, 1), " & billId & ", 66, 66) returning PAYMENT_ID"))
+        For Each part In {({55, 5}), ({11, 1})}
+            ExecuteSql("insert into BILL_ITEM_PAYMENT (BILL_ID, PAYMENT_ID, BILL_ITEM_PAYMENT_AMOUNT, BILL_ITEM_PAYMENT_GST) values (@p0, @p1, @p2, @p3)", billId, payId, part(0), part(1))
+        Next
+        Dim so As SearchObject.ISearchableObject = CType(New Payment(), SearchObject.ISearchableObjectProvider).getSearchableObject(GetType(Payment))
+        Dim rpt As New SearchObject.Report(so)
+        rpt.selectObject.projections.Add(SearchObjectTests.FieldNamed(so.GetPkFields(), "PAYMENT_ID"))
+        rpt.selectObject.projections.Add(SearchObjectTests.FieldNamed(so.GetSelectableFields(False), "PAYMENT_TOTAL_GST"))
+        Dim bill As SearchObject.Field = so.GetSelectableFields().First(Function(f) f.DisplayName = "Bill")
+        bill.Fields.Add(SearchObjectTests.FieldNamed(bill.SearchableObject.GetSelectableFields(False), "BILL_AMOUNT"))
+        bill.Fields.Add(SearchObjectTests.FieldNamed(bill.SearchableObject.GetSelectableFields(False), "BILL_DISCOUNT"))
+        rpt.selectObject.projections.Add(bill)
+        rpt.whereObject.conditions.Add(New SearchObject.SearchCondition(SearchObjectTests.FieldNamed(so.GetPkFields(), "PAYMENT_ID"), SearchObject.operator.Equals, payId))
+
+        Dim payment As DataRow = so.GetDataSet(rpt).Tables(rpt.RootTableName).Rows.Cast(Of DataRow)().Single()
+        Assert.Equal(6D, CDec(payment("PAYMENT_TOTAL_GST")))
+        Assert.Equal(110D, CDec(payment("PAYBILLBILL_AMOUNT")))
+        Assert.Equal(0D, CDec(payment("PAYBILLBILL_DISCOUNT")))
+    End Sub
+
+    <Fact>
     Public Sub TheClinicalSummaryDatasetIsFilledFromThePatientsRowsAndReadTyped()
         Dim t = Tag()
         Dim pid = NewPatient("SUM" & t, "F")

@@ -129,7 +129,10 @@ CREATE TABLE BILL (
     CREATEDTIMESTAMP timestamp,
     LASTUPDATEDTIMESTAMP timestamp,
     REPACCOUNTREFERENCE varchar(100),
-    REPSERVICEPROVIDER varchar(100)
+    REPSERVICEPROVIDER varchar(100),
+    -- The report's amount and discount, as the bill works them out: its items' total, and no discount.
+    BILL_AMOUNT COMPUTED BY (BILL_TOTAL),
+    BILL_DISCOUNT numeric(12,2) COMPUTED BY (0)
 );
 
 CREATE TABLE SERVICE_BILL_ITEM (
@@ -257,6 +260,8 @@ CREATE TABLE BILL_ITEM_PAYMENT (
     BILL_ITEM_PAYMENT_AMOUNT numeric(12,2),
     BILL_ITEM_PAYMENT_GST numeric(12,4)
 );
+-- The payment's GST is the sum of its item allocations' GST (added here, once BILL_ITEM_PAYMENT exists).
+ALTER TABLE PAYMENT ADD PAYMENT_TOTAL_GST COMPUTED BY ((SELECT COALESCE(SUM(I.BILL_ITEM_PAYMENT_GST), 0) FROM BILL_ITEM_PAYMENT I WHERE I.PAYMENT_ID = PAYMENT.PAYMENT_ID));
 
 CREATE TABLE BILL_PAY (
     PAYMENT_ID integer,
