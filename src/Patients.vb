@@ -247,8 +247,9 @@ Public Class PatientMeasurementSearch
             Case SearchObject.operator.PatientHasMeasurement, SearchObject.operator.PatientHasNotMeasurement
                 strWhere = "exists (select * from PATIENT_MEASUREMENTS pm_123 where <PARENTTABLE>.PATIENT_ID = pm_123.PATIENT_ID and PAT_MEA_GPCODE = '{0}' "
                 strWhere = String.Format(strWhere, measure.TypeGPCode)
-                strWhere &= GetRangeStr("PAT_MEA_RECDATE", range)
+                strWhere &= GetRangeStr("PAT_MEA_RECDATE", range).Replace("<CURRTABLE>", "pm_123")
                 strWhere &= ")"
+                If selectedOperator = SearchObject.operator.PatientHasNotMeasurement Then strWhere = "not " & strWhere
         End Select
         Return strWhere
     End Function
@@ -293,9 +294,9 @@ Public Class PatientMeasurementSearch
             Case SearchObject.TimeRange.SixMonths
                 datet = Today.AddMonths(-6)
         End Select
-        strRet = "<CURRTABLE>.{0} >= '{1}'"
+        strRet = " and <CURRTABLE>.{0} >= '{1}'"
         ' The escaped slashes are always written as "/" whatever the culture's date separator
-        ' is. For example, OneYearHalf produces "<CURRTABLE>.PAT_MEA_RECDATE >= 'yyyy/MM/dd'"
+        ' is. For example, OneYearHalf produces " and <CURRTABLE>.PAT_MEA_RECDATE >= 'yyyy/MM/dd'"
         ' for the date 18 months ago.
         strRet = String.Format(strRet, field, datet.ToString("yyyy\/MM\/dd"))
         Return strRet

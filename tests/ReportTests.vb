@@ -21,10 +21,15 @@ Public Class ReportTests
     Public Sub AMeasurementConditionSelectsThePatientsWithThatMeasurement()
         Dim measured = NewPatient("MEASURED")
         Dim other = NewPatient("UNMEASURED")
+        Dim longAgo = NewPatient("MEASURED LONG AGO")
         ExecuteScalar("insert into PATIENT_MEASUREMENTS (PAT_MEA_ID, PATIENT_ID, PAT_MEA_RECDATE, PAT_MEA_GPCODE, PAT_MEA_NUM1) values (gen_id(GEN_PAT_MEA_ID, 1), " & measured & ", current_date, 'HBA1C', 7.1) returning PAT_MEA_ID")
-        Dim cond = New PatientMeasurementSearch().GetWhereCondition(New MeasureItem With {.TypeGPCode = "HBA1C"}, SearchObject.operator.PatientHasMeasurement, SearchObject.TimeRange.AnyTime)
-        Dim found = Ids("select PATIENT_ID from PATIENT where PATIENT_ID in (" & measured & "," & other & ") and " & cond.Replace("<PARENTTABLE>", "PATIENT"))
-        Assert.Equal({measured}, found)
+        ExecuteScalar("insert into PATIENT_MEASUREMENTS (PAT_MEA_ID, PATIENT_ID, PAT_MEA_RECDATE, PAT_MEA_GPCODE, PAT_MEA_NUM1) values (gen_id(GEN_PAT_MEA_ID, 1), " & longAgo & ", current_date - 800, 'HBA1C', 6.5) returning PAT_MEA_ID")
+        Dim found = Function(op As SearchObject.operator, range As SearchObject.TimeRange) Ids("select PATIENT_ID from PATIENT where PATIENT_ID in (" & measured & "," & other & "," & longAgo & ") and " &
+            New PatientMeasurementSearch().GetWhereCondition(New MeasureItem With {.TypeGPCode = "HBA1C"}, op, range).Replace("<PARENTTABLE>", "PATIENT") & " order by PATIENT_ID")
+        Assert.Equal({measured, longAgo}, found(SearchObject.operator.PatientHasMeasurement, SearchObject.TimeRange.AnyTime))
+        ' "Has not" negates the measurement, and a time range keeps only the measurements taken in it.
+        Assert.Equal({measured}, found(SearchObject.operator.PatientHasMeasurement, SearchObject.TimeRange.OneYear))
+        Assert.Equal({other, longAgo}, found(SearchObject.operator.PatientHasNotMeasurement, SearchObject.TimeRange.TwoYears))
     End Sub
 
     <Fact>
