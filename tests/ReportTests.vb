@@ -21,10 +21,15 @@ Public Class ReportTests
     Public Sub AMeasurementConditionSelectsThePatientsWithThatMeasurement()
         Dim measured = NewPatient("MEASURED")
         Dim other = NewPatient("UNMEASURED")
+        Dim longAgo = NewPatient("MEASURED LONG AGO")
         ExecuteScalar("insert into PATIENT_MEASUREMENTS (PAT_MEA_ID, PATIENT_ID, PAT_MEA_RECDATE, PAT_MEA_GPCODE, PAT_MEA_NUM1) values (gen_id(GEN_PAT_MEA_ID, 1), " & measured & ", current_date, 'HBA1C', 7.1) returning PAT_MEA_ID")
-        Dim cond = New PatientMeasurementSearch().GetWhereCondition(New MeasureItem With {.TypeGPCode = "HBA1C"}, SearchObject.operator.PatientHasMeasurement, SearchObject.TimeRange.AnyTime)
-        Dim found = Ids("select PATIENT_ID from PATIENT where PATIENT_ID in (" & measured & "," & other & ") and " & cond.Replace("<PARENTTABLE>", "PATIENT"))
-        Assert.Equal({measured}, found)
+        ExecuteScalar("insert into PATIENT_MEASUREMENTS (PAT_MEA_ID, PATIENT_ID, PAT_MEA_RECDATE, PAT_MEA_GPCODE, PAT_MEA_NUM1) values (gen_id(GEN_PAT_MEA_ID, 1), " & longAgo & ", current_date - 800, 'HBA1C', 6.5) returning PAT_MEA_ID")
+        Dim found = Function(op As SearchObject.operator, range As SearchObject.TimeRange) Ids("select PATIENT_ID from PATIENT where PATIENT_ID in (" & measured & "," & other & "," & longAgo & ") and " &
+            New PatientMeasurementSearch().GetWhereCondition(New MeasureItem With {.TypeGPCode = "HBA1C"}, op, range).Replace("<PARENTTABLE>", "PATIENT") & " order by PATIENT_ID")
+        Assert.Equal({measured, longAgo}, found(SearchObject.operator.PatientHasMeasurement, SearchObject.TimeRange.AnyTime))
+        ' "Has not" negates the measurement, and a time range keeps only the measurements taken in it.
+        Assert.Equal({measured}, found(SearchObject.operator.PatientHasMeasurement, SearchObject.TimeRange.OneYear))
+        Assert.Equal({other, longAgo}, found(SearchObject.operator.PatientHasNotMeasurement, SearchObject.TimeRange.TwoYears))
     End Sub
 
     <Fact>
@@ -140,6 +145,75 @@ Public Class ReportTests
             Dim children = r.GetChildRows(rel).Select(Function(c) CInt(c(meas.RelationName & "PAT_MEA_ID"))).OrderBy(Function(i) i).ToArray()
             Assert.Equal(If(CInt(r("PATIENT_ID")) = withTwo, measIds, New Integer() {}), children)
         Next
+    End Sub
+
+    <Fact>
+    Public Sub APatientReportGivesThePathologyRequestsAndTheirLabUnderColumnNamesLongerThanTheServerTakes()
+        Dim t = Tag()
+        Dim pid = NewPatient("PATH" & t)
+        Dim lab = CInt(ExecuteScalar("insert into PD_PATHOLOGY (PD_PATHOLOGY_NAME, PD_PATHOLOGY_ADDRESS1) values ('LAB " & t & "', '1 LAB ST') returning PD_PATHOLOGY_ID"))
+        Dim req = CInt(ExecuteScalar("insert into PD_REQUEST (PATIENT_ID, PD_REQUEST_PATHOLOGY_ID) values (" & pid & ", " & lab & ") returning PD_REQUEST_ID"))
+        Dim before As StaffDetails = modDeclare.CurrStaff
+        modDeclare.CurrStaff = New StaffDetails With {.ProvNo = "2426621B"}
+        Dim so As SearchObject.ISearchableObject = CType(New Patient(), SearchObject.ISearchableObjectProvider).getSearchableObject(GetType(Patient))
+        Dim rpt As New SearchObject.Report(so)
+        rpt.selectObject.projections.Add(SearchObjectTests.FieldNamed(so.GetPkFields(), "PATIENT_ID"))
+        Dim reqs As SearchObject.Field = so.GetSelectableFields().First(Function(f) f.DisplayName = "Pathology Request")
+        For Each f In reqs.SearchableObject.GetMandatoryFields()
+            reqs.Fields.Add(f)
+        Next
+        Dim labOf As SearchObject.Field = reqs.SearchableObject.GetSelectableFields().First(Function(f) f.DisplayName = "Pathology")
+        labOf.Fields.Add(SearchObjectTests.FieldNamed(labOf.SearchableObject.GetSelectableFields(False), "PD_PATHOLOGY_ADDRESS1"))
+        reqs.Fields.Add(labOf)
+        rpt.selectObject.projections.Add(reqs)
+        rpt.whereObject.conditions.Add(New SearchObject.SearchCondition(SearchObjectTests.FieldNamed(so.GetSearchableFields(False), "PATIENT_LNAME"), SearchObject.operator.Equals, "path" & t))
+
+        Dim ds As DataSet = so.GetDataSet(rpt)
+        modDeclare.CurrStaff = before
+        Dim request As DataRow = ds.Tables(rpt.RootTableName).Rows.Cast(Of DataRow)().Single().GetChildRows(ds.Relations(0)).Single()
+        Assert.Equal(req, CInt(request("PAT_PATH_REQPD_REQUEST_ID")))
+        Assert.Equal(lab, CInt(request("PAT_PATH_REQPD_REQUEST_PATHOLOGY_ID")))
+        Assert.Equal("1 LAB ST", CStr(request("PD_PATHOLOGYPD_PATHOLOGY_ADDRESS1")))
+    End Sub
+
+    <Fact>
+    Public Sub AnAgeConditionSelectsThePatientsOlderThanTheAge()
+        Dim t = Tag()
+        Dim byAge = {30, 45, 70}.ToDictionary(Function(age) age, Function(age) NewPatient("AGE" & t))
+        For Each p In byAge
+            ExecuteSql("update PATIENT set PATIENT_DOB = @p0 where PATIENT_ID = @p1", Today.AddYears(-p.Key).AddDays(-1), p.Value)
+        Next
+        Dim so As SearchObject.ISearchableObject = CType(New Patient(), SearchObject.ISearchableObjectProvider).getSearchableObject(GetType(Patient))
+        Dim rpt As New SearchObject.Report(so)
+        rpt.selectObject.projections.Add(SearchObjectTests.FieldNamed(so.GetPkFields(), "PATIENT_ID"))
+        rpt.whereObject.conditions.Add(New SearchObject.SearchCondition(SearchObjectTests.FieldNamed(so.GetSearchableFields(False), "PATIENT_LNAME"), SearchObject.operator.Equals, "age" & t))
+        rpt.whereObject.conditions.Add(New SearchObject.SearchCondition(so.GetSearchableFields(False).First(Function(f) f.DisplayName = "Age"), SearchObject.operator.MoreThan, "40"))
+
+        Dim found = so.GetDataSet(rpt).Tables(rpt.RootTableName).Rows.Cast(Of DataRow)().Select(Function(r) CInt(r("PATIENT_ID"))).OrderBy(Function(i) i).ToArray()
+        Assert.Equal({byAge(45), byAge(70)}, found)
+    End Sub
+
+    <Fact>
+    Public Sub APaymentReportGivesThePaymentsGstAndItsBillsAmountAndDiscount()
+        Dim billId = CInt(ExecuteScalar("insert into BILL (BILL_ID, BILL_SUBTOTAL, BILL_GST, BILL_TOTAL) values (gen_id(GEN_BILL_ID, 1), 100, 10, 110) returning BILL_ID"))
+        Dim payId = CInt(ExecuteScalar("insert into PAYMENT (PAYMENT_ID, BILL_ID, PAYMENT_AMOUNT, PAYMENT_CASH_AMOUNT) values (gen_id(GEN_PAYMENT_ID, 1), " & billId & ", 66, 66) returning PAYMENT_ID"))
+        For Each part In {({55, 5}), ({11, 1})}
+            ExecuteSql("insert into BILL_ITEM_PAYMENT (BILL_ID, PAYMENT_ID, BILL_ITEM_PAYMENT_AMOUNT, BILL_ITEM_PAYMENT_GST) values (@p0, @p1, @p2, @p3)", billId, payId, part(0), part(1))
+        Next
+        Dim so As SearchObject.ISearchableObject = CType(New Payment(), SearchObject.ISearchableObjectProvider).getSearchableObject(GetType(Payment))
+        Dim rpt As New SearchObject.Report(so)
+        rpt.selectObject.projections.Add(SearchObjectTests.FieldNamed(so.GetPkFields(), "PAYMENT_ID"))
+        rpt.selectObject.projections.Add(SearchObjectTests.FieldNamed(so.GetSelectableFields(False), "PAYMENT_TOTAL_GST"))
+        Dim bill As SearchObject.Field = so.GetSelectableFields().First(Function(f) f.DisplayName = "Bill")
+        bill.Fields.Add(SearchObjectTests.FieldNamed(bill.SearchableObject.GetSelectableFields(False), "BILL_AMOUNT"))
+        bill.Fields.Add(SearchObjectTests.FieldNamed(bill.SearchableObject.GetSelectableFields(False), "BILL_DISCOUNT"))
+        rpt.selectObject.projections.Add(bill)
+        rpt.whereObject.conditions.Add(New SearchObject.SearchCondition(SearchObjectTests.FieldNamed(so.GetPkFields(), "PAYMENT_ID"), SearchObject.operator.Equals, payId))
+
+        Dim payment As DataRow = so.GetDataSet(rpt).Tables(rpt.RootTableName).Rows.Cast(Of DataRow)().Single()
+        Assert.Equal(6D, CDec(payment("PAYMENT_TOTAL_GST")))
+        Assert.Equal(110D, CDec(payment("PAYBILLBILL_AMOUNT")))
+        Assert.Equal(0D, CDec(payment("PAYBILLBILL_DISCOUNT")))
     End Sub
 
     <Fact>
