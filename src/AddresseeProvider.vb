@@ -131,7 +131,7 @@ Public Class AddresseeProvider
                 .UniqueProviderName = Me.UniqueName
                 .LetterFieldType = LetterFieldType.UserDefinedNotSelected
                 f2 = New AggregareFieldMerger
-                f2.FieldList.Add("1^ab.SecondAddress1")
+                f2.FieldList.Add("1^SecondAddress1")
                 f2.NewLines.Add(1)
                 f2.FieldList.Add("1^SecondAddress2")
                 f2.NewLines.Add(1)

@@ -100,6 +100,29 @@ Public Class LetterMergeTests
     End Sub
 
     <Fact>
+    Public Sub MergeFillsTheDoctorsSmallAddressAndTheAddresseesSecondAddress()
+        Dim p As PatientDetails = PatientTests.Register("Gwen")
+        Dim doctor As Integer = AppointmentTests.NewStaff("LSA" & p.ID)
+        db.RunScript("insert into PRACTICE (PRACTICE_ID, PRACTICE_ADDRESS1, PRACTICE_SUBURB, PRACTICE_STATE, PRACTICE_PCODE) values (" & doctor + 800000 & ", '2 QUAY ST', 'HOBART', 'TAS', '7000');" & vbLf & _
+            "update STAFF set STAFF_PRACTICE_ID = " & doctor + 800000 & " where STAFF_ID = " & doctor & ";")
+        Dim addressee As New AddBook
+        addressee.SecondAddress1 = "po box 5"
+        addressee.SecondSuburb = "sandy bay"
+        Dim tmp As New TemplateMaster
+        tmp.TStreamTypeStr = "RichTextFormat"
+        tmp.setContent("{\rtf1\ansi {\field{\*\fldinst MERGEFIELD A}{\fldrslt <Doctor:Address Small>}}|" & _
+            "{\field{\*\fldinst MERGEFIELD B}{\fldrslt <Addressee:Full Address (Second)>}}\par}")
+        Dim ids As New ArrayList
+        ids.Add(New RecordID(RecordIdType.AddressId, 0) With {.Object = addressee})
+        ids.Add(New RecordID(RecordIdType.DoctorID, doctor))
+        Dim tx As New TXTextControl.TextControl
+
+        LetterDocument.LoadLetterFromTemplate(tx, tmp, ids, True).Merge()
+
+        Assert.Equal("2 QUAY ST, HOBART, TAS 7000|Po Box 5" & vbCrLf & "Sandy Bay" & vbCrLf, tx.Text)
+    End Sub
+
+    <Fact>
     Public Sub PlainTextMergeReplacesEachProvidersFields()
         Dim p As PatientDetails = PatientTests.Register("Ines")
         Dim doctor As Integer = AppointmentTests.NewStaff("LPT" & p.ID)

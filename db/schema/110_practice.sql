@@ -77,6 +77,8 @@ CREATE TABLE PRACTICE (
     PRACTICE_SUBURB varchar(50),
     PRACTICE_STATE varchar(20),
     PRACTICE_PCODE varchar(10),
+    -- The letters' doctor field "Address Small": the address on one line.
+    ADDRESS_SMALL COMPUTED BY (COALESCE(PRACTICE_ADDRESS1 || ', ', '') || COALESCE(PRACTICE_ADDRESS2 || ', ', '') || COALESCE(PRACTICE_SUBURB || ', ', '') || COALESCE(PRACTICE_STATE || ' ', '') || COALESCE(PRACTICE_PCODE, '')),
     PRACTICE_COUNTRY varchar(50),
     PRACTICE_PHONE1 varchar(30),
     PRACTICE_PHONE2 varchar(30),
