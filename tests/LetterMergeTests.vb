@@ -123,6 +123,57 @@ Public Class LetterMergeTests
     End Sub
 
     <Fact>
+    Public Sub MergeOpensEachPickListWithItsLayoutAndFillsThePickedRecords()
+        Dim p As PatientDetails = PatientTests.Register("Hana")
+        Dim doctor As Integer = AppointmentTests.NewStaff("LPK" & p.ID)
+        AppointmentTests.Book(doctor, New Date(2020, 7, 8), p.ID)
+        RecallTests.NewRecall(p.ID, doctor, "Pap smear", New Date(2020, 9, 1))
+        db.RunScript("insert into PATIENT_VACC_CARE_PLAN (PATIENT_ID, PVCP_VM_NAME, PVCP_DATE_DUE) values (" & p.ID & ", 'MMR', '2031-01-01');")
+        EncounterNoteDBLayer.Save(New EncounterNote With {.PatientID = p.ID, .NotesDate = New Date(2031, 1, 2), .Notes = "Chest clear"})
+        HL7MessageProcessDBLayer.saveResults(InvestigationTests.ReceivedResult("LPK" & p.ID, -1, p))
+        Dim tmp As New TemplateMaster
+        tmp.TStreamTypeStr = "RichTextFormat"
+        Dim fields As String() = {"Doctor:Lastname", "Appointment:For Date", "MailMerge:Recall Reason", "Immunisation:Vaccine Name",
+            "Summary:Progress Notes (Selected)", "Summary:Investigation Results (Selected)"}
+        tmp.setContent("{\rtf1\ansi " & String.Join("|", fields.Select(Function(f, i) "{\field{\*\fldinst MERGEFIELD F" & i & "}{\fldrslt <" & f & ">}}")) & "\par}")
+        Dim ids As New ArrayList
+        ids.Add(New RecordID(RecordIdType.PatientId, p.ID))
+        Dim tx As New TXTextControl.TextControl
+        ' The user ticks the patient's records, and the new doctor among the staff, in each list.
+        Dim picked As New List(Of String)
+        Dim timer As New System.Windows.Forms.Timer With {.Interval = 200}
+        AddHandler timer.Tick, Sub()
+                                   For Each frm As CustomControls.FrmSelect In System.Windows.Forms.Application.OpenForms.OfType(Of CustomControls.FrmSelect)().ToList()
+                                       picked.Add(frm.Text)
+                                       Dim grid As System.Windows.Forms.DataGridView = frm.Controls.OfType(Of System.Windows.Forms.DataGridView)().Single()
+                                       Dim check As System.Windows.Forms.DataGridViewColumn = grid.Columns.Cast(Of System.Windows.Forms.DataGridViewColumn)().Single(Function(c) c.DataPropertyName = "DTSelected" OrElse c.DataPropertyName = "Selected")
+                                       For Each r As System.Windows.Forms.DataGridViewRow In grid.Rows
+                                           Dim row As DataRowView = TryCast(r.DataBoundItem, DataRowView)
+                                           If row Is Nothing OrElse Not row.Row.Table.Columns.Contains("STAFF_ID") OrElse CInt(row("STAFF_ID")) = doctor Then r.Cells(check.Index).Value = True
+                                       Next
+                                       frm.AcceptButton.PerformClick()
+                                   Next
+                                   For Each frm As frmUserDefinedVal In System.Windows.Forms.Application.OpenForms.OfType(Of frmUserDefinedVal)().ToList()
+                                       frm.Close()
+                                   Next
+                               End Sub
+        ' The logged-on user is not a doctor, so the doctor is picked too.
+        Dim before As StaffDetails = mv_staff
+        mv_staff = StaffFactory.getStaffDetailsById(LoginTests.NewLogin("Pw1").StaffID)
+        timer.Start()
+        Try
+            LetterDocument.LoadLetterFromTemplate(tx, tmp, ids, False).Merge()
+        Finally
+            timer.Dispose()
+            mv_staff = before
+        End Try
+
+        Assert.Equal({"Select Appointment", "Select Doctor", "Select Immunisation", "Select Notes", "Select Pathology", "Select Recall"}, picked.OrderBy(Function(t) t))
+        Assert.Equal(String.Join(vbCrLf, {"Lpk" & p.ID & "|08/07/2020|Pap Smear|Mmr|", "02/01/2031", "Chest clear ",
+            "|Haemoglobin normal.", "Comment: LPK" & p.ID, "", "", "_____________", "", "", "", ""}), tx.Text)
+    End Sub
+
+    <Fact>
     Public Sub PlainTextMergeReplacesEachProvidersFields()
         Dim p As PatientDetails = PatientTests.Register("Ines")
         Dim doctor As Integer = AppointmentTests.NewStaff("LPT" & p.ID)
