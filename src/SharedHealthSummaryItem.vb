@@ -120,7 +120,7 @@ Public Class SharedHealthSummaryItem
         Else
             txt &= "<Selected>false</Selected>"
         End If
-        txt &= "<Code>" & cleanForXML(Code) & "</Code>"
+        txt &= "<Code>" & cleanForXML(Code) & "</Code></SharedHealthSummaryItem>"
 
         Return txt
     End Function
@@ -129,7 +129,7 @@ Public Class SharedHealthSummaryItem
 
         Dim item As New SharedHealthSummaryItem
 
-        setFrmXmlAttr("ItemType", ele, item, "ItemType", True)
+        If ele.HasAttribute("ItemType") Then item.ItemType = CType(Val(ele.GetAttribute("ItemType")), SharedHealthItemType)
         setFrmXmlAttr("PatientID", ele, item, "PatientID", True)
         setFrmXmlAttr("ReferenceID", ele, item, "ReferenceID", True)
         setFrmXmlAttr("ReferenceID2", ele, item, "ReferenceID2", True)
@@ -154,7 +154,7 @@ Public Class SharedHealthSummaryItem
             End If
         Next
 
-        setFrmXmlAttr("CodeType", ele, item, "CodeType", True)
+        If ele.HasAttribute("CodeType") Then item.CodeType = CType(Val(ele.GetAttribute("CodeType")), CodeType)
 
         Return item
 

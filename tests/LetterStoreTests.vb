@@ -151,6 +151,22 @@ Public Class LetterStoreTests
     End Sub
 
     <Fact>
+    Public Sub SharedHealthSummaryItemsWrittenToADraftAreReadBack()
+        Dim patientID As Integer = NewPatientID()
+        Dim item As New SharedHealthSummaryItem With {.ItemType = SharedHealthItemType.Immunisation, .PatientID = patientID,
+            .ReferenceID = 7, .Name = "MMR & boost", .Selected = True, .Code = "C1", .CodeType = CodeType.MBS}
+        Dim draft As New PCEHRDraft With {.PatientID = patientID, .StaffID = 1, .CreateDate = Today,
+            .DocType = GPC.Interfaces.EPCEHRDocType.SharedHealthSummary, .DataSet = "<Items>" & item.WriteXML() & "</Items>"}
+        PCEHRDraftDBLayer.Save(draft)
+
+        Dim doc As New Xml.XmlDocument
+        doc.LoadXml(PCEHRDraftDBLayer.GetByID(draft.ID.Value).DataSet)
+        Dim back As SharedHealthSummaryItem = SharedHealthSummaryItem.LoadFromXML(CType(doc.DocumentElement.FirstChild, Xml.XmlElement))
+        Assert.Equal({"Immunisation", patientID.ToString(), "7", "MMR & boost", "True", "C1", "MBS"},
+            {back.ItemType.ToString(), back.PatientID.ToString(), back.ReferenceID.ToString(), back.Name, back.Selected.ToString(), back.Code, back.CodeType.ToString()})
+    End Sub
+
+    <Fact>
     Public Sub DirectoryHitsAreAddedOnceBesideTheLocalEntriesWithTheirPages()
         Dim local As New AddBook
         local.SourceID = "HPII-1"
