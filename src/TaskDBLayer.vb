@@ -842,8 +842,8 @@ Public Class TaskDBlayer
 
         Try
             ' The four LASTMODIFY fields are written as they stand on the task after
-            ' SetTaskAsComplete.
-            tsk.SetTaskAsComplete()
+            ' SetLastModify.
+            Task.SetLastModify(tsk)
             Dim Qry As String = "update task set  LASTMODIFY_STAFFID = {0}, LASTMODIFY_STAFFCODE = {1}, LASTMODIFY_DATETIME= {2}, LASTMODIFY_ISSEEN = {3} WHERE TASK.ID= {4} "
             Qry = String.Format(Qry, _
             DBFunction.IntToDB(tsk.LastModifyStaffID), _

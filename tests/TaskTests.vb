@@ -74,6 +74,38 @@ Public Class TaskTests
     End Sub
 
     <Fact>
+    Public Sub CompletingATaskCountsOneOccurrenceAndRemovingANoteCompletesNothing()
+        Dim owner As Integer = AppointmentTests.NewStaff("TSK8")
+        Try
+            LogIn(owner, "TSK8")
+            Dim t As Task = Task.GetTask(Task.Type.General, -1, -1)
+            t.Subject = "Dress the wound"
+            t.StartDtTm = Today
+            t.IsActive = True
+            Dim r As New TaskRecurrence()
+            r.TskRecurrPattern = TaskRecurrence.TaskRecurrencePattern.Daily
+            r.Daily = New Daily()
+            r.Daily.EveryNDays = 1
+            r.RecurrEndPat = TaskRecurrence.RecurrenceEndPattern.NoOfOccurences
+            r.Recurr_OriginalNoOfOccurences = 3
+            t.SetRecurrence(r)
+            CType(t.AddAction(TaskAction.Type.SimpleAction, Nothing), TaskAction).Notes = "Dressed"
+            TaskDBlayer.Save(t)
+
+            Dim loaded As Task = TaskDBlayer.GetByTaskID(t.ID)
+            TaskDBlayer.Delete(loaded, loaded.TskActions(0))
+            Assert.NotEqual(Task.TaskStatus.Completed, loaded.TskStatus)
+            Assert.Equal(Today, loaded.DueDtTm.Date)
+
+            TaskDBlayer.CompleteTask(loaded)
+            TaskDBlayer.Save(loaded)
+            Assert.Equal(2, TaskDBlayer.GetByTaskID(t.ID).GetRecurrence().RemainingOccurences)
+        Finally
+            mv_staff = Nothing
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub AGroupsTaskReachesItsMembersAsUnseenUntilSeenAndLeavesWhenArchived()
         Dim owner As Integer = AppointmentTests.NewStaff("TSK3")
         Dim member As Integer = AppointmentTests.NewStaff("TSK4")
