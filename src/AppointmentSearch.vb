@@ -12,11 +12,11 @@ Public Class AppointmentSearch
 
 
     ''' <summary>
-    ''' Hashtable matches keys by type as well as value, so key must have the same type as the
-    ''' StaffID values used in add.
+    ''' Hashtable matches keys by type as well as value, so the key is looked up as the Integer
+    ''' StaffID that add keys by.
     ''' </summary>
     Public Function getListbyStaffID(ByVal key As String) As SortedList
-        Return ht(key)
+        Return ht(CInt(key))
     End Function
 
     Public Function getNext() As Appointment

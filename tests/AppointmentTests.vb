@@ -101,6 +101,7 @@ Public Class AppointmentTests
         For Each a As Appointment In day
             search.add(a)
         Next
+        Assert.Equal(2, search.getListbyStaffID(CStr(staff)).Count)
         Assert.Equal(early.ID, search.getNext().ID)
         Assert.Equal(late.ID, search.getNext().ID)
 
