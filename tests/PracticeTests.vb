@@ -58,7 +58,7 @@ Public Class PracticeTests
     <Fact>
     Public Sub PracticeProfileIsSavedUpdatedAndGivesItsStaffTheHPIO()
         Dim p As New Practice
-        p.Name = "HARBOUR CLINIC " & Now.Ticks
+        p.Name = "Harbour Clinic " & Now.Ticks
         p.ABN = "51824753556"
         p.address = New Address
         p.address.suburb = "Sandy Bay"
@@ -75,6 +75,7 @@ Public Class PracticeTests
         Assert.Equal("0362001234", back.Phone1)
         Assert.Equal(Today, back.CreateDate)
         Assert.Equal(p.ID, CType(PracticeFactory.getPracticeByName(p.Name)(1), Practice).ID)
+        Assert.Contains(PracticeFactory.getPracticeByName(p.Name.Substring(0, 18) & "%").Cast(Of Practice)(), Function(x) x.ID = p.ID)
         Assert.Contains(PracticeFactory.getDefaultPracticeDT().Rows.Cast(Of DataRow)(), Function(r) CInt(r("PRACTICE_ID")) = p.ID)
         Assert.Equal("1", PracticeFactory.getDefaultPractice().isDefault)
 

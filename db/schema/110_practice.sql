@@ -70,7 +70,8 @@ CREATE VIEW USERGROUP AS SELECT USERGROUP_ID, STAFFID, GROUPID FROM USER_GROUP;
 CREATE TABLE PRACTICE (
     PRACTICE_ID integer NOT NULL PRIMARY KEY,
     PRACTICE_ABN varchar(20),
-    PRACTICE_NAME varchar(100),
+    -- getPracticeByName compares the upper-cased name it is given; names are stored as typed.
+    PRACTICE_NAME varchar(100) CHARACTER SET UTF8 COLLATE UNICODE_CI,
     PRACTICE_MANAGER varchar(100),
     PRACTICE_ADDRESS1 varchar(80),
     PRACTICE_ADDRESS2 varchar(80),
