@@ -1066,6 +1066,7 @@ Public Class ABill
     ''' reach this bill and raise its events.
     ''' </summary>
     Public Sub setAgencyItem(ByVal items As HList(Of VoucherService))
+        RemoveHandler Me.mvarAgencyItems.ListChanged, AddressOf AgencyListChanged
         mvarAgencyItems = items
         addHandlers()
     End Sub
