@@ -849,7 +849,7 @@ Public Class AddBook
             If Me.mvarSelected <> value Then
                 Me.mvarSelected = value
                 Me.mIsEditableDirty = True
-                Me.OnisDeletedChanged(EventArgs.Empty)
+                Me.OnPropertyChangedMethod("Selected")
             End If
         End Set
     End Property
@@ -1678,6 +1678,7 @@ Public Class AddBook
         a.Company = p.Organization
         a.PracticeName = p.Name
         a.ConnectivityType = p.ConnectionType
+        a.PostCode = p.AddressPostCode
         a.State = p.AddressState
         a.Suburb = p.AddressCity
         a.SourceType = SMSourceType.Practice
