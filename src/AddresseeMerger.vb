@@ -27,6 +27,8 @@ Public Class AddresseeMerger
     Public Sub reset()
         mData = Nothing
         Me.AddresseeRecord = Nothing
+        MyRecObj = Nothing
+        DataRetrieved = False
     End Sub
 
     Protected Overrides Property DataRetrieved() As Boolean
