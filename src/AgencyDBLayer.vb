@@ -134,8 +134,8 @@ Public Class AgencyDBLayer
     End Sub
 
     ''' <summary>
-    ''' The new ID returned by AGENCY_INSERT is written back into obj. On failure the error only
-    ''' goes to debug output and AgencyID keeps its old value, so a later save inserts again.
+    ''' The new ID returned by AGENCY_INSERT is written back into obj. On failure the error goes
+    ''' to debug output and is rethrown; AgencyID keeps its old value, so a later save inserts again.
     ''' </summary>
     Public Shared Sub insert(ByRef obj As Agency)
 
@@ -177,13 +177,14 @@ Public Class AgencyDBLayer
 
         Catch ex As Exception
             System.Diagnostics.Debug.WriteLine(ex.Message)
+            Throw
         Finally
             DBPoolHandlerFactory.GetInstance.freeDBHandler(op, False)
         End Try
     End Sub
 
     ''' <summary>
-    ''' Failures are only written to debug output; the caller is not told.
+    ''' Failures are written to debug output and rethrown to the caller.
     ''' </summary>
     Public Shared Sub update(ByVal obj As Agency)
 
@@ -222,6 +223,7 @@ Public Class AgencyDBLayer
             op.executeCmd(qry)
         Catch ex As Exception
             System.Diagnostics.Debug.WriteLine(ex.Message)
+            Throw
         Finally
             DBPoolHandlerFactory.GetInstance.freeDBHandler(op, False)
         End Try
@@ -591,8 +593,7 @@ Public Class AgencyDBLayer
         f.DBFieldName = "AGENCY_PHONE1"
         f.DefaultHeaderName = "Agency Phone1"
         f.DisplayName = "Agency Phone1"
-        f.FieldType = SearchObject.FieldType.Enumeration
-        f.EnumFormatter = New Sex
+        f.FieldType = SearchObject.FieldType.String
         f.TableName = Me.TableName
         f.XmlName = "AGENCY_PHONE1"
         f.XmlTableName = Me.TableName
@@ -603,8 +604,7 @@ Public Class AgencyDBLayer
         f.DBFieldName = "AGENCY_PHONE2"
         f.DefaultHeaderName = "Agency Phone2"
         f.DisplayName = "Agency Phone2"
-        f.FieldType = SearchObject.FieldType.Enumeration
-        f.EnumFormatter = New Sex
+        f.FieldType = SearchObject.FieldType.String
         f.TableName = Me.TableName
         f.XmlName = "AGENCY_PHONE2"
         f.XmlTableName = Me.TableName
@@ -625,8 +625,7 @@ Public Class AgencyDBLayer
         f.DBFieldName = "AGENCY_FAX"
         f.DefaultHeaderName = "Agency Fax"
         f.DisplayName = "Agency Fax"
-        f.FieldType = SearchObject.FieldType.Enumeration
-        f.EnumFormatter = New Sex
+        f.FieldType = SearchObject.FieldType.String
         f.TableName = Me.TableName
         f.XmlName = "AGENCY_FAX"
         f.XmlTableName = Me.TableName
