@@ -180,7 +180,7 @@ Public Class AntenatalMerger
 		initPath.Headers.Add("Syph.")
 		initPath.Headers.Add("HBV")
 		initPath.Headers.Add("HIV")
-		initPath.Headers.Add("Varic")
+		initPath.Headers.Add("CMV")
 		initPath.IsDataTable = False
 		initPath.ShowHeader = True
 		initPath.TableBorder = False
@@ -208,13 +208,9 @@ Public Class AntenatalMerger
 		laterPath.HeaderAsCol = False
 		laterPath.Headers.Add("HB")
 		laterPath.Headers.Add("Ab")
-		laterPath.Headers.Add("Pap")
-		laterPath.Headers.Add("MSU")
-		laterPath.Headers.Add("Rub")
-		laterPath.Headers.Add("Syph.")
-		laterPath.Headers.Add("HBV")
-		laterPath.Headers.Add("HIV")
-		laterPath.Headers.Add("Varic")
+		laterPath.Headers.Add("GDM")
+		laterPath.Headers.Add("GBS")
+		laterPath.Headers.Add("CTG")
 		laterPath.IsDataTable = False
 		laterPath.ShowHeader = True
 		laterPath.TableBorder = False
@@ -281,9 +277,12 @@ Public Class AntenatalMerger
 					visitTable.DataSource = vr
 					text &= visitTable.getRTF(, True)
 				Case "CURRENT PREGNANCY"
-					' Loads without sorting, so if this field runs first after reset, later
-					' fields get the list in its fetched order.
-					If mAlls Is Nothing Then mAlls = ArrayList.Adapter(ObstetricDBLayer.getByPatientID(rec.Item("PATIENT_ID")))
+					' Loads and sorts like the other fields, so if this field runs first after
+					' reset, later fields still get the list in date order.
+					If mAlls Is Nothing Then
+						mAlls = ArrayList.Adapter(ObstetricDBLayer.getByPatientID(rec.Item("PATIENT_ID")))
+						mAlls.Sort(Me)
+					End If
 					Dim vr As New ObstetricRecords
 					For Each antenatal As Obstetric In mAlls
 						' The first incomplete pregnancy that has records counts as current.
@@ -310,7 +309,10 @@ Public Class AntenatalMerger
 					text &= pasttable.getRTF(, True)
 				Case "EDC"
 
-					If mAlls Is Nothing Then mAlls = ArrayList.Adapter(ObstetricDBLayer.getByPatientID(rec.Item("PATIENT_ID")))
+					If mAlls Is Nothing Then
+						mAlls = ArrayList.Adapter(ObstetricDBLayer.getByPatientID(rec.Item("PATIENT_ID")))
+						mAlls.Sort(Me)
+					End If
 					For Each antenatal As Obstetric In mAlls
 						' With no incomplete pregnancy, text stays "".
 						If Not antenatal.IsComplete Then
@@ -337,7 +339,10 @@ Public Class AntenatalMerger
 					End If
 					isLNMP = True
 				Case "LNMP"
-					If mAlls Is Nothing Then mAlls = ArrayList.Adapter(ObstetricDBLayer.getByPatientID(rec.Item("PATIENT_ID")))
+					If mAlls Is Nothing Then
+						mAlls = ArrayList.Adapter(ObstetricDBLayer.getByPatientID(rec.Item("PATIENT_ID")))
+						mAlls.Sort(Me)
+					End If
 					For Each antenatal As Obstetric In mAlls
 						If Not antenatal.IsComplete Then
 							text = antenatal.LNMPStr
@@ -355,7 +360,10 @@ Public Class AntenatalMerger
 					End If
 					isLNMP = True
 				Case "PREGNANCY PATHOLOGY RESULTS"
-					If mAlls Is Nothing Then mAlls = ArrayList.Adapter(ObstetricDBLayer.getByPatientID(rec.Item("PATIENT_ID")))
+					If mAlls Is Nothing Then
+						mAlls = ArrayList.Adapter(ObstetricDBLayer.getByPatientID(rec.Item("PATIENT_ID")))
+						mAlls.Sort(Me)
+					End If
 					Dim vr As New Obstetrics
 					For Each antenatal As Obstetric In mAlls
 						If Not antenatal.Records Is Nothing AndAlso Not antenatal.IsComplete Then
@@ -414,6 +422,7 @@ Public Class AntenatalMerger
 			Dim yBB As Obstetric = CType(y, Obstetric)
 
 			' Places incomplete pregnancies after completed ones, whichever side they are on.
+			If Not xBB.IsComplete AndAlso Not yBB.IsComplete Then Return 0
 			If Not xBB.IsComplete Then Return 1
 			If Not yBB.IsComplete Then Return -1
 			Return xBB.FinishDate.CompareTo(yBB.FinishDate)
@@ -475,7 +484,7 @@ Public Class CurrentRxList
 			text = table.getRTF(, True)
 		End If
 		' An empty medication list gives the plain text "None" instead of an empty table.
-		If mRxs.Count > 0 Then
+		If Not mRxs Is Nothing AndAlso mRxs.Count > 0 Then
 			isRtf = True
 		Else
 			text = "None"
@@ -524,10 +533,10 @@ Public Class FamilyHistoryList
 		End If
 		' When nothing is recorded, a flag value of "1" gives a distinct wording. Any other
 		' value gives "None Recorded".
-		If mAlls.Count > 0 Then
+		If Not mAlls Is Nothing AndAlso mAlls.Count > 0 Then
 			isRtf = True
 		Else
-			If rec.Item("PATIENT_NO_KNOWN_FAM_HISTORY").ToString = "1" Then
+			If Not rec Is Nothing AndAlso rec.Item("PATIENT_NO_KNOWN_FAM_HISTORY").ToString = "1" Then
 				text = "No Known Family History"
 			Else
 				text = "None Recorded"
