@@ -114,7 +114,7 @@ Public Class AppPatients
 
     Public Overloads Sub Remove(ByVal item As AppPatient)
 
-        InnerList.Remove(item)
+        List.Remove(item)
     End Sub
     Public Overloads Sub Add(ByVal item As AppPatient)
         List.Add(item)
