@@ -20,7 +20,7 @@ Public Class AppRecalls
     End Property
 
     Public Sub Remove(ByVal item As AppRecall)
-        InnerList.Remove(item)
+        List.Remove(item)
     End Sub
 
     Public Sub Add(ByVal item As AppRecall)
