@@ -1442,7 +1442,6 @@ Public Class AppointmentFactory
             reader = dbhandler.executeQry(selectcmd)
             a.InventoryUsedItems = addInvUsedCollection(reader)
             reader.Close()
-            DBPoolHandlerFactory.GetInstance.freeDBHandler(dbhandler, False)
         Catch exp As Exception
             Trace.WriteLineIf(TraceBS.Enabled, "In AppointmentFactory:addInvUsedItems: " + exp.Message)
             Throw exp
@@ -1562,8 +1561,9 @@ Public Class AppointmentFactory
                     Throw New Exception(exp.Message)
                 End If
             End Try
-            ' Errors from the delete or cancel command are not rethrown. The handler is freed and
-            ' the method carries on, so even a failed cancel still reloads and raises "MINOLD".
+            ' Errors from the cancel command are not rethrown. The handler is freed and the
+            ' method carries on, so even a failed cancel still reloads and raises "MINOLD". A
+            ' failed delete command is rethrown.
             Try
                 If Not iscancelled Then
                     If Not failed Then
@@ -1587,6 +1587,9 @@ Public Class AppointmentFactory
 
             Catch exp As Exception
                 DBPoolHandlerFactory.GetInstance.freeDBHandler(dbhandler, False)
+                If Not iscancelled AndAlso Not delok Then
+                    Throw New Exception(exp.Message)
+                End If
             End Try
 
             If iscancelled Then
