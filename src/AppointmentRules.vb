@@ -216,13 +216,12 @@ Public Class AppointmentRules
 
             'check time prefs
             '1. compare app datetime to current time
-            Dim madeDateTime As Date = app.MadeTime.AddMinutes(time)
+            Dim madeDateTime As Date = DBFunction.CombineDateTime(app.MadeDate, app.MadeTime).AddMinutes(time)
 
-            ' Takes the day from madeDateTime and the clock time from Now, so only time of day is
-            ' compared. Example: made 09:00 with time 30 gives 09:30; at 10:00 the window has
-            ' passed, at 09:15 it has not.
-            Dim returnDate As New Date(madeDateTime.Year, madeDateTime.Month, _
-            madeDateTime.Day, Now.Hour, Now.Minute, Now.Second)
+            ' MadeTime holds only the time of day, so the made date is added before comparing with
+            ' the current date and time. Example: made 09:00 with time 30 gives 09:30; at 10:00
+            ' the same day the window has passed, at 09:15 it has not.
+            Dim returnDate As Date = Now
 
             ' Appointments with PatientID -1 skip these checks unless
             ' SYSTEM_PREF_ALLOW_TEMP_APPT_DEL is "0". Once past the window, it throws only when
@@ -245,7 +244,7 @@ Public Class AppointmentRules
 
     ''' <summary>
     ''' Same rules as the private PrefOK, with the appointment fields passed separately; keep the
-    ''' two in step.
+    ''' two in step. madeTime carries the made date as well as the time.
     ''' </summary>
     Public Shared Sub PrefOK(ByVal madeTime As Date, ByVal PatID As Integer, ByVal ID As Integer, ByVal hdlr As IDBhandler)
         Dim strSQL As String
@@ -269,8 +268,7 @@ Public Class AppointmentRules
             '1. compare app datetime to current time
             Dim madeDateTime As Date = madeTime.AddMinutes(time)
 
-            Dim returnDate As New Date(madeDateTime.Year, madeDateTime.Month, _
-            madeDateTime.Day, Now.Hour, Now.Minute, Now.Second)
+            Dim returnDate As Date = Now
 
             If PatID <> -1 OrElse allowTempDelete = "0" Then
                 If madeDateTime < returnDate Then
