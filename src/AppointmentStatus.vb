@@ -27,6 +27,7 @@ Public Class AppointmentStatus
     Private mID As Integer
     Private mName As String
     Private mDescription As String
+    Private mColor As System.Drawing.Color
     Private mIsMandatory As Boolean
     Private mIsDeleted As Boolean
     Private mIsNew As Boolean = True
@@ -38,13 +39,13 @@ Public Class AppointmentStatus
     ''' </summary>
     Private mvarIsEditing As Boolean = False
     ''' <summary>
-    ''' Stays True until the first EndEdit, whatever IsNew says. While it is True, CancelEdit raises
+    ''' Stays True until the first EndEdit or clearNew. While it is True, CancelEdit raises
     ''' RemoveMe instead of restoring the snapshot.
     ''' </summary>
     Private mvarIsEditableNew As Boolean = True
 
     ''' <summary>
-    ''' Text mode makes StrComp ignore letter case, so the Name and Description setters treat a
+    ''' Text mode makes StrComp ignore letter case, so the Name setter treats a
     ''' case-only difference as no change.
     ''' </summary>
     Private Shared mvarCompareType As CompareMethod = CompareMethod.Text
@@ -118,9 +119,8 @@ Public Class AppointmentStatus
             Return mvarDescription
         End Get
         Set(ByVal Value As String)
-            ' A change that differs only in letter case, e.g. "late" to "Late", is dropped and not
-            ' stored.
-            If StrComp(Description, Value, CompareType) <> 0 Then
+            ' A change that differs only in letter case, e.g. "late" to "Late", is also stored.
+            If StrComp(Description, Value, CompareMethod.Binary) <> 0 Then
                 mvarDescription = Value
                 mvarIsDirty = True
                 OnPropertyChangedMethod("Description")
@@ -242,6 +242,7 @@ Public Class AppointmentStatus
     ''' </summary>
     Friend Sub clearNew()
         mvarIsNew = False
+        mvarIsEditableNew = False
     End Sub
     Public Sub clearDirty()
         mvarIsDirty = False
@@ -378,6 +379,7 @@ Public Class AppointmentStatus
 
     Private Sub saveState()
         mID = mvarID
+        mColor = mvarColor
         mName = mvarName
         mDescription = mvarDescription
         mIsMandatory = mvarIsMandatory
@@ -395,6 +397,8 @@ Public Class AppointmentStatus
         mvarDescription = mDescription
         mvarIsMandatory = mIsMandatory
         mvarIsDeleted = mIsDeleted
+        mvarColor = mColor
+        mvarIsDirty = mIsDirty
         'bug 1249 no need to restore isnew flag
     End Sub
 
