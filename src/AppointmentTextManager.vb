@@ -101,7 +101,7 @@ Public Class AppointmentTextManager
     End Function
 
     Public Function getLastName(ByVal str As String, Optional ByVal title As String = Nothing) As String
-        Return getTitleLast(str, "LAST")
+        Return getTitleLast(str, "LAST", title)
     End Function
 
     ''' <summary>
@@ -423,24 +423,24 @@ Public Class AppointmentTextManager
 
         temp = getLastName(str)
         If Len(temp) > LASTNAME_WIDTH Then
-            result = "Lastname Cannot Be More Than " & LASTNAME_WIDTH & " Characters" & Chr(13)
+            result = result & "Lastname Cannot Be More Than " & LASTNAME_WIDTH & " Characters" & Chr(13)
         End If
         temp = getFirstName(str)
         If Len(temp) > FIRSTNAME_WIDTH Then
-            result = "Firstname Cannot Be More Than " & FIRSTNAME_WIDTH & " Characters" & Chr(13)
+            result = result & "Firstname Cannot Be More Than " & FIRSTNAME_WIDTH & " Characters" & Chr(13)
         End If
         temp = getTitle(str)
         If Len(temp) > TITLE_WIDTH Then
-            result = "Title Cannot Be More Than " & TITLE_WIDTH & " Characters" & Chr(13)
+            result = result & "Title Cannot Be More Than " & TITLE_WIDTH & " Characters" & Chr(13)
         End If
         temp = getMiddleName(str)
         If Len(temp) > MIDDLEINITIAL_WIDTH Then
-            result = "Middle initial Cannot Be More Than " & MIDDLEINITIAL_WIDTH & " Characters" & Chr(13)
+            result = result & "Middle initial Cannot Be More Than " & MIDDLEINITIAL_WIDTH & " Characters" & Chr(13)
         End If
         ' Status words are removed first so the procedure is read from the second field on.
         temp = getProcedure(removeStatus(str))
         If Len(temp) > PROCEDURE_WIDTH Then
-            result = "Procedure Cannot Be More Than " & PROCEDURE_WIDTH & " Characters"
+            result = result & "Procedure Cannot Be More Than " & PROCEDURE_WIDTH & " Characters"
         End If
         Return result
     End Function
