@@ -74,6 +74,8 @@ Public Class AppointmentType
     Private _IconLargeBitmap As Bitmap
     Private _IconSmallBitmap As Bitmap
 
+    Private Declare Function DestroyIcon Lib "user32.dll" (ByVal hIcon As IntPtr) As Boolean
+
     Public Event PropertyChanged As System.ComponentModel.PropertyChangedEventHandler
     Public Event RemoveMe As EventHandler
 
@@ -107,10 +109,10 @@ Public Class AppointmentType
             Return mappname
         End Get
         Set(ByVal Value As String)
-            ' CompareMethod.Text ignores case, so changing only the case of the name (for example
-            ' "checkup" to "Checkup") is neither stored nor marked dirty. StrComp treats Nothing
+            ' CompareMethod.Binary is case-sensitive, so changing only the case of the name (for
+            ' example "checkup" to "Checkup") is stored and marked dirty. StrComp treats Nothing
             ' like an empty string.
-            If StrComp(mappname, Value, CompareMethod.Text) <> 0 Then
+            If StrComp(mappname, Value, CompareMethod.Binary) <> 0 Then
                 mappname = Value
                 Me.IsDirty = True
             End If
@@ -136,7 +138,7 @@ Public Class AppointmentType
             Return mdesc
         End Get
         Set(ByVal Value As String)
-            If StrComp(mdesc, Value, CompareMethod.Text) <> 0 Then
+            If StrComp(mdesc, Value, CompareMethod.Binary) <> 0 Then
                 mdesc = Value
                 Me.IsDirty = True
             End If
@@ -248,7 +250,7 @@ Public Class AppointmentType
             Return mstaffcode
         End Get
         Set(ByVal Value As String)
-            If StrComp(mstaffcode, Value, CompareMethod.Text) <> 0 Then
+            If StrComp(mstaffcode, Value, CompareMethod.Binary) <> 0 Then
                 mstaffcode = Value
                 Me.IsDirty = True
             End If
@@ -437,11 +439,12 @@ Public Class AppointmentType
         Dim backbruch As SolidBrush = Nothing
         Dim gr As Graphics = Nothing
         Dim myFont As Font = Nothing
+        Dim bmp As Bitmap = Nothing
         Try
             fgbruch = New SolidBrush(appType.FontColor)
             backbruch = New SolidBrush(appType.BkgColor)
          
-            Dim bmp As New Bitmap(dimension, dimension)
+            bmp = New Bitmap(dimension, dimension)
             gr = Graphics.FromImage(bmp)
             gr.SmoothingMode = System.Drawing.Drawing2D.SmoothingMode.AntiAlias
 
@@ -453,17 +456,29 @@ Public Class AppointmentType
                     gr.FillRectangle(backbruch, New Rectangle(0, 0, dimension, dimension))
             End Select
             gr.DrawString(appType.DisplayName, myFont, fgbruch, 2, 3)
-            Return (Drawing.Icon.FromHandle(bmp.GetHicon))
+            Dim hIcon As IntPtr = bmp.GetHicon
+            Try
+                Using tmpIcon As Icon = Drawing.Icon.FromHandle(hIcon)
+                    Return CType(tmpIcon.Clone(), Icon)
+                End Using
+            Finally
+                ' user32 is missing where the library runs on Mono; the handle is then left as is.
+                Try
+                    DestroyIcon(hIcon)
+                Catch ex As TypeLoadException
+                End Try
+            End Try
         Catch ex As Exception
             Throw ex
         Finally
             ' Cleanup errors are discarded, so an exception from the drawing code is the one that
             ' reaches the caller.
             Try
-                myFont.Dispose()
-                fgbruch.Dispose()
-                backbruch.Dispose()
-                gr.Dispose()
+                If myFont IsNot Nothing Then myFont.Dispose()
+                If fgbruch IsNot Nothing Then fgbruch.Dispose()
+                If backbruch IsNot Nothing Then backbruch.Dispose()
+                If gr IsNot Nothing Then gr.Dispose()
+                If bmp IsNot Nothing Then bmp.Dispose()
             Catch ex As Exception
 
             End Try
@@ -599,8 +614,8 @@ Public Class AppointmentType
     ''' <summary>
     ''' Splits the style into flags, largest value first, subtracting each one that fits. Example:
     ''' Bold Or Underline is 5, so 8 is skipped, 4 sets IsUnderline, 2 is skipped, 1 sets IsBold and
-    ''' 0 leaves nothing. Flags are only turned on, never off, so assigning Regular keeps any flags
-    ''' already set.
+    ''' 0 leaves nothing. Flags not in the style are turned off first, so assigning Regular clears
+    ''' them all.
     ''' </summary>
     Private Sub FontStyleToApp(ByVal fs As FontStyle)
         Dim fsvalues() As Integer
@@ -611,6 +626,10 @@ Public Class AppointmentType
         fsres = CType(0, FontStyle)
         fsvalues = CType(System.Enum.GetValues(GetType(FontStyle)), Integer())
         fsint = CInt(fs)
+        If (fs And FontStyle.Bold) = 0 Then IsBold = False
+        If (fs And FontStyle.Italic) = 0 Then IsItalic = False
+        If (fs And FontStyle.Strikeout) = 0 Then IsStrikeout = False
+        If (fs And FontStyle.Underline) = 0 Then IsUnderline = False
         For i = fsvalues.Length - 1 To 0 Step -1
             fsvalue = fsvalues(i)
             If fsvalue <= fsint Then
