@@ -154,8 +154,8 @@ Public Class AppointmentTypes
             isDirty = _isdirty
         End Get
         Set(ByVal value As Boolean)
-            ' The value is pushed to every item only when it differs from the cached one.
-            If _isdirty <> value Then
+            ' The value is pushed to every item when the cache is stale or differs from the value.
+            If Haschanged OrElse _isdirty <> value Then
                 _isdirty = value
                 For Each item As AppointmentType In Me.List
                     item.IsDirty = value
@@ -193,6 +193,7 @@ Public Class AppointmentTypes
 
         For Each item As AppointmentType In List
             item.DisposeImages()
+            removeHandlers(item)
         Next
         List.Clear()
     End Sub
