@@ -78,6 +78,7 @@ Public Class Appointments
     Private Sub removeChild(ByVal sender As Object, ByVal e As EventArgs)
         ' Runs when an item raises RemoveMe.
         Me.List.Remove(sender)
+        removeHandlers(CType(sender, Appointment))
     End Sub
 
     Protected Sub AppStatusChanging(ByVal sender As Object, ByVal e As EventArgs)
