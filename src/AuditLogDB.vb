@@ -21,7 +21,6 @@ Public Class AuditLogDB
 
             hdlr.executeCmd(cmd)
         Catch ex As Exception
-            DBPoolHandlerFactory.GetInstance.freeDBHandler(hdlr, False)
             Trace.WriteLineIf(TraceBS.Enabled, "Class: AuditLogDB Method: log " & ex.Message)
         Finally
             DBPoolHandlerFactory.GetInstance.freeDBHandler(hdlr, False)
@@ -75,7 +74,6 @@ Public Class AuditLogDB
             Loop
             coll.Close()
         Catch ex As Exception
-            DBPoolHandlerFactory.GetInstance().freeDBHandler(hdlr, False)
             Trace.WriteLineIf(TraceBS.Enabled, "Class: AuditLogDB Method: log " & ex.Message)
         Finally
             DBPoolHandlerFactory.GetInstance().freeDBHandler(hdlr, False)
@@ -145,11 +143,11 @@ Public Class AuditLogDB
                     If failCount >= lockCheck Then
                         LogLock(loggedInName)
                         Lock = True
+                        Exit Do
                     End If
                 Loop
                 coll.Close()
             Catch ex As Exception
-                DBPoolHandlerFactory.GetInstance().freeDBHandler(hdlr, False)
                 Trace.WriteLineIf(TraceBS.Enabled, "Class: AuditLogDB Method: log " & ex.Message)
             Finally
                 DBPoolHandlerFactory.GetInstance().freeDBHandler(hdlr, False)
@@ -183,8 +181,9 @@ Public Class AuditLogDB
                 End If
                 failCount = failCount + 1
             Loop
+            coll.Close()
         Catch ex As Exception
-            DBPoolHandlerFactory.GetInstance().freeDBHandler(hdlr, False)
+            repeation = True
             Trace.WriteLineIf(TraceBS.Enabled, "Class: AuditLogDB Method: log " & ex.Message)
         Finally
             DBPoolHandlerFactory.GetInstance().freeDBHandler(hdlr, False)
