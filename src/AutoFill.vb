@@ -94,9 +94,9 @@ Public Class AutoFill
             Return _contentText
         End Get
         Set(ByVal Value As String)
-            ' StrComp gives nonzero only when the strings differ. With CompareMethod.Text a change
-            ' in letter case alone is ignored and does not mark the entry dirty.
-            If StrComp(_contentText, Value, CompareMethod.Text) Then
+            ' StrComp gives nonzero only when the strings differ. With CompareMethod.Binary a change
+            ' in letter case alone also counts and marks the entry dirty.
+            If StrComp(_contentText, Value, CompareMethod.Binary) Then
                 _contentText = Value
                 SetDirty = True
             End If
@@ -121,7 +121,7 @@ Public Class AutoFill
             Return _contentFormat
         End Get
         Set(ByVal Value As String)
-            If StrComp(_contentFormat, Value, CompareMethod.Text) Then
+            If StrComp(_contentFormat, Value, CompareMethod.Binary) Then
                 _contentFormat = Value
                 SetDirty = True
             End If
