@@ -24,7 +24,6 @@ Public Class AutoFillDBLayer
             ' after release.
             Return Make(r)
         Catch ex As Exception
-            DBPoolHandlerFactory.GetInstance.freeDBHandler(h, False)
             Trace.WriteLineIf(ErrorHandler.TraceBS.Enabled, "Class: AutofillDBLayer Method: GetAll " & ex.Message)
             Throw New Exception("Could not retrieve AutoFill Entries. (GetAll)")
         Finally
@@ -42,8 +41,8 @@ Public Class AutoFillDBLayer
         Try
             h = DBPoolHandlerFactory.GetInstance.getNewHandler()
             h.executeCmd(sSQL)
+            Return True
         Catch ex As Exception
-            DBPoolHandlerFactory.GetInstance.freeDBHandler(h, False)
             Trace.WriteLineIf(ErrorHandler.TraceBS.Enabled, "Class: AutoFillDBLayer Method: Delete " & ex.Message)
             Throw New Exception("Could not delete autofill entry.")
         Finally
