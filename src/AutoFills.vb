@@ -27,10 +27,10 @@ Public Class AutoFills
 #Region " public "
 
     Public Sub Add(ByVal item As AutoFill)
+        ' Hashtable.Add throws if the shortcut is already a key. The item is not in the list yet.
+        hash.Add(UCase(item.Shortcut), item)
         Me.List.Add(item)
         AddHandler item.ShortcutChanged, AddressOf Item_ShortcutChanged
-        ' Hashtable.Add throws if the shortcut is already a key. The item is in the list by then.
-        hash.Add(UCase(item.Shortcut), item)
     End Sub
 
     Public Sub Remove(ByVal item As AutoFill)
@@ -51,6 +51,7 @@ Public Class AutoFills
     Public Overrides Function AddNew() As Object
         Dim o As New AutoFill
         Me.Add(o)
+        Return o
     End Function
 
     Public Function Find(ByVal shrtcut As String) As AutoFill
