@@ -37,6 +37,7 @@ Public Class BankCode
     Private _mbankaccno As String
     Private _misdel As Boolean
     ' and member to store the un-edited DirtyFlag in case of cancel edit
+    Private _misdirty As Boolean
     Private _isdirty As Boolean
     ''' <summary>
     ''' True between BeginEdit and EndEdit or CancelEdit. While it is set, PropertyChanged is held
@@ -246,6 +247,7 @@ Public Class BankCode
             Me._mbankaccname = Me._bankaccname
             Me._mbankbsb = Me._bankbsb
             Me._misdel = Me._isdel
+            Me._misdirty = Me._isdirty
         End If
     End Sub
 
@@ -264,6 +266,8 @@ Public Class BankCode
             Me._bankaccname = Me._mbankaccname
             Me._bankbsb = Me._mbankbsb
             Me._isdel = Me._misdel
+            Me._isdirty = Me._misdirty
+            IsEditableDirty = False
             ' A cancelled new row raises RemoveMe so the owning collection drops the row that
             ' AddNew created.
             If (IsNew) Then
