@@ -141,8 +141,8 @@ Public Class BankCodeDBLayer
     End Function
 
     ''' <summary>
-    ''' Builds the collection from every row of the reader. A row that fails to convert is silently
-    ''' skipped.
+    ''' Builds the collection from every row of the reader. A row that fails to convert stops the
+    ''' build and the error is passed to the caller.
     ''' </summary>
     Private Shared Function Make(ByVal r As System.Data.IDataReader, Optional ByVal GetStaff As Boolean = False) As BankCodes
         Dim col As New BankCodes
@@ -171,7 +171,7 @@ Public Class BankCodeDBLayer
                 col.Add(mybankcode)
 
             Catch ex As Exception
-
+                Throw
             End Try
         End While
         ' Add has left IsChanged set, so the next IsDirty or IsError still rescans the items.
