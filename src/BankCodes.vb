@@ -49,12 +49,14 @@ Public Class BankCodes : Inherits HWSCommon.BindingListAdapter
 
     Public Overloads Sub Remove(ByVal item As BankCode)
         Me.List.Remove(item)
+        removeHandlers(item)
         IsChanged = True
     End Sub
 
     Public Overrides Function AddNew() As Object
         Dim item As New BankCode
         Add(item)
+        Return item
     End Function
 
     Private Sub addHandlers(ByVal item As BankCode)
@@ -69,14 +71,16 @@ Public Class BankCodes : Inherits HWSCommon.BindingListAdapter
 
     Private Sub ItemPropertyChangedMethod(ByVal sender As Object, ByVal e As System.ComponentModel.PropertyChangedEventArgs)
         ' Reports only the sender's index, so a bound grid refreshes just that row.
+        IsChanged = True
         OnListChanged(New System.ComponentModel.ListChangedEventArgs(System.ComponentModel.ListChangedType.ItemChanged, _
                     Me.List.IndexOf(sender)))
-        IsChanged = True
     End Sub
 
     Private Sub removeChild(ByVal sender As Object, ByVal e As System.EventArgs)
-        ' This goes straight to the list rather than through Remove, so IsChanged is not set.
+        ' This goes straight to the list rather than through Remove, so it detaches and sets IsChanged itself.
         Me.List.Remove(sender)
+        removeHandlers(CType(sender, BankCode))
+        IsChanged = True
     End Sub
 
     Public Sub ClearDirty()
