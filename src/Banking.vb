@@ -34,8 +34,8 @@ Public Class Banking
     End Property
    
     Private Sub ListChangedHandler(ByVal sender As Object, ByVal e As System.ComponentModel.ListChangedEventArgs)
-        RaiseEvent ListChanged(Me, e)
         SetDirty = True
+        RaiseEvent ListChanged(Me, e)
     End Sub
 
     Public Sub New()
