@@ -15,7 +15,7 @@ Public Class BankingDBLayer
         For i = 0 To c.count - 1
             ctl = c.item(i)
             pflds = ctl.Text
-            If Not MdlCommon.IsBlank(entity) Then
+            If Not MdlCommon.IsBlank(entity) AndAlso Not entity.EndsWith(" AND ") Then
                 entity = entity & " AND "
             End If
             If count > 0 Then
@@ -67,7 +67,7 @@ Public Class BankingDBLayer
             Else
                 sql = sql & " BANKING.BK_ID IN (SELECT  BANKING_DETAILS.BK_ID FROM BANKING_DETAILS WHERE " & entity & ")"
             End If
-        Else
+        ElseIf Not MdlCommon.IsBlank(fld) Then
             sql = sql & " WHERE " & fld
         End If
         Try
@@ -273,6 +273,7 @@ Public Class BankingDBLayer
     Private Shared Function Make(ByVal r As IDataReader, ByVal getFull As Boolean) As Bankings
         Dim col As Bankings
         col = New Bankings
+        Try
         Do While r.Read
             Try
                 Dim bk As Banking
@@ -299,8 +300,13 @@ Public Class BankingDBLayer
                 End With
                 col.Add(bk)
             Catch ex As Exception
+                Trace.WriteLineIf(ErrorHandler.TraceBS.Enabled, "BankingDBLayer:Make: " & ex.Message)
+                Throw
             End Try
         Loop
+        Finally
+            r.Close()
+        End Try
         Return col
     End Function
 
