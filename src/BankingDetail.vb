@@ -12,6 +12,7 @@ Public Class BankingDetail : Implements IEditableObject
     Dim _rcvbystaffcode As String
     Dim _isreconcile As Boolean
     Dim _misreconcile As Boolean
+    Dim _misdirty As Boolean
     Dim _PaymentGST As Decimal
     Dim _msg As String
     Dim _billid As Integer
@@ -269,6 +270,7 @@ Public Class BankingDetail : Implements IEditableObject
         End If
         IsEditing = True
         _misreconcile = _isreconcile
+        _misdirty = _isdirty
 
     End Sub
     Public Sub CancelEdit() Implements IEditableObject.CancelEdit
@@ -276,7 +278,12 @@ Public Class BankingDetail : Implements IEditableObject
             Exit Sub
         End If
         IsEditing = False
-        _isreconcile = _misreconcile
+        If _isreconcile <> _misreconcile Then
+            _isreconcile = _misreconcile
+            OnIsReconciledDChanged(EventArgs.Empty)
+            ' Restored after the event, as the owning Banking marks all its details dirty on it.
+            _isdirty = _misdirty
+        End If
 
     End Sub
     Public Sub EndEdit() Implements IEditableObject.EndEdit
