@@ -20,7 +20,7 @@ Public Class BankingDetailDBLayer
             Dim cr As CustomControls.ICustomControl = ctrl
             Dim val As String = cr.Text
 
-            If Not IsBlank(whrclause) Then
+            If Not IsBlank(whrclause) AndAlso StrComp(ctrl.Name, "txtBkCode", CompareMethod.Text) <> 0 Then
                 whrclause = whrclause & " AND "
             End If
             If i > 0 Then
