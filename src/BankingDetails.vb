@@ -35,6 +35,7 @@ Public Class BankingDetails : Inherits BindingListAdapter
     Public Overrides Function AddNew() As Object
         Dim Banking As New BankingDetail
         Add(Banking)
+        Return Banking
     End Function
 
     Private Sub addHandlers(ByVal item As BankingDetail)
