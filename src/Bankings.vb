@@ -93,6 +93,7 @@ Public Class Bankings
     Public Overrides Function AddNew() As Object
         Dim aBanking As New Banking
         Add(aBanking)
+        Return aBanking
     End Function
 
     Public Sub ClearDirty()
