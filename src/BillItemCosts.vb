@@ -557,7 +557,9 @@ Public Class BillItemCosts
     ''' </summary>
     Public Sub SetFee(ByVal costdbname As String, ByVal fee As Decimal)
         Dim o As BillItemCost
-        o = Me.List(CInt(ht.Item(Trim$(UCase$(costdbname)))))
+        Dim pos As Object = ht.Item(Trim$(UCase$(costdbname)))
+        If pos Is Nothing Then Exit Sub
+        o = Me.List(CInt(pos))
         o.Cost = fee
     End Sub
     ''' <summary>
