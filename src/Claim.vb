@@ -1036,11 +1036,11 @@ Partial Public Class Claim
                 ClaimStatus = EClaimStatus.Settled OrElse _
                 ClaimStatus = EClaimStatus.PartiallyProcessed Then
             If ClaimStatus = EClaimStatus.FullyProcessed Then
-                str &= "Status: Exception" & vbCrLf
-            ElseIf ClaimStatus = EClaimStatus.FullyProcessedWithError Then
                 str &= "Status: Settled" & vbCrLf
-            ElseIf ClaimStatus = EClaimStatus.Settled Then
+            ElseIf ClaimStatus = EClaimStatus.FullyProcessedWithError Then
                 str &= "Status: Settled but with exception" & vbCrLf
+            ElseIf ClaimStatus = EClaimStatus.Settled Then
+                str &= "Status: Settled" & vbCrLf
             ElseIf ClaimStatus = EClaimStatus.PartiallyProcessed Then
                 str &= "Status: Resubmitted" & vbCrLf
             End If
