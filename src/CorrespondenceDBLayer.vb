@@ -311,6 +311,7 @@ Public Class CorrespondenceDBLayer
             DBPoolHandlerFactory.GetInstance().freeDBHandler(dbHdler)
             Trace.WriteLineIf(ErrorHandler.TraceBS.Enabled, _
                               "CorrespondenceDBLayer Method getByPatientID " + ex.Message)
+            Throw ex
 
         End Try
         Return corrs
@@ -615,10 +616,10 @@ Public Class CorrespondenceDBLayer
                             corr.FilePath = fpath
                             corr.Data = ""
                         End If
-                        ' save is called with internal False, so each migrated row gets the
-                        ' current user's staff ID. If the store returns a blank path, Data is
+                        ' save is called with internal True, so each migrated row keeps its
+                        ' original staff ID. If the store returns a blank path, Data is
                         ' kept.
-                        save(corr)
+                        save(corr, True)
                     End If
                 End If
             Next
