@@ -1122,6 +1122,11 @@ Partial Public Class CurrentMedication
     Private E_AllowBrandSubstitution As Boolean
     Private E_PrintBrandName As Boolean
     Private E_UnusualDoseFlag As Boolean
+    Private E_AMTTPP As String
+    Private E_AMTMPP As String
+    Private E_ControlledDrug As Boolean
+    Private E_ActiveCompName As String
+    Private E_PrintName As String
     Private _ItemGenericName As String
     Private _ItemGenericIntention As String
     Private _BrandSubstitutionNotAllowed As Boolean
@@ -1209,6 +1214,11 @@ Partial Public Class CurrentMedication
         E_AllowBrandSubstitution = _AllowBrandSubstitution
         E_PrintBrandName = _PrintBrandName
         E_UnusualDoseFlag = _UnusualDoseFlag
+        E_AMTTPP = _AMTTPP
+        E_AMTMPP = _AMTMPP
+        E_ControlledDrug = _ControlledDrug
+        E_ActiveCompName = _ActiveCompName
+        E_PrintName = _PrintName
 
     End Sub
 
@@ -1270,6 +1280,11 @@ Partial Public Class CurrentMedication
         AllowBrandSubstitution = E_AllowBrandSubstitution
         PrintBrandName = E_PrintBrandName
         UnusualDoseFlag = E_UnusualDoseFlag
+        AMTTPP = E_AMTTPP
+        AMTMPP = E_AMTMPP
+        ControlledDrug = E_ControlledDrug
+        ActiveCompName = E_ActiveCompName
+        PrintName = E_PrintName
         ' Cleared last, so the setter calls above still run with mIsEditing True.
         mIsEditing = False
 
