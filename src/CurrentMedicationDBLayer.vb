@@ -394,6 +394,7 @@ Public Class CurrentMedicationDBLayer
         cm.AMTTPP = FBDBFunction.DBtoString(reader.Item("AMT_TPP"))
         cm.ControlledDrug = FBDBFunction.DBToBool(reader.Item("ISCONTROLLED"))
         cm.ActiveCompName = FBDBFunction.DBtoString(reader.Item("ACTIVE_COMP_NAME"))
+        cm.PrintBrandName = FBDBFunction.DBToBool(reader.Item("PRINT_BRAND"))
         cm.UnusualDoseFlag = FBDBFunction.DBToBool(reader.Item("UNUSUAL_DOSE"))
         cm.PrintName = FBDBFunction.DBtoString(reader.Item("PRINT_NAME"))
 
