@@ -235,10 +235,12 @@ Public Class DAOPatEdn
 
                 If DeleteFilesFromServer(DirectCast(obj, DOBaseUser), pbar, stepi) = False Then
                     h.rollbackTransaction()
+                    Return False
                 End If
             Else
                 If DeleteFileFromServer(obj.Filename, pbar, stepi) = False Then
                     h.rollbackTransaction()
+                    Return False
                 End If
             End If
 
@@ -319,9 +321,11 @@ Public Class DAOPatEdn
 
             '-- le fichier temporaire
             Dim fs As FileStream = MdlCommon.GetFilestream(obj.Filename, System.IO.FileMode.Open, System.IO.FileAccess.Read, FileShare.Read)
-            obj.Filename = DocumentStoreManager.storeDocument(fs, CInt(9999), obj.GetExtension)
-
-            fs.Close()
+            Try
+                obj.Filename = DocumentStoreManager.storeDocument(fs, CInt(9999), obj.GetExtension)
+            Finally
+                fs.Close()
+            End Try
 
             If obj.Filename Is Nothing OrElse Trim(obj.Filename) = "" OrElse obj.Filename = "-1" Then
                 Return False
