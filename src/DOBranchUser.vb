@@ -13,11 +13,11 @@ Imports HWSCommon
 
 #Region "Clone"
     ''' <summary>
-    ''' Always builds a DOBranchUser whatever the runtime type, and copies only the base fields.
-    ''' Overrides rely on this when they cast the result to DOBranchUser.
+    ''' Builds a new instance of the runtime type, and copies only the base fields.
+    ''' Overrides rely on this when they cast the result to their own type.
     ''' </summary>
     Protected Overridable Function Clone() As Object Implements System.ICloneable.Clone
-        Dim d As New DOBranchUser
+        Dim d As DOBase = CType(System.Activator.CreateInstance(Me.GetType()), DOBase)
         d.ID = ID
         d.ParentID = ParentID
         d.DisplayName = DisplayName
@@ -177,7 +177,7 @@ Imports HWSCommon
             Return _isediting
         End Get
         Set(ByVal Value As Boolean)
-            _isediting = False
+            _isediting = Value
         End Set
     End Property
 
@@ -230,7 +230,7 @@ Imports HWSCommon
     Private m_displayName As String
     Private m_keywords As String
     Private m_lineage As String
-    Private m_shortcutid As Boolean
+    Private m_shortcutid As Integer
     Private m_createdt, m_modifydt As Date
 
     ''' <summary>
@@ -567,8 +567,8 @@ Public MustInherit Class DOBaseUser
     End Function
 
     Protected Overrides Function Clone() As Object
-        Dim d As DOBranchUser
-        d = CType(MyBase.Clone, DOBranchUser)
+        Dim d As DOBaseUser
+        d = CType(MyBase.Clone, DOBaseUser)
         d.ID = ID
         d.OwnerID = OwnerID
         d.OwnerName = OwnerName
@@ -636,6 +636,9 @@ Public Class DOBranchUser
         End Get
         Set(ByVal Value As Boolean)
             _childChanged = Value
+            If Value Then
+                _strstatus = Nothing
+            End If
         End Set
     End Property
     ''' <summary>
@@ -693,7 +696,7 @@ Public Class DOBranchUser
     End Sub
     Public ReadOnly Property IsEmpty()
         Get
-            Return Me.Children Is Nothing OrElse Me.Children.Count > 0
+            Return Me.Children Is Nothing OrElse Me.Children.Count = 0
         End Get
     End Property
     Public Overrides ReadOnly Property GetChildType() As eType
@@ -725,12 +728,14 @@ Public Class DOBranchUser
         End Set
     End Property
     ''' <summary>
-    ''' Clears the child-changed flag whatever value is passed, so the cached file list and
-    ''' status are kept until the next change.
+    ''' Sets the child-changed flag when True is passed; False leaves it, so a pending rebuild
+    ''' of the cached file list and status still happens.
     ''' </summary>
     Public Overrides WriteOnly Property SetDirty() As Boolean
         Set(ByVal Value As Boolean)
-            HasChildChanged = False
+            If Value Then
+                HasChildChanged = True
+            End If
             MyBase.SetDirty = False
         End Set
     End Property
@@ -804,7 +809,9 @@ Public Class DOBranchUser
                     If Me.Children.Count = i Then
                         Exit While
                     End If
-                    i = Me.SortChildren(i, CType(d, DOBranchUser))
+                    If d.IsFolder Then
+                        i = Me.SortChildren(i, CType(d, DOBranchUser))
+                    End If
                     Continue While
                 ElseIf lastParent.ID = d.ParentID Then
                     lastParent.Children.Add(d)
@@ -963,8 +970,8 @@ Public Class DoLeafUser
         MyBase.New()
     End Sub
     Public Function Clone() As Object
-        Dim d As DOBranchUser
-        d = CType(MyBase.Clone(), DOBranchUser)
+        Dim d As DoLeafUser
+        d = CType(MyBase.Clone(), DoLeafUser)
         d.Filename = Filename
         d.GetTypeString = GetTypeString
         Return d
