@@ -83,11 +83,13 @@ Public Class DataSetCreator
             If f.FieldType = FieldType.Subitem Then
                 If f.SubItemType = SubItemType.Child Then
                     Dim dt2 As DataTable = ds.Tables(f.RelationName)
+                    If Not dt2 Is Nothing Then
                     ' Child columns carry the relation name as a prefix. For example, relation "V"
                     ' with join field "PatID" gives column "VPatID", while root columns keep their
                     ' bare names.
                     Dim rel As New DataRelation(canc.TableName & "-" & f.RelationName, canc.Columns(f.MyJoinFields(0)), dt2.Columns(f.RelationName & f.RelJoinFields(0)))
                     ds.Relations.Add(rel)
+                    End If
                 End If
             End If
         Next
@@ -410,7 +412,7 @@ Public Class DataSetCreator
              , FieldType.Numeric
                 ' Numeric values are inserted as they are. Anything else goes through StringToDB.
                 If IsNumeric(sc.Value1) Then
-                    Return "(" & sc.Value1.ToString() & ")"
+                    Return "(" & If(TypeOf sc.Value1 Is String, CDec(sc.Value1).ToString(Globalization.CultureInfo.InvariantCulture), Convert.ToString(sc.Value1, Globalization.CultureInfo.InvariantCulture)) & ")"
                 End If
                 Return "(" & DBFunction.StringToDB(CStr(sc.Value1), False, True, True) & ")"
             Case FieldType.Enumerated
