@@ -33,9 +33,10 @@ Public Class DevResultFileDBLayer
     Private Shared Function getSingle(ByVal str As String, Optional ByVal i As DevResultFile = Nothing) As DevResultFile
         Dim Hdlr As IDBHandler
         Dim Item As DevResultFile
+        Dim r As IDataReader = Nothing
         Try
             Hdlr = DBPoolHandlerFactory.GetInstance.getNewHandler
-            Dim r As IDataReader = Hdlr.executeQry(str)
+            r = Hdlr.executeQry(str)
             If r.Read Then
                 If i Is Nothing Then
                     Item = New DevResultFile
@@ -48,6 +49,7 @@ Public Class DevResultFileDBLayer
             Trace.WriteLineIf(ErrorHandler.TraceBS.Enabled, "Error reader DevResultFile method getSingle:" & ex.Message)
             Throw ex
         Finally
+            If r IsNot Nothing Then r.Close()
             DBPoolHandlerFactory.GetInstance.freeDBHandler(Hdlr)
         End Try
         Return Item
@@ -57,9 +59,10 @@ Public Class DevResultFileDBLayer
         Dim hdlr As IDBHandler
         Dim colItems As New DevResultFiles
         Dim item As DevResultFile
+        Dim r As IDataReader = Nothing
         Try
             hdlr = DBPoolHandlerFactory.GetInstance.getNewHandler
-            Dim r As IDataReader = hdlr.executeQry(str)
+            r = hdlr.executeQry(str)
             While r.Read
                 item = New DevResultFile
                 Call DevResultFileDBLayer.populateObject(item, r)
@@ -69,6 +72,7 @@ Public Class DevResultFileDBLayer
             Trace.WriteLineIf(ErrorHandler.TraceBS.Enabled, "Error reader DevResultFile method getCollection:" & ex.Message)
             Throw ex
         Finally
+            If r IsNot Nothing Then r.Close()
             DBPoolHandlerFactory.GetInstance().freeDBHandler(hdlr)
         End Try
         Return colItems
@@ -117,7 +121,11 @@ Public Class DevResultFileDBLayer
                 ' A new item is always inserted, even when it is not dirty. The new ID is read
                 ' from the first column.
                 Dim r As IDataReader = hdlr.executeQry(Qry)
-                If r.Read Then item.ID = CType(r.Item(0), Integer)
+                Try
+                    If r.Read Then item.ID = CType(r.Item(0), Integer)
+                Finally
+                    r.Close()
+                End Try
             ElseIf item.IsDirty Then
                 hdlr.executeCmd(Qry)
             End If
