@@ -32,7 +32,7 @@ Public Class DeviceFactory
                     dv = New DvHandlerSpiro
 
             End Select
-            hash.Add(d.DeviceType, dv)
+            If dv IsNot Nothing Then hash.Add(d.DeviceType, dv)
         Else
             ' A cached handler is reused only after FreeDevice has released it. Otherwise the call
             ' throws.
