@@ -19,10 +19,13 @@ Public Class DevicesDBLayer
             Return Make(reader)
         Catch ex As Exception
             Call DBPoolHandlerFactory.GetInstance().freeDBHandler(newHandler)
+            newHandler = Nothing
             Trace.WriteLineIf(ErrorHandler.TraceBS.Enabled, "Class: DevicePropertiesDBLayer " & "Method: GetDeviceProperties " & ex.Message)
             Throw New Exception("Could not retrieve Devices! (GetDeviceProperties)")
         Finally
-            Call DBPoolHandlerFactory.GetInstance().freeDBHandler(newHandler)
+            If newHandler IsNot Nothing Then
+                Call DBPoolHandlerFactory.GetInstance().freeDBHandler(newHandler)
+            End If
         End Try
     End Function
 
