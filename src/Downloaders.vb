@@ -127,8 +127,11 @@ Public Class Downloaders
             fs = MdlCommon.GetFilestream(strDataFile, FileMode.Open, FileAccess.Read, FileShare.Read, 0, 0, False, False)
             ' ReadSchema restores the column types from the schema that Save writes alongside the
             ' data.
-            ds.ReadXml(fs, XmlReadMode.ReadSchema)
-            fs.Close()
+            Try
+                ds.ReadXml(fs, XmlReadMode.ReadSchema)
+            Finally
+                fs.Close()
+            End Try
             OK = True
         End If
 
@@ -182,9 +185,9 @@ Public Class Downloaders
                 End If
             End If
 
-            ' Any entry this pass has not written, and that is not flagged for deletion, gets a
-            ' new row.
-            If Not Saved AndAlso Not dl.ToDelete Then
+            ' Any new or edited entry this pass has not written, and that is not flagged for
+            ' deletion, gets a new row.
+            If Not Saved AndAlso Not dl.ToDelete AndAlso (dl.IsNew OrElse dl.IsDirty) Then
                 dr = dt.NewRow
                 setValues(dr, dl)
                 ' The ID is read from the new row before Rows.Add. Setting it marks the entry
@@ -363,14 +366,15 @@ Public Class Downloaders
                 AddHandler watcher.Renamed, AddressOf filerenamed
                 watcher.EnableRaisingEvents = True
 
-                Dim p As System.Diagnostics.Process
-                p = System.Diagnostics.Process.Start(dl.ExecPath, dl.Parameters)
-                ' Blocks this thread until the program exits, so the next entry only starts after
-                ' this one ends.
-                p.WaitForExit()
+                Using p As System.Diagnostics.Process = System.Diagnostics.Process.Start(dl.ExecPath, dl.Parameters)
+                    ' Blocks this thread until the program exits, so the next entry only starts after
+                    ' this one ends.
+                    p.WaitForExit()
+                End Using
 
             Catch ex As Exception
-                mErrors = "Error: " & ex.Message
+                If mErrors <> "" Then mErrors &= vbCrLf
+                mErrors &= "Error: " & ex.Message
             Finally
                 RemoveHandler watcher.Created, AddressOf filechanged
                 RemoveHandler watcher.Changed, AddressOf filechanged
