@@ -347,7 +347,7 @@ Public Class DvIOSpiro
         Public Function StringToDec(ByVal str As String) As Decimal
             ' A decimal comma is turned into a point before conversion, so "3,45" is converted
             ' as "3.45".
-            Return CDec(str.Replace(",", "."))
+            Return Decimal.Parse(str.Replace(",", "."), Globalization.CultureInfo.InvariantCulture)
         End Function
 
         Public Function ToGender(ByVal val As String) As String
