@@ -173,11 +173,11 @@ Public Class DvResultCardioDBLayer
 
             'store data in DB
             Dim ext As String = System.IO.Path.GetExtension(item.LocalFileName)
-            Dim fs As New System.IO.FileStream(item.LocalFileName, IO.FileMode.Open)
+            Using fs As New System.IO.FileStream(item.LocalFileName, IO.FileMode.Open)
 
-            dbfilename = HWSCommon.DocumentStoreManager.storeDocument(fs, item.PatientNumber, ext)
-            dbfilenumber = CorrespondenceDBLayer.GetFileNumber(dbfilename)
-            fs.Close()
+                dbfilename = HWSCommon.DocumentStoreManager.storeDocument(fs, item.PatientNumber, ext)
+                dbfilenumber = CorrespondenceDBLayer.GetFileNumber(dbfilename)
+            End Using
 
             item.DBFileName = dbfilename
             item.DBFileNumber = dbfilenumber
