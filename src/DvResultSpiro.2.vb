@@ -352,6 +352,8 @@ Partial Public Class DvResultSpiroRow
         mMeasureUnit = mvarMeasureUnit
         mResult = mvarResult
         mResultPredPcnt = mvarResultPredPcnt
+        mResultPredicted = _ResultPredicted
+        mResultChangePcnt = _ResultChangePcnt
         mID = mvarID
         mSpiroID = mvarSpiroID
         mIsDirty = mvarIsDirty
@@ -367,6 +369,8 @@ Partial Public Class DvResultSpiroRow
         mvarMeasureUnit = mMeasureUnit
         mvarResult = mResult
         mvarResultPredPcnt = mResultPredPcnt
+        _ResultPredicted = mResultPredicted
+        _ResultChangePcnt = mResultChangePcnt
         mvarSpiroID = mSpiroID
         mvarID = mID
         mvarIsDirty = mIsDirty
@@ -460,7 +464,7 @@ Public Class DvResultSpiroRowDBLayer
                     ret = i
                 End If
                 populateObject(ret, reader)
-                ret.ResultChangePcnt = DBFunction.DBToDecimal(reader, "", True)
+                ret.ResultChangePcnt = DBFunction.DBToDecimal(reader, "DEV_PAT_SPIRO_ROW_CHG_PCNT", True)
             End If
         Catch ex As Exception
             Trace.WriteLineIf(TraceBS.Enabled, "Error reader DvResultSpiroRow method getSingle:" & ex.Message)
