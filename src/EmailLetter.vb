@@ -96,8 +96,8 @@ Public Class EmailLetter
             objfs.Close()
         End Try
 
-        ' Errors from the status update or the log entry are caught and ignored. Once the file is
-        ' written, the method returns SUCCESS.
+        ' Errors from the status update or the log entry are passed on to the caller. Otherwise,
+        ' once the file is written, the method returns SUCCESS.
         Try
             ' Only the call for the primary recipient marks the correspondence SENT and writes the
             ' email log. Calls for copy recipients only write the file.
@@ -124,7 +124,7 @@ Public Class EmailLetter
                 End If
             End If
         Catch ex As Exception
-
+            Throw
         End Try
 
         Return "SUCCESS"
