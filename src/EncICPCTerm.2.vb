@@ -291,6 +291,8 @@ Public Class EncICPCTermDBLayer
             DocleKeywordSearch.TableName = "TERMS"
 
         Catch ex As Exception
+            Trace.WriteLineIf(TraceBS.Enabled, "Error reader EncICPCTerm method DocleKeywordSearch:" & ex.Message)
+            Throw ex
         Finally
             DBPoolHandlerFactory.GetInstance.freeDBHandler(h, False)
         End Try
@@ -326,6 +328,8 @@ Public Class EncICPCTermDBLayer
             KeywordSearch.TableName = "TERMS"
 
         Catch ex As Exception
+            Trace.WriteLineIf(TraceBS.Enabled, "Error reader EncICPCTerm method KeywordSearch:" & ex.Message)
+            Throw ex
         Finally
             DBPoolHandlerFactory.GetInstance.freeDBHandler(h, False)
         End Try
