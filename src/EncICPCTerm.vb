@@ -702,7 +702,7 @@ Public Class EncICPCTerm
                 Case HWSCommon.Enums.ICPCCodeType.CODETYPE_DIAGNOSTIC
                     Return "Diagnostic"
                 Case HWSCommon.Enums.ICPCCodeType.CODETYPE_PROCEDURE
-                    Return "Proceduer"
+                    Return "Procedure"
                 Case HWSCommon.Enums.ICPCCodeType.CODETYPE_TESTS
                     Return "Tests"
             End Select
