@@ -776,6 +776,7 @@ Public Class EncSymptom
         Xml += ToXmlAttr("side", SideTxt)
 
         If NumVal >= 0 Then Xml += ToXmlAttr("val", CStr(NumVal))
+        Xml += ToXmlAttr("location", Location)
         Xml += ToXmlAttr("width", Width)
         Xml += ToXmlAttr("height", Height)
         Xml += ">"
