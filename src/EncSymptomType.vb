@@ -288,9 +288,9 @@ Public Class EncSymptomType
         ' Example: "Thyroid Nodule(s)" becomes "Thyroid Nodule\(s\)".
         res = res.Replace("(", "\(")
         res = res.Replace(")", "\)")
-        res = res.Replace("+", "\+)")
-        res = res.Replace("*", "\*)")
-        res = res.Replace(".", "\.)")
+        res = res.Replace("+", "\+")
+        res = res.Replace("*", "\*")
+        res = res.Replace(".", "\.")
         Return res
     End Function
 
