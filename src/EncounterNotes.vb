@@ -116,7 +116,7 @@ Public Class EncounterNotes
     ''' EncounterNote ones.
     ''' </summary>
     Public Function GetItemProperties(ByVal listAccessors() As System.ComponentModel.PropertyDescriptor) As System.ComponentModel.PropertyDescriptorCollection Implements System.ComponentModel.ITypedList.GetItemProperties
-        If listAccessors Is Nothing Then
+        If listAccessors Is Nothing OrElse listAccessors.Length = 0 Then
             Return TypeDescriptor.GetProperties(GetType(EncounterNote))
         ElseIf listAccessors.Length = 1 AndAlso (listAccessors(0).Name = "ProblemList") Then
             Return TypeDescriptor.GetProperties(GetType(ProblemItem))
