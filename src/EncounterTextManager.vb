@@ -35,7 +35,7 @@ Public Class EncounterTextManager
         outstr = getheader()
         outstr += getDetailText(enc)
         outstr += getProblemListText(enc)
-        outstr += "}"
+        outstr += "}}"
         getRTFTopText = outstr
     End Function
     Public Function getRTFBottomText(ByVal enc As AllDataObjects.EncounterNote, Optional ByVal hline As Boolean = True, Optional ByVal incHeadFoot As Boolean = False) As String
@@ -238,7 +238,7 @@ Public Class EncounterTextManager
                 outstr = "\pard\b " & Trim(enc.Subject) & "\b0 \par "
             End If
             If Trim(enc.Notes) <> "" Then
-                If Not Trim(enc.Notes).StartsWith("{rtf") Then
+                If Not Trim(enc.Notes).StartsWith("{\rtf") Then
                     outstr += Trim(enc.Notes).Replace(vbCr, " \par ") & " \par "
                 Else
                     outstr += Trim(enc.Notes)
@@ -394,7 +394,7 @@ Public Class EncounterTextManager
         Else
             ' Backslashes are escaped before braces. If the order were reversed, the backslash
             ' inserted before "{" would be doubled again.
-            Return str.Replace("\", "\\").Replace("{", "\{")
+            Return str.Replace("\", "\\").Replace("{", "\{").Replace("}", "\}")
         End If
     End Function
     Private Function getRXText(ByVal enc As AllDataObjects.EncounterNote)
@@ -699,6 +699,7 @@ Public Class EncounterTextManager
             ' the result, which treats it as empty.
             Return retstr
         Catch ex As Exception
+            Trace.WriteLineIf(ErrorHandler.TraceBS.Enabled, "getXSL Error:" & ex.Message)
 
         End Try
     End Function
@@ -753,6 +754,7 @@ Public Class EncounterTextManager
             End If
             Return strxsl
         Catch ex As Exception
+            Trace.WriteLineIf(ErrorHandler.TraceBS.Enabled, "getXSLPlain Error:" & ex.Message)
 
         End Try
     End Function
