@@ -52,7 +52,7 @@ Public Class EorderPath
         If Not String.IsNullOrEmpty(pathReq.TextRequest) Then
             Dim req1 As New RequestsIssued
             req1.RequestCode = "ZZZZ"
-            req1.RequestName = Esc(pathReq.TextRequest)
+            req1.RequestName = pathReq.TextRequest
             req1.RequestCodeType = "SCT-RCPA"
 
             GenerateORC(pathReq, i, req1, obsList, pd, pat, sender, stream, d)
@@ -217,12 +217,12 @@ Public Class EorderPath
             minorId = DefaultMinorID
         End If
         If Trim(minorId) = "" Then
-            ' Millisecond is not zero-padded, so 7 ms adds "7", not "007". With minor ID "XYZ", 45
+            ' Millisecond is zero-padded to three digits, so 7 ms adds "007". With minor ID "XYZ", 45
             ' ms and generator value 1203, the result is "XYZ", then four MMdd digits, then
-            ' "451203".
-            Return (Now.ToString("MMddHHmmss") & Now.Millisecond & idVal)
+            ' "0451203".
+            Return (Now.ToString("MMddHHmmss") & Now.Millisecond.ToString("000") & idVal)
         Else
-            Return minorId & Now.ToString("MMdd") & Now.Millisecond & idVal
+            Return minorId & Now.ToString("MMdd") & Now.Millisecond.ToString("000") & idVal
         End If
 
     End Function
