@@ -66,6 +66,7 @@ Public Class ExamCVS
     ''' Copy of mvardbImg taken by SaveState and written back by RestoreState.
     ''' </summary>
     Private mdbImg As String    'Holds value of the database annotaion
+    Private mImg As Byte()    'Holds saved value of the annotaion
 
     ' Saved variables
     Private mID As Integer
@@ -958,6 +959,7 @@ Public Class ExamCVS
 
 
         mdbImg = mvardbImg
+        mImg = mvarimg
 
     End Sub
 
@@ -1005,6 +1007,7 @@ Public Class ExamCVS
 
 
         mvardbImg = mdbImg
+        mvarimg = mImg
         mIsEditing = False
     End Sub
 
