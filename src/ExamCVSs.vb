@@ -16,7 +16,10 @@ Public Class ExamCVSs
             Return CType(List.Item(index), ExamCVS)
         End Get
         Set(ByVal Value As ExamCVS)
+            Dim oldItem As ExamCVS = CType(List.Item(index), ExamCVS)
             List.Item(index) = Value
+            Me.removeHandlers(oldItem)
+            Me.addhandlers(Value)
         End Set
     End Property
 
