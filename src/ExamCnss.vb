@@ -13,7 +13,10 @@ Public Class ExamCnss
             Return CType(List(index), ExamCns)
         End Get
         Set(ByVal value As ExamCns)
+            Dim old As ExamCns = CType(List(index), ExamCns)
             List(index) = value
+            removeHandlers(old)
+            addhandlers(value)
         End Set
     End Property
 
