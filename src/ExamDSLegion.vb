@@ -243,6 +243,7 @@ Public Class ExamDSLegion
     Private mSide As String
     Private mSideVert As String
     Private mSite As String
+    Private mImg() As Byte
 
     Private mIsDirty As Boolean
     Private mIsNew As Boolean
@@ -262,7 +263,7 @@ Public Class ExamDSLegion
     End Sub
     Public Overridable Sub CancelEdit() Implements IEditableObject.CancelEdit
         If Me.mIsEditing Then
-            ' An item that has never completed an edit counts as just added. Cancelling raises
+            ' An item that has never completed an edit and was not loaded from XML counts as just added. Cancelling raises
             ' RemoveMe so the owning list drops it, instead of restoring fields.
             If mIsEditableNew Then
                 OnRemoveMe(New EventArgs())
@@ -295,6 +296,7 @@ Public Class ExamDSLegion
         mSide = mvarSide
         mSideVert = mvarSideVert
         mSite = mvarSite
+        mImg = mvarimg
 
         mIsDirty = mvarIsDirty
         mIsNew = mvarIsNew
@@ -306,6 +308,7 @@ Public Class ExamDSLegion
         mvarSide = mSide
         mvarSideVert = mSideVert
         mvarSite = mSite
+        mvarimg = mImg
 
         mvarIsDirty = mIsDirty
         mvarIsNew = mIsNew
@@ -343,10 +346,13 @@ Public Class ExamDSLegion
         ret = "Lesion " & LegionType & ":"
         If Trim(Site) <> "" Then ret = ret & Site & ", "
         ' Both sizes are written when either is positive. For example, Length 5 and Width 0 gives
-        ' "5 mm X 0 mm". -1 never passes the test.
+        ' "5 mm X 0 mm". A size of -1 means no value and is left out, so Length 5 and Width -1
+        ' gives "5 mm".
         If Length > 0 OrElse Width > 0 Then
-            ret = ret & Length & " mm X "
-            ret = ret & Width & " mm, "
+            If Length <> -1 Then ret = ret & Length & " mm"
+            If Length <> -1 AndAlso Width <> -1 Then ret = ret & " X "
+            If Width <> -1 Then ret = ret & Width & " mm"
+            ret = ret & ", "
         End If
         If Trim(Side) <> "" Then ret = ret & Side & ", "
         If Trim(SideVert) <> "" Then ret = ret & SideVert & ", "
@@ -387,6 +393,7 @@ Public Class ExamDSLegion
         setFrmXmlAttr("SideVert", ele, item, "SideVert", False)
         setFrmXmlAttr("Length", ele, item, "Length", True)
         setFrmXmlAttr("Width", ele, item, "Width", True)
+        item.mIsEditableNew = False
         Return item
     End Function
 
@@ -401,6 +408,7 @@ Public Class ExamDSLegion
         setFrmXmlAttr("SideVert", ele, item, "SideVert", False)
         setFrmXmlAttr("Length", ele, item, "Length", True)
         setFrmXmlAttr("Width", ele, item, "Width", True)
+        item.mIsEditableNew = False
         Return item
     End Function
     ''' <summary>
