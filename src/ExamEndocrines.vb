@@ -19,7 +19,10 @@ Public Class ExamEndocrines
             Return CType(Me.List.Item(index), ExamEndocrine)
         End Get
         Set(ByVal Value As ExamEndocrine)
+            Dim old As ExamEndocrine = CType(Me.List.Item(index), ExamEndocrine)
             Me.List.Item(index) = Value
+            removeHandlers(old)
+            addhandlers(Value)
         End Set
     End Property
 
