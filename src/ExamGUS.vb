@@ -87,6 +87,7 @@ Private mvarimg As Byte()
     Private mIsEditableNew As Boolean = True
     Private mPelvisExam As Enums.NormalAbnormal
     Private mPelvisExamNotes As String
+    Private mImg As Byte()
 #End Region
 
 #Region " Properites "
@@ -656,6 +657,7 @@ End Sub
         mIsNew = mvarIsNew
 
         mdbImg = mvardbImg
+        mImg = mvarimg
     End Sub
 
 
@@ -683,6 +685,7 @@ End Sub
         mvarIsNew = mIsNew
 
         mvardbImg = mdbImg
+        mvarimg = mImg
         ' Fields are written directly, so a restore raises no change events. Bound controls must
         ' be refreshed by the caller.
         mIsEditing = False
