@@ -35,9 +35,13 @@ Public Class ExamHPSDbLayer
         item.Hepatomegaly = DBFunction.dbToYesNo(reader("ENHPS_HEPATOMEGALY").ToString())
         item.HepatomegalyNotes = DBFunction.DBtoString(reader("ENHPS_HEPATO_NOTES").ToString())
         item.OtherNotes = DBFunction.DBtoString(reader("ENHPS_OTHER").ToString())
-        ' The image column is read through its string form and turned back into bytes. Save writes
-        ' those bytes as a binary parameter.
-        item.Annotation = Encoder.GetBytes(reader("ENHPS_IMG").ToString())
+        ' The image column is read as bytes when it holds binary data, otherwise through its string
+        ' form. Save writes those bytes as a binary parameter.
+        If TypeOf reader("ENHPS_IMG") Is Byte() Then
+            item.Annotation = CType(reader("ENHPS_IMG"), Byte())
+        Else
+            item.Annotation = Encoder.GetBytes(reader("ENHPS_IMG").ToString())
+        End If
         item.DBImg = DBFunction.DBtoString(reader("ENHPS_IMGNM").ToString())
         item.clearDirty()
         item.clearNew()
