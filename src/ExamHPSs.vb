@@ -70,6 +70,12 @@ Public Class ExamHPSs
         removeHandlers(CType(Value, ExamHPS))
         MyBase.OnRemoveComplete(index, Value)
     End Sub
+
+    Protected Overrides Sub OnSetComplete(ByVal index As Integer, ByVal oldValue As Object, ByVal newValue As Object)
+        removeHandlers(CType(oldValue, ExamHPS))
+        addhandlers(CType(newValue, ExamHPS))
+        MyBase.OnSetComplete(index, oldValue, newValue)
+    End Sub
 #End Region
 
 End Class
