@@ -57,9 +57,14 @@ Public Class ExamLocomoterDbLayer
         item.SLRRight = DBFunction.DBToInt(reader, "ENLCM_SLR_R", False)
         item.SLRLeft = DBFunction.DBToInt(reader, "ENLCM_SLR_L", False)
 
-        ' The image column is read through its string form and converted to bytes. Save writes
-        ' those bytes back as a binary parameter.
-        item.Annotation = Encoder.GetBytes(reader("ENLCM_IMG").ToString())
+        ' The image column is read as bytes when it holds binary data, otherwise through its
+        ' string form converted to bytes. Save writes those bytes back as a binary parameter.
+        Dim img As Object = reader("ENLCM_IMG")
+        If TypeOf img Is Byte() Then
+            item.Annotation = CType(img, Byte())
+        Else
+            item.Annotation = Encoder.GetBytes(img.ToString())
+        End If
         item.DBImg = DBFunction.DBtoString(reader("ENLCM_IMGNM").ToString())
         item.clearDirty()
         item.clearNew()
