@@ -393,6 +393,7 @@ Public Class ExamLocomotor
     ''' RestoreState on CancelEdit.
     ''' </summary>
     Private mdbImg As String
+    Private mimg() As Byte
     Private mID As Integer
     Private mEncounterID As Integer
     Private mPatientID As Integer
@@ -537,6 +538,7 @@ Public Class ExamLocomotor
         mIsDirty = mvarIsDirty
         mIsNew = mvarIsNew
         mdbImg = mvardbImg
+        mimg = mvarimg
     End Sub
 
     ''' <summary>
@@ -577,6 +579,7 @@ Public Class ExamLocomotor
         mvarSLRLeft = mSLRLeft
         mvarIsNew = mIsNew
         mvardbImg = mdbImg
+        mvarimg = mimg
         mIsEditing = False
     End Sub
 
