@@ -54,6 +54,11 @@ Public Class ExamLocomotors
         addhandlers(CType(value, ExamLocomotor))
         MyBase.OnInsertComplete(index, value)
     End Sub
+    Protected Overrides Sub OnSetComplete(ByVal index As Integer, ByVal oldValue As Object, ByVal newValue As Object)
+        removeHandlers(CType(oldValue, ExamLocomotor))
+        addhandlers(CType(newValue, ExamLocomotor))
+        MyBase.OnSetComplete(index, oldValue, newValue)
+    End Sub
     Protected Overrides Sub OnRemoveComplete(ByVal index As Integer, ByVal value As Object)
         ' Detaching here stops a removed record from still raising list notifications or removal
         ' requests.
