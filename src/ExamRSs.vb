@@ -19,7 +19,10 @@ Public Class ExamRSs
             Return CType(List(index), ExamRS)
         End Get
         Set(ByVal Value As ExamRS)
+            Dim oldItem As ExamRS = CType(List(index), ExamRS)
             List(index) = Value
+            If oldItem IsNot Nothing Then removeHandlers(oldItem)
+            If Value IsNot Nothing Then addhandlers(Value)
         End Set
     End Property
 
