@@ -53,7 +53,7 @@ Public Class Favorite
             '*****************************************************************
             'Set template for Value Types
             '*****************************************************************
-            If StrComp(mvarName, value, CompareMethod.Text) <> 0 Then
+            If StrComp(mvarName, value, CompareMethod.Binary) <> 0 Then
                 mvarName = value
                 mvarIsDirty = True
                 mIsEditableDirty = True
@@ -137,7 +137,7 @@ Public Class Favorite
             '*****************************************************************
             'Set template for Value Types
             '*****************************************************************
-            If StrComp(mvarType, value, CompareMethod.Text) <> 0 Then
+            If StrComp(mvarType, value, CompareMethod.Binary) <> 0 Then
                 mvarType = value
                 mvarIsDirty = True
                 mIsEditableDirty = True
@@ -158,7 +158,7 @@ Public Class Favorite
             '*****************************************************************
             'Set template for Value Types
             '*****************************************************************
-            If StrComp(mvarNotes, value, CompareMethod.Text) <> 0 Then
+            If StrComp(mvarNotes, value, CompareMethod.Binary) <> 0 Then
                 mvarNotes = value
                 mvarIsDirty = True
                 mIsEditableDirty = True
@@ -180,11 +180,11 @@ Public Class Favorite
             '*****************************************************************
             'Set template for Value Types
             '*****************************************************************
-            If StrComp(mvarOtherNotes, value, CompareMethod.Text) <> 0 Then
+            If StrComp(mvarOtherNotes, value, CompareMethod.Binary) <> 0 Then
                 mvarOtherNotes = value
                 mvarIsDirty = True
                 mIsEditableDirty = True
-
+                OnPropertyChangedMethod("OtherNotes")
             End If
         End Set
     End Property
@@ -201,7 +201,7 @@ Public Class Favorite
             '*****************************************************************
             'Set template for Value Types
             '*****************************************************************
-            If StrComp(mvarSavedByCode, value, CompareMethod.Text) <> 0 Then
+            If StrComp(mvarSavedByCode, value, CompareMethod.Binary) <> 0 Then
                 mvarSavedByCode = value
                 mvarIsDirty = True
                 mIsEditableDirty = True
@@ -265,7 +265,7 @@ Public Class Favorite
             '*****************************************************************
             'Set template for Value Types
             '*****************************************************************
-            If StrComp(mvarOtherSetting, value, CompareMethod.Text) <> 0 Then
+            If StrComp(mvarOtherSetting, value, CompareMethod.Binary) <> 0 Then
                 mvarOtherSetting = value
                 mvarIsDirty = True
                 mIsEditableDirty = True
