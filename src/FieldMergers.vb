@@ -49,7 +49,8 @@ Public Class AgeFieldMerger
         yr = 0 : mnth = 0
 
         ' Abs makes a future birth date count as a positive age. A month is taken off when
-        ' today's day is before the birth day, unless the month remainder is already zero.
+        ' today's day is before the birth day, borrowing from the years when the month
+        ' remainder is already zero.
         nM = Math.Abs(DateDiff(DateInterval.Month, dob, Now()))
         yr = Math.Floor(nM / 12)
         mnth = CInt(Math.Floor(nM Mod 12))
@@ -57,6 +58,10 @@ Public Class AgeFieldMerger
 
         If dob.Day > bDay Then
             If mnth = 0 Then
+                If yr > 0 Then
+                    yr -= 1
+                    mnth = 11
+                End If
             Else
                 mnth -= 1
             End If
@@ -323,6 +328,7 @@ Public Class AllergyList
 
         ' With allergies the RTF table is returned. With none, the table text is replaced by
         ' plain text chosen by the no-known-allergy flag.
+        If mAlls Is Nothing Then Return str
         If mAlls.Count > 0 Then
             isRtf = True
         Else
