@@ -43,6 +43,12 @@ Public Class FormSettings
     ''' changes.
     ''' </summary>
     Private ht As Hashtable
+    Private htUserId As Integer = -1
+    ''' <summary>
+    ''' Set by ReadFromFile when the file is there but stays in use after its retries; the writers
+    ''' then leave it alone rather than overwrite the other users' rows.
+    ''' </summary>
+    Private Shared mFileLocked As Boolean
     ''' <summary>
     ''' Last dataset read or written. Form lookups and display settings share it, so the file is
     ''' read once and later lookups see saved values.
@@ -78,6 +84,7 @@ Public Class FormSettings
         ' Saves only the current user's display settings. Reading the properties below may itself
         ' load the file first.
         Dim existingDS As DataSet = ReadFromFile()
+        If existingDS Is Nothing AndAlso mFileLocked Then Exit Function
 
         'Get an empty DataSet with the correct structure of the file
         emptyDS = GetEmptyDataSet()
@@ -127,6 +134,7 @@ Public Class FormSettings
         ' Writes one form's geometry together with the current user's display settings in a single
         ' file write.
         Dim existingDS As DataSet = ReadFromFile()
+        If existingDS Is Nothing AndAlso mFileLocked Then Exit Function
 
         'Get an empty DataSet with the correct structure of the file
         emptyDS = GetEmptyDataSet()
@@ -262,12 +270,12 @@ Public Class FormSettings
     'Get the latest saved settings for a form. NOTE! This function can return Nothing
     Public Function GetFS(ByVal id As FormsKey) As Object
         'user changed? empty settings
-        If mv_staff.ID <> lastUserId Then
+        If mv_staff.ID <> htUserId Then
             ' A different staff member is logged in. Drop every cached form setting so another
             ' user's geometry is never reused.
             ht = Nothing
             ht = New Hashtable
-            lastUserId = mv_staff.ID
+            htUserId = mv_staff.ID
         End If
 
         'Form already loaded once
@@ -313,6 +321,7 @@ Public Class FormSettings
         Dim fsXML As IO.FileStream
         Dim ds As DataSet
         Dim xmlIn As System.Xml.XmlTextReader
+        mFileLocked = False
         Try
             fsXML = GetFilestream(GetPath(Paths.Config) + "formsettings.xml", _
                 FileMode.Open, FileAccess.Read, FileShare.Read, 2, 100, False, False)
@@ -354,6 +363,9 @@ Public Class FormSettings
                 End With '.Tables("Settings")
             End If
 
+        Catch ex As IOException When Not TypeOf ex Is FileNotFoundException AndAlso Not TypeOf ex Is DirectoryNotFoundException
+            mFileLocked = True
+            Return Nothing
         Catch ex As Exception
             Return Nothing
         Finally
@@ -398,9 +410,9 @@ Public Class FormSettings
     'Properties.
     Public Shared Property ScheduleFontSize() As Single
         Get
-            ' A staff change clears this cached value so the new user's row is read.
+            ' A staff change clears the cached values so the new user's row is read.
             If mv_staff.ID <> lastUserId Then
-                mScheduleFontSize = 0 'Reset!
+                ResetDisplaySettings() 'Reset!
                 lastUserId = mv_staff.ID
             End If
             Return getSettingValue(mScheduleFontSize, DEFAULT_ScheduleFontSize, "schedulefontsize")
@@ -412,7 +424,7 @@ Public Class FormSettings
     Public Shared Property PatientPanelFontSize() As Single
         Get
             If mv_staff.ID <> lastUserId Then
-                mPatientPanelFontSize = 0 'Reset!
+                ResetDisplaySettings() 'Reset!
                 lastUserId = mv_staff.ID
             End If
             Return getSettingValue(mPatientPanelFontSize, DEFAULT_PatientPanelFontSize, "patientpanelfontsize")
@@ -425,7 +437,7 @@ Public Class FormSettings
     Public Shared Property ExplorerImageSize() As Integer
         Get
             If mv_staff.ID <> lastUserId Then
-                mExplorerImageSize = 0 'Reset!
+                ResetDisplaySettings() 'Reset!
                 lastUserId = mv_staff.ID
             End If
             Return getSettingValue(mExplorerImageSize, DEFAULT_ExplorerImageSize, "explorerimagesize")
@@ -438,7 +450,7 @@ Public Class FormSettings
     Public Shared Property ToolButtonHeight() As Integer
         Get
             If mv_staff.ID <> lastUserId Then
-                mToolButtonHeight = 0 'Reset!
+                ResetDisplaySettings() 'Reset!
                 lastUserId = mv_staff.ID
             End If
             Return getSettingValue(mToolButtonHeight, DEFAULT_ToolButtonHeight, "toolbuttonheight")
@@ -450,7 +462,7 @@ Public Class FormSettings
     Public Shared Property ExploreritemHeight() As Integer
         Get
             If mv_staff.ID <> lastUserId Then
-                mExploreritemHeight = 0 'Reset!
+                ResetDisplaySettings() 'Reset!
                 lastUserId = mv_staff.ID
             End If
             Return getSettingValue(mExploreritemHeight, DEFAULT_ExploreritemHeight, "exploreritemheight")
@@ -462,7 +474,7 @@ Public Class FormSettings
     Public Shared Property GridRowHeight() As Integer
         Get
             If mv_staff.ID <> lastUserId Then
-                mGridRowHeight = 0 'Reset!
+                ResetDisplaySettings() 'Reset!
                 lastUserId = mv_staff.ID
             End If
             Return getSettingValue(mGridRowHeight, DEFAULT_GridrowHeight, "gridrowheight")
@@ -474,7 +486,7 @@ Public Class FormSettings
     Public Shared Property SystemFontSize() As Single
         Get
             If mv_staff.ID <> lastUserId Then
-                mSystemFontSize = 0 'Reset!
+                ResetDisplaySettings() 'Reset!
                 lastUserId = mv_staff.ID
             End If
             Return getSettingValue(mSystemFontSize, DEFAULT_SystemFontSize, "fontsize")
@@ -483,6 +495,17 @@ Public Class FormSettings
             mSystemFontSize = Value
         End Set
     End Property
+
+    ' A staff change clears every cached display value, not just the one being read.
+    Private Shared Sub ResetDisplaySettings()
+        mSystemFontSize = 0
+        mGridRowHeight = 0
+        mExploreritemHeight = 0
+        mToolButtonHeight = 0
+        mScheduleFontSize = 0
+        mPatientPanelFontSize = 0
+        mExplorerImageSize = 0
+    End Sub
 
     ''' <summary>
     ''' Returns the cached value when it is above 1. Otherwise it reads the user's row and falls
