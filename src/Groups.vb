@@ -134,6 +134,7 @@ Public Class Groups
 #Region "Methods"
     Private _mName As String = ""
     Private _mId As Int32 = 0
+    Private _mIsDirty As Boolean = False
 
     Public Sub BeginEdit() Implements System.ComponentModel.IEditableObject.BeginEdit
         ' A nested BeginEdit is ignored, so the snapshot stays from the first call.
@@ -142,6 +143,7 @@ Public Class Groups
 
         _mName = _Name
         _mId = _Id
+        _mIsDirty = _IsDirty
     End Sub
 
     Public Sub CancelEdit() Implements System.ComponentModel.IEditableObject.CancelEdit
@@ -150,6 +152,12 @@ Public Class Groups
 
         _Name = _mName
         _Id = _mId
+        IsDirty = _mIsDirty
+
+        If IsEditableDirty Then
+            IsEditableDirty = False
+            OnPropertyChanged(New System.ComponentModel.PropertyChangedEventArgs("All"))
+        End If
 
         ' A new group cancelled during an edit asks its list to remove it.
         If IsNew Then OnRemoveMe(EventArgs.Empty)
