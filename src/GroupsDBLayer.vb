@@ -10,7 +10,7 @@ Public Class GroupsDBLayer
         Dim c As New HWSCommon.BindingListAdapterKeyGeneric(Of Groups)
 
         Dim sqlSelect As String
-        sqlSelect = "select groups.name, groups.GROUPID, count(*) users from groups" & _
+        sqlSelect = "select groups.name, groups.GROUPID, count(user_group.groupid) users from groups" & _
             " left join user_group on groups.GROUPID = user_group.groupid" & _
             " group by groups.name, groups.GROUPID"
 
