@@ -354,7 +354,7 @@ Public Class HICPatientCheck
             Else
                 'Rule 6
                 'The rest of the fileno should be either a digit or a letter
-                Return Err
+                Return "Incorrect"
             End If
         Next
 
