@@ -21,11 +21,7 @@ Public Class HL7Common
         If s Is Nothing Then
             Return s
         End If
-        s = s.Replace("\E\", "\")
-        s = s.Replace("\F\", "|")
-        s = s.Replace("\S\", "^")
-        s = s.Replace("\T\", "&")
-        s = s.Replace("\R\", "~")
+        s = System.Text.RegularExpressions.Regex.Replace(s, "\\([EFSTR])\\", Function(m As System.Text.RegularExpressions.Match) "\|^&~".Chars("EFSTR".IndexOf(m.Groups(1).Value)).ToString())
         Return s
     End Function
 
