@@ -101,7 +101,7 @@ Public Class HL7Fields
             Return _FieldValue
         End Get
         Set(ByVal Value As String)
-            If StrComp(Value, FieldValue, vbTextCompare) Then
+            If Not String.Equals(Value, FieldValue) Then
                 _FieldValue = Value
             End If
         End Set
