@@ -63,12 +63,13 @@ Public Class HL7Generator
         If String.IsNullOrEmpty(minorID) Then
             minorID = DefaultMinorID
         End If
+        Dim stamp As DateTime = Now
         If Trim(minorID) = "" Then
-            ' Milliseconds are not padded. At 03-14 09:05:07.042 with sequence 1234 this gives
-            ' "0314090507" & "42" & "1234"; with minor ID "ABC" it gives "ABC0314421234".
-            Return Now.ToString("MMddHHmmss") & Now.Millisecond & ID
+            ' Milliseconds are padded to three digits. At 03-14 09:05:07.042 with sequence 1234 this gives
+            ' "0314090507" & "042" & "1234"; with minor ID "ABC" it gives "ABC03140421234".
+            Return stamp.ToString("MMddHHmmssfff") & ID
         Else
-            Return minorID & Now.ToString("MMdd") & Now.Millisecond & ID
+            Return minorID & stamp.ToString("MMddfff") & ID
         End If
     End Function
 
