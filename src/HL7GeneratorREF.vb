@@ -16,8 +16,8 @@ Imports System.Text
 Public Class HL7GeneratorREF
     Inherits HL7Generator
     ''' <summary>
-    ''' SetID is never reset, so a reused instance numbers its OBR segments 1, 2, 3 across
-    ''' messages. ObxID restarts at 0 in each GenerateOBR.
+    ''' SetID restarts at 0 in each GenerateHL7, so every message numbers its OBR from 1.
+    ''' ObxID restarts at 0 in each GenerateOBR.
     ''' </summary>
     Dim SetID As Integer = 0
     Dim ObxID As Integer = 0
@@ -82,6 +82,7 @@ Public Class HL7GeneratorREF
         'patient
         GeneratePID(patient, outStream, hl7Data)
 
+        SetID = 0
         GenerateOBR(outStream, provider, addressee, primaryRecipient, copyTo, hl7Data)
         ' The format is fixed to PDF, so the OBX set ID written is always 1.
         GenerateOBX("PDF", pdfStream, modDeclare.mvar_practice, patient, provider, addressee, outStream, hl7Data)
@@ -192,7 +193,7 @@ Public Class HL7GeneratorREF
         ' Layout is referralID^practice name^settings GUID^GUID. The GUID part is stable
         ' across messages from the same settings.
         rf1.OriginatingReferralID = data.ReferralID & "^" & _
-                        mvar_practice.Name & "^" & setting.GUID.ToString & "^GUID"
+                        Esc(mvar_practice.Name) & "^" & setting.GUID.ToString & "^GUID"
 
         rf1.EffectiveDate = DateTime.Today
 
@@ -228,7 +229,7 @@ Public Class HL7GeneratorREF
     Protected Function GetXCNAddBook(ByVal addressee As AddBook) As String
         If addressee.AddressBookType = AddressBookType.Practice Then
             Return addressee.HPIO & "^" & _
-                    addressee.DisplayCompany & "^^^^^^^AUSHICPR^L^^^NOI"
+                    Esc(addressee.DisplayCompany) & "^^^^^^^AUSHICPR^L^^^NOI"
         ElseIf Not String.IsNullOrEmpty(addressee.ProvNo) Then
             Return addressee.ProvNo & "^" & _
                     addressee.lastName & "^" & _
@@ -347,7 +348,7 @@ Public Class HL7GeneratorREF
         ' Layout is referralID^practice name^fresh GUID^GUID. It takes a new GUID on every
         ' call, unlike RF1, which uses the settings GUID.
         d.FillerOrderNumber = d.ReferralID & "^" & _
-                        mvar_practice.Name & "^" & _
+                        Esc(mvar_practice.Name) & "^" & _
                         Guid.NewGuid.ToString & "^GUID"
         'Placer order id assigned by app software/ Reference ID
         WriteText(sb, "|" & d.FillerOrderNumber)
