@@ -866,7 +866,7 @@ Public Class HL7MessageProcessDBLayer
         sql = " select * from PD_PATIENT_OBSERVATION_REQUEST left outer join PD_PATIENT_OBSERVATION_REsult "
         sql += " on PD_PATIENT_OBSERVATION_REQUEST.PD_PORQ_ID = PD_PATIENT_OBSERVATION_REsult.PD_PORQ_ID "
         sql += " where "
-        sql += " PATIENT_ID = " + DBFunction.IntToDB(id)
+        sql += " PD_PATIENT_OBSERVATION_REQUEST.PD_PORQ_ID = " + DBFunction.IntToDB(id)
         sql += " and (PORQ_LETTER_TYPE is null or PORQ_LETTER_TYPE = '0' or PORQ_LETTER_TYPE = '1')"
         sql += " and PD_PATIENT_OBSERVATION_REQUEST.PD_PORQ_ID = " & id
 
@@ -897,7 +897,7 @@ Public Class HL7MessageProcessDBLayer
                         res = New HL7ResultDBObject(reader("PATIENT_OR_ID"))
                     End If
                     req.BeginEdit()
-                    setReqObject(reader, req, False, True)
+                    setReqObject(reader, req, False)
                     setResultObject(reader, res, req)
                     If res.ID > 0 Then
                         req.addResult(res)
@@ -1152,7 +1152,7 @@ Public Class HL7MessageProcessDBLayer
         ' The provider number is trimmed, upper-cased and has quotes doubled. Requests with no
         ' provider, or with one matching no staff record whose deleted flag is '0' or null, are
         ' listed for every doctor alongside that doctor's own.
-        sql += " and (PATIENT_OBS_REF_DOC_PROV = '" & Replace(Trim(UCase(provNo)), "'", "''") & "' or PATIENT_OBS_REF_DOC_PROV is null or PATIENT_OBS_REF_DOC_PROV not in (select STAFF_PROVIDER_NO from staff where STAFF_DELETED = '0' or STAFF_DELETED is null ))"
+        sql += " and (PATIENT_OBS_REF_DOC_PROV = '" & Replace(Trim(UCase(provNo)), "'", "''") & "' or PATIENT_OBS_REF_DOC_PROV is null or PATIENT_OBS_REF_DOC_PROV not in (select STAFF_PROVIDER_NO from staff where (STAFF_DELETED = '0' or STAFF_DELETED is null) and STAFF_PROVIDER_NO is not null ))"
         sql += " {2} "
         Return getQuickGet(sql, True)
     End Function
@@ -1178,7 +1178,7 @@ Public Class HL7MessageProcessDBLayer
         sql = "select {0} from PD_PATIENT_OBSERVATION_REQUEST "
         sql += " left outer join patient on patient.patient_id = PD_PATIENT_OBSERVATION_REQUEST.patient_id "
         sql += " where PORQ_OBS_IS_FOLLOW_UP = '1'  {1} "
-        sql += " and (PATIENT_OBS_REF_DOC_PROV = '" & Replace(Trim(UCase(provNo)), "'", "''") & "' or PATIENT_OBS_REF_DOC_PROV is null or PATIENT_OBS_REF_DOC_PROV not in (select STAFF_PROVIDER_NO from staff where STAFF_DELETED = '0' or STAFF_DELETED is null ))"
+        sql += " and (PATIENT_OBS_REF_DOC_PROV = '" & Replace(Trim(UCase(provNo)), "'", "''") & "' or PATIENT_OBS_REF_DOC_PROV is null or PATIENT_OBS_REF_DOC_PROV not in (select STAFF_PROVIDER_NO from staff where (STAFF_DELETED = '0' or STAFF_DELETED is null) and STAFF_PROVIDER_NO is not null ))"
         sql += "  {2} "
 
         Return getQuickGet(sql, True)
