@@ -105,7 +105,7 @@ Partial Public Class HicapClaim
             src = value
             OnPropertyChanged(propName)
             RowUpdated()
-        ElseIf src.ToString <> value.ToString Then
+        ElseIf src.ToString <> value.ToString OrElse Not src.Equals(value) Then
             src = value
             OnPropertyChanged(propName)
             RowUpdated()
