@@ -120,7 +120,7 @@ Public Class HicapClaimDBLayer
                     ' Both insert and update read back a row. The insert row carries the new ID in
                     ' column 0 and the LastUpdated timestamp.
                     If item.RowState = ObjectState.Added Then
-                        Dim reader As IDataReader = hdlr.executeQry(cmd)
+                        Using reader As IDataReader = hdlr.executeQry(cmd)
                         If reader.Read Then
                             item.ID = CInt(reader.Item(0))
                             item.LastUpdatedTimestamp = FBDBFunction.DBToNullTimestamp(reader("LastUpdated"))
@@ -135,14 +135,16 @@ Public Class HicapClaimDBLayer
                             ' handler back through the failure path.
                             Throw New Exception("Insert ID Not retrieved")
                         End If
+                        End Using
                     ElseIf item.RowState = ObjectState.Modified Then
-                        Dim reader As IDataReader = hdlr.executeQry(cmd)
+                        Using reader As IDataReader = hdlr.executeQry(cmd)
                         If reader.Read Then
                             item.LastUpdatedTimestamp = FBDBFunction.DBToNullTimestamp(reader("LastUpdated"))
                             item.AcceptChanges()
                         Else
                             Throw New Exception("Timestamp Not retrieved")
                         End If
+                        End Using
                     End If
 
                     DBPoolHandlerFactory.GetInstance.freeDBHandler(internalHdlr, False)
