@@ -146,7 +146,7 @@ Public Class HicapClaimDetailDBLayer
 			cmd.CommandText = sql
 	
 			If (item.RowState = ObjectState.Added) Then' Create New
-				Dim reader As IDataReader = hdlr.executeQry(cmd)
+				Using reader As IDataReader = hdlr.executeQry(cmd)
 				If reader.Read Then
                     ' The insert procedure returns the new ID in its first column and the stamp in
                     ' LastUpdated; the created stamp is set to that same value.
@@ -161,8 +161,9 @@ Public Class HicapClaimDetailDBLayer
 					' again.
 					Throw New Exception("Insert ID Not retrieved")
 				End If
+				End Using
 			ElseIf item.RowState = ObjectState.Modified Then
-                Dim reader As IDataReader = hdlr.executeQry(cmd)
+                Using reader As IDataReader = hdlr.executeQry(cmd)
                 If reader.Read Then
                     ' Only the update stamp is refreshed; the created stamp and ID are left as
                     ' they were.
@@ -171,6 +172,7 @@ Public Class HicapClaimDetailDBLayer
                 Else
                     Throw New Exception("Timestamp Not retrieved")
                 End If
+                End Using
 			End If
 			
 			DBPoolHandlerFactory.GetInstance.freeDBHandler(newHdlr, False)
