@@ -16,7 +16,10 @@ Public Class IADatas
             Return CType(List(index), IAData)
         End Get
         Set(ByVal Value As IAData)
+            Dim old As IAData = CType(List(index), IAData)
             List(index) = Value
+            removeHandlers(old)
+            addHandlers(Value)
         End Set
     End Property
 
