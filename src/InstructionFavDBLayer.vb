@@ -11,7 +11,7 @@ Public Class InstructionFavDBLayer
     Public Shared Function GetForStaffCode() As Favorites
 
         Dim hDb As HWSCommon.IDBHandler = Nothing 'database handler
-        Dim data As IDataReader 'table data
+        Dim data As IDataReader = Nothing 'table data
         Dim sql As String 'SQL string
         GetForStaffCode = New Favorites
 
@@ -37,10 +37,12 @@ Public Class InstructionFavDBLayer
                 ' the current row.
                 FavoriteDBlayer.setFavorite(GetForStaffCode.AddNew(), data) 'add object to collection and record the addnew too
             End While
+            data.Close()
             'close
             HWSCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(hDb, False)
         Catch ex As Exception
             ' The handler goes back to the pool on failure too, before the error is rethrown.
+            If Not data Is Nothing Then data.Close()
             HWSCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(hDb, False)
             System.Diagnostics.Trace.WriteLineIf(TraceBS.Enabled, "Class InstructionFavDbLayer Method: GetForStaffCode" & vbNewLine & ex.Message)
             Throw ex
@@ -62,7 +64,7 @@ Public Class InstructionFavDBLayer
 
         GetPathInstructionForStaffCode = New Favorites
         Dim hDb As HWSCommon.IDBHandler 'database handler
-        Dim data As IDataReader 'table data
+        Dim data As IDataReader = Nothing 'table data
         Dim sql As String 'SQL string
 
         'note: this does is misuse the StaffCode class to store a staft code.
@@ -82,9 +84,11 @@ Public Class InstructionFavDBLayer
             While data.Read
                 FavoriteDBlayer.setFavorite(GetPathInstructionForStaffCode.AddNew(), data) 'add object to collection and record the addnew too
             End While
+            data.Close()
             'close
             HWSCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(hDb, False)
         Catch ex As Exception
+            If Not data Is Nothing Then data.Close()
             HWSCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(hDb, False)
             System.Diagnostics.Trace.WriteLineIf(TraceBS.Enabled, "Class InstructionFavDbLayer Method: GetForStaffCode" & vbNewLine & ex.Message)
             Throw ex
