@@ -432,9 +432,11 @@ Public Class InstrumentDBLayer
             If Reader.Read Then
                 Dim item As New Instrument
                 SetObject(item, reader)
+                Reader.Close()
                 Return item
             End If
 
+            Reader.Close()
             Return Nothing
         Catch ex As Exception
             Throw
@@ -454,6 +456,7 @@ Public Class InstrumentDBLayer
                 SetObject(item, reader)
                 list.Add(item)
             End While
+            reader.Close()
         Catch ex As Exception
             Throw
         Finally
