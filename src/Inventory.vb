@@ -148,6 +148,7 @@ Public Class Inventory
             ' unchanged. The same rule applies to every string property below.
             If StrComp(Value, Me.Code, CompareMethod.Text) = 0 Then Exit Property
             Me._InventoryCode = Value
+            OnCodeChanged(New EventArgs())
             _isDirty = True
         End Set
     End Property
@@ -473,6 +474,7 @@ Public Class InventoryCollection
         AddHandler i.PropertyChanged, AddressOf Me.PropertyChanged
     End Sub
     Public Overloads Sub remove(ByVal i As Int32)
+        RemoveHandler Item(i).PropertyChanged, AddressOf Me.PropertyChanged
         List.RemoveAt(i)
     End Sub
 
