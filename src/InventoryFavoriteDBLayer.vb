@@ -20,7 +20,7 @@ Public Class InventoryFavoriteDBLayer
 
         Try
             db = HWSCommon.DBPoolHandlerFactory.GetInstance.getNewHandler
-            Dim reader As IDataReader = db.executeQry(strSQL)
+            Using reader As IDataReader = db.executeQry(strSQL)
 
             Dim inv As Inventory
 
@@ -33,9 +33,9 @@ Public Class InventoryFavoriteDBLayer
                 inv.QtyForFav = HWSCommon.DBFunction.IntToDB(CInt(reader("IF_QTY")))
                 invColl.add(inv)
             End While
+            End Using
 
         Catch ex As Exception
-            HWSCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(db)
             Trace.WriteLineIf(ErrorHandler.TraceBS.Enabled, "Class: InventoryFavoriteDBLayer Method: getSavedInvByFavId " & ex.Message)
             Throw New Exception("Could not retrieve saved favorites!")
 
