@@ -6,11 +6,11 @@ Option Strict On
 Public Class InventoryHashTable
     Public Shared Event InvHashRefreshed(ByVal sender As Object, ByVal e As System.EventArgs)
     Private Shared invhash As InventoryHashTable
-    Private Shared sHash As Hashtable
+    Private Shared sHash As Hashtable = New Hashtable
     Private Shared i As InventoryCollection
     ''' <summary>
-    ''' The constructor is the only place sHash is created, so refresh and populateHash need
-    ''' getInstance to have run first.
+    ''' sHash is created at declaration and again here, so refresh and populateHash may run
+    ''' before getInstance.
     ''' </summary>
     Private Sub New()
         MyBase.New()
