@@ -130,7 +130,7 @@ Public Class InventoryUsed
         End Get
         Set(ByVal Value As String)
 
-            If StrComp(Value, Comments, CompareMethod.Text) <> 0 Then
+            If StrComp(Value, Comments, CompareMethod.Binary) <> 0 Then
                 mvarComments = Value
                 OnCommentsChanged(New System.EventArgs)
                 mvarIsDirty = True
