@@ -390,6 +390,8 @@ Public Class JointSymptom
         result += ToXmlAttr("JointName", JointName)
         result += ToXmlAttr("JointPain", JointPain)
         result += ToXmlAttr("JointSwelling", JointSwelling)
+        result += ToXmlAttr("JointTenderness", JointTenderness)
+        result += ToXmlAttr("JointDeformity", JointDeformity)
         result += ToXmlAttr("JointSymptomTypeStr", JointSymptomTypeStr)
         result += ToXmlAttr("LeftLateralFlexion", LeftLateralFlexion)
         result += ToXmlAttr("LeftRotation", LeftRotation)
@@ -429,6 +431,8 @@ Public Class JointSymptom
         setFrmXmlAttr("RightLateralFlexion", ele, result, "RightLateralFlexion", False)
         setFrmXmlAttr("RightRotation", ele, result, "RightRotation", False)
         setFrmXmlAttr("Supination", ele, result, "Supination", False)
+        setFrmXmlAttr("JointTenderness", ele, result, "JointTenderness", False)
+        setFrmXmlAttr("JointDeformity", ele, result, "JointDeformity", False)
 
         Dim tmp As String
 
@@ -497,6 +501,8 @@ Public Class JointSymptom
         setFrmXmlAttr("RightLateralFlexion", ele, result, "RightLateralFlexion", False)
         setFrmXmlAttr("RightRotation", ele, result, "RightRotation", False)
         setFrmXmlAttr("Supination", ele, result, "Supination", False)
+        setFrmXmlAttr("JointTenderness", ele, result, "JointTenderness", False)
+        setFrmXmlAttr("JointDeformity", ele, result, "JointDeformity", False)
 
 
         Dim tmp As String
