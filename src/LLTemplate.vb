@@ -100,7 +100,7 @@ Public Class LLTemplate
             Return mvarData
         End Get
         Set(ByVal Value As String)
-            If StrComp(mvarData, Value, CompareMethod.Text) Then
+            If StrComp(mvarData, Value, CompareMethod.Binary) Then
                 mvarData = Value
                 mvarIsDirty = True
                 mIsEditableDirty = True
