@@ -311,7 +311,7 @@ Public Class LetterDocument
         LoadFromTemplate.TextControl.Text = ""
         Dim settings As LoadSettings = Document.GetSettings
         LoadFromTemplate.TextControl.Landscape = False
-        LoadFromTemplate.TextControl.Load(tmp.Content, StringStreamType.RichTextFormat, settings)
+        LoadFromTemplate.TextControl.Load(tmp.Content, tmp.TStreamTypeEnum, settings)
         LoadFromTemplate.loadSettings(settings)
     End Function
     Public Shared Function GetNewTemplate(ByVal tx As TextControl) As TemplateDocument
