@@ -49,10 +49,10 @@ Public Class Login
             Return mvarPassword
         End Get
         Set(ByVal Value As String)
-            ' StrComp with Text ignores case, so changing only the case, such as "abc" to "ABC",
-            ' keeps the old value and does not set the dirty flag. The same rule applies to
-            ' PwdChanged, Active, Status and StaffCode.
-            If StrComp(Value, Password, CompareMethod.Text) Then
+            ' StrComp with Binary respects case, so changing only the case, such as "abc" to "ABC",
+            ' stores the new value and sets the dirty flag. PwdChanged, Active, Status and
+            ' StaffCode compare with Text and ignore case.
+            If StrComp(Value, Password, CompareMethod.Binary) Then
                 mvarPassword = Value
                 mvarIsDirty = True
             End If
