@@ -30,7 +30,6 @@ Public Class MessageStaffFactory
             End While
 
         Catch ex As Exception
-            DBPoolHandlerFactory.getInstance().freeDBHandler(objDBhandler)
             Trace.WriteLineIf(ErrorHandler.TraceBS.Enabled, "Class: MessageStaffFactory Method: getalllogip " & ex.Message)
             Throw New System.Exception("Could not get online IPs! (MessageStaffFactory)")
         Finally
@@ -57,7 +56,6 @@ Public Class MessageStaffFactory
             objResultSet = objDBhandler.executeQry(SQL)
             ' A null reader is treated as "not logged in" rather than as an error.
             If objResultSet Is Nothing Then
-                DBPoolHandlerFactory.getInstance().freeDBHandler(objDBhandler)
                 Return False
             End If
 
@@ -80,10 +78,10 @@ Public Class MessageStaffFactory
         Dim objDBhandler As HWSCommon.IDBHandler
         Dim coll As New ArrayList
         Dim x As CurrentLogin
-        ' A row is dropped if either its IP or its port equals the given one. A row with a
-        ' different IP but the same port is excluded, so both values must differ for a row to
-        ' be returned.
-        SQL = "select current_ip,current_port from current_login where current_ip<>" & HWSCommon.dbfunction.StringToDB(ip) & " and current_port<> " & port
+        ' A row is dropped only if both its IP and its port equal the given ones. A row with a
+        ' different IP but the same port is still returned, so only the given IP-port pair is
+        ' left out.
+        SQL = "select current_ip,current_port from current_login where not (current_ip=" & HWSCommon.dbfunction.StringToDB(ip) & " and current_port= " & port & ")"
 
         Try
             objDBhandler = DBPoolHandlerFactory.getInstance.getNewHandler
