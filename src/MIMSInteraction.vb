@@ -20,7 +20,7 @@ Public Class MIMSInteraction
     Private mvarIATCode As Integer
     Private mvarIAText As String
     Private mvarIsDirty As Boolean
-    Private mvarIsNew As Boolean
+    Private mvarIsNew As Boolean = True
     Private mvarActions As New MIMSActions()
     Private mvarHasAction As Boolean
 
