@@ -163,7 +163,7 @@ Public Class MIMSOwnRx
     End Property
     Friend mvarIsPresOnly As Boolean = True
     ''' <summary>
-    ''' This setter does not mark the object dirty. SaveState and RestoreState still snapshot and
+    ''' This setter marks the object dirty like the others. SaveState and RestoreState still snapshot and
     ''' restore the value.
     ''' </summary>
     Public Property IsPresOnly() As Boolean Implements IPresetProduct.IsPresOnly
@@ -171,7 +171,11 @@ Public Class MIMSOwnRx
             Return Me.mvarIsPresOnly
         End Get
         Set(ByVal Value As Boolean)
-            Me.mvarIsPresOnly = Value
+            If Me.mvarIsPresOnly <> Value Then
+                Me.mvarIsPresOnly = Value
+                Me.mvarIsDirty = True
+                Me.mIsEditableDirty = True
+            End If
         End Set
     End Property
     Public ReadOnly Property IsRPBS() As Boolean Implements IPresetProduct.IsRPBS
