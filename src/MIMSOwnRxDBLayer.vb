@@ -340,7 +340,7 @@ Public Class MIMSOwnRxDBLayer
         strQry = "select * from {0} where ({1}='0' or {1} is null) and ({2} like '{3}')"
         If excludeOTC Then
             ' This clause uses placeholder {4}, which is supplied only in this branch.
-            strQry &= " and ({4}='0' or {4} is null)"
+            strQry &= " and not ({4}='0' or {4} is null)"
             strQry = String.Format(strQry, TABLE_NAME, "MIMS_OWN_RX_IS_DELETED", "MIMS_OWN_RX_PRODUCT_NAME", name & "%", "MIMS_PRESC_ONLY")
         Else
             strQry = String.Format(strQry, TABLE_NAME, "MIMS_OWN_RX_IS_DELETED", "MIMS_OWN_RX_PRODUCT_NAME", name & "%")
