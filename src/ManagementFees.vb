@@ -89,6 +89,8 @@ Public Class ManagementFees
                     ' The new code is stored before the lookup runs, so it stays in place even
                     ' when the lookup throws.
                     mvarServiceCode = Value
+                    mvarIsDirty = True
+                    mIsEditableDirty = True
                     ' Counted before the lookup runs. The blank-code message is used only from the
                     ' second change on, so a first blank assignment falls through to the "does not
                     ' exist" message instead.
@@ -112,7 +114,7 @@ Public Class ManagementFees
                     be = New BillException("This service currently does not exist in the system")
                     Throw be
                 End If
-                Trace.WriteLineIf(HWSCommon.ErrorHandler.TraceBS.Enabled, "BillAgencyItem: BillItemCode: " + be.Message)
+                Trace.WriteLineIf(HWSCommon.ErrorHandler.TraceBS.Enabled, "BillAgencyItem: BillItemCode: " + e.Message)
                 Throw e
             End Try
 		End Set
