@@ -46,7 +46,6 @@ Public Class ManagementFeesDbLayer
             End While
 
         Catch ex As Exception
-            HWSCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(handler, False)
             Trace.WriteLineIf(HWSCommon.ErrorHandler.TraceBS.Enabled, "Class: ManagmentFeesDBLayer Method: GetProviderFeesQuery " & ex.Message)
             Debug.WriteLine("ManagmentFeesDBLayer :GetProviderFeesQuery: " & ex.Message)
             Throw ex
@@ -110,7 +109,6 @@ Public Class ManagementFeesDbLayer
             End If
 
         Catch ex As Exception
-            HWSCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(handler, False)
             Trace.WriteLineIf(HWSCommon.ErrorHandler.TraceBS.Enabled, "Class: ManagementFeesDBLayer Method: SaveProviderFees " + ex.Message)
             Throw New Exception("Could not retrieve Management Fees for Provider! (SaveProviderFees)")
         Finally
@@ -262,6 +260,7 @@ Public Class ManagementFeesDbLayer
                     Insert = True
                 Else
                     sql = "execute procedure MANAGEMENT_FEES_UPDATE("
+                    Insert = False
                     sql += Obj.ID & ","
                 End If
                 sql += HWSCommon.DBFunction.StringToDB(Obj.ServiceCode, False, True, True) & ","
