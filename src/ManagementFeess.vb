@@ -123,20 +123,23 @@ Public Class ManagementFeess
 
     Public Sub WriteToFile(ByVal filename As String)
         Try
-            Dim out As IO.FileStream = GetFilestream(filename, IO.FileMode.OpenOrCreate, IO.FileAccess.Write, IO.FileShare.None, 3, 500, True, True)
+            Dim out As IO.FileStream = GetFilestream(filename, IO.FileMode.Create, IO.FileAccess.Write, IO.FileShare.None, 3, 500, True, True)
             Dim w As New IO.StreamWriter(out)
             Dim itm As ManagementFees
+            Try
             For Each itm In List
                 ' Each line is "code,percent". ReadFromFile accepts only lines with exactly two
                 ' comma-separated fields, so a code that contains a comma is not read back.
                 w.WriteLine(itm.ServiceCode & "," & itm.ManagementFeePercent)
             Next
             w.Flush()
+            Finally
             Try
                 w.Close()
                 out.Close()
             Catch ex As Exception
 
+            End Try
             End Try
         Catch ex As Exception
             Throw ex
@@ -144,8 +147,8 @@ Public Class ManagementFeess
     End Sub
     ''' <summary>
     ''' Matches codes after trimming, ignoring case, and updates only the first match. Returns True
-    ''' once a match is found, even when the percent fails to convert; the old value then stays.
-    ''' Returns False when nothing matches.
+    ''' once a match is updated. Returns False when nothing matches, or when the percent fails to
+    ''' convert; the old value then stays.
     ''' </summary>
     Private Function UpdateItem(ByVal code As String, ByVal percent As String) As Boolean
         For i As Integer = 0 To List.Count - 1
@@ -153,11 +156,12 @@ Public Class ManagementFeess
             If UCase(Trim(item.ServiceCode)) = UCase(Trim(code)) Then
                 UpdateItem = True
                 Try
+                    Dim pct As Decimal = CDec(percent)
                     item.BeginEdit()
-                    item.ManagementFeePercent = CDec(percent)
+                    item.ManagementFeePercent = pct
                     item.EndEdit()
                 Catch ex As Exception
-
+                    UpdateItem = False
                 End Try
                 Exit For
             End If
@@ -175,6 +179,7 @@ Public Class ManagementFeess
         If IO.File.Exists(filename) Then
             Dim out As IO.FileStream = GetFilestream(filename, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read, 3, 500, False, False)
             Dim r As New IO.StreamReader(out)
+            Try
             Dim line As String = r.ReadLine()
 
             While Not line Is Nothing
@@ -207,6 +212,9 @@ Public Class ManagementFeess
                 End If
                 line = r.ReadLine()
             End While
+            Finally
+                r.Close()
+            End Try
             r.Close()
         Else
             Throw New Exception("File not found")
