@@ -147,6 +147,7 @@ Public Class ManagementProviderFees
             m_id = _id : m_staffid = _staffid : m_staffcode = _staffcode
             m_isfixed = _isfixed : m_ispercent = _ispercent : m_percent = _percent
             m_fixedamt = _fixedamt : m_staff = _staff : m_isdirty = _isdirty
+            m_ftype = _ftype : m_ptype = _ptype
         End If
     End Sub
 
@@ -159,15 +160,16 @@ Public Class ManagementProviderFees
             _id = m_id : _staffid = m_staffid : _staffcode = m_staffcode
             _isfixed = m_isfixed : _ispercent = m_ispercent : _percent = m_percent
             _fixedamt = m_fixedamt : _staff = m_staff : _isdirty = m_isdirty
+            _ftype = m_ftype : _ptype = m_ptype
         End If
     End Sub
 
     Public Sub EndEdit() Implements System.ComponentModel.IEditableObject.EndEdit
         If isEditing Then
             isEditing = False
-            ' IsDirty is replaced by whether a notification was held during the edit, not combined
-            ' with its earlier value.
-            IsDirty = isEditingDirty
+            ' IsDirty keeps its current value and is also set when a notification was held during
+            ' the edit.
+            IsDirty = IsDirty OrElse isEditingDirty
             If isEditingDirty Then
                 OnPropertyChanged()
             End If
