@@ -1040,10 +1040,12 @@ Public Class Measurement
             AER = mvarAER
         End Get
         Set(ByVal Value As Decimal)
-            mvarAER = Value
-            mvarIsDirty = True
-            mIsEditableDirty = True
-            OnAERChanged(EventArgs.Empty)
+            If mvarAER <> Value Then
+                mvarAER = Value
+                mvarIsDirty = True
+                mIsEditableDirty = True
+                OnAERChanged(EventArgs.Empty)
+            End If
         End Set
     End Property
 
@@ -1737,6 +1739,7 @@ Public Class Measurement
             If Trim(StrBSL) <> "" Then Return False
             If Trim(StrHeadCir) <> "" Then Return False
             If Trim(StrLength) <> "" Then Return False
+            If Trim(StrTotalCholestrol) <> "" Then Return False
             If Trim(StrSodium) <> "" Then Return False
             If Trim(StrPotassium) <> "" Then Return False
             If Trim(StrUrea) <> "" Then Return False
