@@ -36,7 +36,10 @@ Public Class Measurements :  Inherits BindingListAdapter
             Return CType(List(index), Measurement)
         End Get
         Set(ByVal Value As Measurement)
+            Dim oldItem As Measurement = CType(List(index), Measurement)
             List(index) = Value
+            removeHandlers(oldItem)
+            If Value IsNot Nothing Then addhandlers(Value)
         End Set
     End Property
 
