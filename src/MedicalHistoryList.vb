@@ -56,11 +56,14 @@ Public Class MedicalHistoryList
 
         ' An empty history gives plain text and leaves isRtf unchanged. A value of "1" in
         ' PATIENT_NO_KNOWN_MED_HISTORY selects the "No Known" wording.
+        If mAlls Is Nothing Then
+            Return strText
+        End If
         If mAlls.Count > 0 Then
             isRtf = True
         Else
             If rec.Item("PATIENT_NO_KNOWN_MED_HISTORY").ToString = "1" Then
-                strText = "No Known Family History"
+                strText = "No Known Medical History"
             Else
                 strText = "None Recorded"
             End If
