@@ -212,9 +212,9 @@ Public Class Medication
             Return Nothing
         End Get
         Set(ByVal value As Date)
-            ' The write happens only when the stored date is already set. An unset date cannot be
+            ' The write happens whenever a current medication exists, so an unset date can be
             ' given a value through this property.
-            If Not mvarCurrentMedication Is Nothing AndAlso mvarCurrentMedication.DateFrom > Date.MinValue Then mvarCurrentMedication.DateFrom = value
+            If Not mvarCurrentMedication Is Nothing Then mvarCurrentMedication.DateFrom = value
             mIsEditableDirty = True
         End Set
     End Property
@@ -225,7 +225,7 @@ Public Class Medication
             Return Nothing
         End Get
         Set(ByVal value As Date)
-            If Not mvarCurrentMedication Is Nothing AndAlso mvarCurrentMedication.DateTo > Date.MinValue Then mvarCurrentMedication.DateTo = value
+            If Not mvarCurrentMedication Is Nothing Then mvarCurrentMedication.DateTo = value
             mIsEditableDirty = True
         End Set
     End Property
@@ -534,12 +534,13 @@ Public Class Medication
             ' Selecting an entry that has no prescription item creates one and fills it from the
             ' current medication. Reselecting an existing item clears its pending deletion.
             ' Deselecting marks only a saved item (not IsNew) for deletion; a new item is left as
-            ' it is. The new item is assigned to the field directly, so no handlers are attached
-            ' and processPrescriptionAdded does not run.
+            ' it is. The new item is assigned to the field directly, so processPrescriptionAdded
+            ' does not run; handlers are attached after the copy.
             If value <> mvarSelected Then
                 If value = True AndAlso mvarPrescriptionItem Is Nothing Then
                     mvarPrescriptionItem = New PrescriptionItem
                     If mvarCurrentMedication IsNot Nothing Then copyCurrentMedToPrescItem()
+                    addHandlers(mvarPrescriptionItem)
                 ElseIf value = True AndAlso mvarPrescriptionItem IsNot Nothing Then
                     mvarPrescriptionItem.ToBeDeleted = False
                 End If
@@ -1024,9 +1025,9 @@ Public Class Medication
         Set(ByVal value As MedType)
             If mvarPrescriptionItem IsNot Nothing Then mvarPrescriptionItem.MedType = value
             If mvarCurrentMedication IsNot Nothing Then mvarCurrentMedication.MedType = value
-            ' Unlike the other setters, this clears the dirty flag. A change to MedType alone does
-            ' not cause the "All" notification at EndEdit.
-            mIsEditableDirty = False
+            ' Like the other setters, this marks the entry dirty, so the "All" notification
+            ' follows at EndEdit.
+            mIsEditableDirty = True
         End Set
     End Property
 
@@ -1039,8 +1040,8 @@ Public Class Medication
         Set(ByVal value As String)
             If mvarPrescriptionItem IsNot Nothing Then mvarPrescriptionItem.Reference = value
             If mvarCurrentMedication IsNot Nothing Then mvarCurrentMedication.Reference = value
-            ' This also clears the dirty flag, like MedType.
-            mIsEditableDirty = False
+            ' This also marks the entry dirty, like MedType.
+            mIsEditableDirty = True
         End Set
     End Property
 
