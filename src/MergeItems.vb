@@ -242,6 +242,9 @@ Public MustInherit Class BaseMerger
         Dim data As String
         Dim tefld As TemplateField
         tefld = mFieldProdider.getByTextField(text)
+        If tefld Is Nothing Then
+            Return content
+        End If
         data = GetFieldString(tefld)
         data = ConvertCasing(data, tefld.Casing)
         ' Replaces every occurrence of the field text in content, not only the first.
