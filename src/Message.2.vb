@@ -195,10 +195,11 @@ Public Class MessageFactory
             Return returnVal
         Catch ex As Exception
             DBPoolHandlerFactory.GetInstance().freeDBHandler(dbhandler)
+            dbhandler = Nothing
             Trace.WriteLineIf(ErrorHandler.TraceBS.Enabled, "Class: MessageFactory Method: getSubjMessagebyID " + ex.Message)
             Throw New Exception("Could not get original message! (MessageFactory)")
         Finally
-            DBPoolHandlerFactory.GetInstance().freeDBHandler(dbhandler)
+            If Not dbhandler Is Nothing Then DBPoolHandlerFactory.GetInstance().freeDBHandler(dbhandler)
         End Try
     End Function
 
@@ -239,10 +240,11 @@ Public Class MessageFactory
             daTable = dbhandler.getDataTable(qry)
         Catch ex As Exception
             DBPoolHandlerFactory.GetInstance().freeDBHandler(dbhandler)
+            dbhandler = Nothing
             Trace.WriteLineIf(ErrorHandler.TraceBS.Enabled, "Class: MessageFactory Method: getsentMessageByCode " + ex.Message)
             Throw New Exception("Could not get sent messages! (MessageFactory)")
         Finally
-            DBPoolHandlerFactory.GetInstance().freeDBHandler(dbhandler)
+            If Not dbhandler Is Nothing Then DBPoolHandlerFactory.GetInstance().freeDBHandler(dbhandler)
         End Try
         Return daTable
 
@@ -261,10 +263,11 @@ Public Class MessageFactory
 
         Catch ex As Exception
             DBPoolHandlerFactory.GetInstance().freeDBHandler(dbhandler)
+            dbhandler = Nothing
             Trace.WriteLineIf(ErrorHandler.TraceBS.Enabled, "Class: MessageFactory Method: deletemessage " + ex.Message)
             Throw New Exception("Could not delete message!")
         Finally
-            DBPoolHandlerFactory.GetInstance().freeDBHandler(dbhandler)
+            If Not dbhandler Is Nothing Then DBPoolHandlerFactory.GetInstance().freeDBHandler(dbhandler)
         End Try
     End Function
 End Class
