@@ -105,7 +105,7 @@ Public Class Message
             Content = mvarContent
         End Get
         Set(ByVal Value As String)
-            If StrComp(Value, Content, CompareMethod.Text) <> 0 Then mvarContent = Value : mvarIsDirty = True
+            If StrComp(Value, Content, CompareMethod.Binary) <> 0 Then mvarContent = Value : mvarIsDirty = True
         End Set
     End Property
 
