@@ -1186,8 +1186,8 @@ Public Module ModDatasets
             If Not NameFunctions.isBlank(pracProf.Web) Then dr.Item("PRACTICE_WEB") = "Web: " & pracProf.Web
         End If
         ' The provider number is read from mv_staff, not pracProf. On a table without a
-        ' PRACTICE_PROVIDER column, this assignment raises ArgumentException when it runs.
-        If ShowProvider Then
+        ' PRACTICE_PROVIDER column, the provider number is skipped.
+        If ShowProvider AndAlso dt.Columns.Contains("PRACTICE_PROVIDER") Then
             If Not NameFunctions.isBlank(mv_staff.ProvNo) Then dr.Item("PRACTICE_PROVIDER") = "Provider No: " & mv_staff.ProvNo
         End If
         ' Written whatever the flags, as "1" or "0".
