@@ -67,7 +67,7 @@ Public Class ObsBabies
     End Sub
 
     Private Sub propChangedHnd(ByVal sender As Object, ByVal e As PropertyChangedEventArgs)
-        MyBase.OnListChanged(New ListChangedEventArgs(ListChangedType.ItemChanged, List.IndexOf(sender)))
+        OnListChanged(New ListChangedEventArgs(ListChangedType.ItemChanged, List.IndexOf(sender)))
     End Sub
 
     ''' <summary>
