@@ -35,10 +35,10 @@ Public Class ObservationMasterDBLayer
                 colObserve.Add(observe)
             End While
         Catch ex As Exception
-            DBPoolHandlerFactory.GetInstance().freeDBHandler(handler, False)
             Trace.WriteLineIf(ErrorHandler.TraceBS.Enabled, "Class: ObservationMasterDBLayer Method: getAllObservations " & ex.Message)
             Throw New Exception("Could not get all Observations!")
         Finally
+            If Not rd Is Nothing Then rd.Close()
             DBPoolHandlerFactory.GetInstance().freeDBHandler(handler, False)
         End Try
         Return colObserve
