@@ -350,14 +350,13 @@ Public Class Obstetric : Implements IEditableObject
     Private Sub RecordPropertyChanged(ByVal sender As Object, ByVal e As System.ComponentModel.ListChangedEventArgs)
         ' Marks only the edit session dirty, not mvarIsDirty, so a child-list change alone
         ' leaves IsDirty False. Every child-list change also reaches listeners as
-        ' OutcomeTypeChanged.
+        ' RecordsChanged.
         mIsEditableDirty = True
         OnRecordsChanged(EventArgs.Empty)
         OnPropertyChangedMethod("Records")
     End Sub
     Protected Sub OnRecordsChanged(ByVal e As EventArgs)
-        RaiseEvent OutcomeTypeChanged(Me, e)
-        OnPropertyChangedMethod("OutcomeType")
+        RaiseEvent RecordsChanged(Me, e)
     End Sub
     Protected Sub OnFinishDateChanged(ByVal e As EventArgs)
         RaiseEvent FinishDateChanged(Me, e)
