@@ -145,11 +145,21 @@ Public Class ObstetricDBLayer
             End If
 
             If obs.HasRecords Then ObstetricRecordDBLayer.Save(obs.Records, hdlr)
-            ' This overload stamps each baby with the parent's ID. Records, pathology results and
-            ' scans are saved with whatever ObsID they already hold.
+            ' This overload stamps each baby with the parent's ID. Pathology results and scans are
+            ' stamped below. Records are saved with whatever ObsID they already hold.
             If obs.HasBabies Then Save(obs.Babies, obs, hdlr)
-            If obs.HasPaths Then Save(obs.Paths, hdlr)
-            If obs.HasUs Then Save(obs.USS, hdlr)
+            If obs.HasPaths Then
+                For Each obsPath As ObsPath In obs.Paths
+                    If obsPath.ObsID <> obs.ID Then obsPath.ObsID = obs.ID
+                Next
+                Save(obs.Paths, hdlr)
+            End If
+            If obs.HasUs Then
+                For Each obsUS As ObsUS In obs.USS
+                    If obsUS.ObsID <> obs.ID Then obsUS.ObsID = obs.ID
+                Next
+                Save(obs.USS, hdlr)
+            End If
 
             ' Flags are cleared only after every child save succeeds. If any step throws, the
             ' pregnancy stays new or dirty, so a later save sends it again.
@@ -211,8 +221,8 @@ Public Class ObstetricDBLayer
         Dim rdr As IDataReader
         Dim hdlr As IDBHandler
 
-        ' Returns 0 when no pregnancy has this ID and also when the query fails. On failure the
-        ' handler is freed with False and no exception reaches the caller.
+        ' Returns 0 when no pregnancy has this ID. On failure the handler is freed with True and
+        ' the exception is passed on to the caller.
         strQry = "select patient_id from patient_obstetric where pobs_id=" & obsid
         Try
             hdlr = DBPoolHandlerFactory.GetInstance.getNewHandler()
@@ -220,7 +230,8 @@ Public Class ObstetricDBLayer
             If rdr.Read() Then iPatientID = DBFunction.DBToInt(rdr, 0, False)
             DBPoolHandlerFactory.GetInstance.freeDBHandler(hdlr, False)
         Catch ex As Exception
-            DBPoolHandlerFactory.GetInstance.freeDBHandler(hdlr, False)
+            DBPoolHandlerFactory.GetInstance.freeDBHandler(hdlr, True)
+            Throw ex
         End Try
 
         Return iPatientID
@@ -274,7 +285,7 @@ Public Class ObstetricDBLayer
             Loop
             DBPoolHandlerFactory.GetInstance.freeDBHandler(hdlr, False)
         Catch ex As Exception
-            DBPoolHandlerFactory.GetInstance.freeDBHandler(hdlr, False)
+            DBPoolHandlerFactory.GetInstance.freeDBHandler(hdlr, True)
             Throw ex
         End Try
 
@@ -865,8 +876,8 @@ Public Class ObstetricDBLayer
         ObsBaby.Apgar1 = DBFunction.DBtoString(reader("OB_BABY_APGAR1"))
         ObsBaby.Apgar5 = DBFunction.DBtoString(reader("OB_BABY_APGAR5"))
 
-        ' Unlike the other populate methods, this one clears only the new flag and not the dirty
-        ' flag.
+        ' Like the other populate methods, this one clears both the dirty and new flags.
+        ObsBaby.clearDirty()
         ObsBaby.clearNew()
         ObsBaby.EndEdit()
     End Sub
