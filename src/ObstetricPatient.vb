@@ -144,9 +144,9 @@ Public Class ObstetricPatient
             PatientTitle = mvarPatientTitle
         End Get
         Set(ByVal Value As String)
-            ' Text comparison ignores case, so a change only in letter case is not stored and
-            ' raises nothing. StrComp treats Nothing and an empty string as equal.
-            If StrComp(mvarPatientTitle, Value, CompareMethod.Text) <> 0 Then
+            ' Binary comparison respects case, so a change only in letter case is stored and
+            ' raises the change events. StrComp treats Nothing and an empty string as equal.
+            If StrComp(mvarPatientTitle, Value, CompareMethod.Binary) <> 0 Then
                 mvarPatientTitle = Value
                 mvarIsDirty = True
                 mIsEditableDirty = True
@@ -160,7 +160,7 @@ Public Class ObstetricPatient
             PatientFirstName = mvarPatientFirstName
         End Get
         Set(ByVal Value As String)
-            If StrComp(mvarPatientFirstName, Value, CompareMethod.Text) <> 0 Then
+            If StrComp(mvarPatientFirstName, Value, CompareMethod.Binary) <> 0 Then
                 mvarPatientFirstName = Value
                 mvarIsDirty = True
                 mIsEditableDirty = True
@@ -174,7 +174,7 @@ Public Class ObstetricPatient
             PatientLastName = mvarPatientLastName
         End Get
         Set(ByVal Value As String)
-            If StrComp(mvarPatientLastName, Value, CompareMethod.Text) <> 0 Then
+            If StrComp(mvarPatientLastName, Value, CompareMethod.Binary) <> 0 Then
                 mvarPatientLastName = Value
                 mvarIsDirty = True
                 mIsEditableDirty = True
@@ -188,7 +188,7 @@ Public Class ObstetricPatient
             PatientMI = mvarPatientMI
         End Get
         Set(ByVal Value As String)
-            If StrComp(mvarPatientMI, Value, CompareMethod.Text) <> 0 Then
+            If StrComp(mvarPatientMI, Value, CompareMethod.Binary) <> 0 Then
                 mvarPatientMI = Value
                 mvarIsDirty = True
                 mIsEditableDirty = True
@@ -215,7 +215,7 @@ Public Class ObstetricPatient
             PatientPregCode = mvarPatientPregCode
         End Get
         Set(ByVal Value As String)
-            If StrComp(mvarPatientPregCode, Value, CompareMethod.Text) <> 0 Then
+            If StrComp(mvarPatientPregCode, Value, CompareMethod.Binary) <> 0 Then
                 mvarPatientPregCode = Value
                 mvarIsDirty = True
                 mIsEditableDirty = True
