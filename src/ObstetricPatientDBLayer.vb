@@ -10,11 +10,12 @@ Public Class ObstetricPatientDBLayer
         Dim db As IDBHandler = Nothing
         Dim qry As String
         Dim colList As New ObstetricPatientsColl
+        Dim rd As IDataReader = Nothing
         qry = "select * from OBS_PATIENTS"
         Try
             db = DBPoolHandlerFactory.GetInstance.getNewHandler()
             Dim p As ObstetricPatient
-            Dim rd As IDataReader = db.executeQry(qry)
+            rd = db.executeQry(qry)
 
             While rd.Read
                 p = New ObstetricPatient(CInt(rd("PATIENTID")))
@@ -33,10 +34,10 @@ Public Class ObstetricPatientDBLayer
                 colList.Add(p)
             End While
         Catch ex As Exception
-            DBPoolHandlerFactory.GetInstance.freeDBHandler(db, False)
             Trace.WriteLineIf(ErrorHandler.TraceBS.Enabled, "Class: ObstetricPatientDBLayer Method: getObstetricPatients " & ex.Message)
             Throw New Exception("Could not get data")
         Finally
+            If rd IsNot Nothing Then rd.Dispose()
             DBPoolHandlerFactory.GetInstance.freeDBHandler(db, False)
         End Try
         Return colList
