@@ -55,7 +55,7 @@ Public Class PapSmearList
         End If
 
         ' With no smears, the plain text replaces the rendered table and isRtf stays unchanged.
-        If mAlls.Count > 0 Then
+        If Not mAlls Is Nothing AndAlso mAlls.Count > 0 Then
             isRtf = True
         Else
             strText = "None Recorded"
