@@ -70,7 +70,7 @@ Public Class PastRxList
         End If
 
         ' With no prescriptions, plain "None" is returned and isRtf is left unchanged.
-        If mRxs.Count > 0 Then
+        If Not mRxs Is Nothing AndAlso mRxs.Count > 0 Then
             isRtf = True
         Else
             strText = "None"
