@@ -112,6 +112,9 @@ Public MustInherit Class DvHandler
 			stinfo.WorkingDirectory = IO.Path.GetDirectoryName(Me.DeviceProperties.Exe) & IO.Path.DirectorySeparatorChar
 			stinfo.FileName = Me.DeviceProperties.Exe
 			stinfo.Arguments = args
+			If Me.Prcs IsNot Nothing Then
+				Me.Prcs.Dispose()
+			End If
 			Me.Prcs = Process.Start(stinfo)
 		Catch ex As Exception
 			Throw ex
@@ -121,7 +124,10 @@ Public MustInherit Class DvHandler
 
 	Public Sub Dispose()
 		If Me.Prcs IsNot Nothing Then
-			Me.Prcs.Kill()
+			Try
+				Me.Prcs.Kill()
+			Catch ex As InvalidOperationException
+			End Try
 			Me.Prcs.Dispose()
 		End If
 	End Sub
@@ -373,6 +379,8 @@ Public Class DvHandlerCardio : Inherits DvHandler
 			' The content is rebuilt from Patient here rather than taken from PatientContent.
 			If DvIO.Write(inputfilename, DvIO.CreateContent(Patient)) Then
 				paramfile = String.Format(GetCommand(EnumCommand.View), Trim(printfiles), inputfilename)
+			Else
+				Return False
 			End If
 
 			View = ExecuteCommand(paramfile)
@@ -381,7 +389,7 @@ Public Class DvHandlerCardio : Inherits DvHandler
 				th.Start()
 			End If
 		Catch ex As Exception
-
+			errmsg = ex.Message
 		End Try
 	End Function
 
