@@ -537,9 +537,9 @@ Public Class PathologyFactory
     End Function
 
     Private Function getSelectableFields(Optional ByVal getChildren As Boolean = True) As SearchObject.Fields Implements SearchObject.ISearchableObject.GetSelectableFields
-        ' Ignores its own getChildren argument, so selectable fields always include the request
-        ' child item.
-        Return getSearchableFields(True)
+        ' Passes its own getChildren argument on, so the request child item is included only when
+        ' asked for.
+        Return getSearchableFields(getChildren)
     End Function
 
     Private Function getDataSet(ByVal rpt As SearchObject.Report) As DataSet Implements SearchObject.ISearchableObject.GetDataSet
