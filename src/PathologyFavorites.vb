@@ -36,8 +36,8 @@ Public Class PathologyFavorites
                 Monitor.PulseAll(mLock)
                 al = False
                 ' The lock is released during the database call so waiting threads can enter. al
-                ' records whether this thread holds the lock, so Finally exits it only when it is
-                ' held.
+                ' records whether this thread holds the lock, so Finally takes it back before
+                ' exiting it.
                 Monitor.Exit(mLock)
                 mFavs = AllDataObjects.FavoriteDBlayer.getAllSharedPathologyFavorites()
                 Monitor.Enter(mLock)
@@ -48,6 +48,10 @@ Public Class PathologyFavorites
         Catch e As Exception
             'do nothing
         Finally
+            If Not al Then
+                Monitor.Enter(mLock)
+                al = True
+            End If
             mLoading = False
             mDirty = False
             If al Then
