@@ -107,6 +107,7 @@ Public Class PathologyRequestFactory
 
             'commit transaction and return db to pool
             DBPoolHandlerFactory.GetInstance.freeDBHandler(db, False)
+            db = Nothing
 
             'save requestCopies
             If Not selItems Is Nothing Then
@@ -132,7 +133,7 @@ Public Class PathologyRequestFactory
             Trace.WriteLineIf(TraceBS.Enabled, "Class: PathologyRequestFactory Method: saveRequest " & ex.Message)
             ' The error path passes True to freeDBHandler, while the success path passes
             ' False.
-            DBPoolHandlerFactory.GetInstance.freeDBHandler(db, True)
+            If Not db Is Nothing Then DBPoolHandlerFactory.GetInstance.freeDBHandler(db, True)
             Throw New Exception("Could not save new Pathology Request! ")
         End Try
 
@@ -213,10 +214,11 @@ Public Class PathologyRequestFactory
 
         Catch ex As Exception
             DBPoolHandlerFactory.GetInstance.freeDBHandler(db, False)
+            db = Nothing
             Trace.WriteLineIf(TraceBS.Enabled, "Class: PathologyRequestFactory Method: getUnidentifiedRequests " & ex.Message)
             Throw New Exception("Could not get Requests! (PathologyRequestFactory)")
         Finally
-            DBPoolHandlerFactory.GetInstance.freeDBHandler(db, False)
+            If Not db Is Nothing Then DBPoolHandlerFactory.GetInstance.freeDBHandler(db, False)
         End Try
         Return col
     End Function
@@ -250,10 +252,11 @@ Public Class PathologyRequestFactory
 
         Catch ex As Exception
             DBPoolHandlerFactory.GetInstance.freeDBHandler(db, False)
+            db = Nothing
             Trace.WriteLineIf(TraceBS.Enabled, "Class: PathologyRequestFactory Method: getPastRequests " & ex.Message)
             Throw New Exception("Could not get past Requests! (PathologyRequestFactory)")
         Finally
-            DBPoolHandlerFactory.GetInstance.freeDBHandler(db, False)
+            If Not db Is Nothing Then DBPoolHandlerFactory.GetInstance.freeDBHandler(db, False)
         End Try
         Return col
     End Function
@@ -281,10 +284,11 @@ Public Class PathologyRequestFactory
 
         Catch ex As Exception
             DBPoolHandlerFactory.GetInstance.freeDBHandler(db, False)
+            db = Nothing
             Trace.WriteLineIf(TraceBS.Enabled, "Class: PathologyRequestFactory Method: getPastRequests " & ex.Message)
             Throw New Exception("Could not get past Requests! (PathologyRequestFactory)")
         Finally
-            DBPoolHandlerFactory.GetInstance.freeDBHandler(db, False)
+            If Not db Is Nothing Then DBPoolHandlerFactory.GetInstance.freeDBHandler(db, False)
         End Try
         Return col
     End Function
@@ -308,10 +312,11 @@ Public Class PathologyRequestFactory
             Loop
         Catch ex As Exception
             DBPoolHandlerFactory.GetInstance.freeDBHandler(db, False)
+            db = Nothing
             Trace.WriteLineIf(TraceBS.Enabled, "Class: PathologyRequestFactory Method: getRequestString " & ex.Message)
             Throw New Exception("Could not get Requests! (PathologyRequestFactory)")
         Finally
-            DBPoolHandlerFactory.GetInstance.freeDBHandler(db, False)
+            If Not db Is Nothing Then DBPoolHandlerFactory.GetInstance.freeDBHandler(db, False)
         End Try
         Return col
     End Function
@@ -337,12 +342,13 @@ Public Class PathologyRequestFactory
             End If
         Catch ex As Exception
             DBPoolHandlerFactory.GetInstance.freeDBHandler(db, False)
+            db = Nothing
             Trace.WriteLineIf(TraceBS.Enabled, "Class: PathologyRequestFactory Method: GetRequestByID " & ex.Message)
             ' This method rethrows the original exception, keeping its type and stack. The
             ' other loaders replace it with a general message.
             Throw
         Finally
-            DBPoolHandlerFactory.GetInstance.freeDBHandler(db, False)
+            If Not db Is Nothing Then DBPoolHandlerFactory.GetInstance.freeDBHandler(db, False)
         End Try
         Return p
     End Function
@@ -363,10 +369,11 @@ Public Class PathologyRequestFactory
             Loop
         Catch ex As Exception
             DBPoolHandlerFactory.GetInstance.freeDBHandler(db, False)
+            db = Nothing
             Trace.WriteLineIf(TraceBS.Enabled, "Class: PathologyRequestFactory Method: getObservationString " & ex.Message)
             Throw New Exception("Could not get Observations! (PathologyRequestFactory)")
         Finally
-            DBPoolHandlerFactory.GetInstance.freeDBHandler(db, False)
+            If Not db Is Nothing Then DBPoolHandlerFactory.GetInstance.freeDBHandler(db, False)
         End Try
         Return col
     End Function
@@ -845,7 +852,7 @@ Public Class PathologyRequestFactory
 
     Public ReadOnly Property ObjectType() As Type Implements SearchObject.ISearchableObject.ObjectType
         Get
-            Return GetType(Appointment)
+            Return GetType(PathologyRequest)
         End Get
     End Property
 
