@@ -31,8 +31,8 @@ Public Class PathologyRequestItems
     Private Shared Sub loadItems()
 
         Monitor.Enter(mLock)
-        ' Tracks whether this thread holds mLock, so Finally exits the monitor only when it is
-        ' held.
+        ' Tracks whether this thread holds mLock, so Finally takes the monitor again only when
+        ' it was released.
         Dim locked As Boolean = True
         Try
             If mLoading = True Then
@@ -42,16 +42,17 @@ Public Class PathologyRequestItems
                     Monitor.Wait(mLock, -1, True)
                 End While
 
-                ' Another thread loaded the items, so this call does not load them again.
-                Exit Sub
-            Else
-                mLoading = True
-                Monitor.PulseAll(mLock)
-                locked = False
-                ' The lock is released for the database calls, and mLoading marks the load as
-                ' in progress.
-                Monitor.Exit(mLock)
+                ' Another thread loaded the items, so this call does not load them again
+                ' unless a reload was requested meanwhile.
+                If Not mDirty Then Exit Sub
             End If
+            mLoading = True
+            mDirty = False
+            Monitor.PulseAll(mLock)
+            locked = False
+            ' The lock is released for the database calls, and mLoading marks the load as
+            ' in progress.
+            Monitor.Exit(mLock)
 
 
             mReqItems = RequestMasterDBLayer.getAllRequests(Nothing)
@@ -64,16 +65,18 @@ Public Class PathologyRequestItems
             mLoading = False
 
         Catch ex As Exception
-
+            ' Keep the items marked for reload after a failed load.
+            mDirty = True
         Finally
             ' Also runs after a swallowed exception, so every attempt clears mLoading and
             ' wakes the waiters.
-            mLoading = False
-            mDirty = False
-            If locked Then
-                Monitor.PulseAll(mLock)
-                Monitor.Exit(mLock)
+            If Not locked Then
+                Monitor.Enter(mLock)
+                locked = True
             End If
+            mLoading = False
+            Monitor.PulseAll(mLock)
+            Monitor.Exit(mLock)
         End Try
     End Sub
 
@@ -81,6 +84,8 @@ Public Class PathologyRequestItems
 
         If myInstance Is Nothing Then
             myInstance = New PathologyRequestItems()
+        ElseIf mDirty Then
+            loadItems()
         End If
 
         ' Wait out any running load, such as one started by AsyncReload.
