@@ -47,7 +47,7 @@ Public Class PathologyTextManager
                     tx_Type = tempRes(2)
                     enc_Type = tempRes(3)
 
-                    If UCase(enc_Type) = "BASE64" Then
+                    If UCase(enc_Type) = "BASE64" AndAlso (UCase(tx_Type) = "PDF" OrElse theRes.ResOBXObsIdentifier = "PDF") Then
                         ' gotcha
                         FromBase64(tempRes(4), ms)
                     End If
@@ -84,7 +84,7 @@ Public Class PathologyTextManager
                     tx_Type = tempRes(2)
                     enc_Type = tempRes(3)
 
-                    If UCase(enc_Type) = "BASE64" Then
+                    If UCase(enc_Type) = "BASE64" AndAlso (UCase(tx_Type) = "ZIP" OrElse theRes.ResOBXObsIdentifier = "ZIP") Then
                         ' gotcha
                         FromBase64(tempRes(4), ms)
                     End If
@@ -168,7 +168,7 @@ Public Class PathologyTextManager
                                         Return output
                                     ElseIf tx_Type = "TXT" Then
 
-                                        output = System.Text.ASCIIEncoding.ASCII.GetString( _
+                                        output = System.Text.Encoding.Default.GetString( _
                                             System.Convert.FromBase64String(temp(4)))
                                         retVal &= formatTxtToRTF(output)
                                         ' Exit For stops processing the remaining results once
@@ -362,7 +362,8 @@ Public Class PathologyTextManager
     End Function
 
     Private Shared Function formatTxtToRTF(ByVal txt As String)
-        txt = txt.Replace(vbCrLf, "\par ")
+        txt = txt.Replace("\", "\\").Replace("{", "\{").Replace("}", "\}")
+        txt = txt.Replace(vbCrLf, vbLf).Replace(vbLf, "\par ")
         txt = "\fi0\li10\fs17 " + txt
         Return txt
     End Function
@@ -538,7 +539,11 @@ Public Class PathologyTextManager
 
         ' Converts the CRLF lines into \par and applies the same indent and font size as the
         ' Pitt text.
-        ret = formatPittData(ret)
+        ret = ret.Replace(vbCrLf, "\par ")
+        ret = formatPittDataRtfReplace(ret, "~")
+        ret = formatPittDataRtfReplace(ret, "\\R\\")
+        ret = ret.Replace("\T\", "&")
+        ret = "\fi0\li10\fs17 " & ret
         Return ret
     End Function
 
