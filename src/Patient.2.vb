@@ -162,7 +162,7 @@ Public Class Patient
             If StrComp(Me.m_medicareExt, value, CompareMethod.Text) <> 0 Then
                 ' Only one leading zero is dropped: "05" becomes "5", "005" becomes "05", and
                 ' "0" stays "0".
-                If value.StartsWith("0") Then
+                If value IsNot Nothing AndAlso value.StartsWith("0") Then
                     If value.Length = 1 Then
                         value = CStr(0)
                     Else
@@ -252,7 +252,7 @@ Public Class Patient
         End Get
         Set(ByVal Value As Boolean)
             If Value <> Deceased Then
-                If Not Value Then
+                If Value Then
                     isInactive = True
                 End If
                 m_deceased = Value
@@ -441,8 +441,10 @@ Public Class Patient
             ' If today's day of the month is before the birth day, one month is dropped. For
             ' example, with DOB on the 15th, 41 months apart and today the 10th, the result is
             ' "3 Yrs 4 Mths".
-            If CDate(Me.DOB).Day > _d AndAlso _t <> 0 Then
-                _t = _t - 1
+            If CDate(Me.DOB).Day > _d AndAlso _m <> 0 Then
+                _m = _m - 1
+                _y = CInt((System.Math.Floor(_m / 12)))
+                _t = _m Mod 12
             End If
             ' Under two full years the age is given in months only, e.g. 18 months gives "18
             ' Mths".
@@ -463,10 +465,13 @@ Public Class Patient
             Dim _m As Integer
             Dim _y As Integer = 0
             _m = 0
-            ' Same month count as StrAge but without the day adjustment, so the age goes up in
-            ' the birth month, before the birth day itself. An unset DOB (DateTime.MinValue)
+            ' Same month count as StrAge with the same day adjustment, so the age goes up on
+            ' the birth day itself. An unset DOB (DateTime.MinValue)
             ' gives a very large age.
             _m = CInt(Math.Abs(DateDiff(DateInterval.Month, Me.DOB, Now)))
+            If Me.DOB.Day > Now.Day AndAlso _m <> 0 Then
+                _m = _m - 1
+            End If
             _y = CInt((System.Math.Floor(_m / 12)))
             Return _y
         End Get
