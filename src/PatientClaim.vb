@@ -15,7 +15,7 @@ Implements G.IGPCDataObject
     ''' <summary>
     ''' Backing field for both RowState and RowStateWCF. Property setters only ever move it from
     ''' Unmodified to Modified. Every other transition goes through SetAdded, SetModified,
-    ''' SetDelete, AcceptChanges or the RowStateWCF setter.
+    ''' SetDelete, AcceptChanges, RestoreState or the RowStateWCF setter.
     ''' </summary>
     Private _RowState As G.ObjectState
 
@@ -707,7 +707,7 @@ Implements G.IGPCDataObject
             Return _PmsClaimId
         End Get
         Set(ByVal value As String)
-            [Set](_PmsClaimId, value, "PmsClaimID")
+            [Set](_PmsClaimId, value, "PmsClaimId")
         End Set
     End Property
     Public Overloads Property SDDCode() As String Implements GPC.HIC.Interfaces.IPatientClaim.SDDCode
@@ -982,6 +982,7 @@ Implements G.IGPCDataObject
     ''' must roll back needs a line here and a matching line in RestoreState.
     ''' </summary>
     Protected Overridable Sub SaveState()
+        E_RowState = _RowState
         E_ID = _ID
         E_AuthorisationDate = _AuthorisationDate
         E_TransactionId = _TransactionId
@@ -1140,6 +1141,10 @@ Implements G.IGPCDataObject
         PayeedoctorMi = E_PayeedoctorMi
         PaymentVia = E_PaymentVia
 
+        If E_RowState = G.ObjectState.Unmodified AndAlso _RowState = G.ObjectState.Modified Then
+            _RowState = G.ObjectState.Unmodified
+        End If
+
         ' The setters above have just set the dirty flag. Clearing it here keeps the rollback
         ' itself from being reported as an edit.
         _IsEditableDirty = False
@@ -1150,6 +1155,7 @@ Implements G.IGPCDataObject
     ''' Snapshot written by SaveState and read by RestoreState. It only holds current values between
     ''' BeginEdit and the end of that edit.
     ''' </summary>
+    Private E_RowState As G.ObjectState
     Private E_ID As Nullable(Of Integer)
     Private E_AuthorisationDate As Nullable(Of DateTime)
     Private E_TransactionId As String
