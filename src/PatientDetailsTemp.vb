@@ -172,7 +172,7 @@ Public Class PatientDetailsTemp
             ' Dates compare by exact value, time of day included, so the same day with a
             ' different time counts as a change.
             If Value <> HepBBirthDoseDate Then
-                m_HepBBDate = UCase(Value)
+                m_HepBBDate = Value
                 MakeDirty()
             End If
         End Set
@@ -221,7 +221,7 @@ Public Class PatientDetailsTemp
             ' Exact comparison, as in HepBBirthDoseDate: a different time on the same day
             ' marks the record dirty.
             If Value <> MedicareUpdateDate Then
-                m_MedUpdDate = UCase(Value)
+                m_MedUpdDate = Value
                 makeDirty()
             End If
         End Set
