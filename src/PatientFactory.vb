@@ -84,7 +84,6 @@ Public Class PatientFactory
             ' handler.
             Return vPts
         Catch ex As Exception
-            DBPoolHandlerFactory.GetInstance.freeDBHandler(dbHand, False)
             Trace.WriteLineIf(TraceBS.Enabled, "PatientDBLayer:search: " & ex.Message)
             Throw ex
         Finally
@@ -339,7 +338,6 @@ Public Class PatientFactory
             Return attTypes
 
         Catch ex As Exception
-            DBPoolHandlerFactory.GetInstance.freeDBHandler(dbHand, False)
             Trace.WriteLineIf(TraceBS.Enabled, "PatientDBLayer:search: " & ex.Message)
             Throw ex
         Finally
@@ -372,7 +370,6 @@ Public Class PatientFactory
             Return attTypes
 
         Catch ex As Exception
-            DBPoolHandlerFactory.GetInstance.freeDBHandler(dbHand, False)
             Trace.WriteLineIf(TraceBS.Enabled, "PatientDBLayer:search: " & ex.Message)
             Throw ex
         Finally
@@ -877,7 +874,7 @@ Public Class PatientFactory
         fld.DBFieldName = "PATIENT_NEXTOFKIN_PHONE"
         fld.DisplayName = "Next of Kin Phone"
         fld.DefaultHeaderName = "Next of Kin Phone"
-        fld.FieldType = FieldType.DateType
+        fld.FieldType = FieldType.TextBxType
         fld.TableName = TableName
         fld.XmlName = "PATIENT_NEXTOFKIN_PHONE"
         fld.XmlTableName = TableName
