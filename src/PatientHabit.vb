@@ -102,7 +102,7 @@ Public Class PatientHabit : Implements System.ComponentModel.IEditableObject
     Public Sub New(ByVal id As Integer)
         MyBase.New()
         mIsEditing = False
-        mIsEditableNew = True
+        mIsEditableNew = False
         Me.mvarHabitID = id
         mvarIsNew = False
     End Sub
@@ -494,7 +494,7 @@ Public Class PatientHabit : Implements System.ComponentModel.IEditableObject
     Public Overridable Sub CancelEdit() Implements System.ComponentModel.IEditableObject.CancelEdit
         ' A cancel with no open edit does nothing.
         If mIsEditing Then
-            ' An object that has never been through EndEdit is not restored. It asks its owner
+            ' A new object that has never been through EndEdit is not restored. It asks its owner
             ' through RemoveMe to drop it, which is how a cancelled new grid row disappears.
             If mIsEditableNew Then
                 OnRemoveMe(New EventArgs)
@@ -521,7 +521,7 @@ Public Class PatientHabit : Implements System.ComponentModel.IEditableObject
 
     ''' <summary>
     ''' mIsEditing is True between SaveState and EndEdit, CancelEdit or RestoreState. mIsEditableNew
-    ''' is set by both constructors and cleared by the first EndEdit.
+    ''' is True only for a record made with no ID and is cleared by the first EndEdit.
     ''' </summary>
     Private mIsEditing, mIsEditableNew As Boolean
 
