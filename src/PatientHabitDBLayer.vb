@@ -114,7 +114,6 @@ Public Class PatientHabitDBLayer
                 ph.clearDirty
             End If
         Catch ex As Exception
-            DBPoolHandlerFactory.GetInstance.freeDBHandler(dbHandler)
             Trace.WriteLineIf(ErrorHandler.TraceBS.Enabled, "Class: PatientHabitDbLayer Method: savePatientHabit " & ex.Message)
             Throw New Exception("Patient Habit could not be saved!")
         Finally
