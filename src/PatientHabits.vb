@@ -32,7 +32,9 @@ Public Class PatientHabits
 
     'Removes the item from the list
     Public Sub Remove(ByVal item As PatientHabit)
-        Me.InnerList.Remove(item)
+        If Me.List.Contains(item) Then
+            Me.List.Remove(item)
+        End If
     End Sub
 
     'Adds an PatientHabit object to the list
