@@ -298,6 +298,7 @@ Public Class PatientMeasureDBLayer
 
         Dim dst As New DataTable
         Dim nhdlr As IDBHandler = DBPoolHandlerFactory.GetInstance.getNewHandler
+        Try
 
         nhdlr.fillDataTable(dst, "select * from PATIENT_LAST_CHD")
         dst.TableName = "CHD_LAST"
@@ -354,12 +355,15 @@ Public Class PatientMeasureDBLayer
         ds.Relations.Add(New DataRelation("CHD_RX2DATA", dsd.Columns("PATIENT_ID"), ptrx.Columns("PATIENT_ID")))
 
         Dim mi_reg As New DataTable
+        DBPoolHandlerFactory.GetInstance.freeDBHandler(nhdlr, False)
+        nhdlr = Nothing
         nhdlr = DBPoolHandlerFactory.GetInstance.getNewHandler
         nhdlr.fillDataTable(mi_reg, "select * from VW_CHD_MI_REG")
         mi_reg.TableName = "VW_CHD_MI_REG"
         ds.Tables.Add(mi_reg)
 
         DBPoolHandlerFactory.GetInstance.freeDBHandler(nhdlr, False)
+        nhdlr = Nothing
 
         Dim asp_avai, ss_avai, bb_avai, all_avai As Boolean
         all_avai = False
@@ -520,6 +524,7 @@ Public Class PatientMeasureDBLayer
         End If
 
         DBPoolHandlerFactory.GetInstance.freeDBHandler(nhdlr, False)
+        nhdlr = Nothing
 
         dsstat.Rows.Add(drw)
 
@@ -527,6 +532,11 @@ Public Class PatientMeasureDBLayer
 
         Return ds
 
+        Finally
+            If Not nhdlr Is Nothing Then
+                DBPoolHandlerFactory.GetInstance.freeDBHandler(nhdlr, True)
+            End If
+        End Try
     End Function
 
     ''' <summary>
@@ -537,6 +547,7 @@ Public Class PatientMeasureDBLayer
         Dim ds As New DataSet
         Dim dst As New DataTable
         Dim nhdlr As IDBHandler = DBPoolHandlerFactory.GetInstance.getNewHandler
+        Try
 
         nhdlr.fillDataTable(dst, "select * from PATIENT_LAST_DIABETES")
         dst.TableName = "DIABETES_LAST"
@@ -582,6 +593,7 @@ Public Class PatientMeasureDBLayer
 
 
         DBPoolHandlerFactory.GetInstance.freeDBHandler(nhdlr, False)
+        nhdlr = Nothing
 
         nhdlr = DBPoolHandlerFactory.GetInstance.getNewHandler
         Dim Hba1c7, Hba1c7_8, Hba1c8_10, Hba1c10, HbaNot As Integer
@@ -689,6 +701,7 @@ Public Class PatientMeasureDBLayer
         End If
 
         DBPoolHandlerFactory.GetInstance.freeDBHandler(nhdlr, False)
+        nhdlr = Nothing
 
         dsstat.Rows.Add(drw)
 
@@ -696,6 +709,11 @@ Public Class PatientMeasureDBLayer
 
         Return ds
 
+        Finally
+            If Not nhdlr Is Nothing Then
+                DBPoolHandlerFactory.GetInstance.freeDBHandler(nhdlr, True)
+            End If
+        End Try
     End Function
 
 
