@@ -84,6 +84,12 @@ Public Class PatientMeasures
         MyBase.OnRemoveComplete(index, value)
     End Sub
 
+    Protected Overrides Sub OnSetComplete(ByVal index As Integer, ByVal oldValue As Object, ByVal newValue As Object)
+        If oldValue IsNot Nothing Then removeHandlers(CType(oldValue, PatientMeasure))
+        If newValue IsNot Nothing Then addhandlers(CType(newValue, PatientMeasure))
+        MyBase.OnSetComplete(index, oldValue, newValue)
+    End Sub
+
     ''' <summary>
     ''' Appends one entry for each non-blank field of m and does not clear the list first.
     ''' Calling it twice for the same visit therefore duplicates the entries. The list's
