@@ -15,7 +15,7 @@ Public Class PatientsBillingPreference
 	Public Overrides Function ToString() As String
 		Select Case PatBillingPreference
 			Case Enumerations.PatBillingPreference.FamilyHead
-				Return "Practice"
+				Return "Family Head"
 			Case Enumerations.PatBillingPreference.Self
 				Return "Self"
 			Case Enumerations.PatBillingPreference.UnKnown
