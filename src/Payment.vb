@@ -879,11 +879,11 @@ Public Class Payment
     End Sub
     Protected Sub OnOnlineBankingAmountChanged(ByVal e As System.EventArgs)
         RaiseEvent OnlineBankingAmountChanged(Me, e)
-        OnPropertyChangedMethod("OnlineBanking")
+        OnPropertyChangedMethod("OnlineBankingAmount")
     End Sub
     Protected Sub OnOtherAmountChanged(ByVal e As System.EventArgs)
         RaiseEvent OtherAmountChanged(Me, e)
-        OnPropertyChangedMethod("Other")
+        OnPropertyChangedMethod("OtherAmount")
     End Sub
     Protected Sub OnCreditCardAmountChanged(ByVal e As System.EventArgs)
         RaiseEvent CreditCardAmountChanged(Me, e)
@@ -1154,6 +1154,8 @@ Public Class Payment
                 mIsEditing = False
             Else
                 RestoreState()
+                setChildrenID()
+                setChildrenSeq()
             End If
         End If
     End Sub
