@@ -94,7 +94,8 @@ Public Class PickList
     End Sub
 
     Public Function AddNew() As Object Implements System.ComponentModel.IBindingList.AddNew
-        Dim item As PickList = New PickList(Me.mvarType)
+        Dim item As PickListItem = New PickListItem
+        item.Number = Me.mvarType
         Me.Add(item)
         Return item
     End Function
@@ -186,6 +187,7 @@ Public Class PickList
         If Me.mvarAddNewItem IsNot Nothing AndAlso Item IsNot Me.mvarAddNewItem Then Me.Add(Me.mvarAddNewItem)
         mvarSorted = False
         RaiseEvent ListChanged(Me, New System.ComponentModel.ListChangedEventArgs(System.ComponentModel.ListChangedType.ItemAdded, Me.IndexOf(Item)))
+        Return Me.IndexOf(Item)
     End Function
     ''' <summary>
     ''' This also drops None and Add New. mvarAddNewItem keeps its reference, so the next Add
