@@ -36,6 +36,7 @@ Public Class PickListFactory
                     mMyInstance = New PickListFactory
                 End If
             Catch e As Exception
+                Throw
             End Try
             mMyInstance.mvarHash = New Hashtable
             mMyInstance.loadFromDB()
@@ -49,6 +50,7 @@ Public Class PickListFactory
                     mMyInstance = New PickListFactory
                 End If
             Catch e As Exception
+                Throw
             End Try
             Monitor.PulseAll(sync)
         End SyncLock
@@ -76,11 +78,10 @@ Public Class PickListFactory
             While reader.Read()
                 plItem = New PickListItem
                 populatePickListItem(plItem, reader)
-                ' Duplicates are found by upper-cased text across all types. So of "Asthma" and
-                ' "ASTHMA", only the first row read is kept, even when they belong to different
-                ' types.
-                If Not tempHash.ContainsKey(UCase(plItem.Text)) Then
-                    tempHash.Add(UCase(plItem.Text), UCase(plItem.Text))
+                ' Duplicates are found by upper-cased text within each type. So of "Asthma" and
+                ' "ASTHMA" in the same type, only the first row read is kept.
+                If Not tempHash.ContainsKey(CInt(plItem.Number) & "|" & UCase(plItem.Text)) Then
+                    tempHash.Add(CInt(plItem.Number) & "|" & UCase(plItem.Text), UCase(plItem.Text))
                     getPickList(plItem.Number).Add(plItem)
                 End If
             End While
@@ -208,6 +209,8 @@ Public Class PickListFactory
                     If reader.Read Then
                         plItem.ID = CInt(reader.Item(0))
                     End If
+                Else
+                    Return True
                 End If
             ElseIf plItem.IsDirty Then
                 If Trim(plItem.Text) <> "" Then
