@@ -125,14 +125,14 @@ Public Class PracticeMerger
                     AddressStr = getrtfheader()
 
 
-                    AddressStr &= convertcasing(modDeclare.mvar_practice.address.addr1, LetterCasing.Title)
+                    AddressStr &= EscapeRtf(convertcasing(modDeclare.mvar_practice.address.addr1, LetterCasing.Title))
                     ' A blank or all-space addr2 adds no empty line.
                     If Trim(modDeclare.mvar_practice.address.addr2) <> "" Then
-                        AddressStr &= "\par " & convertcasing(modDeclare.mvar_practice.address.addr2, LetterCasing.Title)
+                        AddressStr &= "\par " & EscapeRtf(convertcasing(modDeclare.mvar_practice.address.addr2, LetterCasing.Title))
                     End If
 
                     ' State and postcode are added without case conversion.
-                    AddressStr &= "\par " & convertcasing(modDeclare.mvar_practice.address.suburb, LetterCasing.Title) & " " & modDeclare.mvar_practice.address.state & " " & modDeclare.mvar_practice.address.pCode
+                    AddressStr &= "\par " & EscapeRtf(convertcasing(modDeclare.mvar_practice.address.suburb, LetterCasing.Title)) & " " & EscapeRtf(modDeclare.mvar_practice.address.state) & " " & EscapeRtf(modDeclare.mvar_practice.address.pCode)
                     AddressStr &= "}"
                     rtf = True
 
@@ -156,6 +156,11 @@ Public Class PracticeMerger
         End If
 
         Return Handled
+    End Function
+
+    Private Function EscapeRtf(ByVal s As String) As String
+        If s Is Nothing Then Return ""
+        Return s.Replace("\", "\\").Replace("{", "\{").Replace("}", "\}")
     End Function
 
 
