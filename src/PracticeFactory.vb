@@ -28,8 +28,12 @@ Public Class PracticeFactory
             '' To read the file, create a FileStream.
             Dim oFileStream As IO.FileStream = MdlCommon.GetFilestream(MdlCommon.GetPath(MdlCommon.Paths.ERPath) + "\Practice2.xml", IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read, 0, 0, False, False)
             '' Call the Deserialize method and cast to the object type.
-            Dim oObject As Object = oXmlSerializer.Deserialize(oFileStream)
-            oFileStream.Close()
+            Dim oObject As Object
+            Try
+                oObject = oXmlSerializer.Deserialize(oFileStream)
+            Finally
+                oFileStream.Close()
+            End Try
 
             Return CType(oObject, Practice)
         Else
