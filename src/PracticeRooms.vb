@@ -25,8 +25,9 @@ Public Class PracticeRooms : Inherits BindingListAdapter
 
         ' The first call builds the list and loads it from the database.
         If mvarMyInstance Is Nothing Then
-            mvarMyInstance = New PracticeRooms()
-            PracticeRoomDBLayer.loadAllRooms(mvarMyInstance)
+            Dim newInstance As New PracticeRooms()
+            PracticeRoomDBLayer.loadAllRooms(newInstance)
+            mvarMyInstance = newInstance
         End If
 
         Return mvarMyInstance
