@@ -238,10 +238,10 @@ Public Class PrescDisplayHelper
         ' The name is followed by a blank line before the dose line.
         result = textInfo.ToTitleCase(Trim(item.PrintName).ToLower) & vbCrLf & vbCrLf
 
-        result &= Trim(item.Dosage & " " & item.Frequency & " " & item.Instructions) & vbCrLf
+        result &= Trim(item.Dosage & " " & item.Frequency & " " & item.Instructions)
         ' This is appended to the dose line itself. The line break that follows ends the dose line
         ' whether or not the flag is set.
-        If item.UnusualDoseFlag = True Then result &= "Unusual Dose: Y"
+        If item.UnusualDoseFlag = True Then result &= "   Unusual Dose: Y"
         result &= vbCrLf
 
         ' Zero or negative repeats both print as "0 Repeats".
