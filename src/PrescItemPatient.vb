@@ -115,10 +115,10 @@ Public Class PrescItemPatient
             PatientFName = mvarPatientFName
         End Get
         Set(ByVal Value As String)
-            ' StrComp with CompareMethod.Text ignores case, so a change of case only, such as
-            ' "smith" to "Smith", is not stored and raises no event. Nothing and "" compare as
+            ' StrComp with CompareMethod.Binary is case-sensitive, so a change of case only, such
+            ' as "smith" to "Smith", is stored and raises the event. Nothing and "" compare as
             ' equal here.
-            If StrComp(mvarPatientFName, Value, CompareMethod.Text) <> 0 Then
+            If StrComp(mvarPatientFName, Value, CompareMethod.Binary) <> 0 Then
                 mvarPatientFName = Value
                 mvarIsDirty = True
                 mIsEditableDirty = True
@@ -136,7 +136,7 @@ Public Class PrescItemPatient
             PatientLName = mvarPatientLName
         End Get
         Set(ByVal Value As String)
-            If StrComp(mvarPatientLName, Value, CompareMethod.Text) <> 0 Then
+            If StrComp(mvarPatientLName, Value, CompareMethod.Binary) <> 0 Then
                 mvarPatientLName = Value
                 mvarIsDirty = True
                 mIsEditableDirty = True
@@ -153,7 +153,7 @@ Public Class PrescItemPatient
             PatientMName = mvarPatientMName
         End Get
         Set(ByVal Value As String)
-            If StrComp(mvarPatientMName, Value, CompareMethod.Text) <> 0 Then
+            If StrComp(mvarPatientMName, Value, CompareMethod.Binary) <> 0 Then
                 mvarPatientMName = Value
                 mvarIsDirty = True
                 mIsEditableDirty = True
@@ -213,7 +213,7 @@ Public Class PrescItemPatient
             Reference = mvarReference
         End Get
         Set(ByVal Value As String)
-            If StrComp(mvarReference, Value, CompareMethod.Text) <> 0 Then
+            If StrComp(mvarReference, Value, CompareMethod.Binary) <> 0 Then
                 mvarReference = Value
                 mvarIsDirty = True
                 mIsEditableDirty = True
@@ -291,7 +291,7 @@ Public Class PrescItemPatient
             DrugName = mvarDrugName
         End Get
         Set(ByVal Value As String)
-            If StrComp(mvarDrugName, Value, CompareMethod.Text) <> 0 Then
+            If StrComp(mvarDrugName, Value, CompareMethod.Binary) <> 0 Then
                 mvarDrugName = Value
                 mvarIsDirty = True
                 mIsEditableDirty = True
@@ -306,7 +306,7 @@ Public Class PrescItemPatient
             PatientTitle = mvarPatientTitle
         End Get
         Set(ByVal Value As String)
-            If StrComp(mvarPatientTitle, Value, CompareMethod.Text) <> 0 Then
+            If StrComp(mvarPatientTitle, Value, CompareMethod.Binary) <> 0 Then
                 mvarPatientTitle = Value
                 mvarIsDirty = True
                 mIsEditableDirty = True
@@ -710,8 +710,8 @@ Public Class PrescItemPatient
     End Sub
 
     ''' <summary>
-    ''' This orders by patient first. Within one patient, the result grows with the number of
-    ''' mismatched product fields.
+    ''' This orders by patient first. Within one patient, the product fields are compared in
+    ''' turn, each with a signed weight.
     ''' </summary>
     Public Function CompareTo(ByVal obj As Object) As Integer Implements IComparable.CompareTo
 
@@ -727,16 +727,16 @@ Public Class PrescItemPatient
         Compare = (PatientID - Item.PatientID) * 100
 
 
-        ' The mismatch weights are 8, 4, 2 and 1, so their sum is at most 15. That is below
-        ' the 100 step per patient, so the patient order always dominates.
-        Compare = Compare + IIf(ProdCode = Item.ProdCode, 0, 8)
-        Compare = Compare + IIf(Me.FormCode = Item.FormCode, 0, 4)
-        Compare = Compare + IIf(Me.PSCode = Item.PSCode, 0, 2)
-        Compare = Compare + IIf(Me.IsGeneric = Item.IsGeneric, 0, 1)
+        ' The mismatch weights are 8, 4, 2 and 1, so their sum is at most 15 either way. That
+        ' is below the 100 step per patient, so the patient order always dominates.
+        Compare = Compare + 8 * Math.Sign(ProdCode.CompareTo(Item.ProdCode))
+        Compare = Compare + 4 * Math.Sign(Me.FormCode.CompareTo(Item.FormCode))
+        Compare = Compare + 2 * Math.Sign(Me.PSCode.CompareTo(Item.PSCode))
+        Compare = Compare + Math.Sign(Me.IsGeneric.CompareTo(Item.IsGeneric))
 
         ' Example: this item has PatientID 5 and the other has 3, and ProdCode and IsGeneric
-        ' differ. The result is 200 + 8 + 1 = 209. For the same patient, the result is 0 only
-        ' when all four fields match. Otherwise it is 1 to 15, whichever item is the caller.
+        ' differ. The result is 200 plus or minus 8 plus or minus 1. For the same patient, the
+        ' result is 0 only when all four fields match; swapping the items negates it.
         Return Compare
 
     End Function
