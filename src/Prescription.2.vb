@@ -31,23 +31,23 @@ Public Class PrescriptionSession
 
     ''' <summary>
     ''' The checks run in order, so Authority wins over S8, S8 over PBS, and PBS over RPBS. AddItem
-    ''' compares the result with the PrescriptionType of the item's current prescription.
+    ''' compares the result with the PrescType of the item's current prescription.
     ''' </summary>
-    Private Function GetPrescType(ByVal item As PrescriptionItem) As PrescriptionItemPBSType
+    Private Function GetPrescType(ByVal item As PrescriptionItem) As PrescriptionTypes
         If (item.PBSType And PrescriptionItemPBSType.Authority) = PrescriptionItemPBSType.Authority Then
-            Return PrescriptionItemPBSType.Private
+            Return PrescriptionTypes.Authority
         End If
         If item.IsS8 Then
-            Return PrescriptionItemPBSType.PBS
+            Return PrescriptionTypes.S8
         End If
 
         If (item.PBSType And PrescriptionItemPBSType.PBS) = PrescriptionItemPBSType.PBS Then
-            Return PrescriptionItemPBSType.Private Or PrescriptionItemPBSType.PBS
+            Return PrescriptionTypes.PBS
         End If
         If (item.PBSType And PrescriptionItemPBSType.RPBS) = PrescriptionItemPBSType.RPBS Then
-            Return PrescriptionItemPBSType.RPBS
+            Return PrescriptionTypes.RPBS
         End If
-        Return PrescriptionItemPBSType.None
+        Return PrescriptionTypes.Normal
     End Function
     ''' <summary>
     ''' A linear search that returns Nothing when no prescription holds the item.
@@ -87,7 +87,7 @@ Public Class PrescriptionSession
     Public Sub AddItem(ByVal item As PrescriptionItem)
 
         Dim prsc As Prescription = GetPrescription(item)
-        Dim PBSType As PrescriptionItemPBSType
+        Dim PBSType As PrescriptionTypes
         Dim maxItems As Integer
         Dim newPrscType As PrescriptionTypes
 
@@ -95,7 +95,7 @@ Public Class PrescriptionSession
             PBSType = GetPrescType(item)
 
             ' If the type is unchanged, the item stays where it is.
-            If PBSType = prsc.PrescriptionType Then
+            If PBSType = prsc.PrescType Then
                 'no problems
                 Exit Sub
             End If
