@@ -775,8 +775,8 @@ Public Class PrescriptionDBLayer
                     bufferSize = reader.GetBytes(0, 0, data, 0, data.Length)
 
 
-                    ' ASCII decoding turns any byte above 127 into "?".
-                    res = System.Text.Encoding.ASCII.GetString(data)
+                    ' The payload bytes are decoded as UTF-8 so non-ASCII characters survive.
+                    res = System.Text.Encoding.UTF8.GetString(data)
 
                 End If
             End If
@@ -996,7 +996,7 @@ Public Class PrescriptionDBLayer
         sql = "select EPRESC_LOG.EPRESC_LOG_ID,EPRESC_LOG.EPRESC_LOG_DATETIME,EPRESC_LOG.EPRESC_STAFF_ID,EPRESC_LOG.EPRESC_PATIENT_ID,EPRESC_LOG.EPRESC_SCID,EPRESC_LOG.EPRESC_CONF_ID,EPRESC_LOG.EPRESC_UNIQID,EPRESC_LOG.EPRESC_ADDRESSES,EPRESC_LOG.EPRESC_IHI,EPRESC_LOG.EPRESC_MSGTYPE,EPRESC_LOG.EPRESC_ACTION,EPRESC_LOG.EPRESC_STATUS,EPRESC_LOG.EPRESC_MSG,EPRESC_LOG.EPRESC_ACK_DATETIME, staff.STAFF_CODE, patient.PATIENT_LNAME || ' ' || patient.patient_fname as patient_name from EPRESC_LOG " _
               & " left join staff on EPRESC_LOG.EPRESC_STAFF_ID = STAFF.STAFF_ID" _
               & " left join patient on patient.PATIENT_ID =  EPRESC_LOG.EPRESC_PATIENT_ID" _
-              & " where EPRESC_LOG_DATETIME >= " & DateTimeNullToDB(CDate(frmDate)) & " and EPRESC_LOG_DATETIME <= " & DateTimeNullToDB(CDate(toDate))
+              & " where EPRESC_LOG_DATETIME >= " & DateTimeNullToDB(CDate(frmDate).ToUniversalTime) & " and EPRESC_LOG_DATETIME <= " & DateTimeNullToDB(CDate(toDate).ToUniversalTime)
         Return GetLogCollection(sql)
     End Function
 
