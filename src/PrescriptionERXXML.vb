@@ -374,7 +374,7 @@ Public Class PrescriptionErxXML
             ElseIf Not String.IsNullOrEmpty(item.MaxQtyAuth) Then
                 x.WriteStartElement("Annotation")
                 x.WriteElementString("SupplyNumber", "0")
-                x.WriteElementString("Value", "" & NumberToText(Val(item.MaxQtyAuth)))
+                x.WriteElementString("Value", item.MaxQtyAuth)
                 x.WriteEndElement()
             End If
             If Not String.IsNullOrEmpty(ann) Then
