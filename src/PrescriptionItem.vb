@@ -1535,6 +1535,7 @@ Partial Public Class PrescriptionItem
         AllowBrandSubstitution = E_AllowBrandSubstitution
         PrintBrandName = E_PrintBrandName
         UnusualDoseFlag = E_UnusualDoseFlag
+        mvarIsDirty = mIsDirty
 
         ' Must stay after the setter calls above; clearing it earlier would let each restored
         ' property raise PropertyChanged. No "All" notification follows a cancel, unlike EndEdit.
