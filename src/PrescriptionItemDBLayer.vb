@@ -443,8 +443,7 @@ Public Class PrescriptionItemDBLayer
 
     ''' <summary>
     ''' Replaces presc.PrescriptionItems with the rows stored for its PrescriptionID. Failures are
-    ''' logged only when the trace switch is on, so a failed load looks the same as an empty
-    ''' prescription.
+    ''' logged when the trace switch is on and are then rethrown to the caller.
     ''' </summary>
     Public Shared Sub SetItems(ByVal presc As Prescription)
         Dim sql As String = "select * from " + TABLE_NAME
@@ -456,7 +455,7 @@ Public Class PrescriptionItemDBLayer
             hdlr = HWSCommon.DBPoolHandlerFactory.GetInstance().getNewHandler()
             Dim rdr As IDataReader = hdlr.executeQry(sql)
             ' The list is cleared only after the query has run. If reading fails part way, the
-            ' items loaded so far stay in the list and no error reaches the caller.
+            ' items loaded so far stay in the list and the error is rethrown.
             presc.PrescriptionItems.Clear()
             While rdr.Read
                 Dim item As New PrescriptionItem
@@ -466,9 +465,10 @@ Public Class PrescriptionItemDBLayer
             'set prescription as ok
             HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(hdlr)
         Catch ex As Exception
-            'do not throw, simply return
+            'free handler and rethrow
             HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(hdlr, True)
             Trace.WriteLineIf(HWSCommon.ErrorHandler.TraceBS.Enabled, "Class:PrescriptionItemDBLayer; Method: SetItems; " + ex.Message + ControlChars.NewLine + Environment.StackTrace)
+            Throw
         End Try
     End Sub
 
@@ -609,17 +609,17 @@ Public Class PrescriptionItemDBLayer
             'set prescription as ok
             HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(hdlr)
         Catch ex As Exception
-            'do not throw, simply return
+            'free handler and rethrow
             HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(hdlr, True)
             Trace.WriteLineIf(HWSCommon.ErrorHandler.TraceBS.Enabled, "Class:PrescriptionItemDBLayer; Method: getItemsbyPatientID; " + ex.Message + ControlChars.NewLine + Environment.StackTrace)
+            Throw
         End Try
-        ' This is Nothing if the handler or the query failed before the collection was created. It
-        ' holds only the rows read so far if a later row failed.
+        ' This is reached only when every row was read, so the collection is complete.
         Return presc
     End Function
 
     ''' <summary>
-    ''' Returns Nothing when no item has this ID or the query fails. Only the first row is read. The
+    ''' Returns Nothing when no item has this ID; query failures are rethrown. Only the first row is read. The
     ''' inner join means an item without a matching prescription row is not found.
     ''' </summary>
     Public Shared Function getItemsbyID(ByVal ID As Integer) As PrescriptionItem
@@ -646,9 +646,10 @@ Public Class PrescriptionItemDBLayer
             'set prescription as ok
             HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(hdlr)
         Catch ex As Exception
-            'do not throw, simply return
+            'free handler and rethrow
             HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(hdlr, True)
             Trace.WriteLineIf(HWSCommon.ErrorHandler.TraceBS.Enabled, "Class:PrescriptionItemDBLayer; Method: getItemsbyID; " + ex.Message + ControlChars.NewLine + Environment.StackTrace)
+            Throw
         End Try
         Return item
     End Function
@@ -738,8 +739,8 @@ Public Class PrescriptionItemDBLayer
 
 
     ''' <summary>
-    ''' These column names must match the PRESC_PAT_QRY select list. MIMS_PR_ITEM_IS_GENERIC is read
-    ''' here as a Boolean.
+    ''' These column names must match the PRESC_PAT_QRY select list. MIMS_PR_ITEM_IS_GENERIC holds
+    ''' "M" for a molecule, which is read here as generic.
     ''' </summary>
     Private Shared Sub populatePrescItemPat(ByVal p As PrescItemPatient, ByVal reader As IDataReader)
         p.BeginEdit()
@@ -751,7 +752,7 @@ Public Class PrescriptionItemDBLayer
         p.DrugName = HWSCommon.DBFunction.DBtoString(reader("mims_pr_item_product_name"))
         p.ItemStrength = HWSCommon.DBFunction.DBtoString(reader("mims_pr_item_strength"))
         p.IsRegular = HWSCommon.DBFunction.DBToBool(reader("mims_pr_item_is_regular"))
-        p.IsGeneric = HWSCommon.DBFunction.DBToBool(reader("mims_pr_item_is_generic"))
+        p.IsGeneric = (HWSCommon.DBFunction.DBtoString(reader("mims_pr_item_is_generic")) = "M")
         p.Reference = HWSCommon.DBFunction.DBtoString(reader("mims_pr_item_ref"))
         p.PatientID = HWSCommon.DBFunction.DBToInt(reader, "patient_id")
         p.StaffID = HWSCommon.DBFunction.DBToInt(reader, "staff_id")
@@ -932,7 +933,7 @@ Public Class PrescriptionItemDBLayer
     End Function
 
     Private Function GetSelectableFields(Optional ByVal getChildren As Boolean = True) As SearchObject.Fields Implements SearchObject.ISearchableObject.GetSelectableFields
-        Return GetSearchableFields(True)
+        Return GetSearchableFields(getChildren)
     End Function
 
 
