@@ -300,7 +300,6 @@ Public Class Query
         clone.CreatedByName = CreatedByName
         clone.CreatedDate = CreatedDate
         clone.HasDetails = HasDetails
-        clone.mvarIsDirty = IsDirty
         clone.mvarIsNew = IsNew
         clone.QryDescription = QryDescription
         clone.setID(QryID)
@@ -313,6 +312,7 @@ Public Class Query
         clone.QueryType = QueryType
         clone.setSharedLoginID(ShareLoginID)
         clone.ShouldDisplay = ShouldDisplay
+        clone.mvarIsDirty = IsDirty
 
     End Function
 End Class
