@@ -95,7 +95,7 @@ Public Class QueryDBLayer
 
             DBPoolHandlerFactory.GetInstance.freeDBHandler(mydb, False)
         Catch ex As Exception
-            DBPoolHandlerFactory.GetInstance.freeDBHandler(mydb, False)
+            DBPoolHandlerFactory.GetInstance.freeDBHandler(mydb, True)
             Throw ex
         End Try
     End Sub
