@@ -180,7 +180,7 @@ Public Class RTFTableMaker
                             ' The escaped slashes keep "/" whatever the culture's date separator.
                             values(c) = CType(Value, Date).ToString("dd\/MM\/yyyy")
                         ElseIf TypeOf Value Is String Then
-                            values(c) = Value.ToString
+                            values(c) = Value.ToString.Replace("\", "\\").Replace("{", "\{").Replace("}", "\}").Replace(vbCrLf, "\par ")
                         Else
                             'not negative,
                             If Not column.CanHaveNegative AndAlso ( _
@@ -224,7 +224,7 @@ Public Class RTFTableMaker
                         If TypeOf Value Is Date Then
                             values(c) = CType(Value, Date).ToString("dd\/MM\/yyyy")
                         ElseIf TypeOf Value Is String Then
-                            values(c) = Value.ToString
+                            values(c) = Value.ToString.Replace("\", "\\").Replace("{", "\{").Replace("}", "\}").Replace(vbCrLf, "\par ")
                         Else
                             'not negative,
                             If Not column.CanHaveNegative AndAlso ( _
