@@ -396,7 +396,7 @@ Public Class RadiologyDBLayer
     End Function
 
     Private Function GetSelectableFields(Optional ByVal getChildren As Boolean = True) As SearchObject.Fields Implements SearchObject.ISearchableObject.GetSelectableFields
-        Return GetSearchableFields()
+        Return GetSearchableFields(getChildren)
     End Function
 
     Private Function GetDataSet(ByVal rpt As SearchObject.Report) As System.Data.DataSet Implements SearchObject.ISearchableObject.GetDataSet
@@ -490,6 +490,10 @@ Public Class RadiologyFavorites
 
         Catch ex As Exception
         Finally
+            If Not lockWasTaken Then
+                System.Threading.Monitor.Enter(mLock)
+                lockWasTaken = True
+            End If
             mLoading = False
             ' mDirty is cleared even after a failed load, so a new instance does not retry. Only
             ' AsyncReload marks the list dirty again.
