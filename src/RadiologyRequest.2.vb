@@ -52,9 +52,9 @@ Public Class RadiologyRequests
         Remove(sender)
     End Sub
     Private Sub propChangedHnd(ByVal sender As Object, ByVal e As System.ComponentModel.PropertyChangedEventArgs)
-        ' Calls the base implementation directly, which skips this class's OnListChanged override
-        ' and its setIsDirty. The index is the sender's position in the list.
-        MyBase.OnListChanged(New System.ComponentModel.ListChangedEventArgs(System.ComponentModel.ListChangedType.ItemChanged, List.IndexOf(sender)))
+        ' Goes through this class's OnListChanged override, so the edit also reaches setIsDirty.
+        ' The index is the sender's position in the list.
+        OnListChanged(New System.ComponentModel.ListChangedEventArgs(System.ComponentModel.ListChangedType.ItemChanged, List.IndexOf(sender)))
     End Sub
 
     ''' <summary>
@@ -138,9 +138,9 @@ Public Class Radiologys
         Remove(sender)
     End Sub
     Private Sub propChangedHnd(ByVal sender As Object, ByVal e As System.ComponentModel.PropertyChangedEventArgs)
-        ' As in RadiologyRequests, this base call skips this class's override, so setIsDirty is
-        ' not reached from here.
-        MyBase.OnListChanged(New System.ComponentModel.ListChangedEventArgs(System.ComponentModel.ListChangedType.ItemChanged, List.IndexOf(sender)))
+        ' As in RadiologyRequests, this call goes through this class's override, so setIsDirty is
+        ' reached from here.
+        OnListChanged(New System.ComponentModel.ListChangedEventArgs(System.ComponentModel.ListChangedType.ItemChanged, List.IndexOf(sender)))
 
     End Sub
 
