@@ -72,7 +72,7 @@ Imports HWSCommon
         AppointmentImp = app.Importance
         ' Only the time of day is used and the dates are ignored, so 09:15 to 10:00 gives 45.
         AppointmentLengthMinute = CInt(app.ToTime.TimeOfDay.Subtract(app.ForTime.TimeOfDay).TotalMinutes)
-        AppointmentMadeTime = app.MadeTime
+        AppointmentMadeTime = DBFunction.CombineDateTime(app.MadeDate, app.MadeTime)
         AppointmentPatientFName = app.FirstName
         AppointmentPatientLName = app.LastName
         AppointmentPatientMI = app.MiddleInitial
