@@ -223,6 +223,25 @@ Public Class AppointmentTests
     End Sub
 
     <Fact>
+    Public Sub TheDeleteWindowCountsTheDayTheAppointmentWasMade()
+        Dim staff As Integer = NewStaff("APB10")
+        Dim pat As Integer = NewPatient("WINDOW")
+        Dim fresh As Appointment = Book(staff, Today.AddDays(1), pat)
+        Dim old As Appointment = Book(staff, Today.AddDays(1), pat)
+        ExecuteSql("update APPOINTMENT set APPOINTMENT_MADE_DATE = '" & Today.AddDays(-2).ToString("yyyy-MM-dd") & "', APPOINTMENT_MADE_TIME = '23:00:00' where APPOINTMENT_ID = " & old.ID)
+        ExecuteSql("update SYSTEM_PREFERENCES set SYSTEM_PREF_ALLOW_APPT_DELETE = '0', SYSTEM_PREF_APP_DEL_TIME = 59 where SYSTEM_PREF_ID = 1")
+        Try
+            AppointmentFactory.deleteAppointment(AppointmentFactory.getAppointmentById(fresh.ID))
+            old = AppointmentFactory.getAppointmentById(old.ID)
+            Assert.Equal("MINOLD", Assert.ThrowsAny(Of Exception)(Sub() AppointmentFactory.deleteAppointment(old)).Message)
+        Finally
+            ExecuteSql("update SYSTEM_PREFERENCES set SYSTEM_PREF_ALLOW_APPT_DELETE = '1', SYSTEM_PREF_APP_DEL_TIME = 0 where SYSTEM_PREF_ID = 1")
+        End Try
+        Assert.Null(AppointmentFactory.getAppointmentById(fresh.ID))
+        Assert.Equal("CANCELLED", AppointmentFactory.getAppointmentById(old.ID).Status)
+    End Sub
+
+    <Fact>
     Public Sub CutAndPasteDeletesTheOriginalOnlyWhenItsStatusAllows()
         Dim staff As Integer = NewStaff("APB8")
         Dim a As Appointment = Book(staff, Today.AddDays(1))
