@@ -18,6 +18,9 @@ Public Class MailMergeMerger
 #Region " general functions"
     Public Sub reset()
         mData = Nothing
+        recallid = -1
+        MyRec = Nothing
+        DataRetrieved = False
     End Sub
 #End Region
 
