@@ -20,6 +20,8 @@ Public Class AppointmentMerger
     Public Sub reset()
         mData = Nothing
         Me.AppointmentId = -1
+        MyRec = Nothing
+        DataRetrieved = False
     End Sub
 
     Protected Overrides Property DataRetrieved() As Boolean
