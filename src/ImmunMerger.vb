@@ -17,6 +17,9 @@ Public Class ImmunMerger
 #Region " general functions"
     Public Sub reset()
         mData = Nothing
+        immunid = -1
+        MyRec = Nothing
+        DataRetrieved = False
     End Sub
 #End Region
 
