@@ -93,6 +93,14 @@ Public Class AddressBookTests
     End Sub
 
     <Fact>
+    Public Sub DirectoryPracticeBringsItsPostcode()
+        Dim t As String = Tag()
+        Dim local As AddBook = AddBook.FromSMPractice(New SMPractice With {.Name = "Clinic " & t, .AddressPostCode = "7000", .Active = True})
+        AddBookDbLayer.saveAddBook(local)
+        Assert.Equal("7000", AddBookDbLayer.getAddressBookById(local.ID).PostCode)
+    End Sub
+
+    <Fact>
     Public Sub SpecialtySavedAndListedByCodeType()
         Dim t As String = Tag()
         Dim sp As New Specialty With {.SpecialtyName = "Cardiology " & t, .SpecialtyCode = "394579002", .SpecialtyCodeType = "SNOMED-SPEC"}
