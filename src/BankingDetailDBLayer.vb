@@ -77,7 +77,7 @@ Public Class BankingDetailDBLayer
                 qry += " AND "
             End If
             qry += whrclause
-        Else
+        ElseIf Not IsBlank(whrclause) Then
             qry += " WHERE " & whrclause
         End If
 
@@ -272,9 +272,11 @@ Public Class BankingDetailDBLayer
                 End With
                 col.Add(bk)
             Catch ex As Exception
-                'continue next
+                r.Close()
+                Throw
             End Try
         End While
+        r.Close()
         Return col
     End Function
 
