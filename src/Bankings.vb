@@ -86,8 +86,8 @@ Public Class Bankings
     Private Sub ListChangedHandler(ByVal sender As Object, ByVal e As ListChangedEventArgs)
         ' Relays a change inside one account as an ItemChanged on that account's row, so bound
         ' screens refresh it.
-        OnListChanged(New ListChangedEventArgs(ListChangedType.ItemChanged, Me.List.IndexOf(sender)))
         IsChanged = True
+        OnListChanged(New ListChangedEventArgs(ListChangedType.ItemChanged, Me.List.IndexOf(sender)))
     End Sub
 
     Public Overrides Function AddNew() As Object
