@@ -47,8 +47,8 @@ Public Class BankingDetails : Inherits BindingListAdapter
     End Sub
 
     Private Sub ItemPropertyChangedMethod(ByVal sender As Object, ByVal e As System.ComponentModel.PropertyChangedEventArgs)
-        MyBase.OnListChanged(New System.ComponentModel.ListChangedEventArgs(System.ComponentModel.ListChangedType.ItemChanged, List.IndexOf(sender)))
         IsChanged = True
+        MyBase.OnListChanged(New System.ComponentModel.ListChangedEventArgs(System.ComponentModel.ListChangedType.ItemChanged, List.IndexOf(sender)))
     End Sub
 
     Private Sub removeChild(ByVal sender As Object, ByVal e As EventArgs)
