@@ -45,8 +45,8 @@ Public Class SMSs
  ''' that row.
  ''' </summary>
  Private Sub ListChangedHandler(ByVal sender As Object, ByVal e As ComponentModel.ListChangedEventArgs)
-   MyBase.OnListChanged(New ComponentModel.ListChangedEventArgs(ComponentModel.ListChangedType.ItemChanged, List.IndexOf(sender)))
    Me.IsChanged = True
+   MyBase.OnListChanged(New ComponentModel.ListChangedEventArgs(ComponentModel.ListChangedType.ItemChanged, List.IndexOf(sender)))
  End Sub
 
  Public Overrides Function AddNew() As Object
