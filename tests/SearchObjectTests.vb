@@ -86,6 +86,30 @@ Public Class SearchObjectTests
         End Try
     End Sub
 
+    ' A bank-code box between two boxes of the banking lines joins the line conditions with one AND.
+    <Fact>
+    Public Sub BankCodeBoxBetweenLineBoxesSearchesBankingsAndTheirLines()
+        db.RunScript(
+            "insert into BANKING (BK_ID, BKC_CODE, DT_OPEN) values (1, 'NAB', '2026-03-05');" & vbLf &
+            "insert into BANKING (BK_ID, BKC_CODE, DT_OPEN) values (2, 'CBA', '2026-03-05');" & vbLf &
+            "insert into BANKING_DETAILS (BKD_ID, BK_ID, BKD_PAYMENT, PATIENT_NAME, BKD_PAYTYPE) values (11, 1, 10, 'ANN', 'C');" & vbLf &
+            "insert into BANKING_DETAILS (BKD_ID, BK_ID, BKD_PAYMENT, PATIENT_NAME, BKD_PAYTYPE) values (12, 1, 20, 'ANN', 'Q');" & vbLf &
+            "insert into BANKING_DETAILS (BKD_ID, BK_ID, BKD_PAYMENT, PATIENT_NAME, BKD_PAYTYPE) values (21, 2, 30, 'ANN', 'C');")
+        Try
+            Dim c As New CustomControls.CustomControlCollection()
+            c.Add(TextBox("txtPatient", "ann"))
+            c.Add(TextBox("txtBkCode", "nab"))
+            c.Add(TextBox("txttype", "C"))
+            Dim noDates As New CustomControls.CustomControlCollection()
+
+            Dim lines = BankingDetailDBLayer.search(c, noDates, True)
+            Assert.Equal(11, lines.Cast(Of BankingDetail).Single().ID)
+            Assert.Equal(1, BankingDBLayer.search(c, noDates, True).Cast(Of Banking).Single().ID)
+        Finally
+            db.RunScript("delete from BANKING_DETAILS;" & vbLf & "delete from BANKING;")
+        End Try
+    End Sub
+
     Friend Shared Function FieldNamed(ByVal flds As Fields, ByVal dbName As String) As Field
         Return flds.First(Function(f) Trim(f.DBFieldName) = dbName)
     End Function
