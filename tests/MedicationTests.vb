@@ -56,6 +56,16 @@ Public Class MedicationTests
     End Sub
 
     <Fact>
+    Public Sub PrintBrandFlagIsLoadedSoAnEditedMedicationKeepsIt()
+        Dim cm As New CurrentMedication With {.PatientID = 918006, .Name = "Atorvastatin", .PrintBrandName = True}
+        CurrentMedicationDBLayer.save(cm)
+        Dim back As CurrentMedication = CurrentMedicationDBLayer.GetByID(cm.CurrentMedicationID)
+        back.Dosage = "1 tablet"
+        CurrentMedicationDBLayer.save(back)
+        Assert.True(CurrentMedicationDBLayer.GetByID(cm.CurrentMedicationID).PrintBrandName)
+    End Sub
+
+    <Fact>
     Public Sub EmptyDrugReferencesAreFilledFromTheSamePack()
         Dim known As New CurrentMedication With {.PatientID = 918004, .MIMSProductCode = 4412, .MIMSFormulationCode = 1, .MIMSPackSizeCode = 2, .Name = "Metformin", .Reference = "mref4412"}
         CurrentMedicationDBLayer.save(known)
