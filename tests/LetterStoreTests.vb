@@ -199,6 +199,7 @@ Public Class LetterStoreTests
         corr.CorrIsLetter = "1"
         corr.CorrDate = Today
         corr.Data = "{\rtf1\ansi Dear Doctor\par}"
+        corr.StaffID = 7
         CorrespondenceDBLayer.save(corr, True)
 
         modDeclare.mv_staff = New StaffDetails(4)
@@ -206,6 +207,7 @@ Public Class LetterStoreTests
 
         Dim back As Correspondence = CorrespondenceDBLayer.getByID(corr.ID)
         Assert.True(String.IsNullOrEmpty(back.Data))
+        Assert.Equal(7, back.StaffID)
         Assert.StartsWith(PatientDBLayer.getPatientNumber(p.ID) & "_", back.FilePath)
         Dim tx As New TXTextControl.TextControl
         LetterDocument.LoadLetterFromCorr(tx, back)
