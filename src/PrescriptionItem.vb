@@ -1391,6 +1391,11 @@ Partial Public Class PrescriptionItem
     Private E_AllowBrandSubstitution As Boolean
     Private E_PrintBrandName As Boolean
     Private E_UnusualDoseFlag As Boolean
+    Private E_AMTTPP As String
+    Private E_AMTMPP As String
+    Private E_ControlledDrug As Boolean
+    Private E_ActiveCompName As String
+    Private E_PrintName As String
 
 
     Private mIsEditing As Boolean = False
@@ -1472,6 +1477,11 @@ Partial Public Class PrescriptionItem
         E_AllowBrandSubstitution = _AllowBrandSubstitution
         E_PrintBrandName = _PrintBrandName
         E_UnusualDoseFlag = _UnusualDoseFlag
+        E_AMTTPP = _AMTTPP
+        E_AMTMPP = _AMTMPP
+        E_ControlledDrug = _ControlledDrug
+        E_ActiveCompName = _ActiveCompName
+        E_PrintName = _PrintName
     End Sub
     Private Sub RestoreState()
         mvarPrescriptionItemID = mPrescriptionItemID
@@ -1535,6 +1545,11 @@ Partial Public Class PrescriptionItem
         AllowBrandSubstitution = E_AllowBrandSubstitution
         PrintBrandName = E_PrintBrandName
         UnusualDoseFlag = E_UnusualDoseFlag
+        AMTTPP = E_AMTTPP
+        AMTMPP = E_AMTMPP
+        ControlledDrug = E_ControlledDrug
+        ActiveCompName = E_ActiveCompName
+        PrintName = E_PrintName
         mvarIsDirty = mIsDirty
 
         ' Must stay after the setter calls above; clearing it earlier would let each restored
