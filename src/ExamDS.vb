@@ -370,6 +370,8 @@ Public Class ExamDS
                 If tempLegion.IsDirty Then
                     tempLegion.clearNew()
                     tempLegion.clearDirty()
+                    ' A loaded lesion counts as edited, so a cancelled edit restores it.
+                    tempLegion.EndEdit()
                     Me.ExamDSLegions.Add(tempLegion)
                 End If
             Loop
