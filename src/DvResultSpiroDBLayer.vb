@@ -168,11 +168,11 @@ Public Class DvResultSpiroDBLayer
                 For Each filename As String In item.Files
                     'store data in DB
                     Dim ext As String = System.IO.Path.GetExtension(filename)
-                    Dim fs As New System.IO.FileStream(filename, IO.FileMode.Open)
+                    Using fs As New System.IO.FileStream(filename, IO.FileMode.Open)
 
-                    dbfilename = HWSCommon.DocumentStoreManager.storeDocument(fs, item.PatientNumber, ext)
-                    dbfilenumber = CorrespondenceDBLayer.GetFileNumber(dbfilename)
-                    fs.Close()
+                        dbfilename = HWSCommon.DocumentStoreManager.storeDocument(fs, item.PatientNumber, ext)
+                        dbfilenumber = CorrespondenceDBLayer.GetFileNumber(dbfilename)
+                    End Using
 
 
                     'now save spiro
