@@ -963,6 +963,7 @@ Public Class ExamCns
     Private mReflexPlantarsRight As Integer
     Private mCNSNotes As String
     Private mdbImg As String
+    Private mImg As Byte()
 
     Private Sub SaveState()
         ' note all properties will be backed up
@@ -1009,6 +1010,7 @@ Public Class ExamCns
         mIsDirty = mvarIsDirty
         mIsNew = mvarIsNew
         mdbImg = mvardbImg
+        mImg = mvarimg
     End Sub
 
     ''' <summary>
@@ -1055,6 +1057,7 @@ Public Class ExamCns
         mvarCNSNotes = mCNSNotes
         mvarIsNew = mIsNew
         mvardbImg = mdbImg
+        mvarimg = mImg
         mIsEditing = False
     End Sub
 
