@@ -466,6 +466,7 @@ Public Class ExamEndocrine
 
 
     Private mdbImg As String
+    Private mImg As Byte()
     ''' <summary>
     ''' This also sets the editing flag, so PropertyChanged is held back from this point. The
     ''' snapshot holds the stored image name but not the annotation bytes.
@@ -490,6 +491,7 @@ Public Class ExamEndocrine
         mIsNew = mvarIsNew
 
         mdbImg = mvardbImg
+        mImg = mvarimg
     End Sub
 
     ''' <summary>
@@ -515,6 +517,7 @@ Public Class ExamEndocrine
         mvarIsNew = mIsNew
 
         mvardbImg = mdbImg
+        mvarimg = mImg
 
         mIsEditing = False
     End Sub
