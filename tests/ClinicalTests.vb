@@ -266,6 +266,21 @@ Public Class ClinicalTests
     End Sub
 
     <Fact>
+    Public Sub StoredSkinLesionStaysWhenAnEditOfItIsCancelled()
+        Dim pid As Integer = NewPatientID()
+        Dim skin As New ExamDS : skin.EncounterID = pid
+        Dim mole As ExamDSLegion = CType(skin.ExamDSLegions.AddNew(), ExamDSLegion)
+        mole.LegionType = "Mole" : mole.Length = 5 : mole.Width = 3 : mole.EndEdit()
+        ExamDSDbLayer.Save(skin)
+        Dim back As ExamDS = ExamDSDbLayer.GetByEncID(pid, Nothing)
+        back.ExamDSLegions(0).BeginEdit()
+        back.ExamDSLegions(0).Length = 7
+        back.ExamDSLegions(0).CancelEdit()
+        ExamDSDbLayer.Save(back)
+        Assert.Equal("Lesion MOLE:5 mm X 3 mm", ExamDSDbLayer.GetByEncID(pid, Nothing).ExamDSLegions(0).GetText())
+    End Sub
+
+    <Fact>
     Public Sub MeasurementsOfANoteAreReplacedReadAndDeleted()
         Dim pid As Integer = NewPatientID()
         Dim note As EncounterNote = NewNote(pid, "bp 150/95 weight 90")
@@ -499,6 +514,14 @@ Public Class ClinicalTests
         Assert.Contains("Depression: diagnosis: Yes, severity: Moderate", New EncounterTextManager().getPlainXSLSystemText(note))
         symptoms.ClearByGroup(SymptomGroup.MentalHealth)
         Assert.Equal(0, symptoms.Count)
+    End Sub
+
+    <Fact>
+    Public Sub SymptomLocationGoesIntoTheNoteXml()
+        Dim pain As New EncSymptom
+        pain.Name = "Pain"
+        pain.Location = "Left knee"
+        Assert.Contains("location=""Left knee""", pain.GetXML())
     End Sub
 
     <Fact>
