@@ -303,6 +303,24 @@ Public Class InvestigationTests
     End Sub
 
     <Fact>
+    Public Sub EOrderFreeTextRequestIsEscapedOnce()
+        Dim t As String = Tag()
+        Dim typeId As Integer = 1000 + New Random().Next(900000)
+        ExecuteSql("insert into EORDER_PATH_TYPE (EORDER_PATH_TYPE_ID, FILEPREFIX, SEQ_NO, DEFAULT_RECEIVE_APP, DEFAULT_RECEIVE_FAC) values (" & typeId & ", 'EF" & t.Substring(0, 6) & "', 0, 'LABAPP', 'LABFAC')")
+        Dim prac As New Practice
+        prac.Name = "Practice " & t
+        prac.address = New Address
+        PracticeFactory.savePractice(prac)
+        Dim pr As PathologyRequest = NewRequest(t, PatientTests.Register("Order"), NewDoctor(t), NewLab(t, typeId))
+        pr.TextRequest = "Iron & B12"
+        PathologyRequestFactory.saveRequest(pr)
+        Dim order As New EorderPath
+        Dim ms As New IO.MemoryStream
+        order.GenerateHL7(order.GetMessageID(PracticeFactory.getPracticeById(prac.ID)), pr.ID, typeId, prac.ID, ms)
+        Assert.Contains("|ZZZZ^IRON \T\ B12^SCT-RCPA", Text.Encoding.ASCII.GetString(ms.ToArray()))
+    End Sub
+
+    <Fact>
     Public Sub MissingResultsTickedAreIgnoredAndTheOthersStay()
         Dim lab As String = "LAB" & Tag()
         ExecuteSql("insert into MISSING_PATH (SENDING_FACILITY, MESSAGE_SEQUENCE_NO, IGNORE) values ('" & lab & "', '17', '0')")
@@ -386,6 +404,20 @@ Public Class InvestigationTests
         Downloaders.StaffID = staff + 1
         Downloaders.StaffID = staff
         Assert.Equal({"LAB 1", "LAB 2", "LAB 3"}, Downloaders.getInstance().Cast(Of Downloader)().Select(Function(d) d.Name))
+    End Sub
+
+    <Fact>
+    Public Sub SavingAgainAddsNoCopyOfAnUnchangedDownloadProgram()
+        Downloaders.StaffID = 900000 + New Random().Next(99999)
+        Dim staff As Integer = Downloaders.StaffID
+        CType(Downloaders.getInstance().AddNew(), Downloader).Name = "Lab"
+        Downloaders.getInstance().Save()
+        Downloaders.StaffID = staff + 1
+        Downloaders.StaffID = staff
+        Downloaders.getInstance().Save()
+        Downloaders.StaffID = staff + 1
+        Downloaders.StaffID = staff
+        Assert.Equal(1, Downloaders.getInstance().Count)
     End Sub
 
     ' A received result as the caller's parser fills it: one OBR with its PIT text and OBX lines.
