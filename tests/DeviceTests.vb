@@ -124,6 +124,15 @@ Public Class DeviceTests
     End Sub
 
     <Fact>
+    Public Sub SpirometryRowIsReadByItsID()
+        Dim id As Integer = 1000000 + New Random().Next(900000)
+        ExecuteSql("insert into DEV_PATIENT_SPIRO_ROW (DEV_PAT_SPIRO_ROW_ID, DEV_PAT_SPIRO_ROW_PARAMETER, DEV_PAT_SPIRO_ROW_CHG_PCNT) values (" & id & ", 'FEV1', 12.5)")
+        Dim row As DvResultSpiroRow = DvResultSpiroRowDBLayer.GetByID(id)
+        Assert.Equal("FEV1", row.Parameter)
+        Assert.Equal(12.5D, row.ResultChangePcnt)
+    End Sub
+
+    <Fact>
     Public Sub DevicesAreKeptWithUniqueCodes()
         Dim code As String = "SP" & Guid.NewGuid().ToString("N").Substring(0, 8)
         Dim props As New DeviceProperties
