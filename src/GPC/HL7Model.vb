@@ -106,7 +106,7 @@ Namespace Global.GPC.SMShared
 
             Public Shared Function Unesc(ByVal value As String) As String
                 If String.IsNullOrEmpty(value) Then Return value
-                Return value.Replace("\F\", "|").Replace("\S\", "^").Replace("\T\", "&").Replace("\R\", "~").Replace("\E\", "\")
+                Return System.Text.RegularExpressions.Regex.Replace(value, "\\([EFSTR])\\", Function(m As System.Text.RegularExpressions.Match) "\|^&~".Chars("EFSTR".IndexOf(m.Groups(1).Value)).ToString())
             End Function
 
             ''' <summary>
