@@ -34,6 +34,7 @@ Public Class ExamHPS
     Dim mvarIsNew As Boolean = True
     Dim mvarimg() As Byte
     Dim mdbImg As String
+    Dim mImg() As Byte
     ''' <summary>
     ''' The m-prefixed fields are the snapshot taken by BeginEdit and written back by CancelEdit.
     ''' </summary>
@@ -496,6 +497,7 @@ Public Class ExamHPS
         mIsDirty = mvarIsDirty
         mIsNew = mvarIsNew
         mdbImg = mvardbImg
+        mImg = mvarimg
     End Sub
 
     ''' <summary>
@@ -520,6 +522,7 @@ Public Class ExamHPS
         mvarIsDirty = mIsDirty
         mvarIsNew = mIsNew
         mvardbImg = mdbImg
+        mvarimg = mImg
         mIsEditing = False
     End Sub
 
