@@ -987,16 +987,14 @@ Public Class ExamRS
     ''' </summary>
     Dim mvarIsNew As Boolean = True
     Dim mvarRSNotes As String
-    ''' <summary>
-    ''' Not part of the undo snapshot, so CancelEdit leaves the annotation bytes as edited.
-    ''' </summary>
     Dim mvarimg() As Byte
     Dim mvardbImg As String
 
     ''' <summary>
-    ''' Undo copy of mvardbImg, written by SaveState and read by RestoreState.
+    ''' Undo copies of mvardbImg and mvarimg, written by SaveState and read by RestoreState.
     ''' </summary>
     Dim mdbImg As String
+    Dim mImg() As Byte
     ''' <summary>
     ''' Gender last used by GetImg to pick the default background. It is not part of the undo
     ''' snapshot.
@@ -1423,8 +1421,8 @@ Public Class ExamRS
         mRSNotes = mvarRSNotes
         mIsDirty = mvarIsDirty
         mIsNew = mvarIsNew
-        ' Only the image name is kept for undo; the annotation bytes are not saved.
         mdbImg = mvardbImg
+        mImg = mvarimg
     End Sub
 
     'restore state
@@ -1468,6 +1466,7 @@ Public Class ExamRS
         mvarRSNotes = mRSNotes
         mvarIsNew = mIsNew
         mvardbImg = mdbImg
+        mvarimg = mImg
         mIsEditing = False
     End Sub
 
