@@ -915,11 +915,12 @@ Public Class ExamGIT
     Dim mHerniaNotes As String
     Dim mGITNotes As String
     Dim mdbImg As String
+    Dim mImg() As Byte
 
     ''' <summary>
     ''' Sets mIsEditing first, which from here on withholds PropertyChanged. The snapshot includes
-    ''' the IsDirty and IsNew flags so that a rollback restores them too. Annotation and _tempgender
-    ''' are not captured.
+    ''' the IsDirty and IsNew flags so that a rollback restores them too. _tempgender is not
+    ''' captured.
     ''' </summary>
     Private Sub SaveState()
         mIsEditing = True
@@ -959,6 +960,7 @@ Public Class ExamGIT
 
 
         mdbImg = Me.mvardbImg
+        mImg = Me.mvarimg
 
     End Sub
 
@@ -999,6 +1001,7 @@ Public Class ExamGIT
 
 
         Me.mvardbImg = mdbImg
+        Me.mvarimg = mImg
 
         ' Closing the edit here means a following BeginEdit takes a fresh snapshot.
         mIsEditing = False
