@@ -32,6 +32,7 @@ Public Class ExamDS
 
     'for retaining values betwenn editing stages
     Private mdbImg As String
+    Private mImg As Byte()
     Private mID As Integer
     Private mEncounterID As Integer
     Private mPatientID As Integer
@@ -391,8 +392,8 @@ Public Class ExamDS
 
     ''' <summary>
     ''' A nested BeginEdit is ignored, so the first snapshot is kept. The snapshot covers the scalar
-    ''' fields and DBImg only. Annotation and the lesion list are not captured, so CancelEdit leaves
-    ''' them as edited.
+    ''' fields, DBImg and Annotation. The lesion list is not captured, so CancelEdit leaves it as
+    ''' edited.
     ''' </summary>
     Public Overridable Sub BeginEdit() Implements System.ComponentModel.IEditableObject.BeginEdit
         If Not mIsEditing Then
@@ -433,6 +434,7 @@ Public Class ExamDS
         mIsDirty = mvarIsDirty
         mIsNew = mvarIsNew
         mdbImg = mvardbImg
+        mImg = mvarimg
     End Sub
     Private Sub RestoreState()
         mvarID = mID
@@ -443,6 +445,7 @@ Public Class ExamDS
         mvarIsDirty = mIsDirty
         mvarIsNew = mIsNew
         mvardbImg = mdbImg
+        mvarimg = mImg
         mIsEditing = False
     End Sub
 
