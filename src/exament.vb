@@ -61,6 +61,7 @@ Public Class ExamEnt
     ''' Snapshot of mvardbImg, taken by SaveState and put back by RestoreState.
     ''' </summary>
     Private mdbImg As String
+    Private mImg As Byte()
 
     Public Const XML_ROOT As String = "exament"
     ''' <summary>
@@ -1167,6 +1168,7 @@ Public Class ExamEnt
         ' IsNew to their earlier values.
         mIsNew = mvarIsNew
         mdbImg = mvardbImg
+        mImg = mvarimg
     End Sub
     Private Sub RestoreState()
         mvarID = mID
@@ -1209,6 +1211,7 @@ Public Class ExamEnt
         mvarLarynxNotes = mLarynxNotes
         mvarIsNew = mIsNew
         mvardbImg = mdbImg
+        mvarimg = mImg
         mIsEditing = False
     End Sub
     ReadOnly Property StrID() As String
