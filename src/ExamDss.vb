@@ -60,5 +60,10 @@ Public Class ExamDss
         removeHandlers(DirectCast(value, ExamDS))
         MyBase.OnRemoveComplete(index, value)
     End Sub
+    Protected Overrides Sub OnSetComplete(ByVal index As Integer, ByVal oldValue As Object, ByVal newValue As Object)
+        removeHandlers(DirectCast(oldValue, ExamDS))
+        addhandlers(DirectCast(newValue, ExamDS))
+        MyBase.OnSetComplete(index, oldValue, newValue)
+    End Sub
 
 End Class
