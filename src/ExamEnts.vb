@@ -68,5 +68,10 @@ Public Class ExamEnts
         removeHandlers(CType(value, ExamEnt))
         MyBase.OnRemoveComplete(index, value)
     End Sub
+    Protected Overrides Sub OnSetComplete(ByVal index As Integer, ByVal oldValue As Object, ByVal newValue As Object)
+        removeHandlers(CType(oldValue, ExamEnt))
+        addhandlers(CType(newValue, ExamEnt))
+        MyBase.OnSetComplete(index, oldValue, newValue)
+    End Sub
 
 End Class
