@@ -63,4 +63,9 @@ Public Class ExamGITs
         removeHandlers(DirectCast(value, ExamGIT))
         MyBase.OnRemoveComplete(index, value)
     End Sub
+    Protected Overrides Sub OnSetComplete(ByVal index As Int32, ByVal oldValue As Object, ByVal newValue As Object)
+        removeHandlers(DirectCast(oldValue, ExamGIT))
+        addhandlers(DirectCast(newValue, ExamGIT))
+        MyBase.OnSetComplete(index, oldValue, newValue)
+    End Sub
 End Class
