@@ -318,6 +318,11 @@ Public Class ExamEyes
         removeHandlers(DirectCast(value, ExamEye))
         MyBase.OnRemoveComplete(index, value)
     End Sub
+    Protected Overrides Sub OnSetComplete(ByVal index As Integer, ByVal oldValue As Object, ByVal newValue As Object)
+        removeHandlers(DirectCast(oldValue, ExamEye))
+        addhandlers(DirectCast(newValue, ExamEye))
+        MyBase.OnSetComplete(index, oldValue, newValue)
+    End Sub
 
 
 End Class
