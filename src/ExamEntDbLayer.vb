@@ -60,9 +60,10 @@ Public Class ExamEntDbLayer
         item.PinnaeRNotes = DBFunction.DBtoString(reader.Item("ENENT_R_PINNAE_NOTES").ToString())
         item.Larynx = DBFunction.dbToNormalAbnormal(reader.Item("ENENT_LARYNX").ToString())
         item.LarynxNotes = DBFunction.DBtoString(reader.Item("ENENT_LARYNX_NOTES").ToString())
-        ' The image column is read through its string form and turned back into bytes with the
-        ' shared encoder, so the bytes depend on that encoder.
-        item.Annotation = modDeclare.Encoder.GetBytes(reader.Item("ENENT_IMG").ToString())
+        ' The image column is read as bytes when it holds binary data, otherwise through its string
+        ' form turned back into bytes with the shared encoder, so those bytes depend on that encoder.
+        Dim img As Object = reader.Item("ENENT_IMG")
+        If TypeOf img Is Byte() Then item.Annotation = DirectCast(img, Byte()) Else item.Annotation = modDeclare.Encoder.GetBytes(img.ToString())
         item.DBImg = DBFunction.DBtoString(reader.Item("ENENT_IMGNM").ToString())
         item.clearDirty()
         item.clearNew()
