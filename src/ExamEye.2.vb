@@ -37,9 +37,10 @@ Public Class ExamEyeDbLayer
 
         item.Observation = DBFunction.DBtoString(reader.Item("ENEYE_OBS").ToString())
 
-        ' The drawing column is read as text and turned into bytes. Save writes the bytes back
-        ' as a Binary parameter.
-        item.Annotation = Encoder.GetBytes(reader.Item("ENEYE_IMG").ToString())
+        ' The drawing column is read as bytes when it holds binary data, otherwise as text turned
+        ' into bytes. Save writes the bytes back as a Binary parameter.
+        Dim img As Object = reader.Item("ENEYE_IMG")
+        If TypeOf img Is Byte() Then item.Annotation = DirectCast(img, Byte()) Else item.Annotation = Encoder.GetBytes(img.ToString())
 
         item.DBImg = DBFunction.DBtoString(reader.Item("ENEYE_IMGNM").ToString())
 
