@@ -34,7 +34,8 @@ Public Class ExamDSDbLayer
         item.populateLegionsFromXML()
         ' A null ENS_IMG gives "" from ToString and so an empty array. That array counts as no
         ' annotation elsewhere.
-        item.Annotation = Encoding.ASCII.GetBytes(reader("ENS_IMG").ToString)
+        Dim img As Object = reader("ENS_IMG")
+        If TypeOf img Is Byte() Then item.Annotation = DirectCast(img, Byte()) Else item.Annotation = Encoding.ASCII.GetBytes(img.ToString)
         item.DBImg = DBFunction.DBtoString(reader("ENS_IMGNM").ToString)
         item.clearDirty()
         item.clearNew()
