@@ -255,6 +255,28 @@ Public Class InvestigationTests
     End Sub
 
     <Fact>
+    Public Sub ReceivedResultsAreFoundByTheirRequestIDs()
+        ' Two requests of one patient, so at least one request id differs from the patient id.
+        Dim pat As PatientDetails = PatientTests.Register("ByID")
+        For Each t As String In {Tag(), Tag()}
+            HL7MessageProcessDBLayer.saveResults(ReceivedResult(t, -1, pat))
+            Dim id As Integer = ImportedID(t)
+            Assert.Equal(id, HL7MessageProcessDBLayer.getRequestByID(id).ID)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub AnUnseenResultFromAnUnknownDoctorIsListedBesideEveryDoctorsOwn()
+        Dim t As String = Tag()
+        ' Reception staff have no provider number.
+        ExecuteSql("insert into STAFF (STAFF_CODE, STAFF_FNAME, STAFF_LNAME, STAFF_DELETED) values ('R" & t.Substring(0, 8) & "', 'Rita', 'Desk', '0')")
+        Dim coll As HL7RequestDBObjectCollection = ReceivedResult(t, -1, PatientTests.Register("Unknown"))
+        coll(0).RefDoctorProviderNo = "9" & t.Substring(0, 6) & "X"
+        HL7MessageProcessDBLayer.saveResults(coll)
+        Assert.True(InList(HL7MessageProcessDBLayer.getQuickDoctorsUnSeenRequests("2345678A"), ImportedID(t)))
+    End Sub
+
+    <Fact>
     Public Sub EOrderMessageIsWrittenFromTheRequestAndMarksItUploaded()
         Dim t As String = Tag()
         Dim typeId As Integer = 1000 + New Random().Next(900000)
@@ -374,6 +396,25 @@ Public Class InvestigationTests
             Dim mine As Favorites = FavoriteDBlayer.getRadiologyFavoritebyStaffCode()
             Assert.Equal(rf.ID, mine(0).ID)
             Assert.Equal(Enums.Side.Right, mine(0).RDRequests(0).Side)
+        Finally
+            modDeclare.CurrStaff = Nothing
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AFavouriteRenamedOnlyInLetterCaseIsSaved()
+        Dim t As String = Tag()
+        Dim doc As StaffDetails = NewDoctor(t)
+        Dim rf As New Favorite
+        rf.Name = "head " & t
+        rf.Type = FavoriteDBlayer.RADIOLOGY_TYPE
+        rf.SavedByCode = doc.Key
+        FavoriteDBlayer.save(rf)
+        rf.Name = "Head " & t
+        FavoriteDBlayer.save(rf)
+        modDeclare.CurrStaff = doc
+        Try
+            Assert.Equal("Head " & t, FavoriteDBlayer.getRadiologyFavoritebyStaffCode()(0).Name)
         Finally
             modDeclare.CurrStaff = Nothing
         End Try
