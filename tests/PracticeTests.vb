@@ -56,6 +56,16 @@ Public Class PracticeTests
     End Sub
 
     <Fact>
+    Public Sub AGroupWithoutMembersCountsNone()
+        Dim groups As New BindingListAdapterKeyGeneric(Of Groups)
+        Dim g As New Groups
+        g.Key = "EMPTY " & Tag()
+        groups.Add(g)
+        GroupsDBLayer.Save(groups)
+        Assert.Equal(0, GroupsDBLayer.GetAll().Single(Function(x) x.Id = g.Id).UserCount)
+    End Sub
+
+    <Fact>
     Public Sub PracticeProfileIsSavedUpdatedAndGivesItsStaffTheHPIO()
         Dim p As New Practice
         p.Name = "Harbour Clinic " & Now.Ticks
