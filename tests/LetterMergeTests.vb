@@ -285,4 +285,12 @@ Public Class LetterMergeTests
             "|Date~WEIGHT~", "02/01/2031~70~", "", ""}), tx.Text.Replace(vbTab, "~"))
     End Sub
 
+    <Fact>
+    Public Sub AgeIsAMonthShortOfTheWholeYearsWhileTheBirthDayIsStillAhead()
+        Dim t As New DataTable
+        t.Columns.Add("PATIENT_DOB", GetType(Date))
+        Dim r As DataRow = t.Rows.Add(Today.AddYears(-6).AddDays(1))
+        Assert.Equal("5 Years 11 Months", New AgeFieldMerger("PATIENT_DOB").GetText(r, False))
+    End Sub
+
 End Class
