@@ -88,13 +88,14 @@ Public Class ReferralToHL7
         If Trim(MinorID) = "" Then
             MinorID = SystemSettingDBLayer.GetMinorID
         End If
+        Dim stamp As DateTime = Now
         If Trim(MinorID) = "" Then
-            ' The millisecond is not zero-padded, so it is 1 to 3 digits wide. Example: at 14
-            ' March 09:26:53.007 with sequence 42 and no MinorID, the result is "0314092653" & "7"
-            ' & "42" = "0314092653742".
-            Return Now.ToString("MMddHHmmss") & Now.Millisecond & cID
+            ' The millisecond is zero-padded to three digits. Example: at 14 March 09:26:53.007
+            ' with sequence 42 and no MinorID, the result is "0314092653" & "007" & "42" =
+            ' "031409265300742".
+            Return stamp.ToString("MMddHHmmssfff") & cID
         Else
-            Return MinorID & Now.ToString("MMdd") & Now.Millisecond & cID
+            Return MinorID & stamp.ToString("MMddfff") & cID
         End If
     End Function
     Private Function GetNewReferral() As String
