@@ -541,6 +541,21 @@ Public Class ClinicalTests
         Assert.Equal(back.GetText(), JointSymptom.LoadFromXML(it).GetText())
     End Sub
 
+    <Fact>
+    Public Sub JointExaminationKeepsTendernessAndDeformityThroughXml()
+        Dim knee As New JointSymptom
+        knee.JointSymptomType = HWSCommon.Enums.JointSymptomType.Examination
+        knee.JointName = "Knee"
+        knee.JointTenderness = "Medial"
+        knee.JointDeformity = "Valgus"
+        Dim doc As New System.Xml.XmlDocument
+        doc.LoadXml(knee.GetXML())
+        Assert.Equal("Knee: Tenderness - Medial, Deformity - Valgus", JointSymptom.LoadFromXML(doc.DocumentElement).GetText())
+        Dim it As System.Xml.XPath.XPathNodeIterator = doc.CreateNavigator().Select("joint_symptom")
+        it.MoveNext()
+        Assert.Equal("Knee: Tenderness - Medial, Deformity - Valgus", JointSymptom.LoadFromXML(it).GetText())
+    End Sub
+
     Private Sub AddReading(ByVal pid As Integer, ByVal code As String, ByVal v1 As String, Optional ByVal v2 As String = "")
         Dim pm As New PatientMeasure
         pm.PatientID = pid
