@@ -100,6 +100,15 @@ Public Class LoginTests
     End Sub
 
     <Fact>
+    Public Sub APasswordChangedOnlyInCaseIsSaved()
+        Dim l As Login = NewLogin("Secret1")
+        l.Password = "SECRET1"
+        LoginFactory.saveLogin(l)
+        Assert.Equal(1, LoginFactory.getLoginDetailsbyNamePassword(l.Name, "SECRET1").Count)
+        Assert.Equal(0, LoginFactory.getLoginDetailsbyNamePassword(l.Name, "Secret1").Count)
+    End Sub
+
+    <Fact>
     Public Sub SessionIsRegisteredFoundByAddressAndRemoved()
         Dim l As Login = NewLogin("Pw1")
         Dim ip As String = "10.1." & (Now.Ticks Mod 250).ToString() & ".7"
