@@ -199,6 +199,24 @@ Public Class MedicationTests
     End Sub
 
     <Fact>
+    Public Sub PracticeDefinedDrugMadeOverTheCounterIsSavedAndLeftOutWhenOTCIsExcluded()
+        Dim rx As New MIMSOwnRx
+        rx.ProductName = "Otcrx lozenge"
+        rx.FormulationType = "Lozenge"
+        MIMSOwnRxDBLayer.Save(rx)
+        Dim found As New ArrayList
+        Call New MIMSOwnRxDBLayer().SearchByName("otcrx", True, found)
+        Assert.Equal(rx.UserID, found.Cast(Of MIMSOwnRx).Single().UserID)
+
+        rx.IsPresOnly = False
+        MIMSOwnRxDBLayer.Save(rx)
+        Assert.False(MIMSOwnRxDBLayer.GetByID(rx.UserID).IsPresOnly)
+        found.Clear()
+        Call New MIMSOwnRxDBLayer().SearchByName("otcrx", True, found)
+        Assert.Empty(found)
+    End Sub
+
+    <Fact>
     Public Sub InteractionsBetweenTwoDrugsComeFromTheClassesOfTheirGenerics()
         For Each sql As String In {
                 "insert into MIMS_GENERIC values (9101, 'WARFARIN')", "insert into MIMS_GENERIC values (9102, 'ASPIRIN')",
