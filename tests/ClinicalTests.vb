@@ -387,6 +387,21 @@ Public Class ClinicalTests
     End Sub
 
     <Fact>
+    Public Sub ResultsAndScansOfANewPregnancyAreSavedUnderItsNewID()
+        Dim obs As New Obstetric
+        obs.PatientID = NewPatientID()
+        CType(obs.Paths.AddNew(), ObsPath).Hb = "118"
+        CType(obs.USS.AddNew(), ObsUS).Weeks = "9"
+        ObstetricDBLayer.Save(obs)
+        Dim paths As New ObsPaths(Nothing)
+        ObstetricDBLayer.getObstetricPath(paths, obs.ID)
+        Assert.Equal("118", paths(0).Hb)
+        Dim scans As New ObsUSS(Nothing)
+        ObstetricDBLayer.getObstetricUS(scans, obs.ID)
+        Assert.Equal("9", scans(0).Weeks)
+    End Sub
+
+    <Fact>
     Public Sub VisitAddedToAStoredPregnancyWithoutVisitsIsSaved()
         Dim pid As Integer = NewPatientID()
         Dim obs As New Obstetric
