@@ -79,6 +79,42 @@ Public Class FeesAndStockTests
     End Sub
 
     <Fact>
+    Public Sub AManagementFeeMovedToAnotherServiceIsSavedAndItsFileRewrittenWhole()
+        Dim other As String = NewServiceItem("Home visit")
+        Dim fees As New ManagementFeess
+        Dim fee As ManagementFees = CType(fees.AddNew(), ManagementFees)
+        fee.ServiceCode = NewServiceItem("Short consult")
+        fee.ManagementFeePercent = 10
+        ManagementFeesDbLayer.Save(fees)
+        fee.ServiceCode = other
+        ManagementFeesDbLayer.Save(fees)
+        Assert.Equal(other, ManagementFeesDbLayer.GetByID(fee.ID).ServiceCode)
+
+        Dim file As String = Path.GetTempFileName()
+        IO.File.WriteAllLines(file, New String() {"OLDCODE1,11.00", "OLDCODE2,12.00", "OLDCODE3,13.00"})
+        fees.WriteToFile(file)
+        Assert.Equal(1, IO.File.ReadAllLines(file).Length)
+        IO.File.Delete(file)
+        ManagementFeesDbLayer.delete(fee)
+    End Sub
+
+    <Fact>
+    Public Sub AProvidersFeeEditedInAGridRowIsSaved()
+        n += 1
+        Dim pf As New ManagementProviderFees
+        pf.Staff = New StaffDetails
+        pf.StaffCode = "PG" & n
+        pf.Percent = 30
+        ManagementFeesDbLayer.SaveProviderFees(pf)
+        Dim back = ManagementFeesDbLayer.GetProviderFees("PG" & n)(0)
+        back.BeginEdit()
+        back.Percent = 40
+        back.EndEdit()
+        ManagementFeesDbLayer.SaveProviderFees(back)
+        Assert.Equal(40.0, ManagementFeesDbLayer.GetProviderFees("PG" & n)(0).Percent)
+    End Sub
+
+    <Fact>
     Public Sub AnInventoryItemIsStockedUpdatedAndPutInAFavouriteSet()
         n += 1
         Dim code As String = "S" & n & Guid.NewGuid().ToString("N").Substring(0, 5).ToUpperInvariant()
