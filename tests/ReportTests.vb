@@ -272,4 +272,23 @@ Public Class ReportTests
         Assert.Equal("PRINT" & t, rad.Patient(0).PATIENT_LNAME)
     End Sub
 
+    <Fact>
+    Public Sub AProviderNumberIsLeftOutOfAPracticeHeaderWithoutItsColumn()
+        Dim prac As New Practice With {.Name = "PROVIDER CLINIC", .isDefault = "0", .address = New Address}
+        Dim before As Practice = modDeclare.pracProf, staffBefore As StaffDetails = mv_staff
+        modDeclare.pracProf = prac
+        mv_staff = New StaffDetails With {.ProvNo = "2426621B"}
+        ModDatasets.ShowName = True
+        ModDatasets.ShowProvider = True
+        Dim obs As New DSOBS
+        Try
+            ModDatasets.PopulatePracDataset(obs)
+        Finally
+            ModDatasets.ShowProvider = False
+            modDeclare.pracProf = before
+            mv_staff = staffBefore
+        End Try
+        Assert.Equal(prac.Name, obs.Practice(0).PRACTICE_NAME)
+    End Sub
+
 End Class
