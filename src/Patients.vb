@@ -792,11 +792,13 @@ Public Class PatientTemp
 
             intAgeMonthsPart = Math.Floor(intAgeMonths Mod 12)
             Dim today As Integer = Now.Day
-            ' The birthday's day of the month has not come yet, so one month is taken back.
-            ' When the month part is already 0 nothing is taken, so 24 boundaries short of the
-            ' day still shows "2 Yrs 0 Mths".
-            If DOB.Day > today AndAlso intAgeMonthsPart <> 0 Then
-                intAgeMonthsPart = intAgeMonthsPart - 1
+            ' The birthday's day of the month has not come yet, so one month is taken back,
+            ' borrowing from the years when the month part is 0: 24 boundaries short of the
+            ' day shows "23 Mths".
+            If DOB.Day > today AndAlso intAgeMonths <> 0 Then
+                intAgeMonths = intAgeMonths - 1
+                intAgeYears = Math.Floor(intAgeMonths / 12)
+                intAgeMonthsPart = Math.Floor(intAgeMonths Mod 12)
             End If
 
             ' Ages under two years are shown only in months, up to "23 Mths".
