@@ -427,7 +427,7 @@ Public Class PatientDetails
         End Get
         Set(ByVal Value As Date)
             If Value <> HepBBirthDoseDate Then
-                m_HepBBDate = UCase(Value)
+                m_HepBBDate = Value
                 makeDirty()
             End If
         End Set
@@ -463,7 +463,7 @@ Public Class PatientDetails
         End Get
         Set(ByVal Value As Date)
             If Value <> MedicareUpdateDate Then
-                m_MedUpdDate = UCase(Value)
+                m_MedUpdDate = Value
                 makeDirty()
             End If
         End Set
