@@ -373,7 +373,9 @@ Public Class StaffRosters
     End Property
 
     Public Overloads Sub Remove(ByVal item As StaffRoster)
-        InnerList.Remove(item)
+        If List.Contains(item) Then
+            List.Remove(item)
+        End If
     End Sub
 
     Public Overloads Sub Add(ByVal item As StaffRoster)
