@@ -206,7 +206,9 @@ Public Class DevicePropertiess
     End Property
 
     Public Sub Remove(ByVal item As DeviceProperties)
-        InnerList.Remove(item)
+        If List.Contains(item) Then
+            List.Remove(item)
+        End If
     End Sub
 
     Public Sub Add(ByVal item As DeviceProperties)
