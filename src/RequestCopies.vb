@@ -23,7 +23,9 @@ Public Class RequestCopies
     End Property
 
     Public Sub Remove(ByVal item As RequestCopy)
-        InnerList.Remove(item)
+        If List.Contains(item) Then
+            List.Remove(item)
+        End If
     End Sub
 
     Public Sub Add(ByVal item As RequestCopy)
