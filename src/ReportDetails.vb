@@ -36,7 +36,9 @@ Public Class ReportDetails
     End Property
 
     Public Sub Remove(ByVal item As ReportDetail)
-        InnerList.Remove(item)
+        If List.Contains(item) Then
+            List.Remove(item)
+        End If
     End Sub
 
     Public Sub Add(ByVal item As ReportDetail)
