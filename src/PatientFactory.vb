@@ -547,9 +547,10 @@ Public Class PatientFactory
         p.IsHead = DBFunction.DBToBool(reader("PATIENT_FAMILY_HEAD"))
         p.sex = reader.Item("patient_sex").ToString
         ' The column records whether the patient is active, and the object stores the opposite, so
-        ' a true PATIENT_ACTIVE gives isInactive False.
-        p.isInactive = Not (DBFunction.DBToBool(reader.Item("PATIENT_ACTIVE").ToString))
+        ' a true PATIENT_ACTIVE gives isInactive False. It is read after Deceased, whose setter
+        ' marks a deceased patient inactive, so the stored value stands.
         p.Deceased = DBFunction.DBToBool(reader.Item("PATIENT_DECEASED").ToString)
+        p.isInactive = Not (DBFunction.DBToBool(reader.Item("PATIENT_ACTIVE").ToString))
         p.fileNo = DBFunction.DBtoString(reader("PATIENT_FILE_NUMBER"))
         p.PatientNumber = DBFunction.DBToInt(reader, "PATIENT_NUMBER", False)
         p.DNACount = DBFunction.DBToInt(reader, "PATIENT_APP_DNA", False)
