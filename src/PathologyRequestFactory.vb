@@ -770,13 +770,13 @@ Public Class PathologyRequestFactory
     End Function
 
     ''' <summary>
-    ''' The getChildren argument is not passed on. Selectable fields always include the child
-    ''' objects.
+    ''' The getChildren argument is passed on, so the child objects are included only when
+    ''' asked for.
     ''' </summary>
     Private Function GetSelectableFields( _
                 Optional ByVal getChildren As Boolean = True) _
                 As SearchObject.Fields Implements SearchObject.ISearchableObject.GetSelectableFields
-        Return GetSearchableFields(True)
+        Return GetSearchableFields(getChildren)
     End Function
 
     Private Function GetDataSet(ByVal rpt As SearchObject.Report) As System.Data.DataSet Implements SearchObject.ISearchableObject.GetDataSet
