@@ -1549,8 +1549,8 @@ Public Class PatientFactory
     Private Function GetSelectableFields(Optional ByVal getChildren As Boolean = True) As SearchObject.Fields Implements SearchObject.ISearchableObject.GetSelectableFields
 
         ' The selectable fields are the same list as the searchable fields, child relations
-        ' included.
-        Return GetSearchableFields(True)
+        ' included when asked for.
+        Return GetSearchableFields(getChildren)
     End Function
 
     ''' <summary>
