@@ -843,8 +843,8 @@ Public Class PatientMeasureDBLayer
     End Function
 
     Private Function getSelectableFields(Optional ByVal getChildren As Boolean = True) As Fields Implements ISearchableObject.GetSelectableFields
-        ' The argument is ignored; the Patient child field is always included.
-        Return Me.GetSearchableFields(True)
+        ' The argument is passed on; the Patient child field is included only when asked for.
+        Return Me.GetSearchableFields(getChildren)
     End Function
 
     Private Function getDataSet(ByVal rpt As Report) As DataSet Implements ISearchableObject.GetDataSet
