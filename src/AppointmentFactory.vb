@@ -1980,7 +1980,7 @@ Public Class AppointmentFactory
     End Function
 
     Private Function GetSelectableFields(Optional ByVal getChildren As Boolean = True) As Fields Implements ISearchableObject.GetSelectableFields
-        Return GetSearchableFields(True)
+        Return GetSearchableFields(getChildren)
     End Function
 
     Private Function GetDataSet(ByVal rpt As Report) As DataSet Implements ISearchableObject.GetDataSet
