@@ -619,7 +619,7 @@ Public Class InstrumentDBLayer
     End Function
     Private Function GetSelectableFields(Optional ByVal getChildren As Boolean = True) As SearchObject.Fields _
                      Implements SearchObject.ISearchableObject.GetSelectableFields
-        Return GetSearchableFields(True)
+        Return GetSearchableFields(getChildren)
     End Function
     Private Function GetDataSet(ByVal rpt As SearchObject.Report) As System.Data.DataSet Implements SearchObject.ISearchableObject.GetDataSet
         Dim dsc As DataSetCreator = New DataSetCreator()
