@@ -625,7 +625,7 @@ Public Class CurrentMedicationDBLayer
     End Function
 
     Private Function GetSelectableFields(Optional ByVal getChildren As Boolean = True) As Fields Implements SearchObject.ISearchableObject.GetSelectableFields
-        Return GetSearchableFields(True)
+        Return GetSearchableFields(getChildren)
 
     End Function
 
