@@ -349,7 +349,7 @@ Public Class AllergyDBLayer
     End Function
 
     Private Function GetSelectableFields(Optional ByVal getChildren As Boolean = True) As SearchObject.Fields Implements SearchObject.ISearchableObject.GetSelectableFields
-        Return GetSearchableFields(True)
+        Return GetSearchableFields(getChildren)
     End Function
 
     Private Function GetDataSet(ByVal rpt As SearchObject.Report) As System.Data.DataSet Implements SearchObject.ISearchableObject.GetDataSet
