@@ -262,9 +262,9 @@ Public Class FamilyHistoryDBLayer
     End Function
 
     Private Function getSelectableFields(Optional ByVal getChildren As Boolean = True) As SearchObject.Fields Implements SearchObject.ISearchableObject.GetSelectableFields
-        ' Always passes True, so selectable fields include the Patient child whatever getChildren
-        ' says.
-        Return GetSearchableFields(True)
+        ' Passes getChildren on, so selectable fields include the Patient child only when asked
+        ' for.
+        Return GetSearchableFields(getChildren)
     End Function
 
     ''' <summary>
