@@ -679,10 +679,10 @@ Public Class PrescriptionDBLayer
 
 
     ''' <summary>
-    ''' Always returns the searchable fields with children included, whatever getChildren is.
+    ''' Returns the searchable fields, with children included only when getChildren asks for them.
     ''' </summary>
     Private Function GetSelectableFields(Optional ByVal getChildren As Boolean = True) As SearchObject.Fields Implements SearchObject.ISearchableObject.GetSelectableFields
-        Return GetSearchableFields()
+        Return GetSearchableFields(getChildren)
     End Function
 
 
