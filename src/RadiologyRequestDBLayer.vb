@@ -734,7 +734,7 @@ Public Class RadiologyRequestDBLayer
     End Function
 
     Private Function GetSelectableFields(Optional ByVal getChildren As Boolean = True) As Fields Implements ISearchableObject.GetSelectableFields
-        Return GetSearchableFields()
+        Return GetSearchableFields(getChildren)
     End Function
 
     ''' <summary>
