@@ -241,8 +241,8 @@ Public Class RequestsIssuedDBLayer
         Return fds
     End Function
     Private Function GetSelectableFields(Optional ByVal getChildren As Boolean = True) As SearchObject.Fields Implements ISearchableObject.GetSelectableFields
-        ' The selectable fields are the searchable set, children included.
-        Return GetSearchableFields()
+        ' The selectable fields are the searchable set, children included when asked for.
+        Return GetSearchableFields(getChildren)
     End Function
 
     Private Function GetDataSet(ByVal rpt As SearchObject.Report) As DataSet Implements ISearchableObject.GetDataSet
