@@ -108,7 +108,7 @@ Public Class ObservationsIssuedDBLayer
     End Function
 
     Private Function GetSelectableFields(Optional ByVal getChildren As Boolean = True) As SearchObject.Fields Implements ISearchableObject.GetSelectableFields
-        Return GetSearchableFields()
+        Return GetSearchableFields(getChildren)
     End Function
 
     Private Function GetDataSet(ByVal rpt As SearchObject.Report) As DataSet Implements ISearchableObject.GetDataSet
