@@ -284,4 +284,23 @@ Public Class PatientTests
         Assert.Contains(found.Cast(Of Patient)(), Function(x) x.ID = old.ID)
         Assert.DoesNotContain(found.Cast(Of Patient)(), Function(x) x.ID = young.ID)
     End Sub
+
+    <Fact>
+    Public Sub AgeGoesUpOnTheBirthdayNotBefore()
+        ' Thirty years old tomorrow: still 29, eleven months past the last birthday.
+        Dim p As New PatientDetails
+        p.DOB = Today.AddYears(-30).AddDays(1)
+        Assert.Equal(29, p.Age)
+        Assert.Equal("29 Yrs 11 Mths", p.StrAge)
+    End Sub
+
+    <Fact>
+    Public Sub MarkingAPatientDeceasedStoresThemInactive()
+        Dim p As PatientDetails = PatientDBLayer.getPatientDetailsByID(Register("Dec").ID)
+        p.Deceased = True
+        PatientDBLayer.save(p)
+        Dim back As PatientDetails = PatientDBLayer.getPatientDetailsByID(p.ID)
+        Assert.True(back.Deceased)
+        Assert.True(back.isInactive)
+    End Sub
 End Class
