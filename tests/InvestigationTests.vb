@@ -179,6 +179,21 @@ Public Class InvestigationTests
     End Sub
 
     <Fact>
+    Public Sub PdfAttachmentDecodesAloneBesideAnotherAttachment()
+        Dim rq As New HL7RequestDBObject(1)
+        Dim rtf As New HL7ResultDBObject
+        rtf.ResOBXValueType = "ED"
+        rtf.ResOBXObsValue = "^text^RTF^Base64^" & Convert.ToBase64String(Text.Encoding.ASCII.GetBytes("{\rtf1 report}"))
+        rq.addResult(rtf)
+        Dim pdf As New HL7ResultDBObject
+        pdf.ResOBXValueType = "ED"
+        pdf.ResOBXObsIdentifier = "PDF"
+        pdf.ResOBXObsValue = "^application^PDF^Base64^" & Convert.ToBase64String(Text.Encoding.ASCII.GetBytes("%PDF-1.4 only"))
+        rq.addResult(pdf)
+        Assert.Equal("%PDF-1.4 only", Text.Encoding.ASCII.GetString(PathologyTextManager.getPDF(rq).ToArray()))
+    End Sub
+
+    <Fact>
     Public Sub ReceivedResultRendersAsRtfAndItsPdfAttachmentDecodes()
         Dim t As String = Tag()
         Dim pat As PatientDetails = PatientTests.Register("Render")
