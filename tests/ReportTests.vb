@@ -194,6 +194,22 @@ Public Class ReportTests
     End Sub
 
     <Fact>
+    Public Sub ANextOfKinPhoneConditionSelectsThePatientWithThatPhone()
+        Dim t = Tag()
+        Dim kin = NewPatient("NOK" & t)
+        NewPatient("NOK" & t)
+        ExecuteSql("update PATIENT set PATIENT_NEXTOFKIN_PHONE = '0398765432' where PATIENT_ID = " & kin)
+        Dim so As SearchObject.ISearchableObject = CType(New Patient(), SearchObject.ISearchableObjectProvider).getSearchableObject(GetType(Patient))
+        Dim rpt As New SearchObject.Report(so)
+        rpt.selectObject.projections.Add(SearchObjectTests.FieldNamed(so.GetPkFields(), "PATIENT_ID"))
+        rpt.whereObject.conditions.Add(New SearchObject.SearchCondition(SearchObjectTests.FieldNamed(so.GetSearchableFields(False), "PATIENT_LNAME"), SearchObject.operator.Equals, "nok" & t))
+        rpt.whereObject.conditions.Add(New SearchObject.SearchCondition(SearchObjectTests.FieldNamed(so.GetSearchableFields(False), "PATIENT_NEXTOFKIN_PHONE"), SearchObject.operator.Equals, "0398765432"))
+
+        Dim found = so.GetDataSet(rpt).Tables(rpt.RootTableName).Rows.Cast(Of DataRow)().Select(Function(r) CInt(r("PATIENT_ID"))).ToArray()
+        Assert.Equal({kin}, found)
+    End Sub
+
+    <Fact>
     Public Sub APaymentReportGivesThePaymentsGstAndItsBillsAmountAndDiscount()
         Dim billId = CInt(ExecuteScalar("insert into BILL (BILL_ID, BILL_SUBTOTAL, BILL_GST, BILL_TOTAL) values (gen_id(GEN_BILL_ID, 1), 100, 10, 110) returning BILL_ID"))
         Dim payId = CInt(ExecuteScalar("insert into PAYMENT (PAYMENT_ID, BILL_ID, PAYMENT_AMOUNT, PAYMENT_CASH_AMOUNT) values (gen_id(GEN_PAYMENT_ID, 1), " & billId & ", 66, 66) returning PAYMENT_ID"))
