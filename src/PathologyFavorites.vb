@@ -20,8 +20,8 @@ Public Class PathologyFavorites
 
     ''' <summary>
     ''' Only one thread fetches at a time. A thread arriving during a load waits for it to finish
-    ''' instead of fetching again. Errors are swallowed: mFavs keeps its old value and mDirty is
-    ''' still cleared.
+    ''' instead of fetching again, unless a reload was asked for meanwhile. Errors are swallowed:
+    ''' mFavs keeps its old value and mDirty is still cleared.
     ''' </summary>
     Private Shared Sub loadFavourites()
         Monitor.Enter(mLock)
@@ -31,20 +31,22 @@ Public Class PathologyFavorites
                 While mLoading
                     Monitor.Wait(mLock, -1, True)
                 End While
-            Else
-                mLoading = True
-                Monitor.PulseAll(mLock)
-                al = False
-                ' The lock is released during the database call so waiting threads can enter. al
-                ' records whether this thread holds the lock, so Finally takes it back before
-                ' exiting it.
-                Monitor.Exit(mLock)
-                mFavs = AllDataObjects.FavoriteDBlayer.getAllSharedPathologyFavorites()
-                Monitor.Enter(mLock)
-                al = True
-                mLoading = False
-
+                ' Another thread loaded the list, so this call does not load it again unless a
+                ' reload was asked for meanwhile.
+                If Not mDirty Then Exit Try
             End If
+            mLoading = True
+            mDirty = False
+            Monitor.PulseAll(mLock)
+            al = False
+            ' The lock is released during the database call so waiting threads can enter. al
+            ' records whether this thread holds the lock, so Finally takes it back before
+            ' exiting it.
+            Monitor.Exit(mLock)
+            mFavs = AllDataObjects.FavoriteDBlayer.getAllSharedPathologyFavorites()
+            Monitor.Enter(mLock)
+            al = True
+            mLoading = False
         Catch e As Exception
             'do nothing
         Finally
@@ -53,7 +55,6 @@ Public Class PathologyFavorites
                 al = True
             End If
             mLoading = False
-            mDirty = False
             If al Then
                 Monitor.PulseAll(mLock)
                 Monitor.Exit(mLock)
