@@ -598,8 +598,9 @@ Public Class PathologyTextManager
                 agg.FieldList.Add("state")
                 agg.FieldList.Add("pCode")
                 text = agg.GetText(pd.rAddr)
-                ' Address lines are joined with CRLF and turned into RTF paragraph breaks.
-                text = Trim(text).Replace(vbCrLf, "\par ")
+                ' Address lines are joined with CRLF, which the table maker turns into RTF
+                ' paragraph breaks.
+                text = Trim(text)
                 row.Col2 = text
                 al.Add(row)
 
