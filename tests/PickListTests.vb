@@ -31,6 +31,16 @@ Public Class PickListTests
     End Sub
 
     <Fact>
+    Public Sub AnEntryAddedBlankThroughBindingIsStoredOnceItHasText()
+        Dim text As String = "Recall " & (Now.Ticks Mod 100000000).ToString()
+        Dim added As PickListItem = CType(PickListFactory.getInstance().getPickList(PickListType.Reminder).AddNew(), PickListItem)
+        PickListFactory.getInstance().savePickLists(PickListType.Reminder)
+        added.Text = text
+        PickListFactory.getInstance().savePickLists(PickListType.Reminder)
+        Assert.Contains(PickListFactory.getInstance().GetNewPickList(PickListType.Reminder).Cast(Of PickListItem)(), Function(i) i.Text = text)
+    End Sub
+
+    <Fact>
     Public Sub AutoFillShowsOwnAndSharedEntriesAndRefusesADuplicateShortcut()
         Dim other As Login = LoginTests.NewLogin("Pw1")
         mv_login = LoginTests.NewLogin("Pw1")
