@@ -165,6 +165,17 @@ Public Class MedicationTests
     End Sub
 
     <Fact>
+    Public Sub AnUnchangedAuthorityItemAddedAgainStaysOnItsScript()
+        Dim session As New PrescriptionSession
+        Dim oxy = Item("Oxycodone", PrescriptionItemPBSType.Authority)
+        session.AddItem(oxy)
+        session.AddItem(oxy)
+        Dim script As Prescription = CType(session.ListOfPrescriptions(0), Prescription)
+        Assert.Equal(0, script.PrescriptionItems.ItemsDeleted.Count)
+        Assert.Same(oxy, script.PrescriptionItems(0))
+    End Sub
+
+    <Fact>
     Public Sub AuthorityNumberIsTheNextSequenceNumberWithItsCheckDigit()
         ExecuteSql("alter sequence SEQ_AUTHORITY_NO restart with 1233")
         ' 1234: digit sum 10, Floor(100 / 9) Mod 10 = 1; 1235: sum 11, Floor(110 / 9) Mod 10 = 2.
