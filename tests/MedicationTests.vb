@@ -320,6 +320,16 @@ Public Class MedicationTests
     End Sub
 
     <Fact>
+    Public Sub AnAccentedPayloadIsReadBackWhole()
+        LogOnDoctor()
+        Dim scid As String = "ACC" & (Now.Ticks Mod 100000000).ToString()
+        Dim payload As String = "<FamilyName>M" & ChrW(&HFC) & "ller</FamilyName>"
+        Dim id As Integer = PrescriptionDBLayer.Log(DoctorID, 918003, scid, "CONF", "U1", Nothing, Nothing, "ERX001", "New", 0)
+        PrescriptionDBLayer.LogStatus(id, 1, "Accepted", Nothing, DateTime.Now, payload)
+        Assert.Equal(payload, PrescriptionDBLayer.GetPayload(scid))
+    End Sub
+
+    <Fact>
     Public Sub FavouriteInstructionsAreTheLoggedOnPrescribers()
         LogOnDoctor()
         Dim fav As New Favorite
