@@ -126,9 +126,10 @@ Public Class AppointmentTypes
     Private Shared mvarMyInstance As AppointmentTypes
     Public Shared Function getInstance() As AppointmentTypes
         If mvarMyInstance Is Nothing Then
-            mvarMyInstance = New AppointmentTypes
-            AppointmentTypeDBLayer.GetAll(mvarMyInstance)
-            Sort(mvarMyInstance)
+            Dim newInstance As New AppointmentTypes
+            AppointmentTypeDBLayer.GetAll(newInstance)
+            Sort(newInstance)
+            mvarMyInstance = newInstance
         End If
 
         getInstance = mvarMyInstance
