@@ -181,9 +181,10 @@ Public Class AppointmentStatuss
     ''' </summary>
     Public Shared Function getInstance() As AppointmentStatuss
         If mvarMyInstance Is Nothing Then
-            mvarMyInstance = New AppointmentStatuss
-            AppointmentStatusDBLayer.loadAllStatus(mvarMyInstance)
-            mvarMyInstance.Sort()
+            Dim newInstance As New AppointmentStatuss
+            AppointmentStatusDBLayer.loadAllStatus(newInstance)
+            newInstance.Sort()
+            mvarMyInstance = newInstance
         End If
         Return mvarMyInstance
     End Function
