@@ -47,9 +47,9 @@ Public Class RDReqObsItems
         Me.Remove(CType(sender, RDReqObsItem))
     End Sub
     Private Sub propChangedHnd(ByVal sender As Object, ByVal e As System.ComponentModel.PropertyChangedEventArgs)
-        ' Calls the base directly, so an item's property edit refreshes bound views at that item's
-        ' index but skips the override below and leaves IsDirty unchanged.
-        MyBase.OnListChanged(New System.ComponentModel.ListChangedEventArgs(System.ComponentModel.ListChangedType.ItemChanged, Me.List.IndexOf(sender)))
+        ' Goes through the override below, so an item's property edit refreshes bound views at
+        ' that item's index and also marks the list dirty.
+        OnListChanged(New System.ComponentModel.ListChangedEventArgs(System.ComponentModel.ListChangedType.ItemChanged, Me.List.IndexOf(sender)))
     End Sub
     Protected Overrides Sub OnInsertComplete(ByVal index As Integer, ByVal value As Object)
         ' Handlers are attached here and detached in OnRemoveComplete, so only items still in the
