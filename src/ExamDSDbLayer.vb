@@ -34,8 +34,7 @@ Public Class ExamDSDbLayer
         item.populateLegionsFromXML()
         ' A null ENS_IMG gives "" from ToString and so an empty array. That array counts as no
         ' annotation elsewhere.
-        Dim img As Object = reader("ENS_IMG")
-        If TypeOf img Is Byte() Then item.Annotation = DirectCast(img, Byte()) Else item.Annotation = Encoding.ASCII.GetBytes(img.ToString)
+        item.Annotation = ImgBytes(reader("ENS_IMG"))
         item.DBImg = DBFunction.DBtoString(reader("ENS_IMGNM").ToString)
         item.clearDirty()
         item.clearNew()

@@ -62,8 +62,7 @@ Public Class ExamEntDbLayer
         item.LarynxNotes = DBFunction.DBtoString(reader.Item("ENENT_LARYNX_NOTES").ToString())
         ' The image column is read as bytes when it holds binary data, otherwise through its string
         ' form turned back into bytes with the shared encoder, so those bytes depend on that encoder.
-        Dim img As Object = reader.Item("ENENT_IMG")
-        If TypeOf img Is Byte() Then item.Annotation = DirectCast(img, Byte()) Else item.Annotation = modDeclare.Encoder.GetBytes(img.ToString())
+        item.Annotation = ImgBytes(reader.Item("ENENT_IMG"))
         item.DBImg = DBFunction.DBtoString(reader.Item("ENENT_IMGNM").ToString())
         item.clearDirty()
         item.clearNew()

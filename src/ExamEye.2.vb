@@ -39,8 +39,7 @@ Public Class ExamEyeDbLayer
 
         ' The drawing column is read as bytes when it holds binary data, otherwise as text turned
         ' into bytes. Save writes the bytes back as a Binary parameter.
-        Dim img As Object = reader.Item("ENEYE_IMG")
-        If TypeOf img Is Byte() Then item.Annotation = DirectCast(img, Byte()) Else item.Annotation = Encoder.GetBytes(img.ToString())
+        item.Annotation = ImgBytes(reader.Item("ENEYE_IMG"))
 
         item.DBImg = DBFunction.DBtoString(reader.Item("ENEYE_IMGNM").ToString())
 

@@ -44,8 +44,7 @@ Public Class ExamGITDbLayer
         item.Hernia = DBFunction.dbToYesNo(reader("ENGIT_HERNIA").ToString)
         item.HerniaNotes = DBFunction.DBtoString(reader("ENGIT_HERNIA_NOTES").ToString)
         item.GITNotes = DBFunction.DBtoString(reader("ENGIT_GIT_NOTES").ToString)
-        Dim img As Object = reader("ENGIT_IMG")
-        If TypeOf img Is Byte() Then item.Annotation = DirectCast(img, Byte()) Else item.Annotation = Encoder.GetBytes(img.ToString)
+        item.Annotation = ImgBytes(reader("ENGIT_IMG"))
         item.DBImg = DBFunction.DBtoString(reader("ENGIT_IMGNM").ToString)
         ' The dirty and new flags are cleared only after every field is assigned, so a freshly
         ' loaded record counts as stored and unchanged. A later Save will then run an update only

@@ -36,8 +36,7 @@ Public Class ExamGUSDbLayer
         item.PelvisExam = HWSCommon.DBFunction.dbToNormalAbnormal(reader("ENGUS_PELVIS").ToString())
         item.PelvisExamNotes = HWSCommon.DBFunction.DBtoString(reader("ENGUS_PELVIS_NOTES").ToString())
 
-        Dim img As Object = reader("ENGUS_IMG")
-        If TypeOf img Is Byte() Then item.Annotation = DirectCast(img, Byte()) Else item.Annotation = Encoder.GetBytes(img.ToString())
+        item.Annotation = ImgBytes(reader("ENGUS_IMG"))
 
         item.DBImg = DBFunction.DBtoString(reader("ENGUS_IMGNM").ToString())
 

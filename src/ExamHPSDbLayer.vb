@@ -37,11 +37,7 @@ Public Class ExamHPSDbLayer
         item.OtherNotes = DBFunction.DBtoString(reader("ENHPS_OTHER").ToString())
         ' The image column is read as bytes when it holds binary data, otherwise through its string
         ' form. Save writes those bytes as a binary parameter.
-        If TypeOf reader("ENHPS_IMG") Is Byte() Then
-            item.Annotation = CType(reader("ENHPS_IMG"), Byte())
-        Else
-            item.Annotation = Encoder.GetBytes(reader("ENHPS_IMG").ToString())
-        End If
+        item.Annotation = ImgBytes(reader("ENHPS_IMG"))
         item.DBImg = DBFunction.DBtoString(reader("ENHPS_IMGNM").ToString())
         item.clearDirty()
         item.clearNew()

@@ -59,12 +59,7 @@ Public Class ExamLocomoterDbLayer
 
         ' The image column is read as bytes when it holds binary data, otherwise through its
         ' string form converted to bytes. Save writes those bytes back as a binary parameter.
-        Dim img As Object = reader("ENLCM_IMG")
-        If TypeOf img Is Byte() Then
-            item.Annotation = CType(img, Byte())
-        Else
-            item.Annotation = Encoder.GetBytes(img.ToString())
-        End If
+        item.Annotation = ImgBytes(reader("ENLCM_IMG"))
         item.DBImg = DBFunction.DBtoString(reader("ENLCM_IMGNM").ToString())
         item.clearDirty()
         item.clearNew()

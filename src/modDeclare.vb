@@ -244,6 +244,14 @@ Public Module modDeclare
         End Get
     End Property
     ''' <summary>
+    ''' An image column's bytes: taken as they are when the reader gives binary data, otherwise
+    ''' its text turned into bytes with Encoder.
+    ''' </summary>
+    Public Function ImgBytes(ByVal value As Object) As Byte()
+        If TypeOf value Is Byte() Then Return DirectCast(value, Byte())
+        Return Encoder.GetBytes(value.ToString())
+    End Function
+    ''' <summary>
     ''' A zero-length array returns Nothing. ASCII decoding turns bytes above 127 into "?", so
     ''' arbitrary binary data does not survive the round trip.
     ''' </summary>
