@@ -77,11 +77,11 @@ Public Class MiscellaneousMerger
                 ' second address line is written only when it is non-blank, so no empty paragraph
                 ' appears.
                 s = getrtfheader & _
-                                "\fs48\b\i " & mvar_practice.Name & "\b0\par\plain\fs28 " & EscapeRtf(mvar_practice.address.addr1)
+                                "\fs48\b\i " & mvar_practice.Name & "\b0\par\plain\fs28 " & PracticeMerger.EscapeRtf(mvar_practice.address.addr1)
                 If Trim(mvar_practice.address.addr2) <> "" Then
-                    s &= "\par " & EscapeRtf(mvar_practice.address.addr2)
+                    s &= "\par " & PracticeMerger.EscapeRtf(mvar_practice.address.addr2)
                 End If
-                s &= "\par " & EscapeRtf(mvar_practice.address.suburb) & " " & EscapeRtf(mvar_practice.address.state) & " " & EscapeRtf(mvar_practice.address.pCode)
+                s &= "\par " & PracticeMerger.EscapeRtf(mvar_practice.address.suburb) & " " & PracticeMerger.EscapeRtf(mvar_practice.address.state) & " " & PracticeMerger.EscapeRtf(mvar_practice.address.pCode)
                 s &= "\pard\cf1\par\qc" & " _____________\par\pard " & "}"
                 HasRtf = True
 
@@ -93,11 +93,11 @@ Public Class MiscellaneousMerger
                 ' The inner Trim drops the trailing space when MI is empty. The address used is
                 ' the practice's own.
                 s = getrtfheader & _
-                                "\fs48\b\i " & mv_staff.Title & " " & Trim(mv_staff.FirstName & " " & mv_staff.MI) & " " & mv_staff.LastName & "\b0\par\plain\fs28 " & EscapeRtf(mvar_practice.address.addr1)
+                                "\fs48\b\i " & mv_staff.Title & " " & Trim(mv_staff.FirstName & " " & mv_staff.MI) & " " & mv_staff.LastName & "\b0\par\plain\fs28 " & PracticeMerger.EscapeRtf(mvar_practice.address.addr1)
                 If Trim(mvar_practice.address.addr2) <> "" Then
-                    s &= "\par " & EscapeRtf(mvar_practice.address.addr2)
+                    s &= "\par " & PracticeMerger.EscapeRtf(mvar_practice.address.addr2)
                 End If
-                s &= "\par " & EscapeRtf(mvar_practice.address.suburb) & " " & EscapeRtf(mvar_practice.address.state) & " " & EscapeRtf(mvar_practice.address.pCode)
+                s &= "\par " & PracticeMerger.EscapeRtf(mvar_practice.address.suburb) & " " & PracticeMerger.EscapeRtf(mvar_practice.address.state) & " " & PracticeMerger.EscapeRtf(mvar_practice.address.pCode)
                 s &= "\pard\cf1\par\qc" & " _____________\par\pard " & "}"
                 HasRtf = True
 
@@ -115,10 +115,5 @@ Public Class MiscellaneousMerger
     End Function
 
 #End Region
-
-    Private Function EscapeRtf(ByVal s As String) As String
-        If s Is Nothing Then Return ""
-        Return s.Replace("\", "\\").Replace("{", "\{").Replace("}", "\}")
-    End Function
 
 End Class

@@ -158,7 +158,7 @@ Public Class PracticeMerger
         Return Handled
     End Function
 
-    Private Function EscapeRtf(ByVal s As String) As String
+    Friend Shared Function EscapeRtf(ByVal s As String) As String
         If s Is Nothing Then Return ""
         Return s.Replace("\", "\\").Replace("{", "\{").Replace("}", "\}")
     End Function
