@@ -18,14 +18,10 @@ Public Class DevicesDBLayer
             reader = newHandler.executeQry(SQL)
             Return Make(reader)
         Catch ex As Exception
-            Call DBPoolHandlerFactory.GetInstance().freeDBHandler(newHandler)
-            newHandler = Nothing
             Trace.WriteLineIf(ErrorHandler.TraceBS.Enabled, "Class: DevicePropertiesDBLayer " & "Method: GetDeviceProperties " & ex.Message)
             Throw New Exception("Could not retrieve Devices! (GetDeviceProperties)")
         Finally
-            If newHandler IsNot Nothing Then
-                Call DBPoolHandlerFactory.GetInstance().freeDBHandler(newHandler)
-            End If
+            Call DBPoolHandlerFactory.GetInstance().freeDBHandler(newHandler)
         End Try
     End Function
 

@@ -194,12 +194,10 @@ Public Class MessageFactory
             End If
             Return returnVal
         Catch ex As Exception
-            DBPoolHandlerFactory.GetInstance().freeDBHandler(dbhandler)
-            dbhandler = Nothing
             Trace.WriteLineIf(ErrorHandler.TraceBS.Enabled, "Class: MessageFactory Method: getSubjMessagebyID " + ex.Message)
             Throw New Exception("Could not get original message! (MessageFactory)")
         Finally
-            If Not dbhandler Is Nothing Then DBPoolHandlerFactory.GetInstance().freeDBHandler(dbhandler)
+            DBPoolHandlerFactory.GetInstance().freeDBHandler(dbhandler)
         End Try
     End Function
 
@@ -239,12 +237,10 @@ Public Class MessageFactory
             dbhandler = DBPoolHandlerFactory.GetInstance().getNewHandler()
             daTable = dbhandler.getDataTable(qry)
         Catch ex As Exception
-            DBPoolHandlerFactory.GetInstance().freeDBHandler(dbhandler)
-            dbhandler = Nothing
             Trace.WriteLineIf(ErrorHandler.TraceBS.Enabled, "Class: MessageFactory Method: getsentMessageByCode " + ex.Message)
             Throw New Exception("Could not get sent messages! (MessageFactory)")
         Finally
-            If Not dbhandler Is Nothing Then DBPoolHandlerFactory.GetInstance().freeDBHandler(dbhandler)
+            DBPoolHandlerFactory.GetInstance().freeDBHandler(dbhandler)
         End Try
         Return daTable
 
@@ -262,12 +258,10 @@ Public Class MessageFactory
             dbhandler.executeCmd(qry)
 
         Catch ex As Exception
-            DBPoolHandlerFactory.GetInstance().freeDBHandler(dbhandler)
-            dbhandler = Nothing
             Trace.WriteLineIf(ErrorHandler.TraceBS.Enabled, "Class: MessageFactory Method: deletemessage " + ex.Message)
             Throw New Exception("Could not delete message!")
         Finally
-            If Not dbhandler Is Nothing Then DBPoolHandlerFactory.GetInstance().freeDBHandler(dbhandler)
+            DBPoolHandlerFactory.GetInstance().freeDBHandler(dbhandler)
         End Try
     End Function
 End Class

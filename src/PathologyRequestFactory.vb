@@ -213,12 +213,10 @@ Public Class PathologyRequestFactory
             Loop
 
         Catch ex As Exception
-            DBPoolHandlerFactory.GetInstance.freeDBHandler(db, False)
-            db = Nothing
             Trace.WriteLineIf(TraceBS.Enabled, "Class: PathologyRequestFactory Method: getUnidentifiedRequests " & ex.Message)
             Throw New Exception("Could not get Requests! (PathologyRequestFactory)")
         Finally
-            If Not db Is Nothing Then DBPoolHandlerFactory.GetInstance.freeDBHandler(db, False)
+            DBPoolHandlerFactory.GetInstance.freeDBHandler(db, False)
         End Try
         Return col
     End Function
@@ -251,12 +249,10 @@ Public Class PathologyRequestFactory
             Loop
 
         Catch ex As Exception
-            DBPoolHandlerFactory.GetInstance.freeDBHandler(db, False)
-            db = Nothing
             Trace.WriteLineIf(TraceBS.Enabled, "Class: PathologyRequestFactory Method: getPastRequests " & ex.Message)
             Throw New Exception("Could not get past Requests! (PathologyRequestFactory)")
         Finally
-            If Not db Is Nothing Then DBPoolHandlerFactory.GetInstance.freeDBHandler(db, False)
+            DBPoolHandlerFactory.GetInstance.freeDBHandler(db, False)
         End Try
         Return col
     End Function
@@ -283,12 +279,10 @@ Public Class PathologyRequestFactory
             Loop
 
         Catch ex As Exception
-            DBPoolHandlerFactory.GetInstance.freeDBHandler(db, False)
-            db = Nothing
             Trace.WriteLineIf(TraceBS.Enabled, "Class: PathologyRequestFactory Method: getPastRequests " & ex.Message)
             Throw New Exception("Could not get past Requests! (PathologyRequestFactory)")
         Finally
-            If Not db Is Nothing Then DBPoolHandlerFactory.GetInstance.freeDBHandler(db, False)
+            DBPoolHandlerFactory.GetInstance.freeDBHandler(db, False)
         End Try
         Return col
     End Function
@@ -311,12 +305,10 @@ Public Class PathologyRequestFactory
                 col &= rs("PD_REQUEST_MASTER_NAME") & "; "
             Loop
         Catch ex As Exception
-            DBPoolHandlerFactory.GetInstance.freeDBHandler(db, False)
-            db = Nothing
             Trace.WriteLineIf(TraceBS.Enabled, "Class: PathologyRequestFactory Method: getRequestString " & ex.Message)
             Throw New Exception("Could not get Requests! (PathologyRequestFactory)")
         Finally
-            If Not db Is Nothing Then DBPoolHandlerFactory.GetInstance.freeDBHandler(db, False)
+            DBPoolHandlerFactory.GetInstance.freeDBHandler(db, False)
         End Try
         Return col
     End Function
@@ -341,14 +333,12 @@ Public Class PathologyRequestFactory
                 p.clearDirty()
             End If
         Catch ex As Exception
-            DBPoolHandlerFactory.GetInstance.freeDBHandler(db, False)
-            db = Nothing
             Trace.WriteLineIf(TraceBS.Enabled, "Class: PathologyRequestFactory Method: GetRequestByID " & ex.Message)
             ' This method rethrows the original exception, keeping its type and stack. The
             ' other loaders replace it with a general message.
             Throw
         Finally
-            If Not db Is Nothing Then DBPoolHandlerFactory.GetInstance.freeDBHandler(db, False)
+            DBPoolHandlerFactory.GetInstance.freeDBHandler(db, False)
         End Try
         Return p
     End Function
@@ -368,12 +358,10 @@ Public Class PathologyRequestFactory
                 col &= rs("PD_OBSERVATION_MASTER_NAME") & "; "
             Loop
         Catch ex As Exception
-            DBPoolHandlerFactory.GetInstance.freeDBHandler(db, False)
-            db = Nothing
             Trace.WriteLineIf(TraceBS.Enabled, "Class: PathologyRequestFactory Method: getObservationString " & ex.Message)
             Throw New Exception("Could not get Observations! (PathologyRequestFactory)")
         Finally
-            If Not db Is Nothing Then DBPoolHandlerFactory.GetInstance.freeDBHandler(db, False)
+            DBPoolHandlerFactory.GetInstance.freeDBHandler(db, False)
         End Try
         Return col
     End Function
