@@ -50,15 +50,10 @@ Public Class PathologyFavorites
         Catch e As Exception
             'do nothing
         Finally
-            If Not al Then
-                Monitor.Enter(mLock)
-                al = True
-            End If
+            If Not al Then Monitor.Enter(mLock)
             mLoading = False
-            If al Then
-                Monitor.PulseAll(mLock)
-                Monitor.Exit(mLock)
-            End If
+            Monitor.PulseAll(mLock)
+            Monitor.Exit(mLock)
         End Try
 
 
