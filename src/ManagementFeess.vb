@@ -215,7 +215,6 @@ Public Class ManagementFeess
             Finally
                 r.Close()
             End Try
-            r.Close()
         Else
             Throw New Exception("File not found")
         End If
