@@ -31,7 +31,8 @@ Public Class PrescriptionSession
 
     ''' <summary>
     ''' The checks run in order, so Authority wins over S8, S8 over PBS, and PBS over RPBS. AddItem
-    ''' compares the result with the PrescType of the item's current prescription.
+    ''' compares the result with the PrescType of the item's current prescription and files the item
+    ''' under it.
     ''' </summary>
     Private Function GetPrescType(ByVal item As PrescriptionItem) As PrescriptionTypes
         If (item.PBSType And PrescriptionItemPBSType.Authority) = PrescriptionItemPBSType.Authority Then
@@ -113,18 +114,9 @@ Public Class PrescriptionSession
         End If
         maxItems = Me.Max ' max items in each prescription
         'a new item that has to be added to the prescriptionlist
-        If (item.PBSType And PrescriptionItemPBSType.Authority) = PrescriptionItemPBSType.Authority Then
-            newPrscType = PrescriptionTypes.Authority
+        newPrscType = GetPrescType(item)
+        If newPrscType = PrescriptionTypes.Authority OrElse newPrscType = PrescriptionTypes.S8 Then
             maxItems = 1
-        ElseIf item.IsS8 Then
-            newPrscType = PrescriptionTypes.S8
-            maxItems = 1
-        ElseIf (item.PBSType And PrescriptionItemPBSType.PBS) = PrescriptionItemPBSType.PBS Then
-            newPrscType = PrescriptionTypes.PBS
-        ElseIf (item.PBSType And PrescriptionItemPBSType.RPBS) = PrescriptionItemPBSType.RPBS Then
-            newPrscType = PrescriptionTypes.RPBS
-        Else
-            newPrscType = PrescriptionTypes.Normal
         End If
 
         Dim newprsc As Prescription
