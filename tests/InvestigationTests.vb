@@ -305,7 +305,7 @@ Public Class InvestigationTests
         Dim pracId As Integer = prac.ID
         Dim pat As PatientDetails = PatientTests.Register("Order")
         Dim pr As PathologyRequest = NewRequest(t, pat, NewDoctor(t), NewLab(t, typeId))
-        pr.TextRequest = "Vitamin D"
+        pr.TextRequest = "Vitamin D & B12"
         PathologyRequestFactory.saveRequest(pr)
         Assert.Equal("EO" & t.Substring(0, 6), EorderPath.GetFilePrefix(typeId))
 
@@ -327,7 +327,7 @@ Public Class InvestigationTests
         Assert.StartsWith("OBR|1|" & pr.ID & "-1||26604007^FBC " & t & "^SCT", segs(4))
         Assert.Contains("|FATIGUE " & t & ";  FASTING|", segs(4))
         Assert.StartsWith("OBR|2|" & pr.ID & "-2||26958001^LFT " & t & "^SCT", segs(6))
-        Assert.StartsWith("OBR|3|" & pr.ID & "-3||ZZZZ^VITAMIN D^SCT-RCPA", segs(8))
+        Assert.StartsWith("OBR|3|" & pr.ID & "-3||ZZZZ^VITAMIN D \T\ B12^SCT-RCPA", segs(8))
         Assert.Equal("BLG|R|BULKBILL", segs(9))
 
         Dim back As PathologyRequest = PathologyRequestFactory.GetRequestByID(pr.ID)
@@ -337,24 +337,6 @@ Public Class InvestigationTests
         Assert.Equal(pr.ID & "-2", ExecuteScalar("select PD_REQUEST_UP_PLACER_NO from PD_REQUEST_ISSUED where PD_REQUEST_ID = " & pr.ID & " and PD_REQUEST_MASTER_NAME = 'LFT " & t & "'"))
         ' Each message to the lab takes its next sequence number.
         Assert.Equal(2, order.GenerateHL7(order.GetMessageID(PracticeFactory.getPracticeById(pracId)), pr.ID, typeId, pracId, New IO.MemoryStream).SequenceNo)
-    End Sub
-
-    <Fact>
-    Public Sub EOrderFreeTextRequestIsEscapedOnce()
-        Dim t As String = Tag()
-        Dim typeId As Integer = 1000 + New Random().Next(900000)
-        ExecuteSql("insert into EORDER_PATH_TYPE (EORDER_PATH_TYPE_ID, FILEPREFIX, SEQ_NO, DEFAULT_RECEIVE_APP, DEFAULT_RECEIVE_FAC) values (" & typeId & ", 'EF" & t.Substring(0, 6) & "', 0, 'LABAPP', 'LABFAC')")
-        Dim prac As New Practice
-        prac.Name = "Practice " & t
-        prac.address = New Address
-        PracticeFactory.savePractice(prac)
-        Dim pr As PathologyRequest = NewRequest(t, PatientTests.Register("Order"), NewDoctor(t), NewLab(t, typeId))
-        pr.TextRequest = "Iron & B12"
-        PathologyRequestFactory.saveRequest(pr)
-        Dim order As New EorderPath
-        Dim ms As New IO.MemoryStream
-        order.GenerateHL7(order.GetMessageID(PracticeFactory.getPracticeById(prac.ID)), pr.ID, typeId, prac.ID, ms)
-        Assert.Contains("|ZZZZ^IRON \T\ B12^SCT-RCPA", Text.Encoding.ASCII.GetString(ms.ToArray()))
     End Sub
 
     <Fact>
