@@ -642,6 +642,7 @@ Public Class RadiologyRequest
             Return mSelectedReqs
         End Get
         Set(ByVal Value As RDItems)
+            mSelectedReqs = Value
             ' Existing lines are removed first, so passing Nothing or an empty list leaves
             ' ReqItems empty.
             ReqItems.Clear()
@@ -673,6 +674,7 @@ Public Class RadiologyRequest
             Return mSelectedObss
         End Get
         Set(ByVal Value As RDObsItems)
+            mSelectedObss = Value
             ReqObsItems.Clear()
             If Not Value Is Nothing Then
                 Dim tmp As RDReqObsItem
