@@ -45,12 +45,17 @@ Public Class RadiologyRequestItems
                 System.Threading.Monitor.Enter(mLock)
                 exitedMonitor = True
                 mLoading = False
+                mDirty = False
             End If
         Catch ex As Exception
+            ' mDirty stays set, so the next getInstance call loads the items again.
         Finally
             ' This runs even when loading throws, so waiting threads are always woken.
+            If Not exitedMonitor Then
+                System.Threading.Monitor.Enter(mLock)
+                exitedMonitor = True
+            End If
             mLoading = False
-            mDirty = False
             If exitedMonitor Then
                 System.Threading.Monitor.PulseAll(mLock)
                 System.Threading.Monitor.Exit(mLock)
@@ -61,6 +66,8 @@ Public Class RadiologyRequestItems
     Public Shared Function getInstance() As RadiologyRequestItems
         If myInstance Is Nothing Then
             myInstance = New RadiologyRequestItems()
+        ElseIf mDirty Then
+            loadItems()
         End If
         System.Threading.Monitor.Enter(mLock)
         Try
