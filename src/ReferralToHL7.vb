@@ -295,7 +295,7 @@ Public Class ReferralToHL7
 #Region "OBR Segment"
     Protected Overridable Function GetProviderNameForOBR(ByVal sender As Staff) As String
         ' Name only, with no identifier; subclasses may return a full identifier instead.
-        Dim st2 As String = Esc(sender.LastName) & "^" & Esc(sender.FirstName) & "^^^" & Esc(GetTitle(sender.Title)) & "^L"
+        Dim st2 As String = Esc(sender.LastName) & "^" & Esc(sender.FirstName) & "^^^" & Esc(GetTitle(sender.Title)) & "^^L"
         Return st2
     End Function
 #End Region

@@ -249,6 +249,8 @@ Public Class LetterStoreTests
         Dim msg As String = IO.File.ReadAllText(files(0))
         Assert.StartsWith("MSH|", msg)
         Assert.Contains("REF^I12", msg)
+        Dim obr As String = msg.Split(ChrW(13)).First(Function(seg) seg.StartsWith("OBR|"))
+        Assert.Equal("SENDER^ANN^^^^^L", obr.Split("|"c)(16))
         Assert.Contains(Convert.ToBase64String(pdf.ToArray()), msg)
         Dim back As Correspondence = CorrespondenceDBLayer.getByID(corr.ID)
         Assert.Equal("SENT", back.EmailStatus)
