@@ -64,7 +64,7 @@ Inherits HWSCommon.BindingListAdapter
 
     Private Sub propChangedHnd(ByVal sender As Object, ByVal e As System.ComponentModel.PropertyChangedEventArgs)
         ' Reported as ItemChanged at the sender's current position.
-        MyBase.OnListChanged(New ComponentModel.ListChangedEventArgs(ComponentModel.ListChangedType.ItemChanged, List.IndexOf(sender)))
+        Me.OnListChanged(New ComponentModel.ListChangedEventArgs(ComponentModel.ListChangedType.ItemChanged, List.IndexOf(sender)))
     End Sub
 
     ''' <summary>

@@ -30,4 +30,17 @@ Public Class ReferralTests
         r.ReferralPeriodType = Enums.ReferralPeriodType.Indefinite
         Assert.False(r.IsCurrent)
     End Sub
+
+    <Fact>
+    Public Sub EditingAReferralInTheListMarksTheListDirty()
+        Dim list As New Referrals
+        Dim r As New Referral
+        list.Add(r)
+        list.clearDirty()
+        Dim raised As Integer = 0
+        AddHandler list.IsDirtyChanged, Sub(s, e) raised += 1
+        r.ProviderFamilyName = "Specialist"
+        Assert.True(list.IsDirty)
+        Assert.Equal(1, raised)
+    End Sub
 End Class
