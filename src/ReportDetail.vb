@@ -652,7 +652,7 @@ Public Class ReportDetail
     End Property
     Public ReadOnly Property SubSectionsEnum() As ReportDetail.ReportSubSections
         Get
-            Return _subSections
+            Return CType(_subSectionsint, ReportSubSections)
         End Get
     End Property
 
@@ -669,7 +669,7 @@ Public Class ReportDetail
     End Property
     Public ReadOnly Property PracticeSummaryEnum() As ReportDetail.PracticeSummary
         Get
-            Return _pracsummary
+            Return CType(_pracsummaryint, PracticeSummary)
         End Get
     End Property
 
