@@ -19,6 +19,7 @@ Public Class ReportDetailDBLayer
 
         Dim strCmd As String
         Dim dbHandler As IDBHandler = DBPoolHandlerFactory.GetInstance().getNewHandler
+        Dim cmd As FirebirdSql.Data.FirebirdClient.FbCommand = dbHandler.getCommand()
 
         Try
 
@@ -28,12 +29,19 @@ Public Class ReportDetailDBLayer
 
                 strCmd = String.Format(strCmd, DBFunction.IntToDB(rpt.ID))
 
+            Else
+
+                strCmd = "DELETE FROM REPORTDETAIL WHERE REPORTDETAIL.ID = @ID AND REPORTDETAIL.STAFFID = @STAFFID"
+
+                FBDBFunction.AddParam(cmd, "@ID", rpt.ID)
+                FBDBFunction.AddParam(cmd, "@STAFFID", rpt.StaffID)
 
             End If
 
             Try
 
-                dbHandler.executeCmd(strCmd)
+                cmd.CommandText = strCmd
+                dbHandler.executeCmd(cmd)
 
                 ' A TaskID of zero or less means no task is linked, so no task is deleted.
                 If rpt.TaskID > 0 Then

@@ -429,6 +429,11 @@ Public Class BillingTests
             dup.RptName = name
             Dim ex = Assert.Throws(Of Exception)(Sub() ReportDetailDBLayer.Save(dup))
             Assert.Equal("REPORT NAME: " & name & " already exists.", ex.Message)
+
+            ' Staff who are not administrators delete their own reports, and the report's task goes with it.
+            Assert.True(ReportDetailDBLayer.Delete(back))
+            Assert.DoesNotContain(ReportDetailDBLayer.GetAllSharedReportsByID(5).Cast(Of ReportDetail), Function(x) x.ID = rpt.ID)
+            Assert.Null(TaskDBLayer.GetByTaskID(rpt.TaskID))
         Finally
             mv_staff = keep
         End Try
