@@ -2,7 +2,7 @@ Imports HWSCommon
 Imports System.Data
 Public Class SMSDBLayer
     ''' <summary>
-    ''' Any failure is swallowed and the caller gets no sign of it; the Finally still returns the
+    ''' Any failure is passed on to the caller; the Finally still returns the
     ''' handler when the Catch exits.
     ''' </summary>
     Public Shared Sub UpdateRecallID(ByVal smsId As Integer, ByVal recallId As Integer)
@@ -13,8 +13,7 @@ Public Class SMSDBLayer
             hdl = DBPoolHandlerFactory.GetInstance.getNewHandler
             hdl.executeCmd(sql)
         Catch ex As Exception
-            'just do nothing
-            Exit Sub
+            Throw
         Finally
             DBPoolHandlerFactory.GetInstance.freeDBHandler(hdl)
         End Try
@@ -52,8 +51,7 @@ Public Class SMSDBLayer
             hdl = DBPoolHandlerFactory.GetInstance.getNewHandler
             hdl.executeCmd(sql)
         Catch ex As Exception
-            'just do nothing
-            Exit Sub
+            Throw
         Finally
             DBPoolHandlerFactory.GetInstance.freeDBHandler(hdl)
         End Try
@@ -533,14 +531,18 @@ Public Class SMSDBLayer
             sql = "SELECT * FROM SMS WHERE SMS.SMS_SENTDATETIME >= {0} AND SMS.SMS_SENTDATETIME <= {1}  "
 
             hdl = DBPoolHandlerFactory.GetInstance.getNewHandler
+            Dim rd As IDataReader
             If isSent Then
                 sql = String.Format(sql, DBFunction.TimeStampToDB(dtfrom, DBFunction.TimeRange.StartOfTheDay), DBFunction.TimeStampToDB(dtto, DBFunction.TimeRange.EndOfTheDay))
+                rd = hdl.executeQry(sql)
             Else
-                sql = String.Format(sql, DBFunction.TimeStampToDB(dtfrom, DBFunction.TimeRange.StartOfTheDay), DBFunction.TimeStampToDB(dtto, DBFunction.TimeRange.EndOfTheDay))
+                ' Unsent messages have no sent time, so the range is taken on the time they were made.
+                Dim cmd As FirebirdSql.Data.FirebirdClient.FbCommand = hdl.getCommand()
+                cmd.CommandText = "SELECT * FROM SMS WHERE SMS.SMS_SENTDATETIME IS NULL AND SMS.SMS_CREATEDATETIME >= @DTFROM AND SMS.SMS_CREATEDATETIME < @DTTO"
+                FBDBFunction.AddParam(cmd, "@DTFROM", dtfrom.Date)
+                FBDBFunction.AddParam(cmd, "@DTTO", dtto.Date.AddDays(1))
+                rd = hdl.executeQry(cmd)
             End If
-
-
-            Dim rd As IDataReader = hdl.executeQry(sql)
             While rd.Read
                 result.Add(makeSMS(rd))
             End While

@@ -133,6 +133,9 @@ Public Class SmsTests
             gw.SendSMS(refused, err)
             Assert.StartsWith("Session could not be established.", err)
             Assert.False(SMSDBLayer.GetByID(refused.ID).IsSent)
+            Dim unsent = SMSDBLayer.searchSMS(False, Today, Today).Cast(Of SMS)()
+            Assert.Contains(unsent, Function(s) s.ID = refused.ID)
+            Assert.DoesNotContain(unsent, Function(s) s.ID = longSms.ID)
         End Using
     End Sub
 
