@@ -180,6 +180,7 @@ Public MustInherit Class SMSGateway : Implements ISMSGateway
                 Return True
             End If
         Catch ex As Exception
+            errmsg = ex.Message
         End Try
     End Function
 
@@ -216,7 +217,7 @@ Public MustInherit Class SMSGateway : Implements ISMSGateway
             Throw
         End Try
         errMsg = Me.ErrMsg
-        If isupdate Then status = SMSDBLayer.SaveSMS(obj, Nothing)
+        If isupdate Then status = SMSDBLayer.SaveSMS(obj, Nothing) And status
         Return status
     End Function
 
