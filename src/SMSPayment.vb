@@ -258,6 +258,7 @@ Public Class SMSPayment
  Public Sub CancelEdit() Implements System.ComponentModel.IEditableObject.CancelEdit
    If Not IsEditing Then Exit Sub
    Me.IsEditing = False
+   Me.IsEditableDirty = False
    ' Fields are restored directly, bypassing the setters. No change events are raised, and
    ' IsDirty keeps whatever value the edit set.
    _Smpid = _mSmpid
