@@ -13,20 +13,22 @@ Public Class SMSPaymentDBLayer
    Dim dbh As IDBHandler
    Dim sql As String
    Dim col As SMSPayments = New SMSPayments
+   Dim r As System.Data.IDataReader
 
    ' No filter is applied, so every payment row is loaded.
    sql = "select * from smspayment"
 
    Try
      dbh = DBPoolHandlerFactory.GetInstance.getNewHandler
-     col = Make(dbh.executeQry(sql))
+     r = dbh.executeQry(sql)
+     col = Make(r)
 
    Catch ex As Exception
-     DBPoolHandlerFactory.GetInstance.freeDBHandler(dbh, False)
      Trace.WriteLineIf(ErrorHandler.TraceBS.Enabled, "Class: SmspaymentDBLayer Method: GetAll(): " + ex.Message)
      ' The database message only goes to the trace. Callers get this generic text.
      Throw New Exception("Could not retrieve all ! (GetAll)")
    Finally
+     If r IsNot Nothing Then r.Close()
      DBPoolHandlerFactory.GetInstance.freeDBHandler(dbh, False)
    End Try
    Return col
@@ -70,10 +72,11 @@ Public Class SMSPaymentDBLayer
                                ' Save updates this row instead of inserting it.
                                payment.Smpid = DBFunction.DBToInt(r.Item(0).ToString(), False)
                                payment.IsDirty = False
-                               r.Close()
                            End If
                        Catch ex As Exception
                            Throw (ex)
+                       Finally
+                           If r IsNot Nothing Then r.Close()
                        End Try
 
                    Case Else
