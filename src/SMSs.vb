@@ -77,6 +77,7 @@ Public Class SMSs
  Public ReadOnly Property IsDirty() As Boolean
    Get
      If Me.IsChanged Then
+       _isdirty = False
        Dim message As SMS
        Dim e As IEnumerator
        e = Me.List.GetEnumerator
