@@ -379,7 +379,10 @@ Public Class SavedClinicalSearch
             End If
         Next
         If measureRes.Count > 0 Then
-            res = res & " and ( "
+            If i > 0 Then
+                res = res & " and "
+            End If
+            res = res & "( "
         End If
         i = 0
         For Each critb In measureRes
