@@ -32,7 +32,9 @@ Public Class SavedClinicalSearchs
 
     Default Public Shadows Property Item(ByVal index As Integer) As SavedClinicalSearch
         Set(ByVal Value As SavedClinicalSearch)
+            removeHandlers(CType(Me.List(index), SavedClinicalSearch))
             Me.List(index) = Value
+            addhandlers(Value)
         End Set
         Get
             Item = CType(Me.List(index), SavedClinicalSearch)
