@@ -112,7 +112,7 @@ Public Class SearchListFactory
                 End If
             Loop
         Catch ex As Exception
-
+            Throw
         Finally
             DBPoolHandlerFactory.GetInstance().freeDBHandler(dbt, False)
         End Try
@@ -171,8 +171,8 @@ Public Class SearchListFactory
             Do While rs.Read()
                 aItem = New SearchListItem
                 aItem.CriteriaListName = rs("HVACM_VAC_NAME").ToString
-                ' CInt throws on an ID that is not numeric, which ends the read; vaccines read
-                ' before it are kept. Items with an ID of 0 or below are dropped.
+                ' CInt throws on an ID that is not numeric, which ends the read and is passed
+                ' to the caller. Items with an ID of 0 or below are dropped.
                 aItem.CriteriaListID = CInt(rs("HVACM_ID").ToString)
                 If Trim(aItem.CriteriaListName) <> "" AndAlso aItem.CriteriaListID > 0 Then
                     retval.Add(aItem)
@@ -180,6 +180,7 @@ Public Class SearchListFactory
 
             Loop
         Catch ex As Exception
+            Throw
 
         Finally
             DBPoolHandlerFactory.GetInstance().freeDBHandler(dbt, False)
@@ -268,18 +269,20 @@ Public Class SearchListFactory
     Public Shared Function GetMeasurementTypes() As ArrayList
         ' Later calls return the same ArrayList instance. Any change a caller makes to it shows up
         ' in every later result.
-        If Not mMeasureList Is Nothing Then Return mMeasureList
+        SyncLock GetType(SearchListFactory)
+            If Not mMeasureList Is Nothing Then Return mMeasureList
 
-        Dim tmpList As New ArrayList
-        HWSCommon.MeasureSelectType.fillTypes(tmpList)
-        mMeasureList = New ArrayList
-        Dim mt As MeasureSelectType
+            Dim tmpList As New ArrayList
+            HWSCommon.MeasureSelectType.fillTypes(tmpList)
+            mMeasureList = New ArrayList
+            Dim mt As MeasureSelectType
 
-        For Each mt In tmpList
-            mMeasureList.Add(mt)
-        Next
+            For Each mt In tmpList
+                mMeasureList.Add(mt)
+            Next
 
-        Return mMeasureList
+            Return mMeasureList
+        End SyncLock
     End Function
 
 End Class
