@@ -65,8 +65,10 @@ Public Class ServiceHashtable
             ' Whatever GetByCode returns is stored under the upper-cased code and replaces any
             ' earlier entry.
             Dim s1 = ServiceDetailDBLayer.GetByCode((UCase(code)))
-            If sHash.ContainsKey(UCase(code)) Then sHash.Remove(UCase(code))
-            sHash.Add(UCase(code), s1)
+            SyncLock mLock
+                If sHash.ContainsKey(UCase(code)) Then sHash.Remove(UCase(code))
+                sHash.Add(UCase(code), s1)
+            End SyncLock
 
             ' The event fires once per refreshed code, with the singleton as sender.
             onHashRefreshed(New EventArgs)
