@@ -274,8 +274,8 @@ Public Class StaffDetails
         MyBase.New()
         setId(id)
         clearNew()
-        clearDirty()
         HealthFunds = New StaffHealthFundCollection
+        clearDirty()
     End Sub
 
     ''' <summary>
