@@ -193,6 +193,7 @@ Public Class StaffWorkingHours : Implements IEditableObject, IDataErrorInfo
     Public Sub BeginEdit() Implements IEditableObject.BeginEdit
         If isEditing Then Return
         isEditing = True
+        isEditingDirty = False
         m_starttime = _starttime
         m_endtime = _endtime
         m_breakmins = _breakmins
@@ -222,7 +223,7 @@ Public Class StaffWorkingHours : Implements IEditableObject, IDataErrorInfo
     Public Sub EndEdit() Implements IEditableObject.EndEdit
         If Not isEditing Then Return
         isEditing = False
-        IsDirty = isEditingDirty
+        If isEditingDirty Then IsDirty = True
         If isEditingDirty Then OnPropertyChanged()
     End Sub
     Public Property IsDirty() As Boolean

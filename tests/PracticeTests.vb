@@ -22,6 +22,23 @@ Public Class PracticeTests
         Assert.Equal("2401" & l.StaffID, StaffFactory.getStaffDetailsById(l.StaffID).ProvNo)
         Assert.Contains(StaffFactory.getAllStaffIDsNotDeleted().Cast(Of Object)(), Function(x) CInt(x) = l.StaffID)
         Assert.Null(StaffFactory.getStaffDetailsById(-5))
+
+        ' Working hours: an edit that changes them leaves them dirty, an edit without changes
+        ' keeps an unsaved change and, once saved, marks nothing and raises no notice.
+        Dim w As StaffWorkingHours = s.WorkingHours
+        Dim notices As Integer = 0
+        AddHandler w.PropertyChanged, Sub(o, e) notices += 1
+        w.BeginEdit()
+        w.BreakMins = 30
+        w.EndEdit()
+        w.BeginEdit()
+        w.EndEdit()
+        Assert.True(w.IsDirty)
+        w.IsDirty = False
+        w.BeginEdit()
+        w.EndEdit()
+        Assert.False(w.IsDirty)
+        Assert.Equal(1, notices)
     End Sub
 
     <Fact>
