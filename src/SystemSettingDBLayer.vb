@@ -178,8 +178,7 @@ Public Class SystemSettingDBLayer
 
             sSQL = String.Format(sSQL, DBFunction.DateToDB(Today.AddDays(-7)), DBFunction.DateToDB(Today))
             objDb = DBPoolHandlerFactory.GetInstance.getNewHandler
-            trd = objDb.executeQry(String.Format("select STAFF_ID,count(*) from appointment where appointment.APPOINTMENT_FOR_DATE > {0} group by  staff_id having count(*) > 50", _
-                                DBFunction.DateToDB(Today.AddDays(-7))))
+            trd = objDb.executeQry(sSQL)
             While trd.Read
                 Try
                     If CInt(trd.Item("TOTAL_TIME")) >= 90000 Then

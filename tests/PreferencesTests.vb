@@ -119,6 +119,13 @@ Public Class PreferencesTests
         Book(LoginTests.NewLogin("Pw1").StaffID, "09:00", "10:30")
         Book(LoginTests.NewLogin("Pw1").StaffID, "09:00", "09:30")
         Assert.Equal(before + 1, CInt(SystemSettingDBLayer.GetActiveNoOfUsers()))
+
+        ' Twenty-five hours or more booked in the week counts as full time.
+        Dim fullBefore As Integer = CInt(SystemSettingDBLayer.GetFullTimeNoOfUsers())
+        Dim fullTimer As Integer = LoginTests.NewLogin("Pw1").StaffID
+        Book(fullTimer, "00:00", "23:00")
+        Book(fullTimer, "00:00", "03:00")
+        Assert.Equal(fullBefore + 1, CInt(SystemSettingDBLayer.GetFullTimeNoOfUsers()))
     End Sub
 
     Private Shared Sub Book(ByVal staffId As Integer, ByVal fromTime As String, ByVal toTime As String)
