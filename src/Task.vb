@@ -98,7 +98,6 @@ Public Class Task
             Select Case UCase(_tskStatusStr)
                 Case UCase("Completed")
                     CurrStatus = TaskStatus.Completed
-                    SetTaskAsComplete()
                 Case UCase("Deferred")
                     CurrStatus = TaskStatus.Deferred
                 Case UCase("In Progress")
@@ -160,7 +159,7 @@ Public Class Task
     Public WriteOnly Property SetTskActions() As TaskActions
         Set(ByVal value As TaskActions)
             Dim tskaction As TaskAction
-            If (TskActions IsNot Nothing) Then
+            If (TskActions IsNot Nothing AndAlso TskActions IsNot value) Then
                 TskActions.Clear()
             End If
             ' Goes through TskActions so the ListChanged handler moves to the new list.
@@ -498,8 +497,8 @@ Public Class Task
     Private _startdt As Date
     Private _startTm As Date
     ''' <summary>
-    ''' Only the date part is compared. A change that keeps the same date, such as a new time of
-    ''' day, is ignored. A real change resets the due date to the new start and clears the last run,
+    ''' The full date and time are compared, so a new time of day on the same date also counts. A
+    ''' real change resets the due date to the new start and clears the last run,
     ''' so the recurrence restarts from the start. _reminderdttime keeps its old value, because it
     ''' is derived only when ReminderInMins or ReminderDtTime is set.
     ''' </summary>
@@ -509,7 +508,7 @@ Public Class Task
         End Get
         Set(ByVal Value As Date)
 
-            If _startdt.Date = Value.Date Then Exit Property
+            If _startdt = Value Then Exit Property
             _startdt = Value
             _duedttm = StartDtTm
             _lastRunDtTime = Nothing
@@ -766,9 +765,11 @@ Public Class Task
             If _id = Value Then Exit Property
             _id = Value
             If Detail Is Nothing Then Exit Property
-            For Each ac In TskActions
-                ac.FKID = ID
-            Next
+            If TskActions IsNot Nothing Then
+                For Each ac In TskActions
+                    ac.FKID = ID
+                Next
+            End If
             Dim att As TaskAttachment
             For Each att In Detail.Attachments
                 att.Taskid = ID

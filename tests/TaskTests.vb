@@ -100,6 +100,11 @@ Public Class TaskTests
             TaskDBlayer.CompleteTask(loaded)
             TaskDBlayer.Save(loaded)
             Assert.Equal(2, TaskDBlayer.GetByTaskID(t.ID).GetRecurrence().RemainingOccurences)
+
+            ' Ticking it completed through the status text also counts one occurrence.
+            Dim ticked As Task = TaskDBlayer.GetByTaskID(t.ID)
+            ticked.TskStatusStr = "Completed"
+            Assert.Equal(1, ticked.GetRecurrence().RemainingOccurences)
         Finally
             mv_staff = Nothing
         End Try
@@ -171,6 +176,20 @@ Public Class TaskTests
             loaded = TaskDBlayer.GetByTaskID(weekly.ID)
             TaskDBlayer.CompleteTask(loaded)
             Assert.Equal(monday.AddDays(9), loaded.DueDtTm.Date)
+        Finally
+            mv_staff = Nothing
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AMedicareTaskMovedToAnotherTimeOfTheSameDayRunsAtTheNewTime()
+        Dim owner As Integer = AppointmentTests.NewStaff("TSK9")
+        Try
+            LogIn(owner, "TSK9")
+            Dim t As Task = Task.MedicareToTask(Today.AddHours(9))
+            Task.SetMedicareTask(t, True, Today.AddHours(14))
+            Assert.Equal(Today.AddHours(14), t.StartDtTm)
+            Assert.Equal(Today.AddHours(14), t.DueDtTm)
         Finally
             mv_staff = Nothing
         End Try
