@@ -7,9 +7,9 @@ Public Class TaskAttachmentDBLayer
 
         Dim dbHdlr As IDBHandler
         Dim cols As New TaskAttachments
+        Dim theReader As IDataReader = Nothing
         Try
             dbHdlr = DBPoolHandlerFactory.GetInstance().getNewHandler()
-            Dim theReader As IDataReader
 
             theReader = dbHdlr.executeQry(cmd)
             cols = Make(theReader)
@@ -23,6 +23,7 @@ Public Class TaskAttachmentDBLayer
             Throw New Exception("Could not retrieve all ! (GetAll)")
         Finally
             ' The handler always returns to the pool here, on success as well as on error.
+            If theReader IsNot Nothing Then theReader.Close()
             DBPoolHandlerFactory.GetInstance().freeDBHandler(dbHdlr, False)
         End Try
         Return cols
@@ -85,7 +86,9 @@ Public Class TaskAttachmentDBLayer
             dbHdlr = DBPoolHandlerFactory.GetInstance().getNewHandler()
         End If
         Try
-            If obj.IsNew() Then
+            If obj.IsNew() AndAlso obj.IsDeleted Then
+                bSuccess = True
+            ElseIf obj.IsNew() Then
                 ' For a new attachment the file goes to the document store first; nothing is
                 ' written to the table if that upload fails.
                 If DocumentStoreManager.SaveFileToServer(obj, 9999) Then

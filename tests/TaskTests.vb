@@ -211,6 +211,7 @@ Public Class TaskTests
             t = TaskDBlayer.GetByTaskID(t.ID)
             t.Detail.Attachments.Cast(Of TaskAttachment)().Single(Function(x) x.Attachmentdisplayname = "SECOND").IsDeleted = True
             t.Detail.Attachments.Add(New TaskAttachment() With {.Taskid = t.ID, .Attachmentdisplayname = "THIRD", .FileName = file})
+            t.Detail.Attachments.Add(New TaskAttachment() With {.Taskid = t.ID, .Attachmentdisplayname = "FOURTH", .FileName = file, .IsDeleted = True})
             TaskDBlayer.Save(t)
             Assert.Equal(New String() {"FIRST", "THIRD"}, TaskAttachmentDBLayer.GetByTaskID(t.ID).Cast(Of TaskAttachment)().Select(Function(x) x.Attachmentdisplayname).OrderBy(Function(x) x).ToArray())
         Finally
