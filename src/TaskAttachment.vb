@@ -283,6 +283,7 @@ Public Class TaskAttachment
     Public Sub CancelEdit() Implements IEditableObject.CancelEdit
         If IsEditing Then
             IsEditing = False
+            IsEditableDirty = False
             _Taskid = _mTaskid
             _Id = _mId
             _Attachmentdisplayname = _mAttachmentdisplayname
