@@ -70,12 +70,12 @@ Public Class Tasks
     ''' </summary>
     Function GetItemProperties(ByVal listAccessors() As System.ComponentModel.PropertyDescriptor) _
         As System.ComponentModel.PropertyDescriptorCollection Implements System.ComponentModel.ITypedList.GetItemProperties
-        If listAccessors Is Nothing Then
+        If listAccessors Is Nothing OrElse listAccessors.Length = 0 Then
             Return System.ComponentModel.TypeDescriptor.GetProperties(GetType(Task))
         ElseIf listAccessors.Length = 1 Then
             Return System.ComponentModel.TypeDescriptor.GetProperties(GetType(TaskAction))
         Else
-            Dim coll As System.ComponentModel.PropertyDescriptorCollection
+            Dim coll As System.ComponentModel.PropertyDescriptorCollection = System.ComponentModel.PropertyDescriptorCollection.Empty
             Return coll
         End If
     End Function
