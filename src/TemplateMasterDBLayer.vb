@@ -312,6 +312,7 @@ Public Class TemplateMasterDBLayer
             Next
         Catch ex As Exception
             Trace.WriteLineIf(TraceBS.Enabled, "TemplateDBLayer:saveShare WITH TEMPLATEHSARES: " & ex.Message)
+            Throw ex
         Finally
             DBPoolHandlerFactory.getInstance().freeDBHandler(hdl, False)
         End Try
@@ -339,6 +340,7 @@ Public Class TemplateMasterDBLayer
 
         Catch ex As Exception
             Trace.WriteLineIf(TraceBS.Enabled, "TemplateDBLayer:findSharedUsers: " & ex.Message)
+            Throw ex
         Finally
             DBPoolHandlerFactory.getInstance().freeDBHandler(hdl, False)
         End Try
@@ -393,6 +395,7 @@ Public Class TemplateMasterDBLayer
             End While
         Catch ex As Exception
             Trace.WriteLineIf(TraceBS.Enabled, "TemplateDBLayer:getsharedUsers: " & ex.Message)
+            Throw ex
         Finally
             DBPoolHandlerFactory.getInstance().freeDBHandler(hdl, False)
         End Try
