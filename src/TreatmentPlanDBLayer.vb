@@ -152,16 +152,20 @@ Public Class TreatmentPlanDBLayer
             cmd.CommandText = sql
             If (item.RowState = ObjectState.Added) Then
                 Dim reader As IDataReader = hdlr.executeQry(cmd)
-                If reader.Read() Then
-                    ' AcceptChanges follows the ID assignment so the new key is part of the
-                    ' accepted state.
-                    item.ID = reader(0)
-                    item.AcceptChanges()
-                Else
-                    ' If the procedure returns no row, no ID is known, so the save fails instead
-                    ' of leaving the plan without a key.
-                    Throw New Exception("Insert ID Not retrieved")
-                End If
+                Try
+                    If reader.Read() Then
+                        ' AcceptChanges follows the ID assignment so the new key is part of the
+                        ' accepted state.
+                        item.ID = reader(0)
+                        item.AcceptChanges()
+                    Else
+                        ' If the procedure returns no row, no ID is known, so the save fails instead
+                        ' of leaving the plan without a key.
+                        Throw New Exception("Insert ID Not retrieved")
+                    End If
+                Finally
+                    reader.Close()
+                End Try
             ElseIf (item.RowState = ObjectState.Modified) Then
                 hdlr.executeCmd(cmd)
             End If
@@ -205,13 +209,17 @@ Public Class TreatmentPlanDBLayer
             cmd.CommandText = sql
             If (item.RowState = ObjectState.Added) Then
                 Dim reader As IDataReader = hdlr.executeQry(cmd)
-                If reader.Read() Then
-                    insrted = True
-                    item.ID = reader(0)
-                    item.AcceptChanges()
-                Else
-                    Throw New Exception("Insert ID Not retrieved")
-                End If
+                Try
+                    If reader.Read() Then
+                        insrted = True
+                        item.ID = reader(0)
+                        item.AcceptChanges()
+                    Else
+                        Throw New Exception("Insert ID Not retrieved")
+                    End If
+                Finally
+                    reader.Close()
+                End Try
             ElseIf (item.RowState = ObjectState.Modified) Then
                 hdlr.executeCmd(cmd)
             End If
