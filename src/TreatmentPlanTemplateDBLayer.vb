@@ -131,9 +131,11 @@ Public Class TreatmentPlanTemplateDBLayer
 					' new ID.
 					item.ID = reader(0)
 					item.AcceptChanges()
+					reader.Close()
 				Else
 					' Thrown inside the Try, so a borrowed handler is freed with True before this
 					' propagates.
+					reader.Close()
 					Throw New System.Exception("Insert ID Not retrieved")
 				End If
 			ElseIf (item.RowState() = ObjectState.Modified) Then
@@ -178,7 +180,9 @@ Public Class TreatmentPlanTemplateDBLayer
 					isNew = True
 					item.ID = reader(0)
 					item.AcceptChanges()
+					reader.Close()
 				Else
+					reader.Close()
 					Throw New System.Exception("Insert ID Not retrieved")
 				End If
 			ElseIf (item.RowState() = ObjectState.Modified) Then
