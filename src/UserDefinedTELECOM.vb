@@ -31,7 +31,7 @@ Public Class TeleCom
             Return mv_bv_CodeCategory
         End Get
         Set(ByVal value As Nullable(Of Integer))
-            If mv_bv_CodeCategory <> value Then
+            If Not Nullable.Equals(mv_bv_CodeCategory, value) Then
                 mv_bv_CodeCategory = value
                 setDirty()
             End If
@@ -55,7 +55,7 @@ Public Class TeleCom
             Return mv_bv_TableKey
         End Get
         Set(ByVal value As Nullable(Of Integer))
-            If mv_bv_TableKey <> value Then
+            If Not Nullable.Equals(mv_bv_TableKey, value) Then
                 mv_bv_TableKey = value
                 setDirty()
             End If
