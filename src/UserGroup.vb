@@ -24,6 +24,7 @@ Public Class UserGroup
     Private _mStaffid As Integer = 0
     Private _mGroupid As Integer = 0
     Private _mUsergroupid As Integer = 0
+    Private _mIsDirty As Boolean = False
 
     Public Event StaffidChanged As EventHandler
     Public Event GroupidChanged As EventHandler
@@ -40,7 +41,7 @@ Public Class UserGroup
             ' only real changes.
             If _Staffid <> Value Then
                 _Staffid = Value
-                ' This class never clears IsDirty itself.
+                ' This class clears IsDirty only when CancelEdit restores its value from BeginEdit.
                 Me.IsDirty = True
                 OnStaffidChanged(EventArgs.Empty)
             End If
@@ -153,6 +154,7 @@ Public Class UserGroup
             _mStaffid = _Staffid
             _mGroupid = _Groupid
             _mUsergroupid = _Usergroupid
+            _mIsDirty = _IsDirty
         End If
     End Sub
 
@@ -163,6 +165,8 @@ Public Class UserGroup
             _Staffid = _mStaffid
             _Groupid = _mGroupid
             _Usergroupid = _mUsergroupid
+            _IsDirty = _mIsDirty
+            IsEditableDirty = False
             ' A new link that is cancelled raises RemoveMe so that listeners can drop the
             ' unsaved object.
             If IsNew Then

@@ -58,6 +58,17 @@ Public Class PracticeTests
         members.Add(ug)
         UserGroupDBLayer.Save(members)
         Assert.True(ug.Usergroupid > 0)
+        ' A change that is cancelled leaves the member clean, and a later edit without changes
+        ' raises no notice.
+        Dim notices As Integer = 0
+        AddHandler ug.PropertyChanged, Sub(o, e) notices += 1
+        ug.BeginEdit()
+        ug.Groupid = g.Id + 1
+        ug.CancelEdit()
+        ug.BeginEdit()
+        ug.EndEdit()
+        Assert.False(ug.IsDirty)
+        Assert.Equal(0, notices)
         Assert.Contains(UserGroupDBLayer.GetAll(), Function(x) x.Usergroupid = ug.Usergroupid AndAlso x.Groupid = g.Id)
 
         g.Key = "CARERS " & l.StaffID
