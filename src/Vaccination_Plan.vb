@@ -271,7 +271,6 @@ Public Class VaccinationPlanDBLayer
         getPlansbyId.EndEdit()
       End If
     Catch ex As Exception
-      GetInstance().freeDBHandler(conn, False)
       Trace.WriteLineIf(HWSCommon.ErrorHandler.TraceBS.Enabled, "Class: VaccinationPlanDBLayer Method: getPlansbyID " & ex.Message)
       ' Callers see only this generic message; the cause goes to the trace switch.
       Throw New Exception("Could not retrieve Vaccination Plans!")
@@ -311,7 +310,6 @@ Public Class VaccinationPlanDBLayer
         plans.Add(vp)
       End While
     Catch ex As Exception
-      GetInstance().freeDBHandler(conn, False)
       Trace.WriteLineIf(HWSCommon.ErrorHandler.TraceBS.Enabled, "Class: VaccinationPlanDBLayer Method: getPlansbyDOB " & ex.Message)
       Throw New Exception("Could not retrieve Vaccination Plans!")
     Finally
