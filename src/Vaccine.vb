@@ -32,9 +32,9 @@ Public Class Vaccine
             Name = mvarName
         End Get
         Set(ByVal Value As String)
-            ' A text compare ignores case, so a case-only rename is not stored. StrComp treats
+            ' A binary compare sees case, so a case-only rename is stored. StrComp treats
             ' Nothing as an empty string.
-            If StrComp(mvarName, Value, CompareMethod.Text) <> 0 Then
+            If StrComp(mvarName, Value, CompareMethod.Binary) <> 0 Then
                 mvarName = Value
                 mvarIsDirty = True
                 mIsEditableDirty = True
@@ -47,7 +47,7 @@ Public Class Vaccine
             Type = mvarType
         End Get
         Set(ByVal Value As String)
-            If StrComp(mvarType, Value, CompareMethod.Text) <> 0 Then
+            If StrComp(mvarType, Value, CompareMethod.Binary) <> 0 Then
                 mvarType = Value
                 mvarIsDirty = True
                 mIsEditableDirty = True
@@ -112,7 +112,7 @@ Public Class Vaccine
         mvarIsDirty = False
     End Sub
     Friend Sub clearNew()
-        mvarIsDirty = False
+        mvarIsNew = False
     End Sub
 #End Region
 

@@ -164,9 +164,16 @@ Public Class ClinicalTests
         ExecuteSql("insert into VACCINATION_PLAN values (" & id + 4 & ", 'Plan 4m " & id & "', '1', 4, 5, null, '0')")
 
         Dim names As New List(Of String)
+        Dim read As Vaccine = Nothing
         For Each v As Vaccine In VaccineDBLayer.GetVaccineList()
             names.Add(v.Name)
+            If v.Name = "Vaccine " & id Then read = v
         Next
+        ' A name corrected only in letter case is taken and marks the vaccine changed.
+        Assert.False(read.IsDirty)
+        read.Name = "VACCINE " & id
+        Assert.Equal("VACCINE " & id, read.Name)
+        Assert.True(read.IsDirty)
         Assert.Contains("Vaccine " & id, names)
         Assert.DoesNotContain("Old " & id, names)
         Assert.Equal("Childhood", CStr(VaccineMasterDBLayer.GetVaccineList().Select("HVACM_ID = " & vid)(0)("HVACC_CAT_NAME")))
