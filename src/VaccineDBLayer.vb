@@ -6,7 +6,7 @@ Public Class VaccineDBLayer
     Public Shared Function GetVaccineList() As ArrayList
         Dim conn As HWSCommon.IDBHandler
         Dim ar As New ArrayList
-        Dim dr As IDataReader
+        Dim dr As IDataReader = Nothing
         ' NULL <> '1' is not true in SQL, so the IS NULL test is needed to keep rows without a
         ' flag.
         Dim qry As String = "select * from hvaccine_master where HVACM_ISDEL is null or HVACM_ISDEL <> '1'"
@@ -21,10 +21,12 @@ Public Class VaccineDBLayer
                     ar.Add(v)
                 End If
             End While
+            dr.Close()
             HWSCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(conn, False)
         Catch ex As Exception
             ' The handler is freed with True on failure and False on success, then the error is
             ' rethrown.
+            If dr IsNot Nothing Then dr.Close()
             HWSCommon.DBPoolHandlerFactory.GetInstance.freeDBHandler(conn, True)
             Throw ex
         End Try
