@@ -81,6 +81,7 @@ Public Class VaccineMasterDBLayer
         Catch excp As Exception
             Throw
         Finally
+            If dr IsNot Nothing Then dr.Close()
             DBPoolHandlerFactory.GetInstance.freeDBHandler(dbHand, False)
         End Try
     End Function
