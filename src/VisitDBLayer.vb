@@ -144,7 +144,7 @@ Public Class VisitDBLayer
             cmd.Parameters.Add(New FbParameter("@LASTUPDATEDTIMESTAMP", FBDBFunction.TimestampNullToDBParam(item.LastUpdatedTimestamp)))
             cmd.CommandText = SQL
             If item.RowState = ObjectState.Added Then
-                Dim rd As IDataReader = hdlr.executeQry(cmd)
+                Using rd As IDataReader = hdlr.executeQry(cmd)
                 If rd.Read Then
                     ' The first column of the procedure result is taken as the new key.
                     item.ID = rd.Item(0)
@@ -158,14 +158,16 @@ Public Class VisitDBLayer
                 Else
                     Throw New Exception("Insert ID Not retrieved")
                 End If
+                End Using
             ElseIf item.RowState = ObjectState.Modified Then
-                Dim rd As IDataReader = hdlr.executeQry(cmd)
+                Using rd As IDataReader = hdlr.executeQry(cmd)
                 If rd.Read Then
                     item.LastUpdatedTimestamp = FBDBFunction.DBToNullTimestamp(rd.Item("LastUpdated"))
                     item.AcceptChanges()
                 Else
                     Throw New Exception("Timestamp Not retrieved")
                 End If
+                End Using
             End If
             DBPoolHandlerFactory.GetInstance().freeDBHandler(myhand)
         Catch ex As Exception
@@ -210,7 +212,7 @@ Public Class VisitDBLayer
 
             cmd.CommandText = SQL
             If item.RowState = ObjectState.Added Then
-                Dim rd As IDataReader = hdlr.executeQry(cmd)
+                Using rd As IDataReader = hdlr.executeQry(cmd)
                 If rd.Read Then
                     item.ID = rd.Item(0)
                     flagInsertedOK = True
@@ -220,14 +222,16 @@ Public Class VisitDBLayer
                 Else
                     Throw New Exception("Insert ID Not retrieved")
                 End If
+                End Using
             ElseIf item.RowState = ObjectState.Modified Then
-                Dim rd As IDataReader = hdlr.executeQry(cmd)
+                Using rd As IDataReader = hdlr.executeQry(cmd)
                 If rd.Read Then
                     item.LastUpdatedTimestamp = FBDBFunction.DBToNullTimestamp(rd.Item("LastUpdated"))
                     item.AcceptChanges()
                 Else
                     Throw New Exception("Timestamp Not retrieved")
                 End If
+                End Using
             End If
 
             ' A visit inserted by this call has no stored items yet, so DeletedForVisit runs only
