@@ -466,6 +466,7 @@ Public Class VoucherDBLayer
                     Else
                         Throw New Exception("Insert ID Not retrieved")
                     End If
+                    r.Close()
                 ElseIf item.RowState = ObjectState.Modified Then
                     ' The private path checks ERROR_BIT in the same way as an insert and throws
                     ' before any field on the object is changed.
@@ -502,6 +503,7 @@ Public Class VoucherDBLayer
                         Else
                             Throw New Exception("Update failed")
                         End If
+                        r.Close()
 
                     Else
                         ' The BILL_UPD path reads no ERROR_BIT. It only takes the new LastUpdated
@@ -512,6 +514,7 @@ Public Class VoucherDBLayer
                         Else
                             Throw New Exception("Timestamp Not retrieved")
                         End If
+                        r.Close()
                         item.BillDBTotal = item.BillTotal
                         item.AcceptChanges()
                     End If
@@ -844,6 +847,7 @@ Public Class VoucherDBLayer
             ' The handler is released as soon as the table is fetched. Everything after this works
             ' on the in-memory table.
             DBPoolHandlerFactory.GetInstance.freeDBHandler(hdlr, False)
+            hdlr = Nothing
             Dim dr2 As DataRow
             For Each dr2 In dt.Rows
                 ' Any flag other than A, H, D, L or B, including an empty or null one, is
@@ -1027,7 +1031,7 @@ Public Class VoucherDBLayer
             dt = mc.getDataTable(cmd)
             DBPoolHandlerFactory.GetInstance.freeDBHandler(mc, False)
         Catch ex As Exception
-            DBPoolHandlerFactory.GetInstance.freeDBHandler(mc, False)
+            DBPoolHandlerFactory.GetInstance.freeDBHandler(mc, True)
             System.Diagnostics.Trace.WriteLineIf(ErrorHandler.TraceBS.Enabled, "Class: moddeclare Method: getdata " & ex.Message)
             Throw New Exception("Could not retrieve Reports Data! (ModuleDeclare)")
         End Try
@@ -1307,9 +1311,9 @@ Public Class VoucherDBLayer
             r.EndEdit()
             dt.Rows.Add(r)
 
-            tcamt = tcamt + DBFunction.DBToSng(r(1), True)
-            tcpaid = tcpaid + DBFunction.DBToSng(r(2), True)
-            tcdue = tcdue + DBFunction.DBToSng(r(3), True)
+            tcamt = tcamt + CDec(r(1))
+            tcpaid = tcpaid + CDec(r(2))
+            tcdue = tcdue + CDec(r(3))
         Next
 
         'Add summary row
@@ -1508,7 +1512,7 @@ Public Class VoucherDBLayer
     Public Shared Function getOSVouchersHIC() As HList(Of Voucher)
         Dim q As String = DBFunction.baseBillQry
         q &= " bill.BILL_TOTAL > 0 and bill.BILL_NEWBILLID is null and bill.BILL_CANCELBILLID is null and "
-        q = q & " (BILL_IND_FAMILY_AGENCY='H' or BILL_IND_FAMILY_AGENCY='B' or BILL_IND_FAMILY_AGENCY='D' and BILL_IND_FAMILY_AGENCY = 'L') " & _
+        q = q & " (BILL_IND_FAMILY_AGENCY='H' or BILL_IND_FAMILY_AGENCY='B' or BILL_IND_FAMILY_AGENCY='D' or BILL_IND_FAMILY_AGENCY = 'L') " & _
                 "AND BILL_PAID <> 'F' " & _
                 "and BILL_PAID <> 'H' " & _
                 "and BILL_DATE < '2005-12-07' "
@@ -1545,6 +1549,7 @@ Public Class VoucherDBLayer
             mc.executeCmd(mSQL)
         Catch e As Exception
             DBPoolHandlerFactory.GetInstance.freeDBHandler(mc, False)
+            mc = Nothing
             System.Diagnostics.Trace.WriteLineIf(ErrorHandler.TraceBS.Enabled, "BillDBLayer:getBillsByPaymentId: " & e.Message)
             Throw (e)
         Finally
@@ -1591,6 +1596,7 @@ Public Class VoucherDBLayer
 
         Catch e As Exception
             DBPoolHandlerFactory.GetInstance.freeDBHandler(mc, False)
+            mc = Nothing
             System.Diagnostics.Trace.WriteLineIf(ErrorHandler.TraceBS.Enabled, "BillDBLayer:CancelBill " & e.Message)
             Throw (e)
         Finally
@@ -1696,7 +1702,7 @@ Public Class VoucherDBLayer
         f.FieldType = SearchObject.FieldType.Number
         f.TableName = TABLE_NAME
         f.XmlName = "BILL_SUBTOTAL"
-        f.TableName = TABLE_NAME
+        f.XmlTableName = TABLE_NAME
         al.Add(f)
 
         f = New SearchObject.Field
@@ -1737,7 +1743,7 @@ Public Class VoucherDBLayer
         f.FieldType = SearchObject.FieldType.Text
         f.TableName = TABLE_NAME
         f.XmlName = "BILL_ABN_VALUE"
-        f.TableName = TABLE_NAME
+        f.XmlTableName = TABLE_NAME
         al.Add(f)
 
         f = New SearchObject.Field

@@ -400,6 +400,13 @@ Public Class BillingTests
         VoucherDBLayer.Save(waiting, True)
         Assert.Equal(CInt(VoucherStatus.CanBeTransmitted), VoucherDBLayer.GetByID(bb.ID.Value).VoucherStatus)
         Assert.DoesNotContain(VoucherDBLayer.GetAllAwaitingBatch().Cast(Of Voucher), Function(x) x.ID = bb.ID)
+
+        ' An unpaid veterans' voucher from before the cutoff is among the outstanding claim vouchers.
+        Dim dva = NewBill(45D)
+        dva.IndFamilyAgency = "D"
+        VoucherDBLayer.Save(dva, False)
+        ExecuteSql("update BILL set BILL_DATE = @p0 where BILL_ID = @p1", New Date(2005, 12, 1), dva.ID.Value)
+        Assert.Equal(45D, VoucherDBLayer.getOSVouchersHIC().Single(Function(x) x.ID = dva.ID).BillTotal)
     End Sub
     <Fact>
     Public Sub ASavedReportIsStoredWithItsScheduledTaskAndItsNameIsUnique()
