@@ -794,7 +794,7 @@ Partial Public Class VoucherService
             If Value < 0 Then
                 Value = 0
             End If
-            [Set](_ADLToolEnum, Value, "ADLTool")
+            [Set](_ADLToolEnum, Value, "ADLToolEnum")
         End Set
     End Property
 
@@ -824,7 +824,7 @@ Partial Public Class VoucherService
             If Value < 0 Then
                 Value = 0
             End If
-            [Set](_BreakInEpisodeOfCareEnum, Value, "BreakInEpisodeOfCare")
+            [Set](_BreakInEpisodeOfCareEnum, Value, "BreakInEpisodeOfCareEnum")
         End Set
     End Property
 
@@ -1266,10 +1266,9 @@ Partial Public Class VoucherService
         RptServiceChargeAmount = E_RptServiceChargeAmount
         ServiceBenefitAmount = E_ServiceBenefitAmount
         ServiceExplanationCode = E_ServiceExplanationCode
-        ' Goes through the limit-checking setter, which compares against AgencyOldPayAmount before
-        ' that field is restored on the next line. It throws BillException if the saved value is
-        ' outside the range the check allows.
-        AgencyPayAmount = E_AgencyPayAmount
+        ' Goes through the unchecked setter, so the saved value is put back as it was, without
+        ' rounding or a range check against AgencyOldPayAmount, which is restored on the next line.
+        setAgencyPayAmount(E_AgencyPayAmount)
         AgencyOldPayAmount = E_AgencyOldPayAmount
         ADLCognitiveBehaviouralInd = E_ADLCognitiveBehaviouralInd
         ADLEatingInd = E_ADLEatingInd

@@ -107,4 +107,20 @@ Public Class PaymentManagerTests
         Assert.Equal(20D, pmt.ItemPays(1).Amount)
         Assert.Equal(50D, pmt.PaymentAmount)
     End Sub
+
+    <Fact>
+    Public Sub CancellingAnEditOfALinePutsItsPaymentBackAsItWas()
+        ' A line as loaded (the loader ends its edit) under an amended payment: 20.00 of the 30.00
+        ' paid came from this payment.
+        Dim s = Line(31, 30D, 20D)
+        s.EndEdit()
+        s.AgencyOldPayAmount = 20D
+        s.AgencyPayAmount = 20D
+        s.BeginEdit()
+        s.AgencyOldPayAmount = 0D
+        s.CancelEdit()
+        Assert.Equal(20D, s.AgencyOldPayAmount)
+        Assert.Equal(20D, s.AgencyPayAmount)
+        Assert.Equal(10D, s.Balance)
+    End Sub
 End Class
