@@ -224,7 +224,7 @@ Public Class TemplateField
         ElseIf Me.DataType = FieldDataType.YesNo Then
             Return "N"
         Else
-            Return Me.DefaultValue
+            Return If(Me.DefaultValue, "")
         End If
         Return s
     End Function

@@ -45,6 +45,20 @@ Public Class UserDefinedValTests
         Assert.Equal("Reason: Chest pain, colour Blue." & vbCrLf, tx.Text)
     End Sub
 
+    <Fact>
+    Public Sub AUserDefinedFieldWithNoDefaultGoesIntoTheLetterAndReadsBack()
+        Dim fld As New TemplateField
+        fld.LetterFieldType = LetterFieldType.UserDefined
+        fld.DataType = FieldDataType.Character
+        fld.FieldText = "<Reason>"
+        fld.MaxLength = 30
+        Dim link As HypertextLink = CType(fld.GetField(), HypertextLink)
+        Dim back As TemplateField = TemplateField.getCustomByFieldText(link.Text, link.Target)
+        Assert.Equal(FieldDataType.Character, back.DataType)
+        Assert.Equal(30, back.MaxLength)
+        Assert.Equal("", back.DefaultValue)
+    End Sub
+
     Private Shared Function AllControls(ByVal parent As Control) As List(Of Control)
         Dim all As New List(Of Control)
         For Each c As Control In parent.Controls
