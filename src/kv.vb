@@ -146,7 +146,10 @@ Public Class KeyValues
             Item = List(index)
         End Get
         Set(ByVal value As KeyValue)
+            Dim old As KeyValue = CType(List(index), KeyValue)
             List(index) = value
+            If old IsNot Nothing Then removeHandlers(old)
+            If value IsNot Nothing Then addHandlers(value)
         End Set
     End Property
 
