@@ -120,13 +120,13 @@ Public Module modDeclare
             Dim arr As ServiceProcess.ServiceController()
             arr = ServiceProcess.ServiceController.GetServices
             Dim i As Integer
+            _isserver = False
             For i = 0 To arr.Length - 1
 
                 If UCase(arr(i).DisplayName) = UCase("GP Service") Then
                     _isserver = True
                 End If
             Next
-            _isserver = False
             checkserver = True
         End If
         Return _isserver
@@ -355,11 +355,11 @@ Public Module modDeclare
     Public Function removeXMLText(ByVal str As String) As String
         Dim retStr As String = str
         If retStr Is Nothing Then Return Nothing
-        retStr = retStr.Replace("&amp;", "&")
         retStr = retStr.Replace("&lt;", "<")
         retStr = retStr.Replace("&gt;", ">")
         retStr = retStr.Replace("&apos;", "'")
         retStr = retStr.Replace("&quot;", """")
+        retStr = retStr.Replace("&amp;", "&")
         Return retStr
     End Function
     ''' <summary>
