@@ -53,10 +53,9 @@ Public Class SearchListFactory
                 End If
             Loop
         Catch ex As Exception
-
+            Throw
         Finally
-            ' The handler goes back to the pool whether or not the read succeeds. Items read
-            ' before an error are still returned.
+            ' The handler goes back to the pool whether or not the read succeeds.
             DBPoolHandlerFactory.GetInstance().freeDBHandler(dbt, False)
         End Try
 
