@@ -30,7 +30,6 @@ Public Class StaffRosterDBLayer
                 ret.Add(s)
             End While
         Catch ex As System.Exception
-            DBPoolHandlerFactory.GetInstance.freeDBHandler(dbHand)
             Trace.WriteLineIf(ErrorHandler.TraceBS.Enabled, "Class: StaffRosterDBLayer Method: getRosterByStaffID " & ex.Message)
             Throw New Exception("Could not retrieve Roster settings!")
         Finally
@@ -87,7 +86,6 @@ Public Class StaffRosterDBLayer
                 rosterFound = True
             End While
         Catch ex As System.Exception
-            DBPoolHandlerFactory.GetInstance.freeDBHandler(dbHand)
             Trace.WriteLineIf(ErrorHandler.TraceBS.Enabled, "Class: StaffRosterDBLayer Method: isAvailable " & ex.Message)
             Return False
         Finally
@@ -121,7 +119,6 @@ Public Class StaffRosterDBLayer
                 ret.Add(s)
             End While
         Catch ex As System.Exception
-            DBPoolHandlerFactory.GetInstance.freeDBHandler(dbHand)
             Trace.WriteLineIf(ErrorHandler.TraceBS.Enabled, "Class: StaffRosterDBLayer Method: getDoctorRosters " & ex.Message)
             Throw New Exception("Could not retrieve Roster settings!")
         Finally
@@ -174,7 +171,6 @@ Public Class StaffRosterDBLayer
                 thisHashItem.Add(s)
             End While
         Catch ex As System.Exception
-            DBPoolHandlerFactory.GetInstance.freeDBHandler(dbHand)
             Trace.WriteLineIf(ErrorHandler.TraceBS.Enabled, "Class: StaffRosterDBLayer Method: getDoctorRosters " & ex.Message)
             Throw New Exception("Could not retrieve Roster settings!")
         Finally
@@ -195,7 +191,6 @@ Public Class StaffRosterDBLayer
             dbHand = DBPoolHandlerFactory.GetInstance.getNewHandler
             dbHand.executeCmd(qry)
         Catch ex As System.Exception
-            DBPoolHandlerFactory.GetInstance.freeDBHandler(dbHand)
             Trace.WriteLineIf(ErrorHandler.TraceBS.Enabled, "Class: StaffRosterDBLayer Method: deleteRoster " & ex.Message)
             Throw New Exception("Could not delete Roster data!")
         Finally
