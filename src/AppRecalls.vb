@@ -58,14 +58,14 @@ Public Class AppRecalls
     End Sub
 
     Public Function GetItemProperties(ByVal listAccessors() As System.ComponentModel.PropertyDescriptor) As System.ComponentModel.PropertyDescriptorCollection Implements System.ComponentModel.ITypedList.GetItemProperties
-        If listAccessors Is Nothing Then
+        If listAccessors Is Nothing OrElse listAccessors.Length = 0 Then
             Return TypeDescriptor.GetProperties(GetType(AppRecall))
         Else
             If (listAccessors.Length = 1 AndAlso listAccessors(0).Name = "Actions") Then
                 Return TypeDescriptor.GetProperties(GetType(Action))
             End If
         End If
-        Dim invalidBinding As PropertyDescriptorCollection
+        Dim invalidBinding As PropertyDescriptorCollection = PropertyDescriptorCollection.Empty
         Return invalidBinding
     End Function
 
