@@ -56,11 +56,11 @@ Public Class Families
     End Function
 
     Public Function GetItemProperties(ByVal listAccessors() As PropertyDescriptor) As PropertyDescriptorCollection Implements ITypedList.GetItemProperties
-        ' Nothing means the top-level list is being bound.
-        If listAccessors Is Nothing Then Return TypeDescriptor.GetProperties(GetType(Family))
-        ' Only a single step into Patients is described. Any other path gets Nothing.
+        ' Nothing or an empty list means the top-level list is being bound.
+        If listAccessors Is Nothing OrElse listAccessors.Length = 0 Then Return TypeDescriptor.GetProperties(GetType(Family))
+        ' Only a single step into Patients is described. Any other path gets no properties.
         If listAccessors.Length = 1 AndAlso listAccessors(0).Name = "Patients" Then Return TypeDescriptor.GetProperties(GetType(Patient))
-        Return Nothing
+        Return PropertyDescriptorCollection.Empty
     End Function
 
     Protected Overrides Sub OnInsertComplete(ByVal index As Integer, ByVal value As Object)
