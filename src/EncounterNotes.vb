@@ -121,6 +121,7 @@ Public Class EncounterNotes
         ElseIf listAccessors.Length = 1 AndAlso (listAccessors(0).Name = "ProblemList") Then
             Return TypeDescriptor.GetProperties(GetType(ProblemItem))
         End If
+        Return System.ComponentModel.PropertyDescriptorCollection.Empty
     End Function
     Public Function GetListName(ByVal listAccessors() As System.ComponentModel.PropertyDescriptor) As String Implements System.ComponentModel.ITypedList.GetListName
         Return Me.GetType.Name
