@@ -280,7 +280,9 @@ Public Class VisitTemplateDBLayer
                             item.LastUpdatedTimestamp = FBDBFunction.DBToNullTimestamp(drnew("LastUpdated"))
                             item.CreatedTimestamp = item.LastUpdatedTimestamp
                             item.AcceptChanges()
+                            drnew.Close()
                         Else
+                            drnew.Close()
                             Throw New Exception("Insert ID Not retrieved")
                         End If
                     ElseIf item.RowState = GPC.Application.Common.ObjectState.Modified Then
