@@ -168,7 +168,7 @@ Public Class RadiologyRequestDBLayer
 
     ''' <summary>
     ''' Rows are appended to the given collection, and its existing entries are kept. If the
-    ''' query fails partway, the rows read so far are returned and the error is only traced.
+    ''' query fails, the error is traced and rethrown.
     ''' </summary>
     Private Shared Function GetCollection(ByVal sql As String, ByVal items As RadiologyRequests) As RadiologyRequests
         Dim hdlr As IDBHandler
@@ -195,6 +195,7 @@ Public Class RadiologyRequestDBLayer
             End While
         Catch ex As Exception
             Trace.WriteLineIf(ErrorHandler.TraceBS.Enabled, "RadiologyRequestDBLayer GetCollection  :" & ex.Message)
+            Throw
         Finally
             DBPoolHandlerFactory.GetInstance().freeDBHandler(hdlr)
         End Try
@@ -293,12 +294,13 @@ Public Class RadiologyRequestDBLayer
             End While
         Catch ex As Exception
             DBPoolHandlerFactory.GetInstance().freeDBHandler(hdlr)
+            hdlr = Nothing
             Trace.WriteLineIf(ErrorHandler.TraceBS.Enabled, "Class: PathologyRequestFactory Method: getRequestString " & ex.Message)
             ' The caller receives a generic exception. The original message only reaches the
             ' trace output.
             Throw New Exception("Could not get Requests! (PathologyRequestFactory)")
         Finally
-            DBPoolHandlerFactory.GetInstance().freeDBHandler(hdlr)
+            If Not hdlr Is Nothing Then DBPoolHandlerFactory.GetInstance().freeDBHandler(hdlr)
         End Try
         Return ret
 
@@ -326,10 +328,11 @@ Public Class RadiologyRequestDBLayer
             End While
         Catch ex As Exception
             DBPoolHandlerFactory.GetInstance().freeDBHandler(hdlr)
+            hdlr = Nothing
             Trace.WriteLineIf(ErrorHandler.TraceBS.Enabled, "Class: PathologyRequestFactory Method: getObservationString " & ex.Message)
             Throw New Exception("Could not get Observations! (PathologyRequestFactory)")
         Finally
-            DBPoolHandlerFactory.GetInstance().freeDBHandler(hdlr)
+            If Not hdlr Is Nothing Then DBPoolHandlerFactory.GetInstance().freeDBHandler(hdlr)
         End Try
         Return ret
     End Function
@@ -810,7 +813,7 @@ Public Class RadiologyRequestDBLayer
 
     Public ReadOnly Property ObjectType() As System.Type Implements ISearchableObject.ObjectType
         Get
-            Return GetType(Appointment)
+            Return GetType(RadiologyRequest)
         End Get
     End Property
 
