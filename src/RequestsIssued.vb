@@ -145,9 +145,10 @@ Public Class RequestsIssuedDBLayer
                                 "where PD_REQUEST_ID = " & id
 
         Dim handler As IDBHandler
+        Dim reader As IDataReader = Nothing
         Try
             handler = DBPoolHandlerFactory.GetInstance.getNewHandler
-            Dim reader As IDataReader = handler.executeQry(sqlStr)
+            reader = handler.executeQry(sqlStr)
             While reader.Read
                 Dim req As New RequestsIssued
                 ' With Option Strict Off, Integer columns are assigned straight from the reader,
@@ -161,10 +162,10 @@ Public Class RequestsIssuedDBLayer
             End While
 
         Catch ex As Exception
-            DBPoolHandlerFactory.GetInstance.freeDBHandler(handler, False)
             Trace.WriteLineIf(ErrorHandler.TraceBS.Enabled, "Class: RequestsIssuedDBLayer Method: getRequestsIssuedbyID " & ex.Message)
             Throw New Exception("Could not get all issued requests! (RequestsIssuedDBLayer)")
         Finally
+            If Not reader Is Nothing Then reader.Close()
             ' The handler goes back to the pool on both the success and the failure path.
             DBPoolHandlerFactory.GetInstance.freeDBHandler(handler, False)
         End Try
