@@ -164,7 +164,7 @@ Public Class SMSGatewayClickatell
 
     ''' <summary>
     ''' Already-sent messages are skipped and count as success. Invalid ones get a custom error and
-    ''' are neither sent nor saved. With isupdate the return value reflects the save, not the send.
+    ''' are neither sent nor saved. With isupdate the return value reflects both the send and the save.
     ''' </summary>
     Public Overrides Function SendSMS(ByVal obj As SMS, ByRef errMsg As String, Optional ByVal isupdate As Boolean = True) As Boolean
         If Not obj.IsSent Then
@@ -177,7 +177,7 @@ Public Class SMSGatewayClickatell
             errMsg = Me.ErrMsg
 
             Try
-                If isupdate Then _err = SMSDBLayer.SaveSMS(obj, Nothing)
+                If isupdate Then _err = SMSDBLayer.SaveSMS(obj, Nothing) And _err
             Catch ex As Exception
                 Trace.WriteLine("error " & ex.Message)
             End Try

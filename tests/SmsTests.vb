@@ -41,6 +41,8 @@ Public Class SmsTests
             Dim filed = CorrespondenceDBLayer.getByPatientID(one.PatID, Nothing, False, False).Cast(Of Correspondence)().Single()
             Assert.Equal("SMS", filed.CorrespondenceType)
 
+            ' What other tests left unsent (a landline among them) is taken out of the outbox first.
+            gw.Delete(gw.GetOutbox(), err)
             Dim queued = NewSms("0498765432", "Please call the practice")
             gw.SaveSMS(queued)
             Assert.Contains(gw.GetOutbox().Cast(Of SMS)(), Function(s) s.ID = queued.ID)
@@ -130,7 +132,7 @@ Public Class SmsTests
             SMSDBLayer.SaveConfig(cfg)
             gw.RefreshConfig(err)
             Dim refused = NewSms("0415151515", "Hello")
-            gw.SendSMS(refused, err)
+            Assert.False(gw.SendSMS(refused, err))
             Assert.StartsWith("Session could not be established.", err)
             Assert.False(SMSDBLayer.GetByID(refused.ID).IsSent)
             Dim unsent = SMSDBLayer.searchSMS(False, Today, Today).Cast(Of SMS)()
