@@ -54,7 +54,7 @@ Namespace Global.GPC.HIC.Interfaces
         End Function
 
         Public Shared Function GetCode(ByVal value As EOpticalScript) As String
-            If value <= 0 Then Return ""
+            If value <= EOpticalScript.Empty Then Return ""
             Return CInt(value).ToString("00")
         End Function
 
