@@ -1,4 +1,4 @@
--- Claims (issue 16): Medicare/DVA bulk-bill claims (CLAIM) with their transmission log, the
+-- Claims: Medicare/DVA bulk-bill claims (CLAIM) with their transmission log, the
 -- immunisation-register encounters claimed as lines (ACIR_ENCOUNTER, ACIR_EPISODE), patient claims
 -- (PATIENT_CLAIM, PATIENT_CLAIM_SERVICE; the bill links through BILL.BILL_PATIENT_CLAIM_ID),
 -- health-fund point-of-sale claims (HICAP_CLAIM, HICAP_CLAIM_DETAIL) and the explanation codes of

@@ -1,4 +1,4 @@
--- Medications (issue 18): the patient's current medications (MIMS_CURRENT_MEDICATION), default
+-- Medications: the patient's current medications (MIMS_CURRENT_MEDICATION), default
 -- doses per prescriber and product (DEFAULT_DOSE), favourite instructions (FAVORITES), and the
 -- procedures the medication layers call. Columns and parameters come from CurrentMedicationDBLayer,
 -- MedicationDBLayer and FavoriteDBlayer; the procedures take their values in the order those
