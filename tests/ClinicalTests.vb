@@ -451,7 +451,7 @@ Public Class ClinicalTests
         Dim oldStore As String = HWSCommon.DocumentStoreManager.StorePath
         Dim oldLogin As Login = modDeclare.mv_login
         Try
-            HWSCommon.DocumentStoreManager.StorePath = IO.Path.Combine(IO.Path.GetTempPath(), "i17store" & id)
+            HWSCommon.DocumentStoreManager.StorePath = IO.Path.Combine(IO.Path.GetTempPath(), "bookletstore" & id)
             modDeclare.mv_login = New Login(id)
             modDeclare.mv_login.Name = "author" & id
             Dim source As String = IO.Path.Combine(IO.Path.GetTempPath(), "asthma" & id & ".pdf")

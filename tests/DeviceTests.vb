@@ -32,7 +32,7 @@ Public Class DeviceTests
 
     ''' <summary>A device folder of its own holding the stand-in program.</summary>
     Private Shared Function NewDevice(ByVal type As DeviceProperties.EnmDeviceType) As DeviceProperties
-        Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "i17dev" & Guid.NewGuid().ToString("N"))
+        Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "device" & Guid.NewGuid().ToString("N"))
         IO.Directory.CreateDirectory(dir)
         Dim exe As String = IO.Path.Combine(dir, "DeviceStandIn.exe")
         IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "DeviceStandIn.exe"), exe)

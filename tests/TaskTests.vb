@@ -23,9 +23,9 @@ Public Class TaskTests
         Dim owner As Integer = AppointmentTests.NewStaff("TSK1")
         Dim nurse As Integer = AppointmentTests.NewStaff("TSK2")
         Dim pat As Integer = AppointmentTests.NewPatient("TASKED")
-        Dim store As String = Path.Combine(Path.GetTempPath(), "i14-store-" & Guid.NewGuid().ToString("N"))
+        Dim store As String = Path.Combine(Path.GetTempPath(), "taskstore-" & Guid.NewGuid().ToString("N"))
         HWSCommon.DocumentStoreManager.StorePath = store
-        Dim file As String = Path.Combine(Path.GetTempPath(), "i14-result-" & Guid.NewGuid().ToString("N") & ".txt")
+        Dim file As String = Path.Combine(Path.GetTempPath(), "taskresult-" & Guid.NewGuid().ToString("N") & ".txt")
         System.IO.File.WriteAllText(file, "Hb 120")
         Try
             LogIn(owner, "TSK1")
@@ -198,8 +198,8 @@ Public Class TaskTests
     <Fact>
     Public Sub AttachmentsDeletedAndAddedBesideAnUnchangedOneAreSaved()
         Dim owner As Integer = AppointmentTests.NewStaff("TSK7")
-        HWSCommon.DocumentStoreManager.StorePath = Path.Combine(Path.GetTempPath(), "i24-store-" & Guid.NewGuid().ToString("N"))
-        Dim file As String = Path.Combine(Path.GetTempPath(), "i24-letter-" & Guid.NewGuid().ToString("N") & ".txt")
+        HWSCommon.DocumentStoreManager.StorePath = Path.Combine(Path.GetTempPath(), "taskstore-" & Guid.NewGuid().ToString("N"))
+        Dim file As String = Path.Combine(Path.GetTempPath(), "taskletter-" & Guid.NewGuid().ToString("N") & ".txt")
         System.IO.File.WriteAllText(file, "Dear doctor")
         Try
             LogIn(owner, "TSK7")
