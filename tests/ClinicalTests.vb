@@ -99,7 +99,7 @@ Public Class ClinicalTests
         MedicalHistoryDBLayer.UpdateMedHistLinkFreeToCode(condition, "Asth01")
         Dim back As MedicalHistories = MedicalHistoryDBLayer.getMedHistByPatient(pid, Nothing, True)
         Assert.Equal(1, back.Count)
-        Dim stored As MedicalHistory = CType(back(0), MedicalHistory)
+        Dim stored As MedicalHistory = back(0)
         Assert.Equal(mh.HistoryID, stored.HistoryID)
         Assert.Equal("Asth01", stored.MedCode)
         Assert.Equal(New Date(2001, 5, 1), stored.HistoryDate)
@@ -115,8 +115,8 @@ Public Class ClinicalTests
         ExecuteSql("insert into FAMILY_HISTORY (PATIENT_ID, FAMILY_HISTORY_PROBLEMS, FAMILY_HISTORY_DATE_OF_PROBLEM) values (" & pid & ", 'STROKE', '1990-01-01')")
         Dim back As FamilyHistories = FamilyHistoryDBLayer.getMedHistByPatient(pid)
         Assert.Equal(2, back.Count)
-        Assert.Equal("STROKE", CType(back(0), FamilyHistory).Condition)
-        Assert.Equal("DIABETES", CType(back(1), FamilyHistory).Condition)
+        Assert.Equal("STROKE", back(0).Condition)
+        Assert.Equal("DIABETES", back(1).Condition)
     End Sub
 
     <Fact>
@@ -145,8 +145,8 @@ Public Class ClinicalTests
         term.AddToHistory = True
         EncICPCTermDBLayer.Save(term)
         Dim terms As EncICPCTerms = EncICPCTermDBLayer.GetByEncID(note.ID, Nothing)
-        Assert.Equal(term.ID, CType(terms(0), EncICPCTerm).ID)
-        Assert.Equal(HWSCommon.Enums.ICPCCodeType.DIAGNOSIS, CType(terms(0), EncICPCTerm).CodeType)
+        Assert.Equal(term.ID, terms(0).ID)
+        Assert.Equal(HWSCommon.Enums.ICPCCodeType.DIAGNOSIS, terms(0).CodeType)
         Assert.Equal("WHEEZING", MedicalHistoryDBLayer.getMedHistByID(term.HistInsertedID).Condition)
     End Sub
 
