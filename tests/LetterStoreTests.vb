@@ -134,7 +134,7 @@ Public Class LetterStoreTests
         draft.PatientID = patientID
         draft.StaffID = 1
         draft.CreateDate = Today
-        draft.DocType = CType(1, GPC.Interfaces.EPCEHRDocType)
+        draft.DocType = GPC.Interfaces.EPCEHRDocType.EventSummary
         draft.DataSet = "<summary>allergies: none</summary>"
         PCEHRDraftDBLayer.Save(draft)
         Assert.Equal("<summary>allergies: none</summary>", PCEHRDraftDBLayer.GetByID(draft.ID.Value).DataSet)
