@@ -19,7 +19,7 @@ Public Class ACIREpisodeDBLayer
             hdlr = ip
         End If
         Try
-            Dim cmd As FbCommand = CType(hdlr.getCommand, FbCommand)
+            Dim cmd As FbCommand = hdlr.getCommand
             cmd.Parameters.Clear()
             cmd.CommandText = "select * from " & TABLE_NAME & " where ACIR_EP_ENCOUNTER_ID = @ACIR_EP_ENCOUNTER_ID order by ACIR_EP_ID"
             cmd.Parameters.Add(New FbParameter("@ACIR_EP_ENCOUNTER_ID", FBDBFunction.IntNullToDBParam(id)))
@@ -52,7 +52,7 @@ Public Class ACIREpisodeDBLayer
             hdlr = ip
         End If
         Try
-            Dim cmd As FbCommand = CType(hdlr.getCommand, FbCommand)
+            Dim cmd As FbCommand = hdlr.getCommand
             cmd.Parameters.Clear()
             If item.RowState = ObjectState.Deleted Then
                 If item.ID.HasValue Then
@@ -115,7 +115,7 @@ Public Class ACIREpisodeDBLayer
     ''' writes its current children again.
     ''' </summary>
     Public Shared Sub DeletedForEncounter(ByVal parent As Integer?, ByVal hdlr As HWSCommon.IDBHandler)
-        Dim cmd As FbCommand = CType(hdlr.getCommand, FbCommand)
+        Dim cmd As FbCommand = hdlr.getCommand
         cmd.Parameters.Clear()
         cmd.CommandText = "delete from " & TABLE_NAME & " where ACIR_EP_ENCOUNTER_ID = @ACIR_EP_ENCOUNTER_ID"
         cmd.Parameters.Add(New FbParameter("@ACIR_EP_ENCOUNTER_ID", FBDBFunction.IntNullToDBParam(parent)))

@@ -16,7 +16,7 @@ Public Class ActionDBLayer
         Dim hdlr As IDBHandler = Nothing
         Try
             hdlr = DBPoolHandlerFactory.GetInstance.getNewHandler
-            Dim cmd As FbCommand = CType(hdlr.getCommand, FbCommand)
+            Dim cmd As FbCommand = hdlr.getCommand
             cmd.CommandText = "select * from RECALL_ACTION where RECALL_ID = @RECALL_ID order by RECALL_ACTION_DATE, RECALL_ACTION_TIME, RECALL_ACTION_ID"
             cmd.Parameters.Add("@RECALL_ID", FbDbType.Integer).Value = recallId
             Dim reader As IDataReader = hdlr.executeQry(cmd)

@@ -13,7 +13,7 @@ Public Class FamilyDBLayer
     ''' its FAMILY_ID. The patient is not moved into it here; ChangeFamily does that.
     ''' </summary>
     Public Shared Function insertFamily(ByVal patDet As PatientDetails, ByVal hdlr As IDBHandler) As Integer
-        Dim cmd As FbCommand = CType(hdlr.getCommand, FbCommand)
+        Dim cmd As FbCommand = hdlr.getCommand
         cmd.Parameters.Clear()
         cmd.CommandText = "insert into FAMILY (FAMILY_NAME, FAMILY_HEAD) values (@FAMILY_NAME, @FAMILY_HEAD) returning FAMILY_ID"
         cmd.Parameters.Add("@FAMILY_NAME", FbDbType.VarChar).Value = FBDBFunction.StringToDBParam(patDet.LastName, True)
@@ -35,7 +35,7 @@ Public Class FamilyDBLayer
     Public Shared Sub ChangeFamily(ByVal patientId As Integer, ByVal familyId As Integer, ByVal hdlr As IDBHandler)
         Dim oldFamilyId As Integer
         Dim wasHead As Boolean
-        Dim cmd As FbCommand = CType(hdlr.getCommand, FbCommand)
+        Dim cmd As FbCommand = hdlr.getCommand
         cmd.Parameters.Clear()
         cmd.CommandText = "select FAMILY_ID, PATIENT_FAMILY_HEAD from PATIENT where PATIENT_ID = @PATIENT_ID"
         cmd.Parameters.Add("@PATIENT_ID", FbDbType.Integer).Value = patientId
@@ -46,7 +46,7 @@ Public Class FamilyDBLayer
         End If
         reader.Close()
 
-        cmd = CType(hdlr.getCommand, FbCommand)
+        cmd = hdlr.getCommand
         cmd.Parameters.Clear()
         cmd.CommandText = "update PATIENT set FAMILY_ID = @FAMILY_ID, PATIENT_FAMILY_HEAD = '0' where PATIENT_ID = @PATIENT_ID"
         cmd.Parameters.Add("@FAMILY_ID", FbDbType.Integer).Value = familyId
@@ -54,7 +54,7 @@ Public Class FamilyDBLayer
         hdlr.executeCmd(cmd)
 
         If wasHead AndAlso oldFamilyId > 0 AndAlso oldFamilyId <> familyId Then
-            cmd = CType(hdlr.getCommand, FbCommand)
+            cmd = hdlr.getCommand
             cmd.Parameters.Clear()
             cmd.CommandText = "update PATIENT set PATIENT_FAMILY_HEAD = '1' where PATIENT_ID = " &
                 "(select min(PATIENT_ID) from PATIENT where FAMILY_ID = @FAMILY_ID)"
@@ -74,7 +74,7 @@ Public Class FamilyDBLayer
         Dim hdlr As IDBHandler = Nothing
         Try
             hdlr = DBPoolHandlerFactory.GetInstance.getNewHandler
-            Dim cmd As FbCommand = CType(hdlr.getCommand, FbCommand)
+            Dim cmd As FbCommand = hdlr.getCommand
             cmd.CommandText = "select FAMILY_ID from PATIENT where PATIENT_ID = @PATIENT_ID"
             cmd.Parameters.Add("@PATIENT_ID", FbDbType.Integer).Value = pid
             Dim reader As IDataReader = hdlr.executeQry(cmd)

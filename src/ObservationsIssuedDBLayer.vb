@@ -101,7 +101,7 @@ Public Class ObservationsIssuedDBLayer
             fld.XmlTableName = TableName
             fld.MyJoinFields = New String() {"PD_REQUEST_ID"}
             fld.RelJoinFields = New String() {"PD_REQUEST_ID"}
-            fld.SearchableObject = (CType(objPdRequest, ISearchableObjectProvider)).getSearchableObject(objPdRequest.GetType)
+            fld.SearchableObject = objPdRequest.getSearchableObject(objPdRequest.GetType)
             fds.Add(fld)
         End If
         Return fds

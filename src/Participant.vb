@@ -55,7 +55,7 @@ Public Class ParticipantDBLayer
         Dim hdlr As IDBHandler = Nothing
         Try
             hdlr = DBPoolHandlerFactory.GetInstance.getNewHandler
-            Dim cmd As FbCommand = CType(hdlr.getCommand, FbCommand)
+            Dim cmd As FbCommand = hdlr.getCommand
             cmd.CommandText = "select PARTICIPANT_ID, PARTICIPANT_NAME, PARTICIPANT_IS_DELETED from PARTICIPANT where PARTICIPANT_ID = @PARTICIPANT_ID"
             cmd.Parameters.Add("@PARTICIPANT_ID", FbDbType.VarChar).Value = participantID
             Dim reader As IDataReader = hdlr.executeQry(cmd)

@@ -16,7 +16,7 @@ Public Class PatientClaimDBLayer
     ''' </summary>
     Public Shared Sub SaveFullClaim(ByVal c As IPatientClaim, ByVal hdlr As HWSCommon.IDBHandler)
         Dim claim As PatientClaim = CType(c, PatientClaim)
-        Dim cmd As FbCommand = CType(hdlr.getCommand, FbCommand)
+        Dim cmd As FbCommand = hdlr.getCommand
         cmd.Parameters.Clear()
         cmd.Parameters.Add(New FbParameter("@PC_AUTHORISATION_DATE", FBDBFunction.DateNullToDBParam(claim.AuthorisationDate)))
         cmd.Parameters.Add(New FbParameter("@PC_TRANSACTION_ID", FBDBFunction.StringToDBParam(claim.TransactionId, False)))
@@ -102,7 +102,7 @@ Public Class PatientClaimDBLayer
         Dim v As PatientVoucher
         For Each v In claim.VouchersList
             If v.ID.HasValue Then
-                cmd = CType(hdlr.getCommand, FbCommand)
+                cmd = hdlr.getCommand
                 cmd.Parameters.Clear()
                 cmd.CommandText = "update BILL set BILL_PATIENT_CLAIM_ID = @BILL_PATIENT_CLAIM_ID where BILL_ID = @BILL_ID"
                 cmd.Parameters.Add(New FbParameter("@BILL_PATIENT_CLAIM_ID", FBDBFunction.IntNullToDBParam(claim.ID)))
@@ -119,7 +119,7 @@ Public Class PatientClaimDBLayer
     End Sub
 
     Private Shared Sub SaveService(ByVal s As PatientVoucherService, ByVal hdlr As HWSCommon.IDBHandler)
-        Dim cmd As FbCommand = CType(hdlr.getCommand, FbCommand)
+        Dim cmd As FbCommand = hdlr.getCommand
         cmd.Parameters.Clear()
         cmd.Parameters.Add(New FbParameter("@PCS_LCC_ID", FBDBFunction.StringToDBParam(s.LccId, False)))
         cmd.Parameters.Add(New FbParameter("@PCS_PATIENT_CONTRIB_AMT", FBDBFunction.DecNullToDBParam(s.PatientContribAmt)))

@@ -31,7 +31,7 @@ Public Class ServiceDetailDBLayer
         Dim hdlr As HWSCommon.IDBHandler = Nothing
         Try
             hdlr = HWSCommon.DBPoolHandlerFactory.GetInstance().getNewHandler()
-            Dim cmd As FbCommand = CType(hdlr.getCommand, FbCommand)
+            Dim cmd As FbCommand = hdlr.getCommand
             cmd.Parameters.Clear()
             cmd.CommandText = sql
             cmd.Parameters.Add("@VALUE", valueType).Value = value

@@ -98,7 +98,7 @@ Public Class StaffFactory
         Dim hdlr As IDBHandler = Nothing
         Try
             hdlr = DBPoolHandlerFactory.GetInstance.getNewHandler
-            Dim cmd As FbCommand = CType(hdlr.getCommand, FbCommand)
+            Dim cmd As FbCommand = hdlr.getCommand
             If id = -1 Then
                 cmd.CommandText = "select * from staff left join practice on PRACTICE_ID = STAFF_PRACTICE_ID where STAFF_DELETED <> '1' or STAFF_DELETED is null order by STAFF_LNAME, STAFF_FNAME"
             Else
@@ -125,7 +125,7 @@ Public Class StaffFactory
         Dim hdlr As IDBHandler = Nothing
         Try
             hdlr = DBPoolHandlerFactory.GetInstance.getNewHandler
-            Dim cmd As FbCommand = CType(hdlr.getCommand, FbCommand)
+            Dim cmd As FbCommand = hdlr.getCommand
             cmd.CommandText = sql
             If value IsNot Nothing Then
                 cmd.Parameters.Add("@VALUE", valueType).Value = value

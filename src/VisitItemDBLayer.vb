@@ -20,7 +20,7 @@ Public Class VisitItemDBLayer
             hdlr = ip
         End If
         Try
-            Dim cmd As FbCommand = CType(hdlr.getCommand, FbCommand)
+            Dim cmd As FbCommand = hdlr.getCommand
             cmd.Parameters.Clear()
             cmd.CommandText = "select * from " & TABLE_NAME & " where VI_VISIT_ID = @VI_VISIT_ID order by VI_ID"
             cmd.Parameters.Add(New FbParameter("@VI_VISIT_ID", id))
@@ -52,7 +52,7 @@ Public Class VisitItemDBLayer
             hdlr = ip
         End If
         Try
-            Dim cmd As FbCommand = CType(hdlr.getCommand, FbCommand)
+            Dim cmd As FbCommand = hdlr.getCommand
             cmd.Parameters.Clear()
             If item.RowState = ObjectState.Deleted Then
                 cmd.CommandText = "delete from " & TABLE_NAME & " where VI_ID = @VI_ID"
@@ -137,7 +137,7 @@ Public Class VisitItemDBLayer
     Friend Shared Sub DeleteItems(ByVal deleted As List(Of VisitItem), ByVal hdlr As HWSCommon.IDBHandler)
         While deleted.Count > 0
             Dim item As VisitItem = deleted(0)
-            Dim cmd As FbCommand = CType(hdlr.getCommand, FbCommand)
+            Dim cmd As FbCommand = hdlr.getCommand
             cmd.Parameters.Clear()
             cmd.CommandText = "delete from " & TABLE_NAME & " where VI_ID = @VI_ID"
             cmd.Parameters.Add(New FbParameter("@VI_ID", item.ID))
@@ -147,7 +147,7 @@ Public Class VisitItemDBLayer
     End Sub
 
     Friend Shared Sub DeleteAllOf(ByVal visitId As Integer, ByVal hdlr As HWSCommon.IDBHandler)
-        Dim cmd As FbCommand = CType(hdlr.getCommand, FbCommand)
+        Dim cmd As FbCommand = hdlr.getCommand
         cmd.Parameters.Clear()
         cmd.CommandText = "delete from " & TABLE_NAME & " where VI_VISIT_ID = @VI_VISIT_ID"
         cmd.Parameters.Add(New FbParameter("@VI_VISIT_ID", visitId))

@@ -22,7 +22,7 @@ Public Class VoucherServiceDBLayer
             hdlr = ip
         End If
         Try
-            Dim cmd As FbCommand = CType(hdlr.getCommand, FbCommand)
+            Dim cmd As FbCommand = hdlr.getCommand
             cmd.Parameters.Clear()
             cmd.CommandText = "select * from " & TABLE_NAME & " where BILL_ID = @BILL_ID order by BILL_LINE_ID"
             cmd.Parameters.Add(New FbParameter("@BILL_ID", FBDBFunction.IntNullToDBParam(id)))
@@ -55,7 +55,7 @@ Public Class VoucherServiceDBLayer
             hdlr = ip
         End If
         Try
-            Dim cmd As FbCommand = CType(hdlr.getCommand, FbCommand)
+            Dim cmd As FbCommand = hdlr.getCommand
             cmd.Parameters.Clear()
             If item.RowState = ObjectState.Deleted Then
                 If item.ID.HasValue Then
@@ -247,7 +247,7 @@ Public Class VoucherServiceDBLayer
         While deleted.Count > 0
             Dim item As VoucherService = deleted(0)
             If item.ID.HasValue Then
-                Dim cmd As FbCommand = CType(hdlr.getCommand, FbCommand)
+                Dim cmd As FbCommand = hdlr.getCommand
                 cmd.Parameters.Clear()
                 cmd.CommandText = "delete from " & TABLE_NAME & " where BILL_LINE_ID = @BILL_LINE_ID"
                 cmd.Parameters.Add(New FbParameter("@BILL_LINE_ID", FBDBFunction.IntNullToDBParam(item.ID)))
