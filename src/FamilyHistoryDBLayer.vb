@@ -271,10 +271,8 @@ Public Class FamilyHistoryDBLayer
     ''' Building the report data set is left entirely to DataSetCreator.
     ''' </summary>
     Private Function getReportDataSet(ByVal rpt As SearchObject.Report) As System.Data.DataSet Implements SearchObject.ISearchableObject.GetDataSet
-        Dim ds As DataSet
         Dim dsc As New DataSetCreator
-        ds = dsc.GetDataSet(rpt)
-        Return ds
+        Return dsc.GetDataSet(rpt)
     End Function
 
     Public ReadOnly Property DisplayText() As String Implements SearchObject.ISearchableObject.DisplayText
@@ -321,10 +319,8 @@ Public Class FamilyHistoryDBLayer
     ''' The where clause is built by DataSetCreator against this object's table name.
     ''' </summary>
     Private Function getWhereCond(ByVal rpt As SearchObject.Report) As String Implements SearchObject.ISearchableObject.GetWhereCond
-        Dim s As String
         Dim dsc As New DataSetCreator
-        s = dsc.getWhereCond(rpt, TableName)
-        Return s
+        Return dsc.getWhereCond(rpt, TableName)
     End Function
 
     Public ReadOnly Property ObjectType() As System.Type Implements SearchObject.ISearchableObject.ObjectType
