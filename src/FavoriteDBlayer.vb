@@ -176,7 +176,7 @@ Public Class FavoriteDBlayer
             End If
 
             If fav.Type = PATHOLOGY_TYPE Then
-                saveChildren(hdlr, "PATHOLOGY_FAVORITES", fav.ID)
+                deleteChildren(hdlr, "PATHOLOGY_FAVORITES", fav.ID)
                 If Not fav.myRequests Is Nothing Then
                     For i As Integer = 0 To fav.myRequests.Count - 1
                         cmd = hdlr.getCommand
@@ -187,7 +187,7 @@ Public Class FavoriteDBlayer
                     Next
                 End If
             ElseIf fav.Type = RADIOLOGY_TYPE Then
-                saveChildren(hdlr, "RADIOLOGY_FAVORITES", fav.ID)
+                deleteChildren(hdlr, "RADIOLOGY_FAVORITES", fav.ID)
                 If Not fav.RDRequests Is Nothing Then
                     For i As Integer = 0 To fav.RDRequests.Count - 1
                         cmd = hdlr.getCommand
@@ -212,7 +212,7 @@ Public Class FavoriteDBlayer
     ''' <summary>
     ''' Removes the stored lines of a set before they are written again.
     ''' </summary>
-    Private Shared Sub saveChildren(ByVal hdlr As IDBHandler, ByVal table As String, ByVal favID As Integer)
+    Private Shared Sub deleteChildren(ByVal hdlr As IDBHandler, ByVal table As String, ByVal favID As Integer)
         Dim cmd As IDbCommand = hdlr.getCommand
         cmd.CommandText = "delete from " & table & " where FAVORITE_ID = @FAVORITE_ID"
         cmd.Parameters.Add(New FbParameter("@FAVORITE_ID", favID))
