@@ -1,4 +1,4 @@
-' Stands in for the two device programs the library drives through exchange files (PatState.vb,
+' Stands in for the two device programs the library drives through exchange files (DvHandler.vb,
 ' DvIOSpiro.vb, DvIOCardio.vb), which cannot be had here:
 ' - the lung-function program, started in its own folder with "/X" (new test) or "/V" (view): it
 '   reads Patient.srv, takes the blow from Manoeuvre.txt beside it (FVC= and FEV1= in litres; the
