@@ -711,7 +711,7 @@ Public Class ClaimDBLayer
                 totalUsed += v.ToPayMedicareReport
             Next
             'THe total is more, then pay the remainder to the first voucher
-            If total > 0 Then
+            If total > 0 AndAlso vclm.Vouchers.Count > 0 Then
                 Dim vadj = GetAdjustmentVoucher(total, vclm.Vouchers.Item(0))
                 total -= vadj.BillTotal
                 all.Add(vadj)

@@ -271,6 +271,21 @@ Public Class ClaimTests
     End Sub
 
     <Fact>
+    Public Sub AFetchedImmunisationClaimWithABenefitPaidIsSaved()
+        ' Its lines are encounters, so it has no bills to pay the benefit to.
+        Dim c As Claim = ClaimDBLayer.GetByID(AcirClaim("HBVAX").ID.Value)
+        c.ClaimStatus = EClaimStatus.Paid
+        c.ClaimBenefitPaid = 12.5D
+        c.PaymentRunDate = Date.Today
+
+        Call New ClaimDBLayer().SaveFetchedClaim(c, Nothing)
+
+        Dim back As Claim = ClaimDBLayer.GetByID(c.ID.Value)
+        Assert.Equal(12.5D, back.ClaimBenefitPaid)
+        Assert.Equal("HBVAX", CType(CType(back.ACIREncounters(0), ACIREncounter).Episodes(0), ACIREpisode).VaccineCode)
+    End Sub
+
+    <Fact>
     Public Sub HealthFundClaimIsRecordedWithItsDetailsAndPayments()
         Dim hc As New HicapClaim
         hc.RRN = "RRN0001942"
