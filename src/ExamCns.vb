@@ -130,7 +130,7 @@ Public Class ExamCns
             ' Only the file name is stored; the folder comes from the CNS path on each read.
             ' Nothing is returned when no file is chosen, including when only annotation bytes
             ' exist.
-            If DBImg IsNot Nothing Then Return HWSCommon.MdlCommon.GetPath(HWSCommon.MdlCommon.Paths.CNS) + DBImg Else Return Nothing
+            If DBImg <> "" Then Return HWSCommon.MdlCommon.GetPath(HWSCommon.MdlCommon.Paths.CNS) + DBImg Else Return Nothing
         End Get
     End Property
 
@@ -1015,8 +1015,8 @@ Public Class ExamCns
 
     ''' <summary>
     ''' Also puts back IsDirty and IsNew as they were at BeginEdit, so a cancelled edit does not
-    ''' leave the record marked for saving. The annotation bytes are not in the snapshot, so they
-    ''' keep whatever was assigned during the edit.
+    ''' leave the record marked for saving. The annotation bytes are in the snapshot too, so a
+    ''' drawing replaced during the edit goes back as well.
     ''' </summary>
     Private Sub RestoreState()
         mvarID = mID

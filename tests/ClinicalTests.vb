@@ -288,6 +288,13 @@ Public Class ClinicalTests
     End Sub
 
     <Fact>
+    Public Sub ExamWhoseImageNameIsClearedForADrawingHasNoImageFile()
+        Dim cns As New ExamCns : cns.DBImg = "CNS_M1.jpeg" : cns.DBImg = ""
+        cns.Annotation = System.Text.Encoding.ASCII.GetBytes("drawing")
+        Assert.Null(cns("M"))
+    End Sub
+
+    <Fact>
     Public Sub MeasurementsOfANoteAreReplacedReadAndDeleted()
         Dim pid As Integer = NewPatientID()
         Dim note As EncounterNote = NewNote(pid, "bp 150/95 weight 90")
