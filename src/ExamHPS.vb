@@ -125,7 +125,7 @@ Public Class ExamHPS
             End If
             ' The result is the master images folder joined with the file name, for example that
             ' folder plus the value of HPS_IMG_M1 for "M".
-            If DBImg IsNot Nothing Then Return HWSCommon.MdlCommon.GetPath(Paths.PATH_MASTER_IMAGES) & DBImg
+            If DBImg <> "" Then Return HWSCommon.MdlCommon.GetPath(Paths.PATH_MASTER_IMAGES) & DBImg
             Return Nothing
         End Get
     End Property

@@ -292,6 +292,9 @@ Public Class ClinicalTests
         Dim cns As New ExamCns : cns.DBImg = "CNS_M1.jpeg" : cns.DBImg = ""
         cns.Annotation = System.Text.Encoding.ASCII.GetBytes("drawing")
         Assert.Null(cns("M"))
+        Dim hps As New ExamHPS : hps.DBImg = "HPS_M1.jpeg" : hps.DBImg = ""
+        hps.Annotation = System.Text.Encoding.ASCII.GetBytes("drawing")
+        Assert.Null(hps("M"))
     End Sub
 
     <Fact>
