@@ -298,6 +298,18 @@ Public Class ClinicalTests
     End Sub
 
     <Fact>
+    Public Sub StoredHaematologyDrawingStaysWhenAnEditOfItIsCancelled()
+        Dim pid As Integer = NewPatientID()
+        Dim hps As New ExamHPS : hps.EncounterID = pid : hps.Annotation = System.Text.Encoding.ASCII.GetBytes("drawing")
+        ExamHPSDbLayer.Save(hps)
+        Dim back As ExamHPS = ExamHPSDbLayer.GetByID(hps.ID)
+        back.BeginEdit()
+        back.Annotation = System.Text.Encoding.ASCII.GetBytes("scribble")
+        back.CancelEdit()
+        Assert.Equal("drawing", System.Text.Encoding.ASCII.GetString(back.Annotation))
+    End Sub
+
+    <Fact>
     Public Sub MeasurementsOfANoteAreReplacedReadAndDeleted()
         Dim pid As Integer = NewPatientID()
         Dim note As EncounterNote = NewNote(pid, "bp 150/95 weight 90")
