@@ -921,7 +921,7 @@ End Sub
         s &= ToXml("glucose ", StrGlucose)
         s &= ToXml("ketones ", StrKetones)
         s &= ToXml("leucocytes ", StrLeucocytes)
-        s &= ToXml("urobilinogen ", StrBilirubin)
+        s &= ToXml("bilirubin ", StrBilirubin)
         s &= ToXml("nitrites ", StrNitrites)
         s &= ToXml("kidneyexam ", StrKidneyExam)
         s &= ToXml("genitalexam ", StrGenitalExam)

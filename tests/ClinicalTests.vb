@@ -254,6 +254,12 @@ Public Class ClinicalTests
     End Sub
 
     <Fact>
+    Public Sub UrineStripReadingIsWrittenUnderItsOwnTestInTheExamXml()
+        Dim gus As New ExamGUS : gus.Bilirubin = 2
+        Assert.Contains("<bilirubin>2+</bilirubin>", gus.GetXML())
+    End Sub
+
+    <Fact>
     Public Sub EachBodySystemExaminationKeepsItsFindings()
         Dim pid As Integer = NewPatientID()
         Dim gus As New ExamGUS : gus.EncounterID = pid : gus.KidneyExamNotes = "loin pain" : ExamGUSDbLayer.Save(gus)
