@@ -682,8 +682,8 @@ Public Class BreastLump
         Return result
     End Function
 
-    Public Shared Function LoadFromXML(ByVal ele As XmlElement) As JointSymptom
-        Dim result As New JointSymptom
+    Public Shared Function LoadFromXML(ByVal ele As XmlElement) As BreastLump
+        Dim result As New BreastLump
 
         setFrmXmlAttr("Location", ele, result, "Location", False)
         ' The last argument is True only for the two Integer fields of this class.

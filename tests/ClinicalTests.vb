@@ -606,6 +606,15 @@ Public Class ClinicalTests
         Assert.Equal("Knee: Tenderness - Medial, Deformity - Valgus", JointSymptom.LoadFromXML(it).GetText())
     End Sub
 
+    <Fact>
+    Public Sub BreastLumpKeepsSideLocationAndSizeThroughXml()
+        Dim lump As New BreastLump
+        lump.Side = HWSCommon.Enums.Side.Left : lump.Location = "upper outer" : lump.Length = 15 : lump.Width = 10
+        Dim doc As New System.Xml.XmlDocument
+        doc.LoadXml(lump.GetXML())
+        Assert.Equal("Left Breast Lump upper outer:15 mm X 10 mm", BreastLump.LoadFromXML(doc.DocumentElement).GetText())
+    End Sub
+
     Private Sub AddReading(ByVal pid As Integer, ByVal code As String, ByVal v1 As String, Optional ByVal v2 As String = "")
         Dim pm As New PatientMeasure
         pm.PatientID = pid
