@@ -751,7 +751,7 @@ Public Class EncSymptomType
                 mList.Add(EnmEncSymptomType.MEA_Upper_Waist, itm)
                 itm = New EncSymptomType(EnmEncSymptomType.MEA_BP_Systolic, "", HWSCommon.MeasurementEnum.BPSystolic)
                 mList.Add(EnmEncSymptomType.MEA_BP_Systolic, itm)
-                itm = New EncSymptomType(EnmEncSymptomType.MEA_BP_Diastolic, "", HWSCommon.MeasurementEnum.BPSystolic)
+                itm = New EncSymptomType(EnmEncSymptomType.MEA_BP_Diastolic, "", HWSCommon.MeasurementEnum.bp_diastolic)
                 mList.Add(EnmEncSymptomType.MEA_BP_Diastolic, itm)
                 itm = New EncSymptomType(EnmEncSymptomType.MEA_Pulse, "bpm", HWSCommon.MeasurementEnum.Pulse)
                 mList.Add(EnmEncSymptomType.MEA_Pulse, itm)
