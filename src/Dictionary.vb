@@ -91,7 +91,7 @@ Public Class Dictionary
 
     End Sub
     Public Sub editString(ByVal kStr As String, ByVal vStr As String)
-        kStr = Trim(kStr)
+        kStr = Trim(UCase(kStr))
         ' Keys not found in the cache are inserted through addString rather than updated.
         If mHash.Contains(kStr) Then
             Dim d As DictObj
@@ -121,7 +121,7 @@ Public Class Dictionary
     ''' deleted by its stored id.
     ''' </summary>
     Public Sub remove(ByVal key As String)
-        key = Trim(key)
+        key = Trim(UCase(key))
         If mHash.Contains(key) Then
             Dim d As DictObj
             d = mHash.Item(key)
