@@ -63,9 +63,8 @@ Public Class Age : Implements ICalculatedFieldFormatter
 	Public Overloads Function ToString(ByVal dbString As String) As String Implements SearchObject.ICalculatedFieldFormatter.ToString
 		Dim dd As Date = DBToDate(dbString)
 		If dd <> Nothing Then
-			' DateDiff with Year counts calendar-year boundaries crossed, not full years, so a
-			' date late last year gives 1.
-			Return CStr(DateDiff(DateInterval.Year, dd, Today))
+			' Full years, counted as the letters' age field counts them (one less before the birthday).
+			Return AgeFieldMerger.GetAge(dd, Today)
 		Else
 			Return ""
 		End If

@@ -194,6 +194,13 @@ Public Class ReportTests
     End Sub
 
     <Fact>
+    Public Sub TheAgeShownForABirthDateCountsOnlyFullYears()
+        Dim fmt As New Age
+        Assert.Equal("40", fmt.ToString(Today.AddYears(-40).ToString()))
+        Assert.Equal("39", fmt.ToString(Today.AddYears(-40).AddDays(1).ToString()))
+    End Sub
+
+    <Fact>
     Public Sub ANextOfKinPhoneConditionSelectsThePatientWithThatPhone()
         Dim t = Tag()
         Dim kin = NewPatient("NOK" & t)
