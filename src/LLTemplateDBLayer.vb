@@ -127,7 +127,7 @@ Public Class LLTemplateDBLayer
     ''' neither new nor dirty sends no statement.
     ''' </summary>
     Public Shared Sub saveBillTemplate(ByVal lltemp As LLTemplate)
-        Dim ascconv As New ASCIIEncoding
+        Dim utf8conv As New UTF8Encoding
         Dim qry As String
         Dim dbhandler As HWSCommon.IDBHandler
         Dim reader As IDataReader
@@ -140,7 +140,7 @@ Public Class LLTemplateDBLayer
                 qry &= HWSCommon.DBFunction.StringToDB(lltemp.TemplateName, False, True, True) & ","
                 qry &= HWSCommon.DBFunction.BoolToDB(lltemp.IsDefault) & ","
                 ' Data travels as the @data parameter, not inside the SQL text, and is sent as
-                ' bytes.
+                ' UTF-8 bytes, the character set the text blob is read back in.
                 qry &= "@data"
                 qry &= ")"
 
@@ -149,9 +149,7 @@ Public Class LLTemplateDBLayer
                 cmd.CommandText = qry
                 cmd.Parameters.Clear()
                 If lltemp.Data <> "" Then
-                    ' ASCII encoding writes one byte per character. Characters above 127 become
-                    ' "?".
-                    cmd.Parameters.Add("@data", FbDbType.Binary).Value = ascconv.GetBytes(lltemp.Data)
+                    cmd.Parameters.Add("@data", FbDbType.Binary).Value = utf8conv.GetBytes(lltemp.Data)
                 Else
                     ' Both an empty string and Nothing reach this branch, because VB compares
                     ' Nothing as "". Both send a null blob.
@@ -166,6 +164,9 @@ Public Class LLTemplateDBLayer
                     lltemp.clearNew()
                 End If
             ElseIf lltemp.IsDirty Then
+                ' A template from getBillTemplatesNames has no Data loaded (Nothing). The stored
+                ' data is read first so that the update writes it back instead of a null blob.
+                If lltemp.Data Is Nothing Then lltemp.Data = getBillTemplateById(lltemp.ID).Data
                 qry = "execute procedure BILL_TEMPLATE_UPDATE ("
                 qry &= HWSCommon.DBFunction.IntToDB(lltemp.ID) & ","
                 qry &= HWSCommon.DBFunction.IntToDB(lltemp.StaffID) & ","
@@ -180,7 +181,7 @@ Public Class LLTemplateDBLayer
                 cmd.CommandText = qry
                 cmd.Parameters.Clear()
                 If lltemp.Data <> "" Then
-                    cmd.Parameters.Add("@data", FbDbType.Binary).Value = ascconv.GetBytes(lltemp.Data)
+                    cmd.Parameters.Add("@data", FbDbType.Binary).Value = utf8conv.GetBytes(lltemp.Data)
                 Else
                     cmd.Parameters.Add("@data", FbDbType.Binary).Value = Nothing
                 End If

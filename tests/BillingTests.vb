@@ -368,6 +368,22 @@ Public Class BillingTests
         Assert.Equal("<layout>v2</layout>", LLTemplateDBLayer.getBillTemplateById(t.ID).Data)
         Assert.True(LLTemplateDBLayer.getBillTemplates().Cast(Of LLTemplate).Single(Function(x) x.ID = t.ID).IsDefault)
     End Sub
+
+    <Fact>
+    Public Sub ABillTemplateKeepsItsLayoutWithAccentsAndWhenRenamedFromTheNamesList()
+        Dim t As New LLTemplate
+        t.TemplateName = "Accents " & Guid.NewGuid().ToString("N").Substring(0, 6)
+        t.Data = "<layout>Ren" & ChrW(233) & "e 37" & ChrW(176) & "C</layout>"
+        LLTemplateDBLayer.saveBillTemplate(t)
+        Assert.Equal(t.Data, LLTemplateDBLayer.getBillTemplateById(t.ID).Data)
+
+        Dim listed = LLTemplateDBLayer.getBillTemplatesNames().Cast(Of LLTemplate).Single(Function(x) x.ID = t.ID)
+        listed.TemplateName = "Renamed " & t.ID
+        LLTemplateDBLayer.saveBillTemplate(listed)
+        Dim back = LLTemplateDBLayer.getBillTemplateById(t.ID)
+        Assert.Equal("RENAMED " & t.ID, back.TemplateName)
+        Assert.Equal(t.Data, back.Data)
+    End Sub
     <Fact>
     Public Sub APatientsBillsAreFoundAndOnlyWhatIsOwedCountsAsOutstandingForThemAndTheirFamily()
         Dim owed = NewBill(50D, 30D)
