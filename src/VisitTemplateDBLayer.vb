@@ -199,10 +199,12 @@ Public Class VisitTemplateDBLayer
                             ' After this the row counts as Clean, so a second Save returns
                             ' without writing until the item is edited again.
                             item.AcceptChanges()
+                            drnew.Close()
                         Else
                             ' With no result row there is no key. The exception reaches the
                             ' catch below, so a handler taken here is freed with the error
                             ' flag.
+                            drnew.Close()
                             Throw New Exception("Insert ID Not retrieved")
                         End If
                     ElseIf item.RowState = GPC.Application.Common.ObjectState.Modified Then
@@ -210,7 +212,9 @@ Public Class VisitTemplateDBLayer
                         If dr.Read Then
                             item.LastUpdatedTimestamp = FBDBFunction.DBToNullTimestamp(dr("LastUpdated"))
                             item.AcceptChanges()
+                            dr.Close()
                         Else
+                            dr.Close()
                             Throw New Exception("Timestamp Not retrieved")
                         End If
 
@@ -290,7 +294,9 @@ Public Class VisitTemplateDBLayer
                         If dr.Read Then
                             item.LastUpdatedTimestamp = FBDBFunction.DBToNullTimestamp(dr("LastUpdated"))
                             item.AcceptChanges()
+                            dr.Close()
                         Else
+                            dr.Close()
                             Throw New Exception("Timestamp Not retrieved")
                         End If
 
