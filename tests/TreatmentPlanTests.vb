@@ -97,4 +97,15 @@ Public Class TreatmentPlanTests
         Assert.Equal(40D, v.VisitItemsList(0).Price)
     End Sub
 
+    <Fact>
+    Public Sub AVisitTemplateWithNoDueIntervalIsSaved()
+        Dim t As New VisitTemplate()
+        t.VisitNo = 1
+        t.VisitComment = "Review"
+        VisitTemplateDBLayer.Save(t)
+        Dim back As VisitTemplate = VisitTemplateDBLayer.GetByID(t.ID)
+        Assert.Equal("REVIEW", back.VisitComment)
+        Assert.False(back.VisitDue.HasValue)
+    End Sub
+
 End Class
