@@ -163,8 +163,8 @@ Public Class PaymentDBLayer
         End If
         ' The totals row has an empty DOCTOR and is always the last row. It follows the active
         ' doctors in collection order and then the deleted staff. Totals are summed as Decimal and
-        ' stored in the Double columns.
-        If MakeTotal Then
+        ' stored in the Double columns. A table without columns (no one to report) gets none.
+        If MakeTotal AndAlso AllDt.Columns.Count > 0 Then
             Dim TotalCash As Decimal = 0
             Dim TotalEFTPos As Decimal = 0
             Dim TotalCheque As Decimal = 0

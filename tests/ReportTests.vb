@@ -240,6 +240,12 @@ Public Class ReportTests
     End Sub
 
     <Fact>
+    Public Sub APaymentSummaryOfNoDoctorsIsEmpty()
+        ' With no doctor and no deleted billable staff the table has no columns, and so no totals row.
+        Assert.Empty(PaymentDBLayer.getPaymentReportSummary(New Collection, Date.Today, Date.Today).Rows)
+    End Sub
+
+    <Fact>
     Public Sub TheClinicalSummaryDatasetIsFilledFromThePatientsRowsAndReadTyped()
         Dim t = Tag()
         Dim pid = NewPatient("SUM" & t, "F")
