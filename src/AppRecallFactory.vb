@@ -271,6 +271,7 @@ Public Class AppRecallFactory
             Catch ex As Exception
                 DBPoolHandlerFactory.GetInstance().freeDBHandler(localDB)
                 Trace.WriteLineIf(ErrorHandler.TraceBS.Enabled, "Class: AppRecallFactory Method: SaveRecall " + ex.Message)
+                Throw New Exception("Could not save Appointment recall.")
             End Try
         End If
     End Function
@@ -292,7 +293,8 @@ Public Class AppRecallFactory
             localdb.executeCmd(cmd)
 
         Catch ex As Exception
-
+            Trace.WriteLineIf(ErrorHandler.TraceBS.Enabled, "Class: AppRecallFactory Method: UpdateNotes " + ex.Message)
+            Throw New Exception("Could not save recall notes.")
         Finally
             DBPoolHandlerFactory.GetInstance.freeDBHandler(localdb)
         End Try

@@ -60,6 +60,17 @@ Public Class RecallTests
     End Sub
 
     <Fact>
+    Public Sub NotesAndChangesThatCannotBeStoredRaiseAnError()
+        Dim r As AppRecall = NewRecall(AppointmentTests.NewPatient("NOTED"), AppointmentTests.NewStaff("RCD3"), "ECG RC3", Today.AddDays(3))
+        AppRecallFactory.UpdateNotes(r.ID, "Called twice")
+        Assert.Equal("Called twice", CStr(ExecuteScalar("select RECALL_NOTES from APPOINTMENT_RECALL where RECALL_ID = " & r.ID)))
+        ' RECALL_NOTES holds 2000 characters and RECALL_REASON 500: longer text fails to store.
+        Assert.ThrowsAny(Of Exception)(Sub() AppRecallFactory.UpdateNotes(r.ID, New String("x"c, 2001)))
+        r.Reason = New String("y"c, 501)
+        Assert.ThrowsAny(Of Exception)(Sub() AppRecallFactory.saveRecall(r))
+    End Sub
+
+    <Fact>
     Public Sub MergingRenamesTheRecallsAndDeletedOnesLeaveThePatientsList()
         Dim doc As Integer = AppointmentTests.NewStaff("RCD2")
         Dim pat As Integer = AppointmentTests.NewPatient("MERGED")
