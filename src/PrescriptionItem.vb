@@ -897,7 +897,7 @@ Partial Public Class PrescriptionItem
             [Set](_EPrescStatus, Value, "EPrescStatus")
         End Set
     End Property
-    Public ReadOnly Property EPrescStatusStr() As Int32
+    Public ReadOnly Property EPrescStatusStr() As String
         Get
             If _EPrescStatus = 1 Then Return "Uploaded"
             If _EPrescStatus = 9 Then Return "Cancelled"

@@ -302,6 +302,8 @@ Public Class MedicationTests
         Dim cancelXml As String = Text.Encoding.ASCII.GetString(cancel.ToArray())
         Assert.Contains("Cancelled", cancelXml)
         Assert.DoesNotContain("0400000000", cancelXml)
+        PrescriptionDBLayer.Cancel(stored.PrescriptionItems(0))
+        Assert.Equal("Cancelled", stored.PrescriptionItems(0).EPrescStatusStr)
 
         ' The message is logged, its acknowledgement stored with it, and its payload read back.
         Dim id As Integer = PrescriptionDBLayer.Log(DoctorID, 918003, scid, "CONF", "U1", tokens, Nothing, "ERX001", "New", 0)
