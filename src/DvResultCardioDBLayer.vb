@@ -164,23 +164,25 @@ Public Class DvResultCardioDBLayer
         'get correspondence database file name
         Dim dbfilename As String
         Dim dbfilenumber As String
-        ' The document is stored before any row is written, on both the insert and update
-        ' paths. LocalFileName must name an existing file, or FileMode.Open throws and the
-        ' catch below runs.
+        ' As in the spiro save, the document is stored only on insert, before the row is
+        ' written. LocalFileName must then name an existing file, or FileMode.Open throws and
+        ' the catch below runs.
         Try
 
 
 
             'store data in DB
-            Dim ext As String = System.IO.Path.GetExtension(item.LocalFileName)
-            Using fs As New System.IO.FileStream(item.LocalFileName, IO.FileMode.Open)
+            If insUpd Then
+                Dim ext As String = System.IO.Path.GetExtension(item.LocalFileName)
+                Using fs As New System.IO.FileStream(item.LocalFileName, IO.FileMode.Open)
 
-                dbfilename = HWSCommon.DocumentStoreManager.storeDocument(fs, item.PatientNumber, ext)
-                dbfilenumber = CorrespondenceDBLayer.GetFileNumber(dbfilename)
-            End Using
+                    dbfilename = HWSCommon.DocumentStoreManager.storeDocument(fs, item.PatientNumber, ext)
+                    dbfilenumber = CorrespondenceDBLayer.GetFileNumber(dbfilename)
+                End Using
 
-            item.DBFileName = dbfilename
-            item.DBFileNumber = dbfilenumber
+                item.DBFileName = dbfilename
+                item.DBFileNumber = dbfilenumber
+            End If
 
             'store ecg
             dbhandler = DBPoolHandlerFactory.GetInstance.getNewHandler
@@ -210,8 +212,8 @@ Public Class DvResultCardioDBLayer
                 DevResultFileDBLayer.Save(file, dbhandler)
                 file.EndEdit()
             Else
-                ' On update the document has already been stored and DBFileName and
-                ' DBFileNumber changed, but no DevResultFile row is written on this path.
+                ' The update path writes only the ECG row, and only when it is dirty; the
+                ' document and its DevResultFile row stay as they were.
                 If item.IsDirty Then
                     dbhandler.executeCmd(str)
                 End If

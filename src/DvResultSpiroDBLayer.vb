@@ -145,8 +145,8 @@ Public Class DvResultSpiroDBLayer
         str = str.TrimEnd(CType(",", Char))
         str &= ")"
 
-        ' Unlike the ECG save, files are stored only on insert and only after the row exists,
-        ' so each file row can reference the new ID.
+        ' As in the ECG save, files are stored only on insert, but here only after the row
+        ' exists, so each file row can reference the new ID.
         Try
             dbhandler = DBPoolHandlerFactory.GetInstance.getNewHandler
 

@@ -107,6 +107,14 @@ Public Class DeviceTests
             Assert.Equal(Today, stored(0).Dt)
             Assert.Contains("PATIENT=" & pat.ID, IO.File.ReadAllText(HWSCommon.DocumentStoreManager.getDocument(stored(0).DBFileName)))
 
+            ' An edit of the stored ECG, and a second save of the recorded one, keep its one document.
+            stored(0).ECGType = "EXERCISE"
+            DvResultCardioDBLayer.Save(stored(0))
+            DvResultCardioDBLayer.Save(result)
+            Assert.Equal("EXERCISE", DvResultCardioDBLayer.GetByID(result.ID).ECGType)
+            Assert.Equal(stored(0).DBFileName, result.DBFileName)
+            Assert.Single(IO.Directory.GetFiles(HWSCommon.DocumentStoreManager.StorePath))
+
             Dim closed As New Threading.ManualResetEvent(False)
             AddHandler dv.Closed, Sub(s, e) closed.Set()
             dv.View(stored, Nothing)
