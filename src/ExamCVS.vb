@@ -212,7 +212,7 @@ Public Class ExamCVS
             End If
             ' A drawn Annotation leaves DBImg as Nothing, so callers get Nothing rather than a
             ' file path and must show the Annotation bytes instead.
-            If Me.DBImg IsNot Nothing Then
+            If Me.DBImg <> "" Then
                 ' The chosen file name is joined to the follow-up image folder. DBImg itself holds
                 ' only the file name.
                 Return GetPath(Paths.FollowUpImgFolder) & Me.DBImg

@@ -129,7 +129,7 @@ Public Class ExamDS
                     DBImg = ImgFile(gender)
                 End If
             End If
-            If DBImg IsNot Nothing Then Return GetPath(MdlCommon.Paths.ExamImage) & DBImg Else Return Nothing
+            If DBImg <> "" Then Return GetPath(MdlCommon.Paths.ExamImage) & DBImg Else Return Nothing
         End Get
     End Property
 #End Region

@@ -97,7 +97,7 @@ Public Class ExamEndocrine
             End If
             ' This returns the images folder joined with the stored name, or Nothing when no name
             ' is set.
-            Return If(DBImg IsNot Nothing, HWSCommon.MdlCommon.GetPath(HWSCommon.MdlCommon.Paths.Images) & DBImg, Nothing)
+            Return If(DBImg <> "", HWSCommon.MdlCommon.GetPath(HWSCommon.MdlCommon.Paths.Images) & DBImg, Nothing)
 
         End Get
     End Property

@@ -98,7 +98,7 @@ Public Class ExamEye
                     DBImg = ImgFile(gender)
                 End If
             End If
-            If Not DBImg Is Nothing Then
+            If DBImg <> "" Then
                 Return GetPath(Paths.ExamImagePath) & DBImg
             Else
                 Return Nothing

@@ -128,7 +128,7 @@ Public Class ExamGIT
                 End If
             End If
 
-            If Not Me.DBImg Is Nothing Then
+            If Me.DBImg <> "" Then
                 ' DBImg holds only a file name. The folder comes from the NULL_IMAGES path on
                 ' every read, so the stored name resolves against whatever that path returns at
                 ' the time.

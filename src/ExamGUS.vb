@@ -154,7 +154,7 @@ Default Public ReadOnly Property GetImg(ByVal gender As String) As String
             End If
         End If
         ' Full diagram path is the images folder followed by the file name.
-        If Not DBImg Is Nothing Then
+        If DBImg <> "" Then
             Return GetPath(Paths.Images) & DBImg
         End If
         Return Nothing

@@ -94,7 +94,7 @@ Public Class ExamLocomotor
                     Me.DBImg = ImgFile(gender)
                 End If
             End If
-            If Not DBImg Is Nothing Then
+            If DBImg <> "" Then
                 ' The file name is appended straight to the directory path; no separator is
                 ' inserted here.
                 Return HWSCommon.MdlCommon.GetPath(HWSCommon.MdlCommon.Paths.LCM_IMG_DIR) & DBImg

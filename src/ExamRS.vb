@@ -105,7 +105,7 @@ Public Class ExamRS
                 End If
             End If
             ' The folder comes from GetPath on every read and is never stored in DBImg.
-            If Not DBImg Is Nothing Then
+            If DBImg <> "" Then
                 Return GetPath(Paths.AnnotationBackground) & DBImg
             Else
                 Return Nothing

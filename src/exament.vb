@@ -146,7 +146,7 @@ Public Class ExamEnt
                 End If
             End If
 
-            If DBImg IsNot Nothing Then
+            If DBImg <> "" Then
                 ' DBImg holds a bare file name; the folder is added from GetPath each time this is
                 ' read.
                 Return GetPath(mdlCommon.Paths.Img) & DBImg

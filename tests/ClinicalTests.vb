@@ -295,12 +295,12 @@ Public Class ClinicalTests
 
     <Fact>
     Public Sub ExamWhoseImageNameIsClearedForADrawingHasNoImageFile()
-        Dim cns As New ExamCns : cns.DBImg = "CNS_M1.jpeg" : cns.DBImg = ""
-        cns.Annotation = System.Text.Encoding.ASCII.GetBytes("drawing")
-        Assert.Null(cns("M"))
-        Dim hps As New ExamHPS : hps.DBImg = "HPS_M1.jpeg" : hps.DBImg = ""
-        hps.Annotation = System.Text.Encoding.ASCII.GetBytes("drawing")
-        Assert.Null(hps("M"))
+        For Each exam As Object In New Object() {New ExamCns, New ExamHPS, New ExamDS, New ExamCVS, New ExamEndocrine, New ExamEnt,
+                                                 New ExamEye, New ExamGIT, New ExamGUS, New ExamLocomotor, New ExamRS}
+            exam.DBImg = "M1.jpeg" : exam.DBImg = ""
+            exam.Annotation = System.Text.Encoding.ASCII.GetBytes("drawing")
+            Assert.True(exam.GetImg("M") Is Nothing, exam.GetType().Name)
+        Next
     End Sub
 
     <Fact>
