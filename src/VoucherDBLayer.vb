@@ -1196,8 +1196,8 @@ Public Class VoucherDBLayer
         End If
 
 
-        'Add summary row
-        If MakeTotal Then
+        'Add summary row (none when the table has no columns: no one to report)
+        If MakeTotal AndAlso dt.Columns.Count > 0 Then
 
             ' The total row sums every row already in the table, including PRACTICE and deleted
             ' staff rows.

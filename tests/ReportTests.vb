@@ -240,9 +240,10 @@ Public Class ReportTests
     End Sub
 
     <Fact>
-    Public Sub APaymentSummaryOfNoDoctorsIsEmpty()
+    Public Sub APaymentOrBillSummaryOfNoDoctorsIsEmpty()
         ' With no doctor and no deleted billable staff the table has no columns, and so no totals row.
         Assert.Empty(PaymentDBLayer.getPaymentReportSummary(New Collection, Date.Today, Date.Today).Rows)
+        Assert.Empty(VoucherDBLayer.getBillReportSummary(New Collection, Date.Today, Date.Today, "BILLDOCTOR", False, False).Rows)
     End Sub
 
     <Fact>
