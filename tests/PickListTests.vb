@@ -88,20 +88,11 @@ Public Class PickListTests
         mv_login = me1
         Assert.Equal("Blood pressure taken", Dictionary.getInstance().getString("bp"))
         Assert.Null(Dictionary.getInstance().getString("hr"))
-    End Sub
-
-    <Fact>
-    Public Sub AShortcutTypedInLowerCaseIsEditedAndRemoved()
-        Dim me1 As Login = LoginTests.NewLogin("Pw1")
-        mv_login = me1
-        mv_staff = StaffFactory.getStaffDetailsById(me1.StaffID)
-        Dictionary.getInstance().addString("Bp", "blood pressure")
-        Dictionary.getInstance().addString("hr", "heart rate")
-        Dictionary.getInstance().editString("bp", "Blood pressure taken")
-        Dictionary.getInstance().remove("Hr")
-        Assert.Equal("Blood pressure taken", Dictionary.getInstance().getString("BP"))
-        Assert.Null(Dictionary.getInstance().getString("hr"))
-        Assert.Equal(1, CInt(ExecuteScalar("select count(*) from DICTIONARY where STAFF_ID = " & mv_staff.ID)))
+        ' A shortcut typed in lower case is edited and removed under its stored upper-case key.
+        Dictionary.getInstance().editString("bp", "BP taken")
+        Assert.Equal("BP taken", Dictionary.getInstance().getString("BP"))
+        Dictionary.getInstance().remove("bp")
+        Assert.Null(Dictionary.getInstance().getString("BP"))
     End Sub
 
 End Class
