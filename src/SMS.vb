@@ -202,8 +202,9 @@ Public Class SMSConfig
         obj.RemindStaffCode = RemindStaffCode
         obj.RemindStaffID = RemindStaffID
         obj.CLI = CLI
-        ' Every setter above marks the target dirty, so the flag is copied last to mirror the
-        ' source.
+        obj.Is2Way = Is2Way
+        ' Every setter above but Is2Way's marks the target dirty, so the flag is copied last to
+        ' mirror the source.
         obj.SetDirty = IsDirty
     End Sub
 

@@ -126,6 +126,15 @@ Public Class SmsTests
             Assert.Equal(8.4D, stub.Balance)
             Assert.Contains(SMSDBLayer.searchSMS(True, Today, Today).Cast(Of SMS)(), Function(s) s.ID = longSms.ID)
 
+            ' A copy of a two-way config still sends from the practice's number.
+            Dim twoWay As SMSConfigClickatell = SMSDBLayer.GetConfig()
+            twoWay.CLI = "61400111222"
+            twoWay.Is2Way = True
+            gw.MyConfig = CType(twoWay.Clone(), SMSConfig)
+            Dim twoWaySms = NewSms("0416161616", "Reply YES to confirm")
+            Assert.True(gw.SendSMS(twoWaySms, err))
+            Assert.Equal("61400111222", stub.Messages(twoWaySms.GatewayMsgID).From)
+
             ' A wrong password opens no session: the message is kept, unsent, with the reason.
             Dim cfg As SMSConfigClickatell = SMSDBLayer.GetConfig()
             cfg.Pwd = "wrong"
