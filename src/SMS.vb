@@ -959,9 +959,11 @@ Public Class SpecialtyDB
                     ' procedure returns.
                     item.ID = CInt(reader(0))
                     item.AcceptChanges()
+                    reader.Close()
                 Else
                     ' An insert that returns no row is treated as a failure, and the pooled
                     ' handler is freed as failed.
+                    reader.Close()
                     Throw New Exception("Insert ID Not retrieved")
                 End If
             ElseIf item.RowState = ObjectState.Modified Then
