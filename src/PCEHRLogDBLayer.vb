@@ -114,9 +114,11 @@ Public Class PCEHRLogDBLayer
                 If r.Read Then
                     item.LogID = CInt(r.Item(0))
                     item.AcceptChanges()
+                    r.Close()
                 Else
                     ' Raising here sends the handler through the catch, which frees it with True
                     ' instead of False.
+                    r.Close()
                     Throw New Exception("Insert ID Not retrieved")
                 End If
             ElseIf item.RowState = ObjectState.Updated Then
