@@ -458,7 +458,7 @@ Public Class Weekly
             ' Integer never equals a boxed DayOfWeek in a Hashtable.
             _DaysOfWeekHash.Add([Enum].Parse(GetType(DayOfWeek), CInt(evs(j))), False)
         Next
-        While (tmp >= 0) AndAlso (i >= 0)
+        While (tmp > 0 OrElse _DysOfWeek = 0) AndAlso (i >= 0)
             Dim dys As Integer = CInt(evs(i))
             If tmp >= dys Then
                 _DaysOfWeekHash([Enum].Parse(GetType(DayOfWeek), dys)) = True

@@ -176,6 +176,23 @@ Public Class TaskTests
             loaded = TaskDBlayer.GetByTaskID(weekly.ID)
             TaskDBlayer.CompleteTask(loaded)
             Assert.Equal(monday.AddDays(9), loaded.DueDtTm.Date)
+
+            ' A Monday task due on a Thursday next comes due on the Monday after the week's jump,
+            ' not on the Sunday before it.
+            weekly = Task.GetTask(Task.Type.General, -1, -1)
+            weekly.Subject = "Check the stock"
+            weekly.StartDtTm = monday.AddDays(3)
+            weekly.IsActive = True
+            r = New TaskRecurrence()
+            r.TskRecurrPattern = TaskRecurrence.TaskRecurrencePattern.Weekly
+            r.Weekly = New Weekly()
+            r.Weekly.DysOfWeek = DayOfWeek.Monday
+            r.Weekly.RecurEveryNWeeks = 1
+            weekly.SetRecurrence(r)
+            TaskDBlayer.Save(weekly)
+            loaded = TaskDBlayer.GetByTaskID(weekly.ID)
+            TaskDBlayer.CompleteTask(loaded)
+            Assert.Equal(monday.AddDays(14), loaded.DueDtTm.Date)
         Finally
             mv_staff = Nothing
         End Try
