@@ -1672,6 +1672,9 @@ Public Class ClaimDBLayer
             For Each v As Voucher In vclm.Vouchers
                 v.EndEdit()
             Next
+            For Each v As ACIREncounter In claim.ACIREncounters
+                v.EndEdit()
+            Next
             DirectCast(claim, IEditableObject).EndEdit()
             HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, False)
         Catch ex As Exception
@@ -1680,6 +1683,9 @@ Public Class ClaimDBLayer
             HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, True)
             vclm.CancelEdit()
             For Each v As Voucher In vclm.Vouchers
+                v.CancelEdit()
+            Next
+            For Each v As ACIREncounter In vclm.ACIREncounters
                 v.CancelEdit()
             Next
             Throw
@@ -1744,6 +1750,9 @@ Public Class ClaimDBLayer
             HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, True)
             vclm.CancelEdit()
             For Each v As Voucher In vclm.Vouchers
+                v.CancelEdit()
+            Next
+            For Each v As ACIREncounter In vclm.ACIREncounters
                 v.CancelEdit()
             Next
             Throw
@@ -1828,6 +1837,9 @@ Public Class ClaimDBLayer
             For Each v As Voucher In vclm.Vouchers
                 v.EndEdit()
             Next
+            For Each v As ACIREncounter In claim.ACIREncounters
+                v.EndEdit()
+            Next
             DirectCast(claim, IEditableObject).EndEdit()
             HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, False)
         Catch ex As Exception
@@ -1835,6 +1847,9 @@ Public Class ClaimDBLayer
             HWSCommon.DBPoolHandlerFactory.GetInstance().freeDBHandler(handlr, True)
             vclm.CancelEdit()
             For Each v As Voucher In vclm.Vouchers
+                v.CancelEdit()
+            Next
+            For Each v As ACIREncounter In vclm.ACIREncounters
                 v.CancelEdit()
             Next
             Throw

@@ -242,18 +242,20 @@ Public Class ClaimTests
         Assert.Equal(VoucherStatus.Paid, VoucherDBLayer.GetByID(bill.ID.Value).VoucherStatus)
     End Sub
 
-    ''' <summary>An immunisation claim saved with one encounter of one vaccine.</summary>
-    Private Shared Function AcirClaim(ByVal vaccine As String) As Claim
-        Dim enc As New ACIREncounter
-        enc.VoucherStatus = VoucherStatus.Created
-        Dim ep As New ACIREpisode
-        ep.VaccineCode = vaccine
-        enc.Episodes.Add(ep)
+    ''' <summary>An immunisation claim saved with one encounter of one vaccine for each vaccine given.</summary>
+    Private Shared Function AcirClaim(ByVal ParamArray vaccines() As String) As Claim
         Dim factory As New ClaimDBLayer
         Dim c As Claim = factory.CreateACIRClaim()
         c.ClaimType = EClaimTypes.BBACIRClaim
         c.ClaimStatus = EClaimStatus.CanBeTransmitted
-        c.ACIREncounters.Add(enc)
+        For Each vaccine As String In vaccines
+            Dim enc As New ACIREncounter
+            enc.VoucherStatus = VoucherStatus.Created
+            Dim ep As New ACIREpisode
+            ep.VaccineCode = vaccine
+            enc.Episodes.Add(ep)
+            c.ACIREncounters.Add(enc)
+        Next
         factory.SaveBatchClaim(c, Nothing)
         Return c
     End Function
@@ -268,6 +270,54 @@ Public Class ClaimTests
         Assert.Null(ACIREncounterDBLayer.GetByID(CType(gone.ACIREncounters(0), ACIREncounter).ID.Value))
         Dim e As ACIREncounter = ClaimDBLayer.GetByID(kept.ID.Value).ACIREncounters(0)
         Assert.Equal("VARIX", CType(e.Episodes(0), ACIREpisode).VaccineCode)
+    End Sub
+
+    ''' <summary>Makes an edit of an encounter and cancels it, as a form does.</summary>
+    Private Shared Sub CancelledEdit(ByVal e As ACIREncounter)
+        e.BeginEdit()
+        e.PatientFamilyName = "Typo"
+        e.CancelEdit()
+    End Sub
+
+    <Fact>
+    Public Sub AnImmunisationClaimMarkedForTransmissionKeepsItsEncountersAsStored()
+        Dim factory As New ClaimDBLayer
+        Dim sent As Claim = factory.GetACIRClaimByID(AcirClaim("MMR", "VARIX").ID.Value, Nothing)
+        Dim kept As ACIREncounter = sent.ACIREncounters(0), gone As ACIREncounter = sent.ACIREncounters(1)
+
+        ' Another machine deletes the second encounter: marking the claim fails and is rolled back,
+        ' the first encounter reads as stored again, and the claim can be unbatched.
+        ExecuteSql("delete from ACIR_ENCOUNTER where ACIR_EN_ID = " & gone.ID.Value)
+        Assert.ThrowsAny(Of Exception)(Sub() factory.SetTransmitting(sent, Nothing))
+        Assert.Equal(VoucherStatus.CanBeTransmitted, kept.VoucherStatus)
+        Assert.ThrowsAny(Of Exception)(Sub() factory.SetTransmitted(sent, Nothing))
+        Assert.Equal(EClaimStatus.CanBeTransmitted, sent.ClaimStatus)
+        Assert.Equal(VoucherStatus.CanBeTransmitted, ACIREncounterDBLayer.GetByID(kept.ID.Value).VoucherStatus)
+        Assert.Equal(VoucherStatus.CanBeTransmitted, kept.VoucherStatus)
+        sent.ACIREncounters.Remove(gone)
+        factory.UnbatchClaimAndDelete(sent, Nothing)
+        Assert.Equal(VoucherStatus.Created, ACIREncounterDBLayer.GetByID(kept.ID.Value).VoucherStatus)
+
+        ' Each marking holds through a later edit that is cancelled; one that fails leaves the
+        ' encounter as stored.
+        sent = factory.GetACIRClaimByID(AcirClaim("HBVAX", "INFRIX").ID.Value, Nothing)
+        kept = sent.ACIREncounters(0)
+        factory.SetTransmitting(sent, Nothing)
+        factory.SetTransmittingFailed(sent, Nothing)
+        CancelledEdit(kept)
+        Assert.Equal(VoucherStatus.CanBeTransmitted, kept.VoucherStatus)
+        factory.SetTransmitting(sent, Nothing)
+        ExecuteSql("delete from ACIR_ENCOUNTER where ACIR_EN_ID = " & CType(sent.ACIREncounters(1), ACIREncounter).ID.Value)
+        Assert.ThrowsAny(Of Exception)(Sub() factory.SetTransmittingFailed(sent, Nothing))
+        Assert.Equal(VoucherStatus.Transmitting, ACIREncounterDBLayer.GetByID(kept.ID.Value).VoucherStatus)
+        Assert.Equal(VoucherStatus.Transmitting, kept.VoucherStatus)
+
+        sent = factory.GetACIRClaimByID(AcirClaim("PREVNR").ID.Value, Nothing)
+        factory.SetTransmitted(sent, Nothing)
+        kept = sent.ACIREncounters(0)
+        CancelledEdit(kept)
+        Assert.Equal(VoucherStatus.Transmitted, kept.VoucherStatus)
+        Assert.Equal(VoucherStatus.Transmitted, ACIREncounterDBLayer.GetByID(kept.ID.Value).VoucherStatus)
     End Sub
 
     <Fact>
