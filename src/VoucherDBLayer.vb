@@ -26,7 +26,7 @@ Public Class VoucherDBLayer
     ''' This is a raw SQL fragment, wrapped in parentheses so it can be joined to other conditions
     ''' with "and". It is used by GetAllAwaitingBatch.
     ''' </summary>
-    Public Shared BILL_ONLY_HIC_DVA As String = "(BILL_IND_FAMILY_AGENCY = 'B' or BILL_IND_FAMILY_AGENCY = 'D' or BILL_IND_FAMILY_AGENCY = 'L' and BILL_IS_ADJ = '0')"
+    Public Shared BILL_ONLY_HIC_DVA As String = "((BILL_IND_FAMILY_AGENCY = 'B' or BILL_IND_FAMILY_AGENCY = 'D' or BILL_IND_FAMILY_AGENCY = 'L') and BILL_IS_ADJ = '0')"
 #End Region
 
 #Region "NonGenerated Methods"

@@ -416,6 +416,15 @@ Public Class BillingTests
         VoucherDBLayer.Save(waiting, True)
         Assert.Equal(CInt(VoucherStatus.CanBeTransmitted), VoucherDBLayer.GetByID(bb.ID.Value).VoucherStatus)
         Assert.DoesNotContain(VoucherDBLayer.GetAllAwaitingBatch().Cast(Of Voucher), Function(x) x.ID = bb.ID)
+        ' An adjustment bill (a claim's benefit above the charge) is never batched into a claim.
+        For Each kind As String In {"B", "D"}
+            Dim adj = NewBill(5D)
+            adj.IndFamilyAgency = kind
+            adj.IsAdj = True
+            adj.VoucherStatus = VoucherStatus.AwaitingBatch
+            VoucherDBLayer.Save(adj, False)
+            Assert.DoesNotContain(VoucherDBLayer.GetAllAwaitingBatch().Cast(Of Voucher), Function(x) x.ID = adj.ID)
+        Next
 
         ' An unpaid veterans' voucher from before the cutoff is among the outstanding claim vouchers.
         Dim dva = NewBill(45D)
