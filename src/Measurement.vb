@@ -1751,6 +1751,7 @@ Public Class Measurement
             If Trim(StreGFR) <> "" Then Return False
             If Trim(StrNeckCir) <> "" Then Return False
             If Trim(StrUpperWaist) <> "" Then Return False
+            If Trim(StrAER) <> "" Then Return False
             Return True
         End Get
     End Property
@@ -1812,5 +1813,6 @@ Public Class Measurement
         GetXML += ToXml("egfr ", StreGFR)
         GetXML += ToXml("neckcir ", StrNeckCir)
         GetXML += ToXml("upperwaist ", StrUpperWaist)
+        GetXML += ToXml("aer ", StrAER)
     End Function
 End Class

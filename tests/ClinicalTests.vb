@@ -344,6 +344,16 @@ Public Class ClinicalTests
     End Sub
 
     <Fact>
+    Public Sub AnAERValueIsKeptInTheMeasurementXml()
+        Dim m As New Measurement
+        m.AER = 25
+        Assert.False(m.IsEmpty)
+        Assert.Equal("<aer>25</aer>" & vbCrLf, m.GetXML())
+        m.UpperWaist = 90
+        Assert.Equal("<upperwaist>90</upperwaist>" & vbCrLf & "<aer>25</aer>" & vbCrLf, m.GetXML())
+    End Sub
+
+    <Fact>
     Public Sub GrowthChartTableAndLastHeightAndWeight()
         Dim pid As Integer = NewPatientID()
         Dim dob As New Date(2020, 1, 15)
