@@ -289,7 +289,7 @@ Public Class PickListFactory
     Public Shared Sub Merge(ByVal type As PickListType, ByVal primary As PickListItem, ByVal list As ArrayList)
         Dim hw As IDBHandler, sql As String, strUpdate As String
         ' Each type names the table and column holding the pick list text, so merging rewrites
-        ' those rows to the primary text. ReferralType sets no statement.
+        ' those rows to the primary text; a referral type is a patient's PATIENT_REFERRAL_BY.
         Select Case CType(type, PickListType)
             Case PickListType.DocumentType
                 strUpdate = "update PATIENT_CORRESPONDENCE set P_C_DOCUMENT_TYPE = {0} where P_C_DOCUMENT_TYPE = {1}"
@@ -298,6 +298,7 @@ Public Class PickListFactory
             Case PickListType.Reminder
                 strUpdate = "update PATIENT_REMINDER set PATIENT_REMINDER_NAME = {0} where PATIENT_REMINDER_NAME = {1}"
             Case PickListType.ReferralType
+                strUpdate = "update PATIENT set PATIENT_REFERRAL_BY = {0} where PATIENT_REFERRAL_BY = {1}"
         End Select
 
         ' Only the database is changed. The cached lists still hold the deleted items until reset.

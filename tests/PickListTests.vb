@@ -41,6 +41,26 @@ Public Class PickListTests
     End Sub
 
     <Fact>
+    Public Sub MergingReferralTypesRewritesThePatientsReferralAndDropsTheOthers()
+        Dim tag As String = (Now.Ticks Mod 100000000).ToString()
+        Dim pat As PatientDetails = PatientTests.Register("Ref")
+        pat.RefferedBy = "Frend " & tag
+        PatientDBLayer.save(pat)
+        Dim primary As New PickListItem With {.Number = PickListType.ReferralType, .Text = "Friend " & tag}
+        Dim other As New PickListItem With {.Number = PickListType.ReferralType, .Text = "Frend " & tag}
+        Dim types As PickList = PickListFactory.getInstance().getPickList(PickListType.ReferralType)
+        types.Add(primary)
+        types.Add(other)
+        PickListFactory.getInstance().savePickLists(PickListType.ReferralType)
+
+        PickListFactory.Merge(PickListType.ReferralType, primary, New ArrayList From {primary, other})
+        Assert.Equal("FRIEND " & tag, PatientDBLayer.getPatientDetailsByID(pat.ID).RefferedBy)
+        Dim stored As PickList = PickListFactory.getInstance().GetNewPickList(PickListType.ReferralType)
+        Assert.Contains(stored.Cast(Of PickListItem)(), Function(i) i.ID = primary.ID)
+        Assert.DoesNotContain(stored.Cast(Of PickListItem)(), Function(i) i.ID = other.ID)
+    End Sub
+
+    <Fact>
     Public Sub AutoFillShowsOwnAndSharedEntriesAndRefusesADuplicateShortcut()
         Dim other As Login = LoginTests.NewLogin("Pw1")
         mv_login = LoginTests.NewLogin("Pw1")
