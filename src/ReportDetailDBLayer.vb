@@ -13,11 +13,12 @@ Public Class ReportDetailDBLayer
 
     ''' <summary>
     ''' Deletes the report row and then its linked task, both through one pooled handler. It returns
-    ''' True or throws, and the handler always goes back to the pool.
+    ''' whether a report row was deleted, or throws, and the handler always goes back to the pool.
     ''' </summary>
     Public Shared Function Delete(ByVal rpt As ReportDetail) As Boolean
 
         Dim strCmd As String
+        Dim deleted As Boolean
         Dim dbHandler As IDBHandler = DBPoolHandlerFactory.GetInstance().getNewHandler
         Dim cmd As FirebirdSql.Data.FirebirdClient.FbCommand = dbHandler.getCommand()
 
@@ -41,10 +42,11 @@ Public Class ReportDetailDBLayer
             Try
 
                 cmd.CommandText = strCmd
-                dbHandler.executeCmd(cmd)
+                deleted = dbHandler.executeCmd(cmd) > 0
 
-                ' A TaskID of zero or less means no task is linked, so no task is deleted.
-                If rpt.TaskID > 0 Then
+                ' A TaskID of zero or less means no task is linked, so no task is deleted; nor is
+                ' one when no report row was deleted.
+                If deleted AndAlso rpt.TaskID > 0 Then
                     TaskDBLayer.Delete(TaskDBLayer.GetByTaskID(rpt.TaskID), dbHandler)
                 End If
 
@@ -60,7 +62,7 @@ Public Class ReportDetailDBLayer
             DBPoolHandlerFactory.GetInstance().freeDBHandler(dbHandler)
         End Try
 
-        Return True
+        Return deleted
 
     End Function
 
