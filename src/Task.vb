@@ -1183,8 +1183,8 @@ Public Class Task
             tsk.Recurrence.RecurrStartDt = rpt.StartDate
         End If
         ' Set after the recurrence, so the due date restarts from the report's start date when
-        ' that date differs.
-        tsk.StartDtTm = rpt.StartDate
+        ' that date differs. The report keeps only the date, so only the dates are compared.
+        If tsk.StartDtTm.Date <> rpt.StartDate.Date Then tsk.StartDtTm = rpt.StartDate
         tsk.FKID = rpt.ID
         tsk.TskSubType = Task.TaskSubType.Reports_Email
         ' Reports that do not require a task stay inactive. IsTaskOver then treats them as over,
