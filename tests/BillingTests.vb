@@ -445,7 +445,7 @@ Public Class BillingTests
             rpt.StaffID = 5
             rpt.StaffCode = "RPT"
             rpt.Frequency = TaskRecurrence.TaskRecurrencePattern.Weekly
-            rpt.StartDate = Date.Today
+            rpt.StartDate = Date.Today.AddHours(9)
             rpt.AutoEmailids = "owner@practice.test"
             rpt.IsAutoEmail = True
             ReportDetailDBLayer.Save(rpt)
@@ -457,10 +457,20 @@ Public Class BillingTests
             Assert.Equal(TaskRecurrence.TaskRecurrencePattern.Weekly, back.Frequency)
             Assert.Equal(rpt.TaskID, back.Tsk.ID)
 
+            ' The report keeps only the day it starts, so saving it again as loaded leaves its task due at 9:00.
+            ReportDetailDBLayer.Save(back)
+            Assert.Equal(Date.Today.AddHours(9), TaskDBLayer.GetByTaskID(rpt.TaskID).DueDtTm)
+
             Dim dup As New ReportDetail
             dup.RptName = name
             Dim ex = Assert.Throws(Of Exception)(Sub() ReportDetailDBLayer.Save(dup))
             Assert.Equal("REPORT NAME: " & name & " already exists.", ex.Message)
+
+            ' A delete that removes no report row (the copy names another staff member than the row) says so and keeps the task.
+            Dim other As ReportDetail = ReportDetailDBLayer.GetAllSharedReportsByID(5).Cast(Of ReportDetail).Single(Function(x) x.ID = rpt.ID)
+            other.StaffID = 6
+            Assert.False(ReportDetailDBLayer.Delete(other))
+            Assert.NotNull(TaskDBLayer.GetByTaskID(rpt.TaskID))
 
             ' Staff who are not administrators delete their own reports, and the report's task goes with it.
             Assert.True(ReportDetailDBLayer.Delete(back))
