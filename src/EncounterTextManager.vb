@@ -686,13 +686,13 @@ Public Class EncounterTextManager
                 xslRtf.Transform(xpathdoc, Nothing, sw, Nothing)
                 retstr = CStr(sw.ToString)
                 If retstr IsNot Nothing Then
-                    ' "&amp;" is decoded after "&lt;" and "&gt;", so "&amp;lt;" becomes "&lt;" and
-                    ' not "<". Only one level of escaping is undone.
+                    ' "&amp;" is decoded last, so "&amp;lt;" becomes "&lt;" and not "<". Only one
+                    ' level of escaping is undone.
                     retstr = retstr.Replace("&lt;", "<")
                     retstr = retstr.Replace("&gt;", ">")
-                    retstr = retstr.Replace("&amp;", "&")
                     retstr = retstr.Replace("&apos;", "'")
                     retstr = retstr.Replace("&quot;", """")
+                    retstr = retstr.Replace("&amp;", "&")
                 End If
             End If
             ' On any exception the function returns Nothing. The callers only Trim or concatenate
@@ -747,9 +747,9 @@ Public Class EncounterTextManager
                 If strxsl IsNot Nothing Then
                     strxsl = strxsl.Replace("&lt;", "<")
                     strxsl = strxsl.Replace("&gt;", ">")
-                    strxsl = strxsl.Replace("&amp;", "&")
                     strxsl = strxsl.Replace("&apos;", "'")
                     strxsl = strxsl.Replace("&quot;", """")
+                    strxsl = strxsl.Replace("&amp;", "&")
                 End If
             End If
             Return strxsl
