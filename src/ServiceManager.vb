@@ -119,9 +119,11 @@ Public Class ServiceHashtable
             For Each item In col
                 ' Existing entries are kept, so the first item for a code wins. On an exception,
                 ' items added before it remain.
-                If sHash.Item(UCase(item.Code)) Is Nothing Then
-                    Me.sHash.Add(UCase(item.Code), item)
-                End If
+                SyncLock mLock
+                    If sHash.Item(UCase(item.Code)) Is Nothing Then
+                        Me.sHash.Add(UCase(item.Code), item)
+                    End If
+                End SyncLock
             Next
         Catch ex As Exception
             Return False
