@@ -162,37 +162,24 @@ Public Class TaskTests
             Assert.True(completing.Join(60000), "completing an every-weekday task did not end")
             Assert.Equal(Today.AddDays(If(Today.DayOfWeek = DayOfWeek.Friday, 3, If(Today.DayOfWeek = DayOfWeek.Saturday, 2, 1))), loaded.DueDtTm.Date)
 
-            Dim weekly As Task = Task.GetTask(Task.Type.General, -1, -1)
-            weekly.Subject = "Order the vaccines"
-            weekly.StartDtTm = monday
-            weekly.IsActive = True
-            r = New TaskRecurrence()
-            r.TskRecurrPattern = TaskRecurrence.TaskRecurrencePattern.Weekly
-            r.Weekly = New Weekly()
-            r.Weekly.DysOfWeek = DayOfWeek.Wednesday
-            r.Weekly.RecurEveryNWeeks = 1
-            weekly.SetRecurrence(r)
-            TaskDBlayer.Save(weekly)
-            loaded = TaskDBlayer.GetByTaskID(weekly.ID)
-            TaskDBlayer.CompleteTask(loaded)
-            Assert.Equal(monday.AddDays(9), loaded.DueDtTm.Date)
-
-            ' A Monday task due on a Thursday next comes due on the Monday after the week's jump,
-            ' not on the Sunday before it.
-            weekly = Task.GetTask(Task.Type.General, -1, -1)
-            weekly.Subject = "Check the stock"
-            weekly.StartDtTm = monday.AddDays(3)
-            weekly.IsActive = True
-            r = New TaskRecurrence()
-            r.TskRecurrPattern = TaskRecurrence.TaskRecurrencePattern.Weekly
-            r.Weekly = New Weekly()
-            r.Weekly.DysOfWeek = DayOfWeek.Monday
-            r.Weekly.RecurEveryNWeeks = 1
-            weekly.SetRecurrence(r)
-            TaskDBlayer.Save(weekly)
-            loaded = TaskDBlayer.GetByTaskID(weekly.ID)
-            TaskDBlayer.CompleteTask(loaded)
-            Assert.Equal(monday.AddDays(14), loaded.DueDtTm.Date)
+            ' A Wednesday task started on a Monday, and a Monday task due on a Thursday, next come due
+            ' in the week after (the Monday one not on the Sunday before it).
+            For Each c As Integer() In {New Integer() {DayOfWeek.Wednesday, 0, 9}, New Integer() {DayOfWeek.Monday, 3, 14}}
+                Dim weekly As Task = Task.GetTask(Task.Type.General, -1, -1)
+                weekly.Subject = "Order the vaccines"
+                weekly.StartDtTm = monday.AddDays(c(1))
+                weekly.IsActive = True
+                r = New TaskRecurrence()
+                r.TskRecurrPattern = TaskRecurrence.TaskRecurrencePattern.Weekly
+                r.Weekly = New Weekly()
+                r.Weekly.DysOfWeek = c(0)
+                r.Weekly.RecurEveryNWeeks = 1
+                weekly.SetRecurrence(r)
+                TaskDBlayer.Save(weekly)
+                loaded = TaskDBlayer.GetByTaskID(weekly.ID)
+                TaskDBlayer.CompleteTask(loaded)
+                Assert.Equal(monday.AddDays(c(2)), loaded.DueDtTm.Date)
+            Next
         Finally
             mv_staff = Nothing
         End Try
